@@ -1,0 +1,53 @@
+Partial Class frmSeleccion_new
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents btnBuscar As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnCerrar As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents BarMenuEfectividad As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents BarRed As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarSeg As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarDataUntil As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents BarUser As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents RepositoryItemMarqueeProgressBar1 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents BtnMapaIndices As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents BtnInf As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents BtnCadena As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents BtnMapas As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents btnEfectividad As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents HbTotalTerritorio As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents BtnInforme1 As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents HbTotalProducto As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents BtnLimpiar As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents btnConsultas As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents RepositoryItemMarqueeProgressBar2 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents BarEditItem1 As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents RepositoryItemMarqueeProgressBar4 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents RepositoryItemMarqueeProgressBar3 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents PbCargando As DevExpress.XtraEditors.Repository.RepositoryItemProgressBar
+    Friend WithEvents BarBtnIncDiarioNorm As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PopMenu As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents BarBtnTramos As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents grpPtosVenta As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents Dev_LstPtosVenta As DevExpress.XtraEditors.ListBoxControl
+    Friend WithEvents BarBtnLiberar As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GrpRenting As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents Dev_LstRenting As DevExpress.XtraEditors.ListBoxControl
+    Friend WithEvents Dev_TabEficiencia As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents GrpEficiencia As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents Dev_LstEficiencia As DevExpress.XtraEditors.ListBoxControl
+    Friend WithEvents NuiPanel1 As Nevron.UI.WinForm.Controls.NUIPanel
+    Friend WithEvents IC As InicioCubo
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem2 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarBtnVentas As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents PopVentas As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents barBtnGenerarDev As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents chkPrevisiones As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents btnPob As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarHastaHoy As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents BarHastaMesCerrado As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
+End Class

@@ -1,0 +1,69 @@
+Imports PELRAVEL.MapasCore.MapasCore
+Imports DevExpress.XtraMap
+Imports System.Drawing
+
+''' <summary>
+''' Region manager; its layer exists only after Load or the setter.
+''' </summary>
+Public Class MapaRegionesManager
+    Inherits MapaBaseManager
+    Implements IColoreable
+
+    Private WithEvents _CapaActual As CapaRegiones = Nothing
+
+    Private _DatosManager As MapaRegionesDataManager = MapaRegionesDataManager.Instance
+
+    ''' <summary>
+    ''' Data is fetched first because the layer is built from it; a Nothing colorize falls back to
+    ''' DefaultColorizer.
+    ''' </summary>
+    Public Sub Load(ByVal request As MapaRegionRequest, colorize As ColorizeModel)
+        Data = _DatosManager.GetMapaRegionData(request, colorize)
+        _CapaActual = New CapaRegiones(Data)
+
+        If colorize IsNot Nothing Then
+            _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(colorize.ColorSet)
+        Else
+            _CapaActual.VectorItemsLayer.Colorizer = New DefaultColorizer() ' Default colorizer
+        End If
+
+    End Sub
+
+    Public Overrides Sub ReiniciarMapa()
+
+    End Sub
+
+    Public Overrides Property CapaMapa() As CapaBase
+        Get
+            ' Returns Nothing until Load or the setter has run; Colorear and RemoverColores read
+            ' this layer, so Load comes first.
+            Return _CapaActual
+        End Get
+        Set(value As CapaBase)
+            ' The value is narrowed to CapaRegiones, so another CapaBase type fails at run time.
+            _CapaActual = value
+        End Set
+    End Property
+
+    Public Sub Colorear(colorize As ColorizeModel) Implements IColoreable.Colorear
+
+    End Sub
+
+    Public Sub Colorear(tramosColores As List(Of Tuple(Of Single, Single, Color))) Implements IColoreable.Colorear
+        ' Replaces the colorizer set by Load with one built from the given ranges.
+        _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(tramosColores)
+    End Sub
+
+    Public Sub RemoverColores() Implements IColoreable.RemoverColores
+        RemoverColores(CapaMapa.VectorItemsLayer)
+    End Sub
+
+    Public Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+        ' Items and rows are matched on "IdRegion".
+        Return ObtenerDatosSinTerritorio(layer, "IdRegion", tablaDato, claveDato)
+    End Function
+
+    Public Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+        Return ObtenerTerritoriosSinDato(layer, "IdRegion", tablaDato, claveDato)
+    End Function
+End Class

@@ -1,0 +1,9 @@
+namespace DalroVan
+{
+    /// <summary>
+    /// Declares the type only; it has no members.
+    /// </summary>
+    public class UnusedPlaceholder
+    {
+    }
+}

@@ -1,0 +1,371 @@
+using Instalador;
+using PELRAVEL_Base;
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.IO;
+using System.Net;
+using System.Windows.Forms;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using System.Diagnostics;
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+
+namespace APP_Launcher
+{
+    public class InstalacionManager
+    {
+        // Campos
+        private HttpManager httpManager;
+        private static InstalacionManager EInstance = (InstalacionManager)null;
+
+        /// <summary>
+        /// Constructor de la clase InstalacionManager.
+        /// </summary>
+        public InstalacionManager() => this.httpManager = new HttpManager();
+
+        /// <summary>
+        /// Propiedad que gestiona la instancia de la clase, implementando un patrón Singleton.
+        /// </summary>
+        /// <value>La instancia única de la clase InstalacionManager.</value>
+        public static object Instance
+        {
+            get
+            {
+                if (InstalacionManager.EInstance == null)
+                    InstalacionManager.EInstance = new InstalacionManager();
+                return (object)InstalacionManager.EInstance;
+            }
+        }
+
+        /// <summary>
+        /// Obtiene la tabla de datos de ficheros de instalación desde el servidor.
+        /// </summary>
+        /// <param name="o_entornoInstalacion">El modelo EntornoInstalacionModel que contiene los datos del entorno de instalación.</param>
+        /// <returns>La tabla de datos de ficheros de instalación.</returns>
+        public DataTable getDataTableFicheros(EntornoInstalacionModel o_entornoInstalacion)
+        {
+            try
+            {
+                return this.httpManager.GetDataTable("Instalador/getTableFicheros", (object)o_entornoInstalacion, true, new TimeSpan());
+            }
+            catch (Exception ex)
+            {
+                throw;
+            }
+        }
+
+        /// <summary>
+        /// Descarga un fichero de instalación desde el servidor si no existe o si es obligatorio descargarlo.
+        /// </summary>
+        /// <param name="o_entornoInstalacion">El modelo EntornoInstalacionModel que contiene los datos del entorno de instalación.</param>
+        /// <returns>Verdadero si el fichero se ha descargado o ya existe, falso si ha ocurrido un error.</returns>
+        private bool descargaFicheros(EntornoInstalacionModel o_entornoInstalacion)
+        {
+            try
+            {
+                var entornoInstalacion = o_entornoInstalacion;
+                
+                if (!Directory.Exists(entornoInstalacion.pathLocalyPathDestino))
+                    Directory.CreateDirectory(entornoInstalacion.pathLocalyPathDestino);
+                
+                if (entornoInstalacion.obligatorio)
+                {
+                    if (File.Exists(entornoInstalacion.pathLocalPathDestinoyFichero))
+                        File.Delete(entornoInstalacion.pathLocalPathDestinoyFichero);
+                    this.descargarYgrabarFichero(o_entornoInstalacion);
+                }
+                else if (!File.Exists(entornoInstalacion.pathLocalPathDestinoyFichero))
+                    this.descargarYgrabarFichero(o_entornoInstalacion);
+                
+                entornoInstalacion = (EntornoInstalacionModel)null;
+            }
+            catch (Exception ex1)
+            {
+                var ex = ex1;
+                throw ex;
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// Descarga un fichero de instalación desde el servidor y lo guarda en la ruta local especificada.
+        /// </summary>
+        /// <param name="o_entornoInstalacion">El modelo EntornoInstalacionModel que contiene los datos del entorno de instalación.</param>
+        private void descargarYgrabarFichero(EntornoInstalacionModel o_entornoInstalacion)
+        {
+            try
+            {
+                var o_ms = this.httpManager.GetStream("Instalador/getFichero", (object)new EntornoInstalacionModel()
+                {
+                    pathServidor = o_entornoInstalacion.pathServidor
+                }, true, new TimeSpan());
+                var o_fs = new System.IO.FileStream(o_entornoInstalacion.pathLocalPathDestinoyFichero, FileMode.OpenOrCreate, FileAccess.Write);
+
+                o_ms.Position = 0L;
+                o_ms.CopyTo((Stream)o_fs);
+                o_fs.Close();
+            }
+            catch (Exception ex1)
+            {
+                var ex = ex1;
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Crea un acceso directo en la ruta especificada.
+        /// </summary>
+        /// <param name="TargetPath">Ruta del programa al que apunta el acceso directo.</param>
+        /// <param name="ShortCutPath">Ruta donde se crea el acceso directo.</param>
+        /// <param name="ShortCutName">Nombre del acceso directo.</param>
+        public void crearAccesoDirecto(string TargetPath, string ShortCutPath, string ShortCutName)
+        {
+            try
+            {
+                var obj1 = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
+                var obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, (Type)null, "CreateShortcut", new object[1] { $"{ShortCutPath}\\{ShortCutName}.lnk" }, (string[])null, (Type[])null, (bool[])null));
+
+                NewLateBinding.LateSet(obj2, (Type)null, "TargetPath", new object[1] { TargetPath }, (string[])null, (Type[])null);
+                NewLateBinding.LateSet(obj2, (Type)null, "IconLocation", new object[1] { TargetPath + ", 0" }, (string[])null, (Type[])null);
+                NewLateBinding.LateSet(obj2, (Type)null, "WindowStyle", new object[1] { 1 }, (string[])null, (Type[])null);
+                
+                var argArray = new object[0] { };
+
+                var obj3 = NewLateBinding.LateCall(obj2, (Type)null, "Save", argArray, (string[])null, (Type[])null, (bool[])null, true);
+            }
+            catch (Exception ex1)
+            {
+                var ex = ex1;
+                throw ex;
+            }
+        }
+
+        /// <summary>
+        /// Descarga y guarda los ficheros de instalación.
+        /// </summary>
+        /// <param name="o_entornoInstalacion">El modelo EntornoInstalacionModel que contiene los datos del entorno de instalación.</param>
+        /// <param name="grpProgress">El control de grupo para mostrar el progreso de la descarga.</param>
+        /// <param name="btnInstall">El control de etiqueta para el botón de instalación.</param>
+        /// <param name="btnProxy">El control de etiqueta para el botón de proxy.</param>
+        /// <returns>Verdadero si se descargan y guardan todos los ficheros de instalación correctamente, falso si hay algún error.</returns>
+
+        public bool descargarYGrabarFicheros(EntornoInstalacionModel o_entornoInstalacion, [Optional, DefaultParameterValue(null)] ref GroupBox grpProgress, [Optional, DefaultParameterValue(null)] ref Label btnInstall, [Optional, DefaultParameterValue(null)] ref Label btnProxy)
+        {
+            var o_progMessage = new System.Windows.Forms.Form();
+
+            try
+            {
+                var dataTableFicheros = this.getDataTableFicheros(o_entornoInstalacion);
+                var index = 1;
+                var count = dataTableFicheros.Rows.Count;
+                var folderPath = o_entornoInstalacion.pathLocal;
+                var tempPath = $"{folderPath}\\TEMP";
+                var list = new List<EntornoInstalacionModel>();
+
+                // muestro la progressChart mientras se descargan los ficheros
+                if (grpProgress != null)
+                {
+                    var form = o_progMessage;
+                    
+                    form.FormBorderStyle = FormBorderStyle.None;
+                    form.TopLevel = false;
+                    form = (Form)null;
+                    
+                    grpProgress.Controls.Add((Control)o_progMessage);
+                    if (btnInstall != null) btnInstall.Visible = false;
+                    if (btnProxy != null) btnProxy.Visible = false;
+                    grpProgress.Visible = true;
+                    
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (string)null, 75, 0, 10, true, (string)null);
+                }
+                else
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (string)null, 75, 300, 10, true, $"Descargando {o_entornoInstalacion.producto}");
+                
+                // creo carpeta y subcarpeta si no existen
+                if (!Directory.Exists(folderPath)) 
+                    Directory.CreateDirectory(folderPath);
+
+                if (!Directory.Exists(tempPath))
+                    Directory.CreateDirectory(tempPath);
+
+                foreach (DataRow row in (InternalDataCollectionBase)dataTableFicheros.Rows)
+                {
+                    // recupero datos del model devuelto
+                    var from = o_entornoInstalacion;
+                    
+                    from.fichero = Conversions.ToString(row["Fichero"]);
+                    from.pathDestino = Conversions.ToString(row["PathDestino"]);
+                    from.pathLocalyPathDestino = $"{from.pathLocal}\\TEMP{from.pathDestino}\\";
+                    from.pathLocalPathDestinoyFichero = $"{from.pathLocalyPathDestino}{from.fichero}";
+                    if (!EstaDentroDe(from.pathLocalyPathDestino, tempPath)
+                        || !EstaDentroDe(from.pathLocalPathDestinoyFichero, tempPath)
+                        || !EstaDentroDe(from.pathLocalyPathDestino.Replace("TEMP\\", ""), folderPath)
+                        || !EstaDentroDe(from.pathLocalPathDestinoyFichero.Replace("TEMP\\", string.Empty), folderPath))
+                        throw new InvalidDataException($"La ruta de destino del fichero {from.fichero} no es válida.");
+                    from.pathServidor = Conversions.ToString(row["PathServidor"]);
+                    from.obligatorio = Conversions.ToBoolean(row["Obligatorio"]);
+                    from.version = Conversions.ToString(row["Version"]);
+                    from.hashMD5 = Conversions.ToString(row["HashMD5"]);
+                    
+                    // actualizo barra progressChart
+                    if (grpProgress != null)
+                    {
+                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), (string)null);
+                        ++index;
+                    }
+                    else
+                    {
+                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), from.fichero);
+                        ++index;
+                    }
+                    
+                    from = (EntornoInstalacionModel)null;
+                    
+                    // compruebo si hay nueva versión del fichero
+                    if (this.hayNuevaVersion(o_entornoInstalacion))
+                    {
+                        // descarga fichero
+                        this.descargaFicheros(o_entornoInstalacion);
+                        list.Add(o_entornoInstalacion.Clone());
+                        
+                        // comprueba hash
+                        var strA = Conversions.ToString(FicherosManager.GetMD5HashFromFile(o_entornoInstalacion.pathLocalPathDestinoyFichero));
+
+                        if (strA != o_entornoInstalacion.hashMD5)
+                        {
+                            foreach (var entornoInstalacionModel in list)
+                            {
+                                if (File.Exists(entornoInstalacionModel.pathLocalPathDestinoyFichero))
+                                    File.Delete(entornoInstalacionModel.pathLocalPathDestinoyFichero);
+                            }
+                            return false;
+                        }
+                    }
+                }
+
+                // si se ha descargado todo, copia de temp a directorio padre
+                foreach (var entornoInstalacionModel in list)
+                {
+                    if (File.Exists(entornoInstalacionModel.pathLocalPathDestinoyFichero))
+                    {
+                        if (!Directory.Exists(entornoInstalacionModel.pathLocalyPathDestino.Replace("TEMP\\", "")))
+                            Directory.CreateDirectory(entornoInstalacionModel.pathLocalyPathDestino.Replace("TEMP\\", ""));
+
+                        File.Copy(entornoInstalacionModel.pathLocalPathDestinoyFichero, entornoInstalacionModel.pathLocalPathDestinoyFichero.Replace("TEMP\\", string.Empty), true);
+
+                        File.Delete(entornoInstalacionModel.pathLocalPathDestinoyFichero);
+                    }
+                }
+
+                // elimino la carpeta temporal
+                try
+                {
+                    Directory.Delete(tempPath, true);
+                }
+                catch (Exception ex1)
+                {
+                    var ex = ex1;
+                    throw ex;
+                }
+
+                return true;
+
+            }
+            catch (Exception ex1)
+            {
+                var ex = ex1;
+                throw ex;
+            }
+
+            finally
+            {
+                // oculto la progressChart
+                if (grpProgress != null)
+                {
+                    if (grpProgress.Controls.Count > 0)
+                        grpProgress.Controls.RemoveAt(0);
+                    grpProgress.Visible = false;
+                }
+                else
+                    startProgressChart.ocultarProgressChart(ref o_progMessage);
+            }
+        }
+
+        /// <summary>
+        /// Indica si la ruta indicada queda dentro de la carpeta base.
+        /// </summary>
+        private static bool EstaDentroDe(string ruta, string carpetaBase)
+        {
+            var baseCompleta = Path.GetFullPath(carpetaBase).TrimEnd('\\') + "\\";
+            return Path.GetFullPath(ruta).StartsWith(baseCompleta, StringComparison.OrdinalIgnoreCase);
+        }
+
+        /// <summary>
+        /// Comprueba si hay una nueva versión disponible para el fichero.
+        /// </summary>
+        /// <param name="o_entornoInstalacion">El modelo EntornoInstalacionModel que contiene los datos del entorno de instalación.</param>
+        /// <returns>Verdadero si hay una nueva versión disponible, falso si no hay ninguna nueva versión.</returns>
+        private bool hayNuevaVersion(EntornoInstalacionModel o_entornoInstalacion)
+        {
+            var entornoInstalacion = o_entornoInstalacion;
+            var path = string.Format("{0}\\", (object)entornoInstalacion.pathLocal);
+            var fileName = string.Format("{0}{1}", (object)path, (object)entornoInstalacion.fichero);
+
+            if (!File.Exists(fileName))
+                return true;
+            var fileVersion = FileVersionInfo.GetVersionInfo(fileName).FileVersion;
+            return Operators.CompareString(fileVersion, o_entornoInstalacion.version, false) < 0;
+        }
+
+        /// <summary>
+        /// Obtiene las versiones de la aplicación desde el servidor.
+        /// </summary>
+        /// <param name="producto">El nombre del producto.</param>
+        /// <param name="version_actual">La versión actual de la aplicación.</param>
+        /// <param name="version_minima">La versión mínima requerida de la aplicación.</param>
+
+        public void ObtenerVersiones(string producto, ref string version_actual, ref string version_minima)
+        {
+            try
+            {
+                var dataTable = this.httpManager.GetDataTable("Instalador/getVersion", (object)new { producto = producto }, true, new TimeSpan());
+
+                if (dataTable != null && dataTable.Rows.Count > 0)
+                {
+                    var row = dataTable.Rows[0];
+
+                    version_actual = row["VERSION"].ToString();
+                    version_minima = row["VERSION_MINIMA"].ToString();
+                }
+            }
+            catch (Exception ex)
+            {
+                throw;
+            }
+        }
+
+        /// <summary>
+        /// Verifica si hay una conexión a Internet.
+        /// </summary>
+        /// <returns>True si hay una conexión a Internet, False si no.</returns>
+        public bool CheckForInternetConnection()
+        {
+            try
+            {
+                using (var client = new WebClient())
+                {
+                    client.Proxy = Declaraciones.proxy.IwebProxy; // Asigna la propiedad Proxy local de la aplicación.
+
+                    using (client.OpenRead("http:\\\\www.update-server.example"))
+                        return true;
+                }
+            }
+            catch
+            {
+                return false;
+            }
+        }
+    }
+}
