@@ -178,10 +178,10 @@ namespace APP_Launcher
                     if (btnProxy != null) btnProxy.Visible = false;
                     grpProgress.Visible = true;
                     
-                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (string)null, 75, 0, 10, true, (string)null);
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (Form)null, 75, 0, 10, true, (string)null);
                 }
                 else
-                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (string)null, 75, 300, 10, true, $"Descargando {o_entornoInstalacion.producto}");
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (Form)null, 75, 300, 10, true, $"Descargando {o_entornoInstalacion.producto}");
                 
                 // creo carpeta y subcarpeta si no existen
                 if (!Directory.Exists(folderPath)) 

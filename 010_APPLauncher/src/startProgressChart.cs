@@ -9,7 +9,7 @@ using Microsoft.VisualBasic.CompilerServices;
 namespace APP_Launcher
 {
     // Diagramas de círculo unidos a los fx para mostrar visualmente el porcentaje de progreso (=CircularProgressBar + event + Threads)
-    internal static class startProgressChart
+    public static partial class startProgressChart
     {
         // Canal de comunicación para interrumpir el progress chart
         public static ManualResetEvent cancelProgress = new ManualResetEvent(false);
