@@ -20,15 +20,15 @@ namespace DevExpress_Base.Documentos
         {
             try
             {
+                if (optionalProtect)
+                {
+                    myWorkbook.Protect("PLACEHOLDER_PASSWORD", true, true);
+                }
                 using (var stream = new FileStream(archivoDestino, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite))
                 {
                     // Recalculates before saving so the file stores current formula results.
                     myWorkbook.CalculateFull();
                     myWorkbook.SaveDocument((Stream)stream, DocumentFormat.OpenXml);
-                }
-                if (optionalProtect)
-                {
-                    myWorkbook.Protect("PLACEHOLDER_PASSWORD", true, true);
                 }
             }
             catch(Exception eee)

@@ -56,6 +56,7 @@ namespace DevExpress_Base.Presentacion
                 FormDisplaySpeed = AlertFormDisplaySpeed.Fast,
                 AllowHtmlText = allowHtmlText
             };
+            alertSimpleMessage.BeforeFormShow += alertSimpleMessage_BeforeFormShow;
         }
 
         void alertSimpleMessage_BeforeFormShow(object sender, AlertFormEventArgs e)

@@ -33,6 +33,7 @@ namespace RadialMenu.User_Control
         public UC_RadialMenu()
         {
             InitializeComponent();
+            barManager1.ItemClick += barManager_ItemClick;
         }
 
         /// <summary>
