@@ -1,0 +1,54 @@
+// Stands in for DevExpress (DevExpress.LookAndFeel, DevExpress.Skins, DevExpress.UserSkins):
+// skin names and styles are accepted and kept; Windows Forms draws the controls.
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+
+namespace DevExpress.LookAndFeel
+{
+    public enum LookAndFeelStyle { Flat, UltraFlat, Style3D, Office2003, WindowsXP, Skin }
+
+    public class UserLookAndFeel
+    {
+        public static UserLookAndFeel Default { get; } = new UserLookAndFeel();
+        public string SkinName { get; set; } = "DevExpress Style";
+        public bool UseDefaultLookAndFeel { get; set; } = true;
+        public LookAndFeelStyle Style { get; set; } = LookAndFeelStyle.Skin;
+        public Color SkinMaskColor { get; set; }
+        public Color SkinMaskColor2 { get; set; }
+        public bool UseWindowsXPTheme { get; set; }
+        public void SetSkinStyle(string skinName) { SkinName = skinName; Style = LookAndFeelStyle.Skin; UseDefaultLookAndFeel = false; }
+        public string ActiveSkinName { get { return UseDefaultLookAndFeel && this != Default ? Default.SkinName : SkinName; } }
+    }
+
+    /// <summary>The application-wide look and feel component.</summary>
+    public class DefaultLookAndFeel : Component
+    {
+        public DefaultLookAndFeel() { }
+        public DefaultLookAndFeel(IContainer container) { container?.Add(this); }
+        public UserLookAndFeel LookAndFeel { get { return UserLookAndFeel.Default; } }
+    }
+}
+
+namespace DevExpress.Skins
+{
+    public class Skin { public string SkinName { get; set; } }
+    public class SkinContainerCollection : List<Skin> { }
+
+    public class SkinManager
+    {
+        public static SkinManager Default { get; } = new SkinManager();
+        public SkinContainerCollection Skins { get; } = new SkinContainerCollection();
+        public static void EnableFormSkins() { }
+        public static void EnableMdiFormSkins() { }
+    }
+}
+
+namespace DevExpress.UserSkins
+{
+    public static class BonusSkins
+    {
+        public static void Register() { }
+    }
+}

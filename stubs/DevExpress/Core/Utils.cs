@@ -1,0 +1,271 @@
+// Stands in for DevExpress (DevExpress.Utils and sub-namespaces): appearances, formats, images,
+// tool tips and menus, written from the calls the parts make.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Globalization;
+using System.IO;
+using System.Windows.Forms;
+
+namespace DevExpress.Utils
+{
+    public enum DefaultBoolean { True = 0, False = 1, Default = 2 }
+    public enum HorzAlignment { Default = 0, Near = 1, Center = 2, Far = 3 }
+    public enum VertAlignment { Default = 0, Top = 1, Center = 2, Bottom = 3 }
+    public enum WordWrap { Default = 0, Wrap = 1, NoWrap = 2 }
+    public enum Trimming { Default = 0, None, Character, Word, EllipsisCharacter, EllipsisWord, EllipsisPath }
+    public enum FormatType { None = 0, Numeric = 1, DateTime = 2, Custom = 3 }
+    public enum Locations { Default, Left, Top, Right, Bottom }
+    public enum ToolTipIconType { None, Application, Asterisk, Error, Exclamation, Hand, Information, Question, Warning, WindowsLogo }
+    public enum ToolTipAnchor { Default, BottomRight, Cursor, Object }
+    public enum EditorShowMode { Default, MouseDown, MouseUp, Click, MouseDownFocused }
+
+    /// <summary>Text layout of an appearance.</summary>
+    public class TextOptions
+    {
+        internal Action Changed;
+        HorzAlignment h; VertAlignment v; WordWrap w; Trimming t;
+        public HorzAlignment HAlignment { get { return h; } set { h = value; Changed?.Invoke(); } }
+        public VertAlignment VAlignment { get { return v; } set { v = value; Changed?.Invoke(); } }
+        public WordWrap WordWrap { get { return w; } set { w = value; Changed?.Invoke(); } }
+        public Trimming Trimming { get { return t; } set { t = value; Changed?.Invoke(); } }
+
+        public ContentAlignment ToContentAlignment()
+        {
+            int col = h == HorzAlignment.Center ? 1 : h == HorzAlignment.Far ? 2 : 0;
+            int row = v == VertAlignment.Top ? 0 : v == VertAlignment.Bottom ? 2 : 1;
+            return (ContentAlignment)(1 << (row * 4 + col));
+        }
+    }
+
+    public class AppearanceOptions
+    {
+        public bool UseFont { get; set; }
+        public bool UseBackColor { get; set; }
+        public bool UseForeColor { get; set; }
+        public bool UseBorderColor { get; set; }
+        public bool UseImage { get; set; }
+        public bool UseTextOptions { get; set; }
+        public bool UseImageAlign { get; set; }
+    }
+
+    /// <summary>Colours, font and text layout of an element; owners apply it when it changes.</summary>
+    public class AppearanceObject
+    {
+        Font font; Color back, back2, fore, border; Image image; ContentAlignment imageAlign;
+        public event EventHandler Changed;
+        public AppearanceObject() { TextOptions = new TextOptions(); TextOptions.Changed = OnChanged; Options = new AppearanceOptions(); ImageIndex = -1; }
+        void OnChanged() { Changed?.Invoke(this, EventArgs.Empty); }
+        public Font Font { get { return font ?? Control.DefaultFont; } set { font = value; Options.UseFont = value != null; OnChanged(); } }
+        internal bool HasFont { get { return font != null; } }
+        public Color BackColor { get { return back; } set { back = value; Options.UseBackColor = !value.IsEmpty; OnChanged(); } }
+        public Color BackColor2 { get { return back2; } set { back2 = value; OnChanged(); } }
+        public Color ForeColor { get { return fore; } set { fore = value; Options.UseForeColor = !value.IsEmpty; OnChanged(); } }
+        public Color BorderColor { get { return border; } set { border = value; Options.UseBorderColor = !value.IsEmpty; OnChanged(); } }
+        public Image Image { get { return image; } set { image = value; Options.UseImage = value != null; OnChanged(); } }
+        public ContentAlignment ImageAlign { get { return imageAlign; } set { imageAlign = value; OnChanged(); } }
+        public int ImageIndex { get; set; }
+        public object ImageList { get; set; }
+        public FontStyle FontStyleDelta { get; set; }
+        public int FontSizeDelta { get; set; }
+        public TextOptions TextOptions { get; private set; }
+        public AppearanceOptions Options { get; private set; }
+    }
+
+    public class SerializableAppearanceObject : AppearanceObject { }
+
+    /// <summary>How a value is shown as text.</summary>
+    public class FormatInfo
+    {
+        public FormatType FormatType { get; set; }
+        public string FormatString { get; set; } = "";
+        public IFormatProvider Format { get; set; }
+
+        public string GetDisplayText(object value)
+        {
+            if (value == null || value is DBNull) return "";
+            if (FormatType == FormatType.None || string.IsNullOrEmpty(FormatString)) return Convert.ToString(value, CultureInfo.CurrentCulture);
+            var f = value as IFormattable;
+            if (f == null) return value.ToString();
+            string fs = FormatString.Contains("{") ? null : FormatString;
+            return fs != null ? f.ToString(fs, Format ?? CultureInfo.CurrentCulture) : string.Format(Format ?? CultureInfo.CurrentCulture, FormatString, value);
+        }
+    }
+
+    /// <summary>A keyboard shortcut.</summary>
+    public class KeyShortcut
+    {
+        public KeyShortcut(Keys key) { Key = key; }
+        public Keys Key { get; private set; }
+    }
+
+    /// <summary>Images held by index and key; ImageStream is the designer's serialized ImageList stream.</summary>
+    public class ImageCollection : Component
+    {
+        readonly ImageList list = new ImageList { ColorDepth = ColorDepth.Depth32Bit };
+        public ImageCollection() { }
+        public ImageCollection(IContainer container) { container?.Add(this); }
+        public ImageList.ImageCollection Images { get { return list.Images; } }
+        public Size ImageSize { get { return list.ImageSize; } set { list.ImageSize = value; } }
+        public ImageCollectionStreamer ImageStream
+        {
+            get { var s = new ImageCollectionStreamer(); foreach (Image i in list.Images) s.Images.Add(i); return s; }
+            set { if (value != null) foreach (var i in value.Images) list.Images.Add(i); }
+        }
+        public ImageList ImageList { get { return list; } }
+        public static implicit operator ImageList(ImageCollection c) { return c?.list; }
+    }
+
+    /// <summary>The images of an ImageCollection as a designer resource stores them.</summary>
+    [Serializable]
+    public class ImageCollectionStreamer { public List<Image> Images { get; } = new List<Image>(); }
+
+    // Tool tips
+    public abstract class BaseToolTipItem
+    {
+        public int LeftIndent { get; set; }
+        public string Text { get; set; } = "";
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public Image Image { get; set; }
+        public ToolTipItemImageOptions ImageOptions { get; } = new ToolTipItemImageOptions();
+    }
+    public class ToolTipItemImageOptions { public Image Image { get; set; } }
+    public class ToolTipTitleItem : BaseToolTipItem { }
+    public class ToolTipItem : BaseToolTipItem { }
+    public class ToolTipSeparatorItem : BaseToolTipItem { }
+
+    public class ToolTipItemCollection : List<BaseToolTipItem>
+    {
+        public ToolTipTitleItem AddTitle(string text) { var t = new ToolTipTitleItem { Text = text }; Add(t); return t; }
+    }
+
+    /// <summary>A tool tip of several items; shown as plain text by the owners.</summary>
+    public class SuperToolTip
+    {
+        public ToolTipItemCollection Items { get; } = new ToolTipItemCollection();
+        public override string ToString()
+        {
+            var parts = new List<string>();
+            foreach (var i in Items) if (!string.IsNullOrEmpty(i.Text)) parts.Add(i.Text);
+            return string.Join(Environment.NewLine, parts);
+        }
+    }
+
+    public class ToolTipControllerShowEventArgs : EventArgs
+    {
+        public string ToolTip { get; set; }
+        public string Title { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+        public ToolTipIconType IconType { get; set; }
+        public ToolTipType ToolTipType { get; set; }
+        public ToolTipLocation ToolTipLocation { get; set; }
+        public bool AllowHtmlText { get; set; }
+    }
+    public enum ToolTipType { Default, Standard, SuperTip, Flyout }
+    public enum ToolTipLocation { Default, BottomLeft, BottomCenter, BottomRight, TopLeft, TopCenter, TopRight, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom }
+
+    /// <summary>Shows hints through a Windows Forms ToolTip.</summary>
+    public class ToolTipController : Component
+    {
+        readonly ToolTip tip = new ToolTip();
+        public ToolTipController() { }
+        public ToolTipController(IContainer container) { container?.Add(this); }
+        public bool AllowHtmlText { get; set; }
+        public int InitialDelay { get { return tip.InitialDelay; } set { tip.InitialDelay = value; } }
+        public int AutoPopDelay { get { return tip.AutoPopDelay; } set { tip.AutoPopDelay = value; } }
+        public ToolTipType ToolTipType { get; set; }
+
+        public void ShowHint(string text, Point location) { var f = Form.ActiveForm; if (f != null) tip.Show(text, f, f.PointToClient(location), 3000); }
+        public void ShowHint(string text, string title, Control control) { tip.ToolTipTitle = title; tip.Show(text, control, 3000); }
+        public void ShowHint(string text) { ShowHint(text, Cursor.Position); }
+        public void ShowHint(ToolTipControllerShowEventArgs args) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", Cursor.Position); }
+        public void ShowHint(ToolTipControllerShowEventArgs args, Point location) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", location); }
+        public void HideHint() { var f = Form.ActiveForm; if (f != null) tip.Hide(f); }
+        public ToolTipControllerShowEventArgs CreateShowArgs() { return new ToolTipControllerShowEventArgs(); }
+        public void SetToolTip(Control control, string text) { tip.SetToolTip(control, text); }
+        public void SetSuperTip(Control control, SuperToolTip superTip) { tip.SetToolTip(control, superTip?.ToString()); }
+    }
+}
+
+namespace DevExpress.Utils.Menu
+{
+    /// <summary>A context-menu item; DXPopupMenu turns them into a ContextMenuStrip.</summary>
+    public class DXMenuItem
+    {
+        public DXMenuItem() { }
+        public DXMenuItem(string caption) { Caption = caption; }
+        public DXMenuItem(string caption, EventHandler click) { Caption = caption; if (click != null) Click += click; }
+        public DXMenuItem(string caption, EventHandler click, Image image) : this(caption, click) { Image = image; }
+        public string Caption { get; set; }
+        public Image Image { get; set; }
+        public object Tag { get; set; }
+        public bool Enabled { get; set; } = true;
+        public bool Visible { get; set; } = true;
+        public bool BeginGroup { get; set; }
+        public event EventHandler Click;
+        public void PerformClick() { Click?.Invoke(this, EventArgs.Empty); }
+        internal virtual ToolStripItem ToToolStrip()
+        {
+            var t = new ToolStripMenuItem(Caption, Image) { Enabled = Enabled, Visible = Visible, Tag = Tag };
+            t.Click += (s, e) => PerformClick();
+            return t;
+        }
+    }
+
+    public class DXMenuCheckItem : DXMenuItem
+    {
+        public DXMenuCheckItem() { }
+        public DXMenuCheckItem(string caption) : base(caption) { }
+        public DXMenuCheckItem(string caption, bool check) : base(caption) { Checked = check; }
+        public bool Checked { get; set; }
+        public event EventHandler CheckedChanged;
+        internal override ToolStripItem ToToolStrip()
+        {
+            var t = new ToolStripMenuItem(Caption, Image) { Checked = Checked, CheckOnClick = true, Enabled = Enabled, Visible = Visible };
+            t.CheckedChanged += (s, e) => { Checked = t.Checked; CheckedChanged?.Invoke(this, EventArgs.Empty); };
+            t.Click += (s, e) => PerformClick();
+            return t;
+        }
+    }
+
+    public class DXMenuItemCollection : List<DXMenuItem> { }
+
+    public class DXSubMenuItem : DXMenuItem
+    {
+        public DXSubMenuItem() { }
+        public DXSubMenuItem(string caption) : base(caption) { }
+        public DXMenuItemCollection Items { get; } = new DXMenuItemCollection();
+        internal override ToolStripItem ToToolStrip()
+        {
+            var t = (ToolStripMenuItem)base.ToToolStrip();
+            foreach (var i in Items) t.DropDownItems.Add(i.ToToolStrip());
+            return t;
+        }
+    }
+
+    public class DXPopupMenu : DXSubMenuItem
+    {
+        public DXPopupMenu() { }
+        public ContextMenuStrip ToContextMenu()
+        {
+            var m = new ContextMenuStrip();
+            foreach (var i in Items) { if (i.BeginGroup && m.Items.Count > 0) m.Items.Add(new ToolStripSeparator()); m.Items.Add(i.ToToolStrip()); }
+            return m;
+        }
+        public void ShowPopup(Control control, Point location) { ToContextMenu().Show(control, location); }
+    }
+}
+
+namespace DevExpress.Utils.Svg
+{
+    /// <summary>A vector image; kept as given.</summary>
+    public class SvgImage
+    {
+        public SvgImage() { }
+        public SvgImage(Stream stream) { Data = new MemoryStream(); stream.CopyTo(Data); }
+        public MemoryStream Data { get; private set; }
+        public static SvgImage FromFile(string path) { using (var s = File.OpenRead(path)) return new SvgImage(s); }
+    }
+}

@@ -1,0 +1,890 @@
+// Stands in for DevExpress (DevExpress.XtraEditors): forms, buttons, labels, panels and editors. Each
+// derives from the Windows Forms control it plays and really holds its value; written from the parts' calls.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.LookAndFeel;
+using DevExpress.Utils;
+using DevExpress.XtraEditors.Controls;
+using DevExpress.XtraEditors.Repository;
+
+namespace DevExpress.XtraEditors
+{
+    public enum LabelAutoSizeMode { Default, None, Horizontal, Vertical }
+    public enum LabelLineOrientation { Default, Horizontal, Vertical }
+    public enum LineLocation { Default, Top, Bottom, Left, Right, Center }
+    public enum ImageAlignToText { None, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom, TopLeft, TopCenter, TopRight, BottomLeft, BottomCenter, BottomRight }
+    public enum FormBorderEffect { Default, None, Shadow, Glow }
+    public enum HotTrackSelectMode { SelectItemOnHotTrack, SelectItemOnHotTrackEx, SelectItemOnClick }
+    public enum PopupFilterMode { Default, StartsWith, Contains }
+    public enum SplitPanelVisibility { Both, Panel1, Panel2 }
+    public enum SplitFixedPanel { None, Panel1, Panel2 }
+
+    /// <summary>Applies an appearance to a Windows Forms control.</summary>
+    internal static class Look
+    {
+        public static void Apply(Control c, AppearanceObject a)
+        {
+            if (a.HasFont && a.Options.UseFont) c.Font = a.Font;
+            try { if (!a.BackColor.IsEmpty && a.Options.UseBackColor) c.BackColor = a.BackColor; } catch (ArgumentException) { }
+            if (!a.ForeColor.IsEmpty && a.Options.UseForeColor) c.ForeColor = a.ForeColor;
+        }
+        public static HorizontalAlignment Horz(HorzAlignment h)
+        {
+            return h == HorzAlignment.Center ? HorizontalAlignment.Center : h == HorzAlignment.Far ? HorizontalAlignment.Right : HorizontalAlignment.Left;
+        }
+        public static ContentAlignment Image(ImageLocation l)
+        {
+            switch (l)
+            {
+                case ImageLocation.TopCenter: return ContentAlignment.TopCenter;
+                case ImageLocation.TopLeft: return ContentAlignment.TopLeft;
+                case ImageLocation.TopRight: return ContentAlignment.TopRight;
+                case ImageLocation.MiddleLeft: return ContentAlignment.MiddleLeft;
+                case ImageLocation.MiddleRight: return ContentAlignment.MiddleRight;
+                case ImageLocation.BottomCenter: return ContentAlignment.BottomCenter;
+                case ImageLocation.BottomLeft: return ContentAlignment.BottomLeft;
+                case ImageLocation.BottomRight: return ContentAlignment.BottomRight;
+                case ImageLocation.Default: return ContentAlignment.MiddleLeft;
+                default: return ContentAlignment.MiddleCenter;
+            }
+        }
+        public static bool Same(object a, object b)
+        {
+            if (a == null || a is DBNull) return b == null || b is DBNull;
+            if (b == null || b is DBNull) return false;
+            return Equals(a, b) || a.ToString() == b.ToString();
+        }
+    }
+
+    public class XtraForm : Form
+    {
+        public XtraForm() { }
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public FormBorderEffect FormBorderEffect { get; set; }
+        public bool AllowFormSkin { get; set; } = true;
+        public FormIconOptions IconOptions { get; } = new FormIconOptions();
+        public Color InactiveGlowColor { get; set; }
+        public Color ActiveGlowColor { get; set; }
+    }
+    public class FormIconOptions
+    {
+        public Icon Icon { get; set; }
+        public Image Image { get; set; }
+        public bool ShowIcon { get; set; } = true;
+    }
+
+    public class XtraUserControl : UserControl
+    {
+        public XtraUserControl() { Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+    }
+
+    public class XtraScrollableControl : ScrollableControl
+    {
+        public XtraScrollableControl() { AutoScroll = true; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+    }
+
+    public class XtraPanel : Panel
+    {
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+    }
+
+    /// <summary>Shows a real message box and returns the button pressed.</summary>
+    public static class XtraMessageBox
+    {
+        public static bool AllowHtmlText { get; set; }
+        public static DialogResult Show(string text) { return MessageBox.Show(text); }
+        public static DialogResult Show(string text, string caption) { return MessageBox.Show(text, caption); }
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons) { return MessageBox.Show(text, caption, buttons); }
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) { return MessageBox.Show(text, caption, buttons, icon); }
+        public static DialogResult Show(string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) { return MessageBox.Show(text, caption, buttons, icon, defaultButton); }
+        public static DialogResult Show(IWin32Window owner, string text) { return MessageBox.Show(owner, text); }
+        public static DialogResult Show(IWin32Window owner, string text, string caption) { return MessageBox.Show(owner, text, caption); }
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons) { return MessageBox.Show(owner, text, caption, buttons); }
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) { return MessageBox.Show(owner, text, caption, buttons, icon); }
+        public static DialogResult Show(IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon, MessageBoxDefaultButton defaultButton) { return MessageBox.Show(owner, text, caption, buttons, icon, defaultButton); }
+        public static DialogResult Show(UserLookAndFeel lookAndFeel, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) { return MessageBox.Show(text, caption, buttons, icon); }
+        public static DialogResult Show(UserLookAndFeel lookAndFeel, IWin32Window owner, string text, string caption, MessageBoxButtons buttons, MessageBoxIcon icon) { return MessageBox.Show(owner, text, caption, buttons, icon); }
+    }
+
+    public class LabelControl : Label
+    {
+        LabelAutoSizeMode autoSizeMode;
+        public LabelControl() { AutoSize = true; Appearance.Changed += (s, e) => ApplyAppearance(); }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        void ApplyAppearance()
+        {
+            Look.Apply(this, Appearance);
+            if (Appearance.Image != null) Image = Appearance.Image;
+            if (Appearance.Options.UseTextOptions) TextAlign = Appearance.TextOptions.ToContentAlignment();
+        }
+        public LabelAutoSizeMode AutoSizeMode
+        {
+            get { return autoSizeMode; }
+            set { autoSizeMode = value; AutoSize = value == LabelAutoSizeMode.Default || value == LabelAutoSizeMode.Horizontal; }
+        }
+        public new BorderStyles BorderStyle
+        {
+            get { return base.BorderStyle == System.Windows.Forms.BorderStyle.None ? BorderStyles.NoBorder : BorderStyles.Simple; }
+            set { base.BorderStyle = value == BorderStyles.NoBorder || value == BorderStyles.Default ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle; }
+        }
+        public bool AllowGlyphSkinning { get; set; }
+        public bool AllowHtmlString { get; set; }
+        public bool LineVisible { get; set; }
+        public LabelLineOrientation LineOrientation { get; set; }
+        public LineLocation LineLocation { get; set; }
+        public ImageAlignToText ImageAlignToText { get; set; }
+        public bool ShowLineShadow { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+        public string ToolTip { get; set; }
+    }
+
+    public class SimpleButtonImageOptions
+    {
+        readonly SimpleButton owner;
+        internal SimpleButtonImageOptions(SimpleButton owner) { this.owner = owner; }
+        public Image Image { get { return owner.Image; } set { owner.Image = value; } }
+        public int ImageIndex { get { return owner.ImageIndex; } set { owner.ImageIndex = value; } }
+        public object ImageList { get { return owner.ImageList; } set { owner.ImageList = value as ImageList ?? (value as ImageCollection)?.ImageList; } }
+        public ImageLocation Location { get { return owner.ImageLocation; } set { owner.ImageLocation = value; } }
+        public bool AllowGlyphSkinning { get; set; }
+        public Size ImageToTextIndent { get; set; }
+        public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; }
+        public Size SvgImageSize { get; set; }
+    }
+
+    public class SimpleButton : Button
+    {
+        ImageLocation imageLocation;
+        public SimpleButton()
+        {
+            ImageOptions = new SimpleButtonImageOptions(this);
+            Appearance.Changed += (s, e) => { Look.Apply(this, Appearance); if (Appearance.Options.UseTextOptions) TextAlign = Appearance.TextOptions.ToContentAlignment(); };
+            UseVisualStyleBackColor = true;
+        }
+        public new AppearanceObject Appearance { get; } = new AppearanceObject();
+        public AppearanceObject AppearanceHovered { get; } = new AppearanceObject();
+        public AppearanceObject AppearancePressed { get; } = new AppearanceObject();
+        public AppearanceObject AppearanceDisabled { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public SimpleButtonImageOptions ImageOptions { get; private set; }
+        public BorderStyles ButtonStyle { get; set; }
+        public ImageLocation ImageLocation
+        {
+            get { return imageLocation; }
+            set { imageLocation = value; ImageAlign = Look.Image(value); TextImageRelation = value == ImageLocation.MiddleLeft ? TextImageRelation.ImageBeforeText : value == ImageLocation.TopCenter ? TextImageRelation.ImageAboveText : TextImageRelation.Overlay; }
+        }
+        public bool AllowGlyphSkinning { get; set; }
+        public bool AllowFocus { get; set; } = true;
+        public string ToolTip { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+        public object PaintStyle { get; set; }
+        public bool AllowHtmlDraw { get; set; }
+    }
+
+    public class CheckButton : SimpleButton
+    {
+        bool isChecked;
+        public CheckButton() { }
+        public bool Checked { get { return isChecked; } set { if (isChecked == value) return; isChecked = value; FlatStyle = value ? FlatStyle.Flat : FlatStyle.Standard; CheckedChanged?.Invoke(this, EventArgs.Empty); } }
+        public int GroupIndex { get; set; }
+        public event EventHandler CheckedChanged;
+        protected override void OnClick(EventArgs e)
+        {
+            if (GroupIndex > 0 && Parent != null)
+            {
+                if (!Checked) foreach (Control c in Parent.Controls) if (c is CheckButton b && b != this && b.GroupIndex == GroupIndex) b.Checked = false;
+                Checked = true;
+            }
+            else Checked = !Checked;
+            base.OnClick(e);
+        }
+    }
+
+    public class PanelControl : Panel
+    {
+        public PanelControl() { Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public new BorderStyles BorderStyle
+        {
+            get { return base.BorderStyle == System.Windows.Forms.BorderStyle.None ? BorderStyles.NoBorder : BorderStyles.Simple; }
+            set { base.BorderStyle = value == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle; }
+        }
+        public Image ContentImage { get { return BackgroundImage; } set { BackgroundImage = value; } }
+        public ContentAlignment ContentImageAlignment { get; set; }
+    }
+
+    public class GroupControl : GroupBox
+    {
+        bool showCaption = true; string caption = "";
+        public GroupControl()
+        {
+            Appearance.Changed += (s, e) => Look.Apply(this, Appearance);
+            AppearanceCaption.Changed += (s, e) => { if (AppearanceCaption.Options.UseForeColor) ForeColor = AppearanceCaption.ForeColor; };
+        }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public AppearanceObject AppearanceCaption { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public override string Text { get { return caption; } set { caption = value ?? ""; base.Text = showCaption ? caption : ""; } }
+        public bool ShowCaption { get { return showCaption; } set { showCaption = value; base.Text = value ? caption : ""; } }
+        public BorderStyles BorderStyle { get; set; }
+        public bool AllowGlyphSkinning { get; set; }
+        public Image CaptionImage { get; set; }
+        public CaptionImageUri CaptionImageUri { get; } = new CaptionImageUri();
+        public Image ContentImage { get { return BackgroundImage; } set { BackgroundImage = value; } }
+        public ContentAlignment ContentImageAlignment { get; set; }
+        public Locations CaptionLocation { get; set; }
+        public DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButtonCollection();
+        public event DevExpress.XtraBars.Docking2010.BaseButtonEventHandler CustomButtonClick;
+        internal void RaiseCustomButtonClick(DevExpress.XtraEditors.ButtonPanel.IBaseButton b) { CustomButtonClick?.Invoke(this, new DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(b)); }
+    }
+    public class CaptionImageUri { public string Uri { get; set; } }
+
+    /// <summary>The base of the editors hosted in a TextBox.</summary>
+    public class TextEdit : TextBox
+    {
+        object editValue; bool setting;
+        public TextEdit()
+        {
+            properties = CreateProperties();
+            properties.PropertiesChanged += (s, e) => OnPropertiesChanged();
+        }
+        readonly RepositoryItemTextEdit properties;
+        protected virtual RepositoryItemTextEdit CreateProperties() { return new RepositoryItemTextEdit(); }
+        public RepositoryItemTextEdit Properties { get { return properties; } }
+        protected virtual void OnPropertiesChanged()
+        {
+            Look.Apply(this, properties.Appearance);
+            if (properties.Appearance.Options.UseTextOptions) TextAlign = Look.Horz(properties.Appearance.TextOptions.HAlignment);
+            ReadOnly = properties.ReadOnly;
+            if (properties.MaxLength > 0) MaxLength = properties.MaxLength;
+            PasswordChar = properties.PasswordChar;
+            base.BorderStyle = properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
+        }
+        public object EditValue
+        {
+            get { return editValue; }
+            set
+            {
+                if (Look.Same(editValue, value) && editValue?.GetType() == value?.GetType()) return;
+                if (!properties.RaiseEditValueChanging(this, editValue, value)) return;
+                editValue = value;
+                setting = true; try { Text = properties.GetDisplayText(value); } finally { setting = false; }
+                OnEditValueChanged();
+            }
+        }
+        protected override void OnTextChanged(EventArgs e)
+        {
+            base.OnTextChanged(e);
+            if (!setting && !Look.Same(editValue, Text)) { editValue = Text; OnEditValueChanged(); }
+        }
+        protected virtual void OnEditValueChanged()
+        {
+            EditValueChanged?.Invoke(this, EventArgs.Empty);
+            properties.RaiseEditValueChanged(this);
+        }
+        public event EventHandler EditValueChanged;
+        public event ChangingEventHandler EditValueChanging { add { properties.EditValueChanging += value; } remove { properties.EditValueChanging -= value; } }
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+        public string ToolTip { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+        public bool AutoSizeInLayoutControl { get; set; }
+        public bool IsModified { get; set; }
+        public string ErrorText { get; set; }
+        public new BorderStyles BorderStyle { get { return properties.BorderStyle; } set { properties.BorderStyle = value; } }
+    }
+
+    public class ButtonEdit : TextEdit
+    {
+        public ButtonEdit() { Properties.Buttons.Add(new EditorButton()); }
+        protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemButtonEdit(); }
+        public new RepositoryItemButtonEdit Properties { get { return (RepositoryItemButtonEdit)base.Properties; } }
+        protected override void OnPropertiesChanged()
+        {
+            base.OnPropertiesChanged();
+            ReadOnly = Properties.ReadOnly || Properties.TextEditStyle != TextEditStyles.Standard;
+        }
+        protected override void OnCreateControl()
+        {
+            base.OnCreateControl();
+            foreach (var b in Properties.Buttons)
+            {
+                if (!b.Visible) continue;
+                var btn = new Button { Text = string.IsNullOrEmpty(b.Caption) ? "…" : b.Caption, Image = b.Image, Dock = b.IsLeft ? DockStyle.Left : DockStyle.Right, Width = b.Width > 0 ? b.Width : 20, Enabled = b.Enabled, Cursor = Cursors.Default };
+                var eb = b; btn.Click += (s, e) => { Properties.RaiseButtonClick(this, eb); ButtonClick?.Invoke(this, new ButtonPressedEventArgs(eb)); };
+                Controls.Add(btn);
+            }
+        }
+        public event ButtonPressedEventHandler ButtonClick;
+        public event ButtonPressedEventHandler ButtonPressed;
+    }
+
+    public class MemoEdit : TextEdit
+    {
+        public MemoEdit() { Multiline = true; ScrollBars = ScrollBars.Vertical; AcceptsReturn = true; }
+        protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemMemoEdit(); }
+        public new RepositoryItemMemoEdit Properties { get { return (RepositoryItemMemoEdit)base.Properties; } }
+    }
+
+    public class HyperLinkEdit : TextEdit
+    {
+        public HyperLinkEdit() { ReadOnly = true; ForeColor = Color.Blue; Cursor = Cursors.Hand; }
+        protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemHyperLinkEdit(); }
+        public new RepositoryItemHyperLinkEdit Properties { get { return (RepositoryItemHyperLinkEdit)base.Properties; } }
+        protected override void OnClick(EventArgs e) { base.OnClick(e); OpenLink?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler OpenLink;
+    }
+
+    /// <summary>A combo box whose items come from Properties.Items.</summary>
+    public class ComboBoxEdit : ComboBox
+    {
+        bool syncing;
+        public ComboBoxEdit()
+        {
+            properties = CreateProperties();
+            properties.PropertiesChanged += (s, e) => OnPropertiesChanged();
+            properties.Items.CollectionChanged += (s, e) => SyncItems();
+        }
+        readonly RepositoryItemComboBox properties;
+        protected virtual RepositoryItemComboBox CreateProperties() { return new RepositoryItemComboBox(); }
+        public RepositoryItemComboBox Properties { get { return properties; } }
+        void SyncItems()
+        {
+            syncing = true;
+            try { var sel = SelectedItem; base.Items.Clear(); foreach (var i in properties.Items) base.Items.Add(i); if (sel != null && base.Items.Contains(sel)) SelectedItem = sel; }
+            finally { syncing = false; }
+        }
+        protected virtual void OnPropertiesChanged()
+        {
+            Look.Apply(this, properties.Appearance);
+            DropDownStyle = properties.TextEditStyle == TextEditStyles.Standard ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
+            Enabled = Enabled;
+        }
+        public object EditValue
+        {
+            get { return SelectedItem ?? (string.IsNullOrEmpty(Text) ? null : Text); }
+            set
+            {
+                int i = -1;
+                for (int k = 0; k < base.Items.Count; k++) if (Look.Same(base.Items[k], value)) { i = k; break; }
+                if (i >= 0) SelectedIndex = i;
+                else { SelectedIndex = -1; if (DropDownStyle != ComboBoxStyle.DropDownList) Text = Convert.ToString(value); }
+            }
+        }
+        protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); if (!syncing) RaiseEditValueChanged(); }
+        protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); if (!syncing && SelectedIndex < 0) RaiseEditValueChanged(); }
+        void RaiseEditValueChanged() { EditValueChanged?.Invoke(this, EventArgs.Empty); properties.RaiseEditValueChanged(this); }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+        public string ToolTip { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+        public void ShowPopup() { DroppedDown = true; }
+        public void ClosePopup() { DroppedDown = false; }
+    }
+
+    public class ImageComboBoxEdit : ComboBox
+    {
+        public ImageComboBoxEdit()
+        {
+            DropDownStyle = ComboBoxStyle.DropDownList;
+            Properties.Items.CollectionChanged += (s, e) => { Items.Clear(); foreach (var i in Properties.Items) Items.Add(i); };
+        }
+        public RepositoryItemImageComboBox Properties { get; } = new RepositoryItemImageComboBox();
+        public object EditValue
+        {
+            get { return (SelectedItem as ImageComboBoxItem)?.Value; }
+            set { SelectedIndex = -1; for (int k = 0; k < Items.Count; k++) if (Look.Same(((ImageComboBoxItem)Items[k]).Value, value)) { SelectedIndex = k; break; } }
+        }
+        protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    /// <summary>Row shown by a lookup editor: its display text and the row it stands for.</summary>
+    internal sealed class LookUpRow
+    {
+        public object Row; public object Value; public string Text;
+        public override string ToString() { return Text; }
+    }
+
+    /// <summary>A drop-down list of the rows of Properties.DataSource; EditValue is the ValueMember of the chosen row.</summary>
+    public class LookUpEdit : ComboBox
+    {
+        bool filling;
+        public LookUpEdit()
+        {
+            DropDownStyle = ComboBoxStyle.DropDownList;
+            Properties.PropertiesChanged += (s, e) => Fill();
+        }
+        public RepositoryItemLookUpEdit Properties { get; } = new RepositoryItemLookUpEdit();
+        void Fill()
+        {
+            Look.Apply(this, Properties.Appearance);
+            object keep = EditValue;
+            filling = true;
+            try
+            {
+                base.Items.Clear();
+                var rows = Properties.Rows();
+                if (rows != null) foreach (var r in rows) base.Items.Add(new LookUpRow { Row = r, Value = Properties.Field(r, Properties.ValueMember), Text = Convert.ToString(Properties.Field(r, Properties.DisplayMember)) });
+                SetValue(keep);
+            }
+            finally { filling = false; }
+        }
+        void SetValue(object value)
+        {
+            int i = -1;
+            for (int k = 0; k < base.Items.Count; k++) if (Look.Same(((LookUpRow)base.Items[k]).Value, value)) { i = k; break; }
+            SelectedIndex = i;
+        }
+        public object EditValue { get { return (SelectedItem as LookUpRow)?.Value; } set { SetValue(value); } }
+        public object GetSelectedDataRow() { return (SelectedItem as LookUpRow)?.Row; }
+        public object GetColumnValue(string fieldName) { var r = GetSelectedDataRow(); return r == null ? null : Properties.Field(r, fieldName); }
+        public int ItemIndex { get { return SelectedIndex; } set { SelectedIndex = value; } }
+        protected override void OnSelectedIndexChanged(EventArgs e)
+        {
+            base.OnSelectedIndexChanged(e);
+            if (filling) return;
+            EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+        }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+        public void ShowPopup() { DroppedDown = true; }
+        public void ClosePopup() { DroppedDown = false; }
+    }
+
+    public class CheckEdit : CheckBox
+    {
+        public CheckEdit()
+        {
+            Properties.PropertiesChanged += (s, e) => { base.Text = Properties.Caption; Look.Apply(this, Properties.Appearance); AutoCheck = !Properties.ReadOnly; };
+            AutoSize = false;
+        }
+        public RepositoryItemCheckEdit Properties { get; } = new RepositoryItemCheckEdit();
+        public override string Text { get { return Properties.Caption; } set { Properties.Caption = value; } }
+        public object EditValue
+        {
+            get { return CheckState == CheckState.Indeterminate ? Properties.ValueGrayed : Checked ? Properties.ValueChecked : Properties.ValueUnchecked; }
+            set
+            {
+                if (value == null || value is DBNull) CheckState = Properties.AllowGrayed ? CheckState.Indeterminate : CheckState.Unchecked;
+                else if (value is bool b) Checked = b;
+                else Checked = Look.Same(value, Properties.ValueChecked);
+            }
+        }
+        protected override void OnCheckStateChanged(EventArgs e)
+        {
+            base.OnCheckStateChanged(e);
+            EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+        }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+        public string ToolTip { get; set; }
+        public SuperToolTip SuperTip { get; set; }
+    }
+
+    public class ToggleSwitch : CheckBox
+    {
+        public ToggleSwitch()
+        {
+            Appearance = System.Windows.Forms.Appearance.Button;
+            Properties.PropertiesChanged += (s, e) => Look.Apply(this, Properties.Appearance);
+            base.Text = Properties.OffText;
+        }
+        public RepositoryItemToggleSwitch Properties { get; } = new RepositoryItemToggleSwitch();
+        public bool IsOn { get { return Checked; } set { Checked = value; } }
+        public object EditValue { get { return Checked; } set { Checked = value is bool b ? b : value != null && !(value is DBNull) && Convert.ToBoolean(value); } }
+        protected override void OnCheckedChanged(EventArgs e)
+        {
+            base.Text = Checked ? Properties.OnText : Properties.OffText;
+            base.OnCheckedChanged(e);
+            Toggled?.Invoke(this, EventArgs.Empty);
+            EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+        }
+        public event EventHandler Toggled;
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    /// <summary>A panel of radio buttons built from Properties.Items.</summary>
+    public class RadioGroup : Panel
+    {
+        int selectedIndex = -1; bool building;
+        public RadioGroup()
+        {
+            Properties.PropertiesChanged += (s, e) => Build();
+        }
+        public RepositoryItemRadioGroup Properties { get; } = new RepositoryItemRadioGroup();
+        void Build()
+        {
+            building = true;
+            try
+            {
+                Look.Apply(this, Properties.Appearance);
+                Controls.Clear();
+                int n = Properties.Items.Count; if (n == 0) return;
+                int cols = Properties.Columns > 0 ? Properties.Columns : n;
+                int rows = (n + cols - 1) / cols;
+                int w = Math.Max(1, (ClientSize.Width - 4) / cols), h = Math.Max(18, (ClientSize.Height - 4) / Math.Max(1, rows));
+                for (int i = 0; i < n; i++)
+                {
+                    var it = Properties.Items[i];
+                    var rb = new RadioButton { Text = it.Description, Enabled = it.Enabled, Tag = i, Location = new Point(2 + (i % cols) * w, 2 + (i / cols) * h), Size = new Size(w, h), Checked = i == selectedIndex, AutoCheck = !Properties.ReadOnly };
+                    rb.CheckedChanged += (s, e) => { if (!building && ((RadioButton)s).Checked) SelectedIndex = (int)((RadioButton)s).Tag; };
+                    Controls.Add(rb);
+                }
+            }
+            finally { building = false; }
+        }
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); if (Properties.Items.Count > 0) Build(); }
+        public int SelectedIndex
+        {
+            get { return selectedIndex; }
+            set
+            {
+                if (value >= Properties.Items.Count) value = -1;
+                if (value == selectedIndex) return;
+                selectedIndex = value;
+                building = true;
+                try { foreach (Control c in Controls) if (c is RadioButton rb) rb.Checked = (int)rb.Tag == value; }
+                finally { building = false; }
+                SelectedIndexChanged?.Invoke(this, EventArgs.Empty);
+                EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+            }
+        }
+        public object EditValue
+        {
+            get { return selectedIndex >= 0 && selectedIndex < Properties.Items.Count ? Properties.Items[selectedIndex].Value : null; }
+            set { SelectedIndex = Properties.Items.GetItemIndexByValue(value); }
+        }
+        public event EventHandler SelectedIndexChanged;
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+        public string ToolTip { get; set; }
+        public bool AutoSizeInLayoutControl { get; set; }
+    }
+
+    public class DateEdit : DateTimePicker
+    {
+        object editValue;
+        public DateEdit()
+        {
+            Format = DateTimePickerFormat.Short;
+            Properties.PropertiesChanged += (s, e) => Look.Apply(this, Properties.Appearance);
+        }
+        public RepositoryItemDateEdit Properties { get; } = new RepositoryItemDateEdit();
+        public object EditValue
+        {
+            get { return editValue; }
+            set
+            {
+                editValue = value is DBNull ? null : value;
+                if (editValue != null) { var d = Convert.ToDateTime(editValue); if (d >= MinDate && d <= MaxDate) base.Value = d; }
+                OnEditValueChanged();
+            }
+        }
+        public DateTime DateTime { get { return editValue == null ? base.Value : Convert.ToDateTime(editValue); } set { EditValue = value; } }
+        public new object Value { get { return EditValue; } set { EditValue = value; } }
+        protected override void OnValueChanged(EventArgs e)
+        {
+            base.OnValueChanged(e);
+            if (editValue == null || Convert.ToDateTime(editValue) != base.Value) { editValue = base.Value; OnEditValueChanged(); }
+        }
+        void OnEditValueChanged() { EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); DateTimeChanged?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler EditValueChanged;
+        public event EventHandler DateTimeChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+    }
+
+    public class TimeEdit : DateTimePicker
+    {
+        public TimeEdit() { Format = DateTimePickerFormat.Time; ShowUpDown = true; }
+        public RepositoryItemTimeEdit Properties { get; } = new RepositoryItemTimeEdit();
+        public object EditValue { get { return Value; } set { if (value != null && !(value is DBNull)) Value = value is TimeSpan ts ? DateTime.Today.Add(ts) : Convert.ToDateTime(value); } }
+        public DateTime Time { get { return Value; } set { Value = value; } }
+        protected override void OnValueChanged(EventArgs e) { base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    public class SpinEdit : NumericUpDown
+    {
+        public SpinEdit()
+        {
+            Minimum = decimal.MinValue / 10; Maximum = decimal.MaxValue / 10;
+            Properties.PropertiesChanged += (s, e) => Apply();
+        }
+        public RepositoryItemSpinEdit Properties { get; } = new RepositoryItemSpinEdit();
+        void Apply()
+        {
+            Look.Apply(this, Properties.Appearance);
+            ReadOnly = Properties.ReadOnly;
+            if (Properties.MinValue != 0 || Properties.MaxValue != 0) { Minimum = Properties.MinValue; Maximum = Properties.MaxValue > Properties.MinValue ? Properties.MaxValue : decimal.MaxValue / 10; }
+            Increment = Properties.Increment;
+            DecimalPlaces = Properties.IsFloatValue ? 2 : 0;
+        }
+        public object EditValue { get { return Value; } set { Value = value == null || value is DBNull ? 0 : Math.Max(Minimum, Math.Min(Maximum, Convert.ToDecimal(value))); } }
+        protected override void OnValueChanged(EventArgs e) { base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+        public object StyleController { get; set; }
+    }
+
+    /// <summary>A colour chooser: shows the colour and opens a colour dialog when clicked.</summary>
+    public class ColorPickEdit : Button
+    {
+        Color color = Color.Empty;
+        public ColorPickEdit() { Properties.PropertiesChanged += (s, e) => Enabled = Enabled; }
+        public RepositoryItemColorPickEdit Properties { get; } = new RepositoryItemColorPickEdit();
+        public Color Color { get { return color; } set { EditValue = value; } }
+        public object EditValue
+        {
+            get { return color; }
+            set
+            {
+                var c = value is Color k ? k : value is int n ? Color.FromArgb(n) : value == null || value is DBNull ? Color.Empty : ColorTranslator.FromHtml(value.ToString());
+                if (c == color) return;
+                color = c; BackColor = c.IsEmpty ? SystemColors.Control : c; Text = c.IsEmpty ? "" : c.IsNamedColor ? c.Name : "#" + (c.ToArgb() & 0xFFFFFF).ToString("X6");
+                EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+            }
+        }
+        protected override void OnClick(EventArgs e)
+        {
+            base.OnClick(e);
+            if (Properties.ReadOnly) return;
+            using (var d = new ColorDialog { Color = color, FullOpen = true }) if (d.ShowDialog(FindForm()) == DialogResult.OK) EditValue = d.Color;
+        }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    public class PictureEdit : PictureBox
+    {
+        object editValue;
+        public PictureEdit() { SizeMode = PictureBoxSizeMode.Zoom; Properties.PropertiesChanged += (s, e) => Look.Apply(this, Properties.Appearance); }
+        public RepositoryItemPictureEdit Properties { get; } = new RepositoryItemPictureEdit();
+        public object EditValue
+        {
+            get { return editValue; }
+            set
+            {
+                editValue = value;
+                if (value is Image img) base.Image = img;
+                else if (value is byte[] bytes && bytes.Length > 0) base.Image = System.Drawing.Image.FromStream(new System.IO.MemoryStream(bytes));
+                else base.Image = null;
+                EditValueChanged?.Invoke(this, EventArgs.Empty);
+            }
+        }
+        public new Image Image { get { return base.Image; } set { EditValue = value; } }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    public class ProgressBarControl : ProgressBar
+    {
+        public ProgressBarControl() { Properties.PropertiesChanged += (s, e) => { Minimum = Properties.Minimum; Maximum = Properties.Maximum; Step = Properties.Step; }; }
+        public RepositoryItemProgressBar Properties { get; } = new RepositoryItemProgressBar();
+        public int Position { get { return Value; } set { Value = Math.Max(Minimum, Math.Min(Maximum, value)); PositionChanged?.Invoke(this, EventArgs.Empty); } }
+        public object EditValue { get { return Value; } set { Position = value == null || value is DBNull ? 0 : Convert.ToInt32(value); } }
+        public void Increment(int value) { Position = Position + value; }
+        public new void PerformStep() { Position = Position + Step; }
+        public event EventHandler PositionChanged;
+    }
+
+    public class MarqueeProgressBarControl : ProgressBar
+    {
+        public MarqueeProgressBarControl() { Style = ProgressBarStyle.Marquee; }
+        public RepositoryItemMarqueeProgressBar Properties { get; } = new RepositoryItemMarqueeProgressBar();
+        public object EditValue { get; set; }
+    }
+
+    public class TrackBarControl : TrackBar
+    {
+        public TrackBarControl() { Properties.PropertiesChanged += (s, e) => { Minimum = Properties.Minimum; Maximum = Properties.Maximum; SmallChange = Properties.SmallChange; LargeChange = Properties.LargeChange; TickStyle = Properties.TickStyle; }; }
+        public RepositoryItemTrackBar Properties { get; } = new RepositoryItemTrackBar();
+        public object EditValue { get { return Value; } set { Value = value == null || value is DBNull ? Minimum : Math.Max(Minimum, Math.Min(Maximum, Convert.ToInt32(value))); } }
+        protected override void OnValueChanged(EventArgs e) { base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler EditValueChanged;
+        public object MenuManager { get; set; }
+    }
+
+    /// <summary>A list box holding items or the rows of a DataSource.</summary>
+    public class ListBoxControl : ListBox
+    {
+        public ListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public int ItemCount { get { return Items.Count; } }
+        public object GetItem(int index) { return Items[index]; }
+        public object GetItemValue(int index) { return FilterItemOnProperty(Items[index], ValueMember); }
+        public new string GetItemText(int index) { return base.GetItemText(Items[index]); }
+        public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
+        public HotTrackSelectMode HotTrackSelectMode { get; set; }
+        public bool HotTrackItems { get; set; }
+        public object StyleController { get; set; }
+        public bool AutoSizeInLayoutControl { get; set; }
+        public new BorderStyles BorderStyle { get; set; }
+    }
+
+    public class ImageListBoxItem
+    {
+        public ImageListBoxItem() { }
+        public ImageListBoxItem(object value) { Value = value; }
+        public ImageListBoxItem(object value, int imageIndex) { Value = value; ImageIndex = imageIndex; }
+        public ImageListBoxItem(object value, string description, int imageIndex) { Value = value; Description = description; ImageIndex = imageIndex; }
+        public object Value { get; set; }
+        public string Description { get; set; }
+        public int ImageIndex { get; set; } = -1;
+        public override string ToString() { return Description ?? Convert.ToString(Value); }
+    }
+
+    public class ImageListBoxControl : ListBoxControl
+    {
+        public object ImageList { get; set; }
+    }
+
+    public class CheckedListBoxItem
+    {
+        public CheckedListBoxItem() { }
+        public CheckedListBoxItem(object value) { Value = value; }
+        public CheckedListBoxItem(object value, bool isChecked) { Value = value; CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; }
+        public CheckedListBoxItem(object value, string description) { Value = value; Description = description; }
+        public CheckedListBoxItem(object value, string description, CheckState checkState) : this(value, description) { CheckState = checkState; }
+        public object Value { get; set; }
+        public string Description { get; set; }
+        public CheckState CheckState { get; set; }
+        public bool Enabled { get; set; } = true;
+        public override string ToString() { return Description ?? Convert.ToString(Value); }
+    }
+
+    /// <summary>A checked list box; ItemCheck fires after the item's state has changed.</summary>
+    public class CheckedListBoxControl : CheckedListBox
+    {
+        bool silent;
+        public CheckedListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public int ItemCount { get { return Items.Count; } }
+        public CheckStyles CheckStyle { get; set; }
+        public bool AllowGrayed { get; set; }
+        public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
+        public object StyleController { get; set; }
+        public bool AutoSizeInLayoutControl { get; set; }
+        public new BorderStyles BorderStyle { get; set; }
+        public HotTrackSelectMode HotTrackSelectMode { get; set; }
+        public bool HotTrackItems { get; set; }
+        public object GetItemValue(int index) { var it = Items[index]; return it is CheckedListBoxItem c ? c.Value : FilterItemOnProperty(it, ValueMember); }
+        public new string GetItemText(int index) { return base.GetItemText(Items[index]); }
+        public object GetItem(int index) { return Items[index]; }
+        public CheckState GetItemCheckState(int index, bool ignored) { return GetItemCheckState(index); }
+        public void CheckAll() { silent = true; try { for (int i = 0; i < Items.Count; i++) SetItemChecked(i, true); } finally { silent = false; } }
+        public void UnCheckAll() { silent = true; try { for (int i = 0; i < Items.Count; i++) SetItemChecked(i, false); } finally { silent = false; } }
+        public new event DevExpress.XtraEditors.Controls.ItemCheckEventHandler ItemCheck;
+        public event DevExpress.XtraEditors.Controls.ItemCheckingEventHandler ItemChecking;
+        protected override void OnItemCheck(System.Windows.Forms.ItemCheckEventArgs ice)
+        {
+            if (ItemChecking != null && !silent)
+            {
+                var e = new DevExpress.XtraEditors.Controls.ItemCheckingEventArgs(ice.Index, ice.NewValue, ice.CurrentValue);
+                ItemChecking(this, e);
+                if (e.Cancel) { ice.NewValue = ice.CurrentValue; return; }
+            }
+            base.OnItemCheck(ice);
+            if (silent || ItemCheck == null) return;
+            int index = ice.Index; var state = ice.NewValue;
+            if (IsHandleCreated) BeginInvoke((Action)(() => ItemCheck?.Invoke(this, new DevExpress.XtraEditors.Controls.ItemCheckEventArgs(index, state))));
+            else ItemCheck?.Invoke(this, new DevExpress.XtraEditors.Controls.ItemCheckEventArgs(index, state));
+        }
+    }
+
+    /// <summary>A two-panel split container; Horizontal means the panels sit side by side.</summary>
+    public class SplitContainerControl : SplitContainer
+    {
+        SplitPanelVisibility visibility;
+        public bool Horizontal { get { return Orientation == Orientation.Vertical; } set { Orientation = value ? Orientation.Vertical : Orientation.Horizontal; } }
+        public int SplitterPosition { get { return SplitterDistance; } set { try { SplitterDistance = Math.Max(0, value); } catch (Exception) { } } }
+        public SplitPanelVisibility PanelVisibility
+        {
+            get { return visibility; }
+            set { visibility = value; Panel1Collapsed = value == SplitPanelVisibility.Panel2; Panel2Collapsed = value == SplitPanelVisibility.Panel1; }
+        }
+        public SplitFixedPanel CollapsePanel { get; set; }
+        public new SplitFixedPanel FixedPanel { get { return (SplitFixedPanel)(int)base.FixedPanel; } set { base.FixedPanel = (FixedPanel)(int)value; } }
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public bool Collapsed { get { return Panel1Collapsed || Panel2Collapsed; } set { if (CollapsePanel == SplitFixedPanel.Panel2) Panel2Collapsed = value; else Panel1Collapsed = value; } }
+    }
+}
+
+namespace DevExpress.XtraEditors.Controls
+{
+    public class ItemCheckEventArgs : EventArgs
+    {
+        public ItemCheckEventArgs(int index, CheckState state) { Index = index; State = state; }
+        public int Index { get; private set; }
+        public CheckState State { get; private set; }
+    }
+    public delegate void ItemCheckEventHandler(object sender, ItemCheckEventArgs e);
+    public class ItemCheckingEventArgs : CancelEventArgs
+    {
+        public ItemCheckingEventArgs(int index, CheckState newValue, CheckState oldValue) { Index = index; NewValue = newValue; OldValue = oldValue; }
+        public int Index { get; private set; }
+        public CheckState NewValue { get; set; }
+        public CheckState OldValue { get; private set; }
+    }
+    public delegate void ItemCheckingEventHandler(object sender, ItemCheckingEventArgs e);
+}
+
+namespace DevExpress.XtraEditors.ButtonPanel
+{
+    public interface IBaseButton
+    {
+        string Caption { get; set; }
+        Image Image { get; set; }
+        object Tag { get; set; }
+    }
+}
+
+namespace DevExpress.XtraEditors.ButtonsPanelControl
+{
+    public class GroupBoxButton : DevExpress.XtraEditors.ButtonPanel.IBaseButton
+    {
+        public GroupBoxButton() { }
+        public GroupBoxButton(string caption, Image image) { Caption = caption; Image = image; }
+        public string Caption { get; set; }
+        public Image Image { get; set; }
+        public object Tag { get; set; }
+        public bool Visible { get; set; } = true;
+        public string ToolTip { get; set; }
+    }
+    public class GroupBoxButtonCollection : List<DevExpress.XtraEditors.ButtonPanel.IBaseButton>
+    {
+        public void AddRange(DevExpress.XtraEditors.ButtonPanel.IBaseButton[] buttons) { base.AddRange(buttons); }
+    }
+}
+
+namespace DevExpress.XtraBars.Docking2010
+{
+    public class BaseButtonEventArgs : EventArgs
+    {
+        public BaseButtonEventArgs(DevExpress.XtraEditors.ButtonPanel.IBaseButton button) { Button = button; }
+        public DevExpress.XtraEditors.ButtonPanel.IBaseButton Button { get; private set; }
+    }
+    public delegate void BaseButtonEventHandler(object sender, BaseButtonEventArgs e);
+}
