@@ -1,0 +1,54 @@
+Namespace PELRAVEL_Base
+
+    Public Class Base
+
+        ''' <summary>
+        ''' Steps the progress dialog opened by MostrarProgressBar (the open form frmProgressDialog,
+        ''' with its label lblProgress and bar pbrControl) and shows texto on it.
+        ''' </summary>
+        Public Shared Sub PerformStep(ByVal texto As String)
+            Dim dialogo As Object = Nothing
+            For Each f As Form In Application.OpenForms
+                If f.Name = "frmProgressDialog" Then dialogo = f : Exit For
+            Next
+            If dialogo Is Nothing Then Return
+            dialogo.lblProgress.Text = texto
+            dialogo.pbrControl.PerformStep()
+            Application.DoEvents()
+        End Sub
+
+    End Class
+
+    Public Class DocManagerBase
+
+        ''' <summary>
+        ''' The control of the document whose caption is caption in a tabbed view (the DevExpress
+        ''' TabbedView of the analysis forms), or Nothing when none has it.
+        ''' </summary>
+        Public Shared Function getUserControlFromTabbedView(ByVal tabbedView As Object, ByVal caption As String) As Control
+            For Each documento As Object In tabbedView.Documents
+                If CStr(documento.Caption) = caption Then Return CType(documento.Control, Control)
+            Next
+            Return Nothing
+        End Function
+
+    End Class
+
+    Public Class AnalysisServicesHelper
+
+        ''' <summary>Processes (ProcessFull) the Analysis Services database catalogo on servidor.</summary>
+        Public Shared Sub procesarDatabase(ByVal servidor As String, ByVal catalogo As String)
+            Dim srv As New Microsoft.AnalysisServices.Server()
+            srv.Connect(servidor)
+            Try
+                Dim db As Microsoft.AnalysisServices.Database = srv.Databases.FindByName(catalogo)
+                If db Is Nothing Then Throw New ArgumentException("No Analysis Services database " & catalogo & " on " & servidor)
+                db.Process(Microsoft.AnalysisServices.ProcessType.ProcessFull)
+            Finally
+                srv.Disconnect()
+            End Try
+        End Sub
+
+    End Class
+
+End Namespace

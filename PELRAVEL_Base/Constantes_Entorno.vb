@@ -1,0 +1,39 @@
+Namespace PELRAVEL_Base
+
+    ''' <summary>The environment of the application, from the shared settings (PELRAVEL_Base.settings).</summary>
+    Public Class Constantes_Entorno
+
+        Private Shared _instance As Constantes_Entorno
+
+        ''' <summary>The default database connection.</summary>
+        Public Shared o_conexion As SqlConnectionStringBuilder
+        ''' <summary>Analysis Services server of the cubes.</summary>
+        Public Shared servidorCubosOlap As String
+
+        Private Shared _urlOldWebApi As String
+
+        Public Shared ReadOnly Property Instance As Constantes_Entorno
+            Get
+                If _instance Is Nothing Then inicializar()
+                Return _instance
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property getUrlOldWebApi As String
+            Get
+                If _instance Is Nothing Then inicializar()
+                Return _urlOldWebApi
+            End Get
+        End Property
+
+        ''' <summary>Reads the environment before any web or database call.</summary>
+        Public Shared Sub inicializar()
+            o_conexion = New SqlConnectionStringBuilder(Configuracion.Conexion())
+            servidorCubosOlap = Configuracion.Valor("ServidorCubosOlap")
+            _urlOldWebApi = Configuracion.Valor("UrlOldWebApi")
+            _instance = New Constantes_Entorno()
+        End Sub
+
+    End Class
+
+End Namespace
