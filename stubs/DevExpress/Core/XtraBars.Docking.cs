@@ -1,0 +1,318 @@
+// Stands in for DevExpress (DevExpress.XtraBars.Docking, .Docking2010): dock panels become docked
+// Windows Forms panels of the form; a tabbed view shows its documents as the pages of a TabControl.
+// Written from the parts' calls.
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+using DevExpress.Utils;
+
+namespace DevExpress.XtraBars.Docking
+{
+    public enum DockingStyle { Float, Top, Bottom, Left, Right, Fill }
+    public enum DockVisibility { Visible, Hidden, AutoHide }
+
+    /// <summary>The client area of a dock panel.</summary>
+    public class ControlContainer : Panel { }
+
+    public class DockPanelOptions
+    {
+        public bool ShowCloseButton { get; set; } = true;
+        public bool ShowAutoHideButton { get; set; } = true;
+        public bool ShowMaximizeButton { get; set; } = true;
+        public bool AllowFloating { get; set; } = true;
+        public bool AllowDockFill { get; set; } = true;
+        public bool FloatOnDblClick { get; set; } = true;
+    }
+
+    public class DockPanelCancelEventArgs : CancelEventArgs
+    {
+        public DockPanelCancelEventArgs(DockPanel panel) { Panel = panel; }
+        public DockPanel Panel { get; private set; }
+    }
+    public delegate void DockPanelCancelEventHandler(object sender, DockPanelCancelEventArgs e);
+    public class DockPanelEventArgs : EventArgs
+    {
+        public DockPanelEventArgs(DockPanel panel) { Panel = panel; }
+        public DockPanel Panel { get; private set; }
+    }
+    public delegate void DockPanelEventHandler(object sender, DockPanelEventArgs e);
+    public class VisibilityChangedEventArgs : EventArgs
+    {
+        public VisibilityChangedEventArgs(DockPanel panel, DockVisibility visibility) { Panel = panel; Visibility = visibility; }
+        public DockPanel Panel { get; private set; }
+        public DockVisibility Visibility { get; private set; }
+    }
+    public delegate void VisibilityChangedEventHandler(object sender, VisibilityChangedEventArgs e);
+
+    /// <summary>A panel docked to a side of the form, with its caption above its ControlContainer.</summary>
+    public class DockPanel : Panel
+    {
+        readonly Label caption = new Label { Dock = DockStyle.Top, Height = 20, BackColor = SystemColors.ActiveCaption, ForeColor = SystemColors.ActiveCaptionText, TextAlign = ContentAlignment.MiddleLeft };
+        DockingStyle dock = DockingStyle.Left; DockVisibility visibility = DockVisibility.Visible;
+        public DockPanel() { Controls.Add(caption); }
+        public override string Text { get { return caption.Text; } set { caption.Text = value; } }
+        public new DockingStyle Dock
+        {
+            get { return dock; }
+            set { dock = value; base.Dock = value == DockingStyle.Top ? DockStyle.Top : value == DockingStyle.Bottom ? DockStyle.Bottom : value == DockingStyle.Right ? DockStyle.Right : value == DockingStyle.Fill ? DockStyle.Fill : value == DockingStyle.Float ? DockStyle.None : DockStyle.Left; }
+        }
+        public Guid ID { get; set; }
+        public Size OriginalSize { get; set; }
+        public Point FloatLocation { get; set; }
+        public Size FloatSize { get; set; }
+        public int SavedIndex { get; set; }
+        public DockingStyle SavedDock { get; set; }
+        public bool SavedMdiDocument { get; set; }
+        public bool DockedAsTabbedDocument { get; set; }
+        public DockPanelOptions Options { get; } = new DockPanelOptions();
+        public DockManager DockManager { get; internal set; }
+        public ControlContainer ControlContainer { get { return Controls.OfType<ControlContainer>().FirstOrDefault(); } }
+        public DockVisibility Visibility
+        {
+            get { return visibility; }
+            set { visibility = value; base.Visible = value != DockVisibility.Hidden; VisibilityChanged?.Invoke(this, new VisibilityChangedEventArgs(this, value)); }
+        }
+        public new void Show() { Visibility = DockVisibility.Visible; }
+        public new void Hide() { Visibility = DockVisibility.Hidden; }
+        public void Close()
+        {
+            var e = new DockPanelCancelEventArgs(this); ClosingPanel?.Invoke(this, e); if (e.Cancel) return;
+            Visibility = DockVisibility.Hidden; ClosedPanel?.Invoke(this, new DockPanelEventArgs(this));
+        }
+        protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); if (e.Control is ControlContainer c) { c.Dock = DockStyle.Fill; c.BringToFront(); } }
+        public event VisibilityChangedEventHandler VisibilityChanged;
+        public event DockPanelCancelEventHandler ClosingPanel;
+        public event DockPanelEventHandler ClosedPanel;
+    }
+
+    public class DockPanelCollection : Collection<DockPanel>
+    {
+        public void AddRange(DockPanel[] panels) { foreach (var p in panels) Add(p); }
+        public DockPanel this[string name] { get { return this.FirstOrDefault(p => p.Name == name); } }
+    }
+
+    /// <summary>Places its root panels on the form at EndInit.</summary>
+    public class DockManager : Component, ISupportInitialize
+    {
+        public DockManager() { }
+        public DockManager(IContainer container) { container?.Add(this); }
+        public ContainerControl Form { get; set; }
+        public BarAndDockingController Controller { get; set; }
+        public DockPanelCollection RootPanels { get; } = new DockPanelCollection();
+        public DockPanelCollection HiddenPanels { get; } = new DockPanelCollection();
+        public DockPanelCollection Panels { get { var all = new DockPanelCollection(); foreach (var p in RootPanels.Concat(HiddenPanels)) all.Add(p); return all; } }
+        public List<string> TopZIndexControls { get; } = new List<string>();
+        public DockingStyle DockingOptionsStyle { get; set; }
+        public object MenuManager { get; set; }
+        public void BeginInit() { }
+        public void EndInit()
+        {
+            if (Form == null) return;
+            foreach (var p in RootPanels.Concat(HiddenPanels))
+            {
+                p.DockManager = this;
+                if (p.Parent == null) { Form.Controls.Add(p); if (p.Dock != DockingStyle.Fill) p.BringToFront(); }
+                if (HiddenPanels.Contains(p)) p.Visibility = DockVisibility.Hidden;
+            }
+            foreach (var name in TopZIndexControls) { var c = Form.Controls.Find(name, false).FirstOrDefault(); c?.BringToFront(); }
+        }
+        public DockPanel AddPanel(DockingStyle dock) { var p = new DockPanel { Dock = dock, DockManager = this }; RootPanels.Add(p); Form?.Controls.Add(p); return p; }
+        public event DockPanelCancelEventHandler ClosingPanel;
+        public event DockPanelEventHandler ClosedPanel;
+    }
+}
+
+namespace DevExpress.XtraBars.Docking2010.Views
+{
+    public enum DockingViewStyle { Classic, Light, ClassicDW }
+
+    /// <summary>A document of a view: a control shown as one page.</summary>
+    public class BaseDocument : Component
+    {
+        public BaseDocument() { }
+        public BaseDocument(IContainer container) { container?.Add(this); }
+        string caption = "";
+        internal TabPage Page;
+        public string Caption { get { return caption; } set { caption = value ?? ""; if (Page != null) Page.Text = caption; } }
+        public Control Control { get; internal set; }
+        public string ControlName { get; set; }
+        public Point FloatLocation { get; set; }
+        public Size FloatSize { get; set; }
+        public Image Image { get; set; }
+        public object Tag { get; set; }
+        public DocumentProperties Properties { get; } = new DocumentProperties();
+        public BaseDocument Form { get { return this; } }
+    }
+    public class DocumentProperties
+    {
+        public DefaultBoolean AllowClose { get; set; }
+        public DefaultBoolean AllowFloat { get; set; }
+        public DefaultBoolean AllowFloatOnDoubleClick { get; set; }
+        public DefaultBoolean AllowActivate { get; set; }
+    }
+
+    public class BaseDocumentCollection : Collection<BaseDocument>
+    {
+        internal event EventHandler<BaseDocument> Added;
+        protected override void InsertItem(int index, BaseDocument item) { base.InsertItem(index, item); Added?.Invoke(this, item); }
+        public void AddRange(BaseDocument[] docs) { foreach (var d in docs) Add(d); }
+    }
+
+    public class ViewController
+    {
+        readonly BaseView view;
+        internal ViewController(BaseView view) { this.view = view; }
+        public DocumentManager Manager { get { return view.Manager; } }
+        public bool Activate(BaseDocument document) { return view.Activate(document); }
+        public bool Close(BaseDocument document) { return view.Close(document); }
+    }
+
+    /// <summary>A view: lays out the documents of a DocumentManager.</summary>
+    public class BaseView : Component, ISupportInitialize
+    {
+        public BaseView() { Controller = new ViewController(this); Documents.Added += (s, d) => OnDocumentAdded(d); }
+        public BaseView(IContainer container) : this() { container?.Add(this); }
+        public DocumentManager Manager { get; internal set; }
+        public BaseDocumentCollection Documents { get; } = new BaseDocumentCollection();
+        public ViewController Controller { get; private set; }
+        public BaseDocument ActiveDocument { get; protected set; }
+        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public void BeginInit() { }
+        public void EndInit() { }
+        public void BeginUpdate() { }
+        public void EndUpdate() { }
+        public virtual BaseDocument AddDocument(Control control)
+        {
+            var d = new BaseDocument { Control = control, Caption = control.Text };
+            Documents.Add(d);
+            return d;
+        }
+        internal virtual void OnDocumentAdded(BaseDocument d) { }
+        internal virtual bool Activate(BaseDocument d) { ActiveDocument = d; DocumentActivated?.Invoke(this, new DocumentEventArgs(d)); return true; }
+        internal virtual bool Close(BaseDocument d) { Documents.Remove(d); DocumentClosed?.Invoke(this, new DocumentEventArgs(d)); return true; }
+        internal virtual void Attach(Control container) { }
+        public event DocumentEventHandler DocumentActivated;
+        public event DocumentEventHandler DocumentClosed;
+    }
+
+    public class DocumentEventArgs : EventArgs
+    {
+        public DocumentEventArgs(BaseDocument document) { Document = document; }
+        public BaseDocument Document { get; private set; }
+    }
+    public delegate void DocumentEventHandler(object sender, DocumentEventArgs e);
+
+    public class BaseViewCollection : Collection<BaseView>
+    {
+        public void AddRange(BaseView[] views) { foreach (var v in views) Add(v); }
+    }
+}
+
+namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
+{
+    public class Document : DevExpress.XtraBars.Docking2010.Views.BaseDocument
+    {
+        public Document() { }
+        public Document(IContainer container) : base(container) { }
+    }
+
+    public class DocumentGroup : Component
+    {
+        public DocumentGroup() { }
+        public DocumentGroup(IContainer container) { container?.Add(this); }
+        public DocumentCollection Items { get; } = new DocumentCollection();
+    }
+    public class DocumentCollection : Collection<Document>
+    {
+        public void AddRange(Document[] docs) { foreach (var d in docs) Add(d); }
+    }
+    public class DocumentGroupCollection : Collection<DocumentGroup>
+    {
+        public void AddRange(DocumentGroup[] groups) { foreach (var g in groups) Add(g); }
+    }
+
+    public class DockingContainer
+    {
+        public DocumentGroup Element { get; set; }
+        public DockingContainerCollection Nodes { get; } = new DockingContainerCollection();
+    }
+    public class DockingContainerCollection : Collection<DockingContainer>
+    {
+        public void AddRange(DockingContainer[] nodes) { foreach (var n in nodes) Add(n); }
+    }
+
+    /// <summary>Shows the documents as the pages of a TabControl that fills the manager's container.</summary>
+    public class TabbedView : DevExpress.XtraBars.Docking2010.Views.BaseView
+    {
+        readonly TabControl tabs = new TabControl { Dock = DockStyle.Fill };
+        public TabbedView() { tabs.SelectedIndexChanged += (s, e) => { var d = Documents.FirstOrDefault(x => x.Page == tabs.SelectedTab); if (d != null) base.Activate(d); }; }
+        public TabbedView(IContainer container) : this() { container?.Add(this); }
+        public DocumentGroupCollection DocumentGroups { get; } = new DocumentGroupCollection();
+        public DockingContainer RootContainer { get; } = new DockingContainer();
+        public DevExpress.XtraBars.Docking2010.Views.DocumentProperties DocumentProperties { get; } = new DevExpress.XtraBars.Docking2010.Views.DocumentProperties();
+        internal override void Attach(Control container)
+        {
+            if (tabs.Parent == null) { container.Controls.Add(tabs); tabs.BringToFront(); }
+            foreach (var d in Documents) Show(d);
+        }
+        internal override void OnDocumentAdded(DevExpress.XtraBars.Docking2010.Views.BaseDocument d) { Show(d); }
+        void Show(DevExpress.XtraBars.Docking2010.Views.BaseDocument d)
+        {
+            if (d.Page != null) return;
+            if (d.Control == null && !string.IsNullOrEmpty(d.ControlName) && Manager?.ContainerControl != null)
+                d.Control = Manager.ContainerControl.Controls.Find(d.ControlName, true).FirstOrDefault();
+            if (d.Control == null) return;
+            d.Page = new TabPage(d.Caption);
+            if (d.Control is Form f) { f.TopLevel = false; f.FormBorderStyle = FormBorderStyle.None; f.Visible = true; }
+            d.Control.Dock = DockStyle.Fill;
+            d.Page.Controls.Add(d.Control);
+            tabs.TabPages.Add(d.Page);
+        }
+        internal override bool Activate(DevExpress.XtraBars.Docking2010.Views.BaseDocument d)
+        {
+            if (d?.Page != null) tabs.SelectedTab = d.Page;
+            return base.Activate(d);
+        }
+        internal override bool Close(DevExpress.XtraBars.Docking2010.Views.BaseDocument d)
+        {
+            if (d.Page != null) tabs.TabPages.Remove(d.Page);
+            return base.Close(d);
+        }
+    }
+}
+
+namespace DevExpress.XtraBars.Docking2010.Views.NoDocuments
+{
+    public class NoDocumentsView : DevExpress.XtraBars.Docking2010.Views.BaseView
+    {
+        public NoDocumentsView() { }
+        public NoDocumentsView(IContainer container) : base(container) { }
+    }
+}
+
+namespace DevExpress.XtraBars.Docking2010
+{
+    /// <summary>Shows documents in its container through its View.</summary>
+    public class DocumentManager : Component, ISupportInitialize
+    {
+        DevExpress.XtraBars.Docking2010.Views.BaseView view; Control container;
+        public DocumentManager() { }
+        public DocumentManager(IContainer container) { container?.Add(this); }
+        public Control ContainerControl { get { return container; } set { container = value; Attach(); } }
+        public Form MdiParent { get; set; }
+        public DevExpress.XtraBars.Docking2010.Views.BaseView View { get { return view; } set { view = value; if (view != null) view.Manager = this; Attach(); } }
+        public DevExpress.XtraBars.Docking2010.Views.BaseViewCollection ViewCollection { get; } = new DevExpress.XtraBars.Docking2010.Views.BaseViewCollection();
+        public BarAndDockingController BarAndDockingController { get; set; }
+        public object MenuManager { get; set; }
+        public bool ShowThumbnailsInTaskBar { get; set; }
+        public void BeginInit() { }
+        public void EndInit() { Attach(); }
+        void Attach() { if (view != null && container != null) view.Attach(container); }
+        public DevExpress.XtraBars.Docking2010.Views.BaseDocument GetDocument(Control control) { return view?.Documents.FirstOrDefault(d => d.Control == control); }
+    }
+}
