@@ -1,0 +1,2 @@
+-- Schema of the mapas database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
+-- Tables and columns as the program's queries use them.

@@ -1,0 +1,65 @@
+// Stand-in for SQL Server: the server's databases. All of them live in one SQLite file (fresh each start), each
+// table named "<database>.<table>"; the schema scripts db/<database>.sql are run at start.
+using Microsoft.Data.Sqlite;
+
+namespace SqlServerStandIn;
+
+sealed class Engine
+{
+    readonly string _file;
+    readonly Dictionary<string, string> _databases = new(StringComparer.OrdinalIgnoreCase);
+    readonly HashSet<string> _dateColumns = new(StringComparer.OrdinalIgnoreCase);
+
+    public Engine(string schemaFolder)
+    {
+        string dir = Path.Combine(Path.GetTempPath(), "sqlserver-standin-" + Environment.ProcessId);
+        Directory.CreateDirectory(dir);
+        _file = Path.Combine(dir, "server.db");
+        foreach (var f in Directory.GetFiles(dir)) File.Delete(f);
+        AppDomain.CurrentDomain.ProcessExit += (_, _) => { try { SqliteConnection.ClearAllPools(); Directory.Delete(dir, true); } catch { } };
+        foreach (var n in new[] { "master", "tempdb", "msdb", "model" }) _databases[n] = n;
+        var scripts = Directory.Exists(schemaFolder) ? Directory.GetFiles(schemaFolder, "*.sql").OrderBy(f => f).ToArray() : Array.Empty<string>();
+        foreach (var s in scripts) { var name = Path.GetFileNameWithoutExtension(s); _databases[name] = name; }
+        using (var c = Open()) { using var cmd = c.CreateCommand(); cmd.CommandText = "PRAGMA journal_mode=WAL"; cmd.ExecuteNonQuery(); }
+        foreach (var s in scripts)
+        {
+            var name = Path.GetFileNameWithoutExtension(s);
+            using var session = new Session(this);
+            session.Login(name);
+            var w = new TokenWriter();
+            session.ExecuteBatch(File.ReadAllText(s), null, w, false, name);
+        }
+    }
+
+    public SqliteConnection Open()
+    {
+        var c = new SqliteConnection(new SqliteConnectionStringBuilder { DataSource = _file, Pooling = false, DefaultTimeout = 30 }.ToString());
+        c.Open();
+        using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout=30000; PRAGMA synchronous=OFF"; cmd.ExecuteNonQuery(); }
+        Functions.Register(c);
+        return c;
+    }
+
+    public string ResolveDatabaseOrNull(string name) => _databases.ContainsKey(name) ? name.ToLowerInvariant() : null;
+
+    public string ResolveDatabase(string name) =>
+        ResolveDatabaseOrNull(name) ?? throw new SqlError(208, $"Invalid object name: database '{name}' does not exist.");
+
+    public string DisplayName(string name) => _databases.TryGetValue(name, out var d) ? d : name;
+
+    // column names declared as datetime somewhere (a text literal compared with one is read as a datetime)
+    public void Learn(string phys, IEnumerable<string> columnDefs)
+    {
+        lock (_dateColumns)
+            foreach (var d in columnDefs)
+            {
+                int sp = d.IndexOf(' ');
+                if (sp > 0 && d.Substring(sp + 1).StartsWith("date", StringComparison.OrdinalIgnoreCase) || d.Contains(" datetime") || d.Contains(" smalldatetime"))
+                    _dateColumns.Add(d.Substring(0, sp).Trim('"'));
+            }
+    }
+
+    public void Forget(string phys) { }
+
+    public bool IsDateColumn(string column) { lock (_dateColumns) return _dateColumns.Contains(column); }
+}
