@@ -39,4 +39,8 @@ End Enum
 Public Enum TipoSubidaBajada
     subir_maestra = 1
     bajar_maestra = 2
+    Subida = subir_maestra
+    Bajada = bajar_maestra
+    enviar = subir_maestra
+    recibir = bajar_maestra
 End Enum
