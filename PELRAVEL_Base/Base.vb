@@ -7,13 +7,17 @@ Namespace PELRAVEL_Base
         ''' with its label lblProgress and bar pbrControl) and shows texto on it.
         ''' </summary>
         Public Shared Sub PerformStep(ByVal texto As String)
-            Dim dialogo As Object = Nothing
+            Dim dialogo As Form = Nothing
             For Each f As Form In Application.OpenForms
                 If f.Name = "frmProgressDialog" Then dialogo = f : Exit For
             Next
             If dialogo Is Nothing Then Return
-            dialogo.lblProgress.Text = texto
-            dialogo.pbrControl.PerformStep()
+            For Each etiqueta As Control In dialogo.Controls.Find("lblProgress", True)
+                etiqueta.Text = texto
+            Next
+            For Each barra As Object In dialogo.Controls.Find("pbrControl", True)
+                barra.PerformStep()
+            Next
             Application.DoEvents()
         End Sub
 
@@ -49,6 +53,14 @@ Namespace PELRAVEL_Base
             End Try
         End Sub
 
+    End Class
+
+End Namespace
+
+Namespace PELRAVEL_Base.Framework
+
+    ''' <summary>The user's connection (006 declares a variable of it; nothing reads it).</summary>
+    Public Class UserConnection
     End Class
 
 End Namespace

@@ -43,12 +43,12 @@ Namespace PELRAVEL_Base
 
         ''' <summary>Bytes of a file kept on the server (the folder of the ServerFiles setting).</summary>
         Public Function GetFileByte(ByVal clave As String, ByVal ruta As String) As Byte()
-            Return File.ReadAllBytes(RutaServidor(ruta))
+            Return File.ReadAllBytes(RutaLocal(ruta))
         End Function
 
         ''' <summary>Bytes of an icon kept on the server (the folder of the ServerFiles setting).</summary>
         Public Function GetIcono(ByVal clave As String, ByVal rutaServidor As String) As Byte()
-            Return File.ReadAllBytes(RutaServidor(rutaServidor))
+            Return File.ReadAllBytes(RutaLocal(rutaServidor))
         End Function
 
         Private Function Ejecutar(cnn As SqlConnection, sql As String, datos As Boolean, tabla As String) As DataSet
@@ -73,7 +73,7 @@ Namespace PELRAVEL_Base
         End Function
 
         ''' <summary>Where a server path is kept here: under ServerFiles, by its path without drive or server.</summary>
-        Friend Function RutaServidor(ruta As String) As String
+        Friend Function RutaLocal(ruta As String) As String
             Dim relativa As String = ruta.Replace("\", "/")
             If relativa.Length > 1 AndAlso relativa(1) = ":"c Then relativa = relativa.Substring(2)
             If relativa.StartsWith("//") Then
