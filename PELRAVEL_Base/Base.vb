@@ -27,11 +27,12 @@ Namespace PELRAVEL_Base
 
         ''' <summary>
         ''' The control of the document whose caption is caption in a tabbed view (the DevExpress
-        ''' TabbedView of the analysis forms), or Nothing when none has it.
+        ''' TabbedView of the analysis forms), or Nothing when none has it. Callers reach their user
+        ''' control's own members through it, so it comes back as Object.
         ''' </summary>
-        Public Shared Function getUserControlFromTabbedView(ByVal tabbedView As Object, ByVal caption As String) As Control
+        Public Shared Function getUserControlFromTabbedView(ByVal tabbedView As Object, ByVal caption As String) As Object
             For Each documento As Object In tabbedView.Documents
-                If CStr(documento.Caption) = caption Then Return CType(documento.Control, Control)
+                If CStr(documento.Caption) = caption Then Return documento.Control
             Next
             Return Nothing
         End Function
