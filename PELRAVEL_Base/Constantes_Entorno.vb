@@ -12,16 +12,19 @@ Namespace PELRAVEL_Base
 
         Private Shared _urlOldWebApi As String
 
+        ''' <summary>The server side (web API host) reads these without calling inicializar.</summary>
+        Shared Sub New()
+            inicializar()
+        End Sub
+
         Public Shared ReadOnly Property Instance As Constantes_Entorno
             Get
-                If _instance Is Nothing Then inicializar()
                 Return _instance
             End Get
         End Property
 
         Public Shared ReadOnly Property getUrlOldWebApi As String
             Get
-                If _instance Is Nothing Then inicializar()
                 Return _urlOldWebApi
             End Get
         End Property
