@@ -5,7 +5,7 @@ Imports PELRAVEL_Base
 ''' Products (versions) of galvalia_2012 by brand and model, read from its product table datos.
 ''' </summary>
 Public Class ProductoDAO
-    Inherits SqlBase
+    Inherits _WM.SqlBase
 
     Private Const SELECT_PRODUCTO_MARCA_MODELO As String = "SELECT * FROM [galvalia_2012].dbo.datos WHERE marca=@marca AND modelo=@modelo"
 

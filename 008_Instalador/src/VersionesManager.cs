@@ -83,7 +83,7 @@ namespace Instalador
             o_entornoInstalacion.pathLocal = Interaction.GetSetting(nombreAplicacion, o_entornoInstalacion.producto, "Path", "NoSeHaInstalado");
 
             // La version resultante es la del ejecutable
-            string pathFuenteCompleta = string.Format("{0}{1}", o_entornoInstalacion.pathLocal, string.Format("{0}.exe", o_entornoInstalacion.producto));
+            string pathFuenteCompleta = string.Format("{0}\\{1}", o_entornoInstalacion.pathLocal, string.Format("{0}.exe", o_entornoInstalacion.producto));
             if (Operators.CompareString(o_entornoInstalacion.pathLocal, "NoSeHaInstalado", false) != 0)
             {
                 // A recorded path whose executable is gone is treated as not installed. In that
