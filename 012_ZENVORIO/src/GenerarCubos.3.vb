@@ -4,8 +4,6 @@ Partial Public Module GenerarCubos
 
 
 
-    Dim GroupG As String
-    Dim WhereG As String
 
     Private Function ConstruirG(MatrizDim As Object, ByRef SelectG As String, ByRef WhereG As String, ByRef GroupG As String, ByRef SelectGPob As String, ByRef GroupGPob As String) As Boolean
 

@@ -10,7 +10,6 @@ Imports System.Math
 
 Partial Public Module GenerarCubos
 
-    Private SelectT As String
 
     Public Function ConstruirSelectG(ByVal selT As String) As String
 

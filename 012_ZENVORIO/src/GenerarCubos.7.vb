@@ -1,7 +1,4 @@
 Partial Module GenerarCubos
-    Dim SelectM As String 'SELECT DE MATRIX
-    Dim GroupM As String 'GROUP BY DE MATRIX
-    Dim FromG As String
 #Region "FUNCIONES AUXILIARES CREAR CUBOS Y TABLAS MATRICES FASE II"
 
     Private Function ConstruirSelectA(ByVal MatrizDim As Object, ByRef SelectA As String) As Boolean 'SELECT DE LOS CUBOS DE MATRICES

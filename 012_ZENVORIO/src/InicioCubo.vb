@@ -542,7 +542,7 @@ Partial Public Class InicioCubo
 #Region "Constructores"
 
 
-    Private Sub BtnCargar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnCargar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         Call CargarNevronInicioCubo()

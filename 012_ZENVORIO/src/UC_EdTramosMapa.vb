@@ -47,7 +47,7 @@ Partial Public Class UC_EdTramosMapa
         Dim Dt As DataTable
         ' The request is built from the current selection in frmMapas.UC_SeleccionDR1, so it is
         ' re-read on each call.
-        Dt = HttpManager.Instance.GetDataTable("AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getDatosMapaMatr", frmMapas.UC_SeleccionDR1.CrearArrayObjetos, True)
+        Dt = HttpManager.Instance.GetDataTable("AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getDatosMapaMatr", frmMapasHelper.CrearArrayObjetos(frmMapas.UC_SeleccionDR1), True)
 
         Dts = New DataSet()
         Dts.Tables.Add(Dt)

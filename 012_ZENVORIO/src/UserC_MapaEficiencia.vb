@@ -65,7 +65,7 @@ Public Class UserC_MapaEficiencia
             _MapaManager.QuitarMapas(MapCtrl)
             'Mostramos el mapa de codigos postales
             If Not Me._MapControlManager.HayCapa(MapCtrl, NombreCapa.CodPostales) Then
-                _MapaManager.MostrarMapaCodigosPostales(MapCtrl)
+                _MapaManager.MostrarMapaCodigosPostales(MapCtrl, NombreCapa.CodPostales, CapaBase.ViewModeEnum.Colorizer)
             End If
 
             tipoMapa = NombreCapa.CodPostales

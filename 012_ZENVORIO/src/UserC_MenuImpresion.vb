@@ -135,7 +135,7 @@ Public Class UserC_MenuImpresion
             mapaEficienciaCtrl = TryCast(DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Mapa"), UserC_MapaEficienciaSimulacion)
         End If
         Dim gridMSNS As UserC_gridMSNS = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Market Share/Network Share")
-        Dim gridCoberturas As UserC_gridCoberturas = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Coberturas")
+        Dim gridCoberturas As UserC_gridCoberturas = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Coberturas Total Mercado")
 
         Dim composite As New DevExpress.XtraPrintingLinks.CompositeLink(New DevExpress.XtraPrinting.PrintingSystem())
 
@@ -424,7 +424,7 @@ Public Class UserC_MenuImpresion
             mapaEficienciaCtrl = TryCast(DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Mapa"), UserC_MapaEficienciaSimulacion)
         End If
         Dim gridMSNS As UserC_gridMSNS = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Market Share/Network Share")
-        Dim gridCoberturas As UserC_gridCoberturas = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Coberturas")
+        Dim gridCoberturas As UserC_gridCoberturas = DocManagerBase.getUserControlFromTabbedView(frm.TabbedView, "Grid Coberturas Total Mercado")
 
         Dim composite As New DevExpress.XtraPrintingLinks.CompositeLink(New DevExpress.XtraPrinting.PrintingSystem())
 

@@ -8,7 +8,7 @@ Imports PELRAVEL_Base
 Partial Public Class UserC_gridCoberturas
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub UserC_gridCoberturas_Load(sender As Object, e As EventArgs)
+    Private Sub UserC_gridCoberturas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DevExpress.XtraSplashScreen.SplashScreenManager.Default.SetWaitFormDescription("Generando grid de Coberturas...")
         ' Doubling single quotes keeps the user id inside the SQL literal.
         Dim dse = WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base'", True, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)

@@ -32,14 +32,14 @@ Public Class frmMapaCoberturas
 
     Private mapaControlManager As New MapControlManager
     Private mapaManager As New MapaManager
-    Private uc_colores As New UC_EdTramosMapa
+    Private uc_colores As New ListaToTramos.UC_EdTramosMapa
     Public m_printMapa As New PrintMapa_Manager
     Public gridCompetencia As TerritorioCompetencias
     Private contIconoMarcas As Integer = 65
     Private Declare Sub keybd_event Lib "user32" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Long, ByVal dwExtraInfo As Long)
 
     Private Sub frmMapaCoberturas_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        FormsOpen.MapaCobertura = False
+        FormsOpen.Mapacoberturas = False
         Me.quitarMapas()
         MemoriaHelper.ejecutaGC(True)
         Me.Dispose()

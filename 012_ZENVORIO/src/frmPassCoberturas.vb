@@ -115,7 +115,7 @@ Public Class frmPassCoberturas
             DesarrolloVentas.Tile.Enabled = UserInfo.AccesoVentasSeleccion
             With UserInfo
                 Select Case CInt(.AccesoDesRed)
-                    Case 1
+                    Case -1
 
                         DesarrolloAnalisis.Tile.Visible = True
                         DesarrolloAnalisis.Tile.Enabled = True

@@ -206,7 +206,7 @@ Partial Public Class frmSeleccionRedSimulacion
     End Sub
 
     Private Sub NavComparacion_ElementClick(sender As Object, e As NavElementEventArgs) Handles NavComparacion.ElementClick
-        rgOperacion.SelectedIndex = 3
+        rgOperacion.SelectedIndex = 2
         NavInforme.Appearance.Options.UseBackColor = False
         NavInforme.Appearance.Options.UseForeColor = False
         NavSimulacion.Appearance.Options.UseBackColor = False

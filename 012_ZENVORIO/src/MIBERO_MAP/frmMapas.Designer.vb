@@ -1,4 +1,4 @@
-Namespace MIBERO_MAP
+Namespace SIMMIX_MAP
 Partial Class frmMapas
     Inherits DevExpress.XtraEditors.XtraForm
 

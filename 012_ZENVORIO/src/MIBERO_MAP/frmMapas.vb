@@ -3,11 +3,10 @@ Imports DevExpress.Map.Native
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraMap
 
-Namespace MIBERO_MAP
+Namespace SIMMIX_MAP
 Partial Public Class frmMapas
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private m_liderProvincial As liderProvincial_Manager
 
     Public Sub mostrarMapaLiderProvincial(o_liderProvincialMarcas As LiderProvincialMarcas_Model)
         Try
@@ -47,7 +46,6 @@ Partial Public Class frmMapas
         End Try
     End Sub
 
-    Private _item As MapCustomElement
     Private Sub MapCtrl_MouseDown(sender As Object, e As MouseEventArgs) Handles MapCtrl.MouseDown
         Try
             ' Layer index 2 is read on the next line, so with fewer than three layers no drag can

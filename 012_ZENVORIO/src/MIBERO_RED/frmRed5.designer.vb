@@ -1,5 +1,5 @@
 #Region " Código generado por el Diseñador de Windows Forms "
-Namespace MIBERO_RED
+Namespace SIMMIX_RED
 Partial Class frmRed5
     Inherits DevExpress.XtraEditors.XtraForm
 

@@ -111,7 +111,7 @@ Partial Public Class frmMapas
     ''' the ToString on the missing column throws.
     ''' </summary>
     Private Function colorizeMap(ByVal dt As DataTable,
-                                 ByRef uc_colores As UC_EdTramosMapa,
+                                 ByRef uc_colores As ListaToTramos.UC_EdTramosMapa,
                                ByVal nombreColumna_Label As String,
                                ByVal nombreColumna_SourceKey As String,
                                ByVal nombreColumna_Value As String,

@@ -23,33 +23,10 @@ Partial Public Class frmRed5
 #End Region
 
 #Region "Variables Generales Grids"
-    Dim MyGridView As Object
-
-    ''' <summary>
-    ''' Late-bound like MyGrid and MyGridView, so it fails the same way: only at run time, on the
-    ''' line that makes the call.
-    ''' </summary>
-    Dim MyGridAsig As Object
-    Dim MyGridViewAsig As Object
 
 #End Region
 
 #Region "Variables Generales Redes"
-    Public nomPv As String
-    Public IdPv As String
-    Public IdCon As String
-    Public IdZona As String
-    Public IdArma As String
-    Public dirCon As String
-    Public dirPV As String
-    Public nombreRed As String
-    Public nombreCarpeta As String
-    Public SubEmpresa As String
-    Public oficialRed As Boolean
-    ''' <summary>
-    ''' Starts as False. Any code holding the form can set it, because it is Public.
-    ''' </summary>
-    Public procesoCancelado As Boolean
 #End Region
 
 #Region "Opciones de visualizacion"

@@ -65,7 +65,7 @@ Partial Public Class frmRed5
 
         If accionGrupo = constAccionInsertar Then
             Dim ds As New DataSet
-            ds = WebDs.MyReader("select * from concesion_7 where IDARMA='" & TextoSql(Id_Am.ToString) & "' and IdZona='" & TextoSql(Id_Zona) & "'  and IdConcesion='" & TextoSql(txtMantConcesN.Text) & "' AND IDUNICO='" & UserInfo.IdUnico & "'", True, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
+            ds = WebDs.MyReader("select * from concesion_7 where IDARMA='" & EscaparSql(Id_Am.ToString) & "' and IdZona='" & EscaparSql(Id_Zona) & "'  and IdConcesion='" & EscaparSql(txtMantConcesN.Text) & "' AND IDUNICO='" & UserInfo.IdUnico & "'", True, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
             If ds.Tables("Table").Rows.Count > 0 Then
                 XtraMessageBox.Show("Ya existe en " & "Nº:" & txtMantConcesN.Text & " en la zona: " & Id_Zona & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
                 Exit Sub
@@ -75,12 +75,12 @@ Partial Public Class frmRed5
             Dim sQuery As String
             sQuery = "INSERT INTO concesion_7 " & _
                     "(IDUNICO,EMPRESA,IDCONCESION,NOMBRE,IDZONA,DIRECCION,MUNICIPIO,CP,PROVINCIA,TLFNO,FAX,EMAIL,CONTACTO,CODCONCESION,OPEN_POINT,IDARMA) " & _
-                    "VALUES ('" & UserInfo.IdUnico.Trim & "','" & UserInfo.Red.Trim & "'," & txtMantConcesN.Text.Trim & ",'" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "','" & TextoSql(Id_Zona.Trim) & "','" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "','" & cmbMantConcesLocalidad.Text.Replace("'", "''").Trim & "','" & TextoSql(cmbMantConcesCP.Text.Trim) & "','" & cmbMantConcesProvincia.Text.Replace("'", "''").Trim & "','" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "','" & txtMantConcesFax.Text.Replace("'", "''").Trim & "','" & txtMantConcesMail.Text.Replace("'", "''").Trim & "','" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "','" & txtMantConcesCod.Text.Replace("'", "''").Trim & "'," & open & ",'" & TextoSql(Id_Am.Trim) & "') "
+                    "VALUES ('" & UserInfo.IdUnico.Trim & "','" & UserInfo.Red.Trim & "'," & txtMantConcesN.Text.Trim & ",'" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "','" & EscaparSql(Id_Zona.Trim) & "','" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "','" & cmbMantConcesLocalidad.Text.Replace("'", "''").Trim & "','" & EscaparSql(cmbMantConcesCP.Text.Trim) & "','" & cmbMantConcesProvincia.Text.Replace("'", "''").Trim & "','" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "','" & txtMantConcesFax.Text.Replace("'", "''").Trim & "','" & txtMantConcesMail.Text.Replace("'", "''").Trim & "','" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "','" & txtMantConcesCod.Text.Replace("'", "''").Trim & "'," & open & ",'" & EscaparSql(Id_Am.Trim) & "') "
 
             'concesion
             sQuery = sQuery & "INSERT INTO puntosventa_7 " & _
                         "(IDUNICO,EMPRESA,IDCONCESION,IDPV,NOMBRE,IDZONA,DIRECCION,MUNICIPIO,CP,PROVINCIA,TLFNO,FAX,EMAIL,CONTACTO,CODPV,IDARMA) " & _
-                        "VALUES ('" & UserInfo.IdUnico.Trim & "','" & UserInfo.Red.Trim & "'," & txtMantConcesN.Text.Trim & "," & txtMantConcesN.Text.Trim & ",'" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "','" & TextoSql(Id_Zona.Trim) & "','" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "','" & cmbMantConcesLocalidad.Text.Replace("'", "''").Trim & "','" & TextoSql(cmbMantConcesCP.Text.Trim) & "','" & cmbMantConcesProvincia.Text.Replace("'", "''").Trim & "','" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "','" & txtMantConcesFax.Text.Replace("'", "''").Trim & "','" & txtMantConcesMail.Text.Replace("'", "''").Trim & "','" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "','" & txtMantConcesCod.Text.Replace("'", "''").Trim & "','" & TextoSql(Id_Am) & "') "
+                        "VALUES ('" & UserInfo.IdUnico.Trim & "','" & UserInfo.Red.Trim & "'," & txtMantConcesN.Text.Trim & "," & txtMantConcesN.Text.Trim & ",'" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "','" & EscaparSql(Id_Zona.Trim) & "','" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "','" & cmbMantConcesLocalidad.Text.Replace("'", "''").Trim & "','" & EscaparSql(cmbMantConcesCP.Text.Trim) & "','" & cmbMantConcesProvincia.Text.Replace("'", "''").Trim & "','" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "','" & txtMantConcesFax.Text.Replace("'", "''").Trim & "','" & txtMantConcesMail.Text.Replace("'", "''").Trim & "','" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "','" & txtMantConcesCod.Text.Replace("'", "''").Trim & "','" & EscaparSql(Id_Am) & "') "
 
             WebDs.MyReader(sQuery, False, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
 
@@ -98,8 +98,8 @@ Partial Public Class frmRed5
 
             ' Define el Query con la sentencia Sql a pasar al servidor
             Dim sQuery As String
-            sQuery = "UPDATE concesion_7 SET IDCONCESION='" & TextoSql(txtMantConcesN.Text.Trim) & "',NOMBRE='" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "',DIRECCION='" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "',MUNICIPIO='" & cmbMantConcesLocalidad.Text.ToString.Replace("'", "''").Trim & "',CP='" & TextoSql(cmbMantConcesCP.Text.Trim) & "',PROVINCIA='" & cmbMantConcesProvincia.Text.ToString.Replace("'", "''").Trim & "',TLFNO='" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "',FAX='" & txtMantConcesFax.Text.Replace("'", "''").Trim & "',EMAIL='" & txtMantConcesMail.Text.Replace("'", "''").Trim & "',CONTACTO='" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "',IDZONA='" & TextoSql(txtMantConcesZona.Text.Trim) & "', CODCONCESION='" & txtMantConcesCod.Text.Replace("'", "''").Trim & "', OPEN_POINT='" & open & "' WHERE IDCONCESION='" & TextoSql(Concesion) & "' AND IDARMA='" & TextoSql(Id_Am) & "' AND IDZONA='" & TextoSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "'"
-            sQuery = sQuery & " UPDATE puntosventa_7 SET IDPV=" & txtMantConcesN.Text.Trim & ",IDCONCESION=" & txtMantConcesN.Text.Trim & ",NOMBRE='" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "',DIRECCION='" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "',MUNICIPIO='" & cmbMantConcesLocalidad.Text.ToString.Replace("'", "''").Trim & "',CP='" & TextoSql(cmbMantConcesCP.Text.Trim) & "',PROVINCIA='" & cmbMantConcesProvincia.Text.ToString.Replace("'", "''").Trim & "',TLFNO='" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "',FAX='" & txtMantConcesFax.Text.Replace("'", "''").Trim & "',EMAIL='" & txtMantConcesMail.Text.Replace("'", "''").Trim & "',CONTACTO='" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "',IDZONA='" & TextoSql(txtMantConcesZona.Text.Trim) & "', CODPV='" & txtMantConcesCod.Text.Replace("'", "''").Trim & "' WHERE IDPV='" & TextoSql(Concesion) & "' AND IDCONCESION='" & TextoSql(Concesion) & "' AND IDARMA='" & TextoSql(Id_Am) & "' AND IDZONA='" & TextoSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "'"
+            sQuery = "UPDATE concesion_7 SET IDCONCESION='" & EscaparSql(txtMantConcesN.Text.Trim) & "',NOMBRE='" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "',DIRECCION='" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "',MUNICIPIO='" & cmbMantConcesLocalidad.Text.ToString.Replace("'", "''").Trim & "',CP='" & EscaparSql(cmbMantConcesCP.Text.Trim) & "',PROVINCIA='" & cmbMantConcesProvincia.Text.ToString.Replace("'", "''").Trim & "',TLFNO='" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "',FAX='" & txtMantConcesFax.Text.Replace("'", "''").Trim & "',EMAIL='" & txtMantConcesMail.Text.Replace("'", "''").Trim & "',CONTACTO='" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "',IDZONA='" & EscaparSql(txtMantConcesZona.Text.Trim) & "', CODCONCESION='" & txtMantConcesCod.Text.Replace("'", "''").Trim & "', OPEN_POINT='" & open & "' WHERE IDCONCESION='" & EscaparSql(Concesion) & "' AND IDARMA='" & EscaparSql(Id_Am) & "' AND IDZONA='" & EscaparSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "'"
+            sQuery = sQuery & " UPDATE puntosventa_7 SET IDPV=" & txtMantConcesN.Text.Trim & ",IDCONCESION=" & txtMantConcesN.Text.Trim & ",NOMBRE='" & txtMantConcesNombre.Text.Replace("'", "''").Trim & "',DIRECCION='" & txtMantConcesDireccion.Text.Replace("'", "''").Trim & "',MUNICIPIO='" & cmbMantConcesLocalidad.Text.ToString.Replace("'", "''").Trim & "',CP='" & EscaparSql(cmbMantConcesCP.Text.Trim) & "',PROVINCIA='" & cmbMantConcesProvincia.Text.ToString.Replace("'", "''").Trim & "',TLFNO='" & txtMantConcesTelefono.Text.Replace("'", "''").Trim & "',FAX='" & txtMantConcesFax.Text.Replace("'", "''").Trim & "',EMAIL='" & txtMantConcesMail.Text.Replace("'", "''").Trim & "',CONTACTO='" & txtMantConcesContacto.Text.Replace("'", "''").Trim & "',IDZONA='" & EscaparSql(txtMantConcesZona.Text.Trim) & "', CODPV='" & txtMantConcesCod.Text.Replace("'", "''").Trim & "' WHERE IDPV='" & EscaparSql(Concesion) & "' AND IDCONCESION='" & EscaparSql(Concesion) & "' AND IDARMA='" & EscaparSql(Id_Am) & "' AND IDZONA='" & EscaparSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "'"
             WebDs.MyReader(sQuery, False, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
 
             ' Grabar campos adicionales
@@ -123,19 +123,19 @@ Partial Public Class frmRed5
                           & "' AND " _
                           & " NMUNI='" & Replace(cmbMantConcesLocalidad.Text, "'", "''") _
                           & "' AND " _
-                          & " CPOST='" & TextoSql(cmbMantConcesCP.Text) & "'"
+                          & " CPOST='" & EscaparSql(cmbMantConcesCP.Text) & "'"
 
             Dim dsMap As New DataSet
             dsMap = WebDs.MyReader(sqMap, True, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
             If dsMap.Tables("Table").Rows.Count > 0 Then
 
-                sqMap = "UPDATE concesion_7 SET LONGITUD=" & Replace(dsMap.Tables("Table").Rows(0)(1), ",", ".") & ",LATITUD='" & Replace(dsMap.Tables("Table").Rows(0)(0), ",", ".") & "' WHERE IDCONCESION='" & TextoSql(IdCon) & "' AND IDZONA='" & TextoSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA='" & TextoSql(Id_Am) & "'"
+                sqMap = "UPDATE concesion_7 SET LONGITUD=" & Replace(dsMap.Tables("Table").Rows(0)(1), ",", ".") & ",LATITUD='" & Replace(dsMap.Tables("Table").Rows(0)(0), ",", ".") & "' WHERE IDCONCESION='" & EscaparSql(IdCon) & "' AND IDZONA='" & EscaparSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA='" & EscaparSql(Id_Am) & "'"
 
             End If
             WebDs.MyReader(sqMap, False, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
 
             If UserInfo.PuntosVenta = False AndAlso dsMap.Tables("Table").Rows.Count > 0 Then
-                sqMap = "UPDATE puntosventa_7 SET LONGITUD=" & Replace(dsMap.Tables("Table").Rows(0)(1), ",", ".") & ",LATITUD='" & Replace(dsMap.Tables("Table").Rows(0)(0), ",", ".") & "' WHERE IDPV='" & TextoSql(IdCon) & "' AND IDCONCESION='" & TextoSql(IdCon) & "' AND IDZONA='" & TextoSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA='" & TextoSql(Id_Am) & "'"
+                sqMap = "UPDATE puntosventa_7 SET LONGITUD=" & Replace(dsMap.Tables("Table").Rows(0)(1), ",", ".") & ",LATITUD='" & Replace(dsMap.Tables("Table").Rows(0)(0), ",", ".") & "' WHERE IDPV='" & EscaparSql(IdCon) & "' AND IDCONCESION='" & EscaparSql(IdCon) & "' AND IDZONA='" & EscaparSql(Id_Zona) & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA='" & EscaparSql(Id_Am) & "'"
 
                 WebDs.MyReader(sqMap, False, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)
             End If
@@ -168,7 +168,7 @@ Partial Public Class frmRed5
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Shared Function TextoSql(ByVal valor As String) As String
+    Private Shared Function EscaparSql(ByVal valor As String) As String
         Return Replace(valor, "'", "''")
     End Function
 
@@ -237,7 +237,7 @@ Partial Public Class frmRed5
 
         RellenarComboProvincias()
 
-        Dim query As String = "select * from concesion_7 where empresa='" & UserInfo.Red & "' and idunico='" & UserInfo.IdUnico & "' and idzona='" & TextoSql(Id_Zona) & "' and idconcesion='" & TextoSql(Concesion) & "'"
+        Dim query As String = "select * from concesion_7 where empresa='" & UserInfo.Red & "' and idunico='" & UserInfo.IdUnico & "' and idzona='" & EscaparSql(Id_Zona) & "' and idconcesion='" & EscaparSql(Concesion) & "'"
         Dim ds As New DataSet
 
         ds = WebDs.MyReader(query, True, "YOUR_WEBSERVICE_KEY", "Table", UserInfo.DataBase)

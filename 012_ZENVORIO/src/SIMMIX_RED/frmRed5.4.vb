@@ -207,23 +207,6 @@ Partial Public Class frmRed5
         End Try
     End Sub
 
-    Private Sub btnMantZonaCancelar_Click(sender As Object, e As EventArgs) Handles btnMantZonaCancelar.Click
-        grdMantenimiento.DataSource = New DataSet
-        gvMantenimiento.ViewCaption = " "
-
-        Dev_lstMantZonas.Enabled = True
-        Dev_lstMantConcesiones.Enabled = True
-        Dev_lstMantPV.Enabled = True
-        Dev_lstMantRegiones.Enabled = True
-        Dev_lstMantProvincias.Enabled = True
-
-
-        GC_Zonas.Visible = False
-        grdMantenimiento.Visible = True
-
-
-    End Sub
-
     Private Sub Dev_lstMantRegiones_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Dev_lstMantRegiones.MouseUp
         If Dev_lstMantRegiones.SelectedIndex >= 0 Then
             Dim Id_regiones As String = ""
