@@ -1,2 +1,614 @@
 -- Schema of the administracionOnline database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
--- Tables and columns as the program's queries use them.
+-- Tables and columns as the program's queries read and write them.
+
+-- Users and their permissions (009 UsuarioDAO.comprobarLogin, 002/012 login screens)
+CREATE TABLE dbo.NewPermisos (
+    IdUser nvarchar(50) NOT NULL,
+    PassUser nvarchar(50) NOT NULL,
+    Product nvarchar(50) NULL,
+    BbDd nvarchar(50) NULL,
+    Empresa nvarchar(100) NULL,
+    Nombre nvarchar(100) NULL,
+    Apellidos nvarchar(100) NULL,
+    PriceKey nvarchar(50) NULL,
+    EfficiencyKey nvarchar(50) NULL,
+    LevelDataKey nvarchar(50) NULL,
+    TerritoryKey nvarchar(50) NULL,
+    MaxTimeOut int NULL,
+    MaxReg int NULL,
+    TipoSeg nvarchar(50) NULL,
+    TipoRed nvarchar(50) NULL,
+    AdminSeg nvarchar(50) NULL,
+    AdminRed nvarchar(50) NULL,
+    OpenCloseReport bit NULL,
+    OpcionCanales nvarchar(50) NULL,
+    Graficos bit NULL,
+    ExpExcel bit NULL,
+    ExpExcelSinFormato bit NULL,
+    ExpExcelPestañas bit NULL,
+    Email bit NULL,
+    txtEmail nvarchar(255) NULL,
+    TotalEspaña bit NULL,
+    TodasProvincias bit NULL,
+    DesgloseMuniCp bit NULL,
+    Redes bit NULL,
+    MapasProvincia bit NULL,
+    Indices bit NULL,
+    MapasMappoint bit NULL,
+    MarcasVentas nvarchar(255) NULL,
+    PuntosVenta bit NULL,
+    MarcaUsuario nvarchar(50) NULL,
+    AccesoVentasSeleccion bit NULL,
+    AccesoCubosCCube bit NULL,
+    AccesoPrevisiones bit NULL,
+    mappointIngles bit NULL,
+    AccesoDesRed nvarchar(50) NULL,
+    AccesoRedPostVenta nvarchar(50) NULL,
+    AccesoDesRedPostVenta nvarchar(50) NULL
+);
+
+-- workstation keys: never seeded (the login's workstation check stays in force)
+CREATE TABLE dbo.usrkeysOnline (
+    IdUser nvarchar(50) NULL,
+    PassUser nvarchar(50) NULL,
+    Product nvarchar(50) NULL,
+    BbDd nvarchar(50) NULL,
+    IdUnico nvarchar(100) NULL,
+    KeySeed nvarchar(100) NULL,
+    KeyNeed nvarchar(100) NULL,
+    Access nvarchar(10) NULL,
+    fechaAlta datetime NULL,
+    Observaciones nvarchar(255) NULL,
+    IdPc nvarchar(100) NULL
+);
+
+CREATE TABLE dbo.accesosOnlineNew (
+    IdUser nvarchar(50) NULL,
+    PassUser nvarchar(50) NULL,
+    Product nvarchar(50) NULL,
+    Bbdd nvarchar(50) NULL,
+    IdUnico nvarchar(100) NULL,
+    KeySeed nvarchar(100) NULL,
+    AccessDateTime datetime NULL,
+    Version nvarchar(50) NULL,
+    disconnectdatetime datetime NULL
+);
+
+CREATE TABLE dbo.no_accesosOnlineNew (
+    IdUser nvarchar(50) NULL,
+    PassUser nvarchar(50) NULL,
+    Product nvarchar(50) NULL,
+    BbDd nvarchar(50) NULL,
+    IdUnico nvarchar(100) NULL,
+    KeySeed nvarchar(100) NULL,
+    Fecha datetime NULL
+);
+
+CREATE TABLE dbo.usrPasswordsBloqueados (
+    IdUser nvarchar(50) NULL,
+    PassUser nvarchar(50) NULL,
+    IP nvarchar(50) NULL,
+    FunctionCall datetime NULL
+);
+
+CREATE TABLE dbo.ColoresRadio (
+    Radio int NULL,
+    Color nvarchar(50) NULL
+);
+
+CREATE TABLE dbo.VERSIONES (
+    APP nvarchar(100) NOT NULL,
+    VERSION nvarchar(50) NULL,
+    ACT_OBLIGATORIA bit NULL
+);
+
+-- outgoing mail settings (002 frmRecordarContraseña.MandarMail): the local SMTP server
+CREATE TABLE dbo.EmailSender (
+    SERVER nvarchar(255) NULL,
+    EMAIL nvarchar(255) NULL,
+    NAME nvarchar(255) NULL,
+    USUARIO nvarchar(255) NULL,
+    PASSWORD nvarchar(255) NULL,
+    TIEMPO int NULL,
+    AUTHENTICATION bit NULL
+);
+INSERT INTO dbo.EmailSender (SERVER, EMAIL, NAME, USUARIO, PASSWORD, TIEMPO, AUTHENTICATION)
+VALUES ('127.0.0.1', 'simmix@localhost', 'SIMMIX', '', '', 5, 0);
+
+-- maps of the user's data (009 UsrDatosMapasDAO)
+CREATE TABLE dbo.usrDatosMapas (
+    IDUNICO nvarchar(100) NULL,
+    MARCA nvarchar(100) NULL,
+    NPROV nvarchar(100) NULL,
+    NMUNI nvarchar(255) NULL,
+    CPOST nvarchar(10) NULL,
+    MATRICUL float NULL,
+    MERCADO nvarchar(100) NULL,
+    SEG nvarchar(100) NULL,
+    SUBSEG nvarchar(100) NULL
+);
+
+CREATE TABLE dbo.MarcasColores (
+    IdUser nvarchar(50) NULL,
+    Marca nvarchar(100) NULL,
+    Red int NULL,
+    Green int NULL,
+    Blue int NULL
+);
+
+CREATE TABLE dbo.ProvinciasDefaultOnline (
+    IdProv int NULL,
+    provincia nvarchar(100) NULL,
+    LONGITUD float NULL,
+    LATITUD float NULL
+);
+
+-- further tables, with the columns the queries name
+
+CREATE TABLE dbo.[BDactualizaciones] (
+    [Hora_Actualizacion] datetime NULL,
+    [fecha_HASTA] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [txtActualizacion] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Fecha_DESDE] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[CANAL_SUBCANAL] (
+    [canal] nvarchar(255) NULL,
+    [RENTING] nvarchar(255) NULL,
+    [subcanal] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [DESGSUBCANAL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[claves] (
+    [ID] int NULL,
+    [TIPO] nvarchar(255) NULL,
+    [producto] nvarchar(255) NULL,
+    [clave] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DiasLaborablesPais] (
+    [dia] nvarchar(255) NULL,
+    [laborable] nvarchar(255) NULL,
+    [AÑO] int NULL,
+    [MES] int NULL,
+    [PAIS] nvarchar(255) NULL,
+    [diasemana] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DICCIONARIO_MUNICIPIOS] (
+    [NMUNI_ORIGEN] nvarchar(255) NULL,
+    [NMUNI_PELRAVEL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DICCIONARIO_MUNICIPIOS_CP] (
+    [NMUNI_ORIGEN] nvarchar(255) NULL,
+    [CP_ORIGEN] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DICCIONARIO_PROVINCIAS] (
+    [PROV_ORIGEN] nvarchar(255) NULL,
+    [PROV_PELRAVEL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[dimsmeds] (
+    [dom] int NULL,
+    [iddimmed] nvarchar(255) NULL,
+    [DimMed] nvarchar(255) NULL,
+    [producto] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[EmailLista] (
+    [IdReport] nvarchar(255) NULL,
+    [Contacto] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL,
+    [Asunto] nvarchar(255) NULL,
+    [Mensaje] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[estadisticasOnline] (
+    [DateTimeQuery] datetime NULL,
+    [NumReg] int NULL
+);
+
+CREATE TABLE dbo.[estadoBD] (
+    [Actualizando] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [BBDD] nvarchar(255) NULL,
+    [ActualizandoPrev] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[GEOTIPO_CP] (
+    [geot] nvarchar(255) NULL,
+    [pob] int NULL
+);
+
+CREATE TABLE dbo.[GIS_usrPaletas] (
+    [IdUser] nvarchar(255) NULL,
+    [Password] nvarchar(255) NULL,
+    [Paleta_1] nvarchar(255) NULL,
+    [Paleta_2] nvarchar(255) NULL,
+    [Paleta_3] nvarchar(255) NULL,
+    [Paleta_Custom] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[gruposdims] (
+    [Grupo] nvarchar(255) NULL,
+    [DoM] nvarchar(255) NULL,
+    [IdGrp] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[marcasFotosOnline] (
+    [marca] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[marcasFotosOnlineNEW] (
+    [marca] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[marcasFotosOnlineNEW_HD] (
+    [marca] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[OPCIONES_DESARROLLO_RED] (
+    [empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[procesos] (
+    [GUID] nvarchar(255) NULL,
+    [ESTADO] int NULL,
+    [SQL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[simmexMessagesProduct] (
+    [pos] nvarchar(255) NULL,
+    [message] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [BBDD] nvarchar(255) NULL,
+    [fechaFin] datetime NULL
+);
+
+CREATE TABLE dbo.[SimmixDashBoards] (
+    [url] nvarchar(255) NULL,
+    [height] float NULL,
+    [width] int NULL,
+    [IdDashBoard] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[sqlCompose] (
+    [strSQL] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [BBDD] nvarchar(255) NULL,
+    [VALOR] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[territorio_7] (
+    [IDPROV] nvarchar(255) NULL,
+    [NMUNI] nvarchar(255) NULL,
+    [CPOST] int NULL,
+    [LATITUD] nvarchar(255) NULL,
+    [LONGITUD] nvarchar(255) NULL,
+    [INE] nvarchar(255) NULL,
+    [PROVINCIA] nvarchar(255) NULL,
+    [CP_TERR] nvarchar(255) NULL,
+    [PROV_TERR] nvarchar(255) NULL,
+    [IDPROV_TERR] nvarchar(255) NULL,
+    [TIPO] nvarchar(255) NULL,
+    [IS_MAPPOINT] bit NULL,
+    [POB] int NULL,
+    [POBH] int NULL,
+    [POBM] int NULL,
+    [POBHABITAT] nvarchar(255) NULL,
+    [HABITAT] nvarchar(255) NULL,
+    [POB1] int NULL,
+    [POB2] int NULL,
+    [POB3] int NULL,
+    [POB4] int NULL,
+    [POB5] int NULL,
+    [Provincia_Venta] nvarchar(255) NULL,
+    [Localidad_Venta] nvarchar(255) NULL,
+    [CP_Venta] nvarchar(255) NULL,
+    [File_ID] int NULL
+);
+
+CREATE TABLE dbo.[usrBastidores] (
+    [marcas] nvarchar(255) NULL,
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [AnoDesde] nvarchar(255) NULL,
+    [MesDesde] int NULL
+);
+
+CREATE TABLE dbo.[usrBBDDred] (
+    [iduser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrBBDDterritorio] (
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrconsultasOnline] (
+    [IDUSER] nvarchar(255) NULL,
+    [PASSUSER] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrconsultasOnlineNew] (
+    [CARPETA] nvarchar(255) NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [IDUSER] nvarchar(255) NULL,
+    [PASSUSER] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrconsultasOnline_7] (
+    [IDUSER] nvarchar(255) NULL,
+    [CARPETA] nvarchar(255) NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [PASSUSER] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [BBDD] nvarchar(255) NULL,
+    [CARPETA11] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefConcesionesEmpresa_7] (
+    [EMPRESA] nvarchar(255) NULL,
+    [NUM_CAMPO] int NULL,
+    [NUM_SUBCAMPO] int NULL,
+    [DEF_CAMPO] nvarchar(255) NULL,
+    [DEF_SUBCAMPO] nvarchar(255) NULL,
+    [tipo] nvarchar(255) NULL,
+    [TIPO_ADICIONAL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrdefmodelos] (
+    [EMPRESA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefModelosEmpresa] (
+    [EMPRESA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefModelosVentas] (
+    [EMPRESA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefNivelesRedEmpresa] (
+    [empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefPuntosVentaEmpresa_7] (
+    [EMPRESA] nvarchar(255) NULL,
+    [NUM_CAMPO] int NULL,
+    [NUM_SUBCAMPO] int NULL,
+    [DEF_CAMPO] nvarchar(255) NULL,
+    [DEF_SUBCAMPO] nvarchar(255) NULL,
+    [tipo] nvarchar(255) NULL,
+    [TIPO_ADICIONAL] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefSegmento3Empresa] (
+    [Empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefSegmento4Empresa] (
+    [Empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefSubcanalesEmpresa] (
+    [empresa] nvarchar(255) NULL,
+    [campo] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrDefVersionesUsers] (
+    [EMPRESA] nvarchar(255) NULL,
+    [USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrEmpresaOpcionesOnline] (
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [EMPRESA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrFechasOnline] (
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrfotosOnline] (
+    [Product] nvarchar(255) NULL,
+    [marca] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrfotosOnlineNEW] (
+    [Product] nvarchar(255) NULL,
+    [marca] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrGrpdimsmedsOnline] (
+    [dom] nvarchar(255) NULL,
+    [iddimmed] nvarchar(255) NULL,
+    [IdGrp] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [bbdd] nvarchar(255) NULL,
+    [posgrp] nvarchar(255) NULL,
+    [grpexpand] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrGruposmarcasOnline] (
+    [NOMBREGRUPO] nvarchar(255) NULL,
+    [IDUSER] nvarchar(255) NULL,
+    [PASSUSER] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [BBDD] nvarchar(255) NULL,
+    [NOMBRESUBGRUPO] nvarchar(255) NULL,
+    [items] nvarchar(255) NULL,
+    [Sel] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrGruposmarcasOnlineGrupos] (
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [NombreGrupo] nvarchar(255) NULL,
+    [NombreSubGrupo] nvarchar(255) NULL,
+    [Sel] nvarchar(255) NULL,
+    [items] nvarchar(255) NULL,
+    [NOMBREGRUPOCOMBINACION] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMapaMarca] (
+    [idunico] nvarchar(255) NULL,
+    [producto] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMapaProvincia] (
+    [idunico] nvarchar(255) NULL,
+    [producto] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMapRenderMode] (
+    [IdUser] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrmarcasCompetenciaOnline] (
+    [MARCA] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMarcasfavoritasOnline] (
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [bbdd] nvarchar(255) NULL,
+    [marcas] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMarcasfavoritasOnlineGrupos] (
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [marcas] nvarchar(255) NULL,
+    [NOMBREGRUPOCOMBINACION] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrMercadosOnline] (
+    [Mercado] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [posmercado] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrOpcionesOnline] (
+    [VALOR] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL,
+    [PassUser] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL,
+    [BbDd] nvarchar(255) NULL,
+    [Tipo] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrOpcTipMatServEmpresa] (
+    [Product] nvarchar(255) NULL,
+    [Empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrPasswords] (
+    [Fecha] datetime NULL,
+    [IdUser] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrProvinciasOnline] (
+    [idprov] nvarchar(255) NULL,
+    [provincia] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL,
+    [passUser] nvarchar(255) NULL,
+    [Bbdd] nvarchar(255) NULL,
+    [Product] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrSimmixDashBoard] (
+    [IdDashBoard] nvarchar(255) NULL,
+    [ApiDatos] nvarchar(255) NULL,
+    [XML] nvarchar(255) NULL,
+    [XMLactualizando] nvarchar(255) NULL,
+    [IdUser] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrTerritorioMapa] (
+    [PRODUCTO] nvarchar(255) NULL,
+    [IDUNICO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrTipoSubempresas] (
+    [tipo] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL,
+    [Empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrTramosOnline] (
+    [id] int NULL,
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [bbdd] nvarchar(255) NULL,
+    [tipo] nvarchar(255) NULL,
+    [desde] nvarchar(255) NULL,
+    [hasta] nvarchar(255) NULL,
+    [sel] nvarchar(255) NULL,
+    [items] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrTramosOnlineGrupos] (
+    [NOMBREGRUPOCOMBINACION] nvarchar(255) NULL,
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [bbdd] nvarchar(255) NULL,
+    [Tipo] nvarchar(255) NULL,
+    [Id] int NULL,
+    [Sel] nvarchar(255) NULL,
+    [Desde] nvarchar(255) NULL,
+    [Hasta] nvarchar(255) NULL,
+    [items] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usrTramosOnlineGruposUserUsed] (
+    [iduser] nvarchar(255) NULL,
+    [passuser] nvarchar(255) NULL,
+    [product] nvarchar(255) NULL,
+    [bbdd] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[usr_liderProvincialMarcas] (
+    [IdUser] nvarchar(255) NULL,
+    [listaMarcas] nvarchar(255) NULL,
+    [marcaCuotaMapa] nvarchar(255) NULL
+);

@@ -1,2 +1,393 @@
 -- Schema of the galvalia_2012 database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
--- Tables and columns as the program's queries use them.
+-- Tables and columns as the program's queries read and write them.
+
+-- Networks (redes): the working copy of a user's network (*_7 by IDUNICO), saved networks (*_Redes_7 by ID_RED)
+-- and the official copies (*_Redes).
+CREATE TABLE dbo.Redes_7 (
+    ID_RED int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    EMPRESA nvarchar(100) NULL,
+    SUBEMPRESA nvarchar(100) NULL,
+    CARPETA nvarchar(255) NULL,
+    NOMBRE nvarchar(255) NULL,
+    CREATE_USER nvarchar(50) NULL,
+    CREATE_DATE datetime NULL,
+    VISIBLE bit NULL,
+    USER_MOD nvarchar(50) NULL,
+    LAST_MOD datetime NULL,
+    ES_OFICIAL bit NULL
+);
+
+CREATE TABLE dbo.Redes (
+    ID_RED int NOT NULL,
+    EMPRESA nvarchar(100) NULL,
+    CARPETA nvarchar(255) NULL,
+    NOMBRE nvarchar(255) NULL,
+    CREATE_USER nvarchar(50) NULL,
+    CREATE_DATE datetime NULL,
+    VISIBLE bit NULL,
+    USER_MOD nvarchar(50) NULL,
+    LAST_MOD datetime NULL
+);
+
+CREATE TABLE dbo.Redes_Usuarios (
+    ID_USER nvarchar(50) NOT NULL,
+    ID_RED int NOT NULL
+);
+
+CREATE TABLE dbo.Arma_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, NOMBRE nvarchar(255) NULL);
+CREATE TABLE dbo.Arma_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDARMA int NULL, NOMBRE nvarchar(255) NULL);
+
+CREATE TABLE dbo.Zona_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, NOMBRE nvarchar(255) NULL);
+CREATE TABLE dbo.Zona_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, NOMBRE nvarchar(255) NULL, IDARMA int NULL);
+CREATE TABLE dbo.Zona_Redes (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, NOMBRE nvarchar(255) NULL);
+
+CREATE TABLE dbo.Concesion_7 (
+    EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODCONCESION nvarchar(50) NULL, OPEN_POINT int NULL
+);
+CREATE TABLE dbo.Concesion_Redes_7 (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODCONCESION nvarchar(50) NULL, OPEN_POINT int NULL, IDARMA int NULL
+);
+CREATE TABLE dbo.Concesion_Redes (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODCONCESION nvarchar(50) NULL, OPEN_POINT int NULL
+);
+
+CREATE TABLE dbo.PuntosVenta_7 (
+    EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL, IDPV int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODPV nvarchar(50) NULL
+);
+CREATE TABLE dbo.PuntosVenta_Redes_7 (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL, IDPV int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODPV nvarchar(50) NULL, IDARMA int NULL
+);
+CREATE TABLE dbo.PuntosVenta_Redes (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL, IDPV int NULL,
+    NOMBRE nvarchar(255) NULL, DIRECCION nvarchar(255) NULL, MUNICIPIO nvarchar(255) NULL, CP nvarchar(10) NULL, PROVINCIA nvarchar(100) NULL,
+    TLFNO nvarchar(50) NULL, FAX nvarchar(50) NULL, EMAIL nvarchar(255) NULL, CONTACTO nvarchar(255) NULL,
+    LONGITUD float NULL, LATITUD float NULL, CODPV nvarchar(50) NULL
+);
+
+CREATE TABLE dbo.Red_7 (
+    IDUNICO nvarchar(100) NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL, IDPROV int NULL,
+    NMUNI nvarchar(255) NULL, CPOST int NULL, IDPV int NULL, SPLIT int NULL, IDARMA int NULL
+);
+CREATE TABLE dbo.Red_Redes_7 (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL, IDPROV int NULL,
+    NMUNI nvarchar(255) NULL, CPOST int NULL, IDPV int NULL, SPLIT int NULL, IDARMA int NULL
+);
+CREATE TABLE dbo.Red_Redes (
+    ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDZONA int NULL, IDCONCESION int NULL, IDPROV int NULL,
+    NMUNI nvarchar(255) NULL, CPOST int NULL, IDPV int NULL, SPLIT int NULL
+);
+
+CREATE TABLE dbo.Region_7 (IDUNICO nvarchar(100) NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, NOMBRE nvarchar(255) NULL);
+CREATE TABLE dbo.Region_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, NOMBRE nvarchar(255) NULL);
+CREATE TABLE dbo.Region_Redes (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, NOMBRE nvarchar(255) NULL);
+
+CREATE TABLE dbo.Idr_idp_7 (IDUNICO nvarchar(100) NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, IDPROV int NULL);
+CREATE TABLE dbo.Idr_idp_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, IDPROV int NULL);
+CREATE TABLE dbo.Idr_idp_Redes (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDREGION int NULL, IDPROV int NULL);
+
+CREATE TABLE dbo.ConcesionAdicionales_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL, NUM_CAMPO int NULL, NUM_SUBCAMPO int NULL, VALOR nvarchar(255) NULL);
+CREATE TABLE dbo.ConcesionAdicionales_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL, NUM_CAMPO int NULL, NUM_SUBCAMPO int NULL, VALOR nvarchar(255) NULL);
+CREATE TABLE dbo.PuntosVentaAdicionales_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL, IDPV int NULL, NUM_CAMPO int NULL, NUM_SUBCAMPO int NULL, VALOR nvarchar(255) NULL);
+CREATE TABLE dbo.PuntosVentaAdicionales_Redes_7 (ID_RED int NULL, EMPRESA nvarchar(100) NULL, IDARMA int NULL, IDZONA int NULL, IDCONCESION int NULL, IDPV int NULL, NUM_CAMPO int NULL, NUM_SUBCAMPO int NULL, VALOR nvarchar(255) NULL);
+
+-- shapes of the network levels, as geometry (kept as well-known text)
+CREATE TABLE dbo.Geom_Arma_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IdArma int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Zona_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IdArma int NULL, IdZona int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Concesion_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IdArma int NULL, IdZona int NULL, IdConcesion int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_PuntoVenta_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IdArma int NULL, IdZona int NULL, IdConcesion int NULL, IdPuntoVenta int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Region_7 (EMPRESA nvarchar(100) NULL, IDUNICO nvarchar(100) NULL, IdRegion int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Arma_Redes_7 (IdRed int NULL, IdArma int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Zona_Redes_7 (IdRed int NULL, IdArma int NULL, IdZona int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Concesion_Redes_7 (IdRed int NULL, IdArma int NULL, IdZona int NULL, IdConcesion int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_PuntoVenta_Redes_7 (IdRed int NULL, IdArma int NULL, IdZona int NULL, IdConcesion int NULL, IdPuntoVenta int NULL, geom geometry NULL);
+CREATE TABLE dbo.Geom_Region_Redes_7 (IdRed int NULL, IdRegion int NULL, geom geometry NULL);
+
+
+-- further tables, with the columns the queries name
+
+CREATE TABLE dbo.[Carga_Cobertura_Marcas_Pv] (
+    [MARCA] nvarchar(255) NULL,
+    [id_red] int NULL
+);
+
+CREATE TABLE dbo.[Cobertura_Marcas_GeoRedes] (
+    [marca] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Cobertura_Marcas_PV] (
+    [id_red] int NULL
+);
+
+CREATE TABLE dbo.[DATOS] (
+    [PRICARID] nvarchar(255) NULL,
+    [marca] nvarchar(255) NULL,
+    [MODELO] nvarchar(255) NULL,
+    [NPTAS] nvarchar(255) NULL,
+    [NUMCIL] nvarchar(255) NULL,
+    [CC] nvarchar(255) NULL,
+    [CV] nvarchar(255) NULL,
+    [EMISIONES] nvarchar(255) NULL,
+    [SERIEANIO] nvarchar(255) NULL,
+    [SERIEMES] nvarchar(255) NULL,
+    [PESO] nvarchar(255) NULL,
+    [PRECIO] nvarchar(255) NULL,
+    [PROMOCION] float NULL,
+    [VERSION] nvarchar(255) NULL,
+    [FUEL] nvarchar(255) NULL,
+    [MODELYEAR] nvarchar(255) NULL,
+    [EQUIPA] float NULL,
+    [TRACCION] nvarchar(255) NULL,
+    [BODYTYPE] nvarchar(255) NULL,
+    [CAMBIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DiasLaborables] (
+    [AÑO] int NULL,
+    [MES] int NULL,
+    [DIA] nvarchar(255) NULL,
+    [LABORABLE] int NULL,
+    [PROVINCIA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DiasLaborablesPais] (
+    [AÑO] int NULL,
+    [MES] int NULL,
+    [LABORABLE] nvarchar(255) NULL,
+    [PAIS] nvarchar(255) NULL,
+    [DIA] nvarchar(255) NULL,
+    [Fecha] datetime NULL,
+    [diasemana] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[edadusado] (
+    [idmes] nvarchar(255) NULL,
+    [meses] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[GIS_usrPaletas] (
+    [Paleta_1] nvarchar(255) NULL,
+    [Paleta_2] nvarchar(255) NULL,
+    [Paleta_3] nvarchar(255) NULL,
+    [Paleta_Custom] nvarchar(255) NULL,
+    [iduser] nvarchar(255) NULL,
+    [password] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[matrix] (
+    [PRICARID] nvarchar(255) NULL,
+    [fecha] datetime NULL,
+    [mmes] int NULL
+);
+
+CREATE TABLE dbo.[matrix_a] (
+    [canales] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[matrix_as] (
+    [mmes] float NULL,
+    [idprov] nvarchar(255) NULL,
+    [nmuni] nvarchar(255) NULL,
+    [cpost] int NULL,
+    [CANALES] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[matrix_asm] (
+    [fecha] datetime NULL,
+    [MMES] int NULL
+);
+
+CREATE TABLE dbo.[matrix_sm] (
+    [fecha] datetime NULL,
+    [canales] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[previx_sm] (
+    [fecha] datetime NULL
+);
+
+CREATE TABLE dbo.[Redes_Mantenimiento] (
+    [ULTIMA_MOD] datetime NULL,
+    [ID_USER] nvarchar(255) NULL,
+    [NOMBRE_RED] nvarchar(255) NULL,
+    [FECHA_DESCARGA] datetime NULL
+);
+
+CREATE TABLE dbo.[region1] (
+    [EMPRESA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[SEG] (
+    [N] int NULL,
+    [SEG] nvarchar(255) NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [IDUNICO] nvarchar(255) NULL,
+    [ID_SEG] int NULL
+);
+
+CREATE TABLE dbo.[Segmentaciones] (
+    [ID_SEG] int NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [CREATE_USER] nvarchar(255) NULL,
+    [CREATE_DATE] datetime NULL,
+    [LAST_MOD] datetime NULL,
+    [EMPRESA] nvarchar(255) NULL,
+    [CARPETA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Segmentaciones_Mantenimiento] (
+    [FECHA_DESCARGA] datetime NULL,
+    [ULTIMA_MOD] datetime NULL,
+    [ID_SEG] int NULL,
+    [ID_USER] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Segmentaciones_Usuarios] (
+    [USED] int NULL,
+    [ID_USER] nvarchar(255) NULL,
+    [ID_SEG] int NULL
+);
+
+CREATE TABLE dbo.[SEG_ID] (
+    [MERCADO] nvarchar(255) NULL,
+    [PRICARID] nvarchar(255) NULL,
+    [SEG] nvarchar(255) NULL,
+    [SUBSEG] nvarchar(255) NULL,
+    [ID_SEG] int NULL,
+    [IDUNICO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[SEG_ID_SEGMENTACIONES] (
+    [PRICARID] nvarchar(255) NULL,
+    [ID_SEG] int NULL,
+    [MERCADO] nvarchar(255) NULL,
+    [SEG] nvarchar(255) NULL,
+    [SUBSEG] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Seg_Segmentaciones] (
+    [N] nvarchar(255) NULL,
+    [SEG] nvarchar(255) NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [ID_SEG] int NULL
+);
+
+CREATE TABLE dbo.[SUBSEG] (
+    [SEG] nvarchar(255) NULL,
+    [SUBSEG] nvarchar(255) NULL,
+    [ID_SEG] int NULL,
+    [IDUNICO] nvarchar(255) NULL,
+    [N] int NULL,
+    [NOMBRE] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[SUBSEG_SEGMENTACIONES] (
+    [SUBSEG] nvarchar(255) NULL,
+    [SEG] nvarchar(255) NULL,
+    [ID_SEG] int NULL,
+    [N] nvarchar(255) NULL,
+    [NOMBRE] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[TABLES] (
+    [TABLE_NAME] nvarchar(255) NULL,
+    [TABLE_SCHEMA] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Asignacion_Ventas] (
+    [fecha] datetime NULL,
+    [fecha_venta] datetime NULL,
+    [mmes] int NULL
+);
+
+CREATE TABLE dbo.[Cobertura] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[concesiones_Ptes_7] (
+    [IDUNICO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[CP_Ventas_potencial] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[CP_Ventas_potencial_cuotas] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DistanciaPV_Tramos] (
+    [ID_USUARIO] nvarchar(255) NULL,
+    [CODPOS] nvarchar(255) NULL,
+    [tiempo] nvarchar(255) NULL,
+    [seleccion] bit NULL
+);
+
+CREATE TABLE dbo.[EficienciaPV] (
+    [ID_USUARIO] nvarchar(255) NULL,
+    [clase] nvarchar(255) NULL,
+    [CP_CONCE] nvarchar(255) NULL,
+    [Seleccion] bit NULL
+);
+
+CREATE TABLE dbo.[EficienciaRed] (
+    [ID_USUARIO] nvarchar(255) NULL,
+    [MS] nvarchar(255) NULL,
+    [marca] nvarchar(255) NULL,
+    [Seleccion] bit NULL
+);
+
+CREATE TABLE dbo.[PotencialCp] (
+    [CODPOS] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[puntosventa_Ptes_7] (
+    [IDUNICO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[puntosventa_Redes_dr_tmp] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[PV_Simulacion] (
+    [ID_USUARIO] nvarchar(255) NULL,
+    [codpos] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[PV_Ventas_potencial] (
+    [ID_USUARIO] nvarchar(255) NULL,
+    [CP_CONCE] nvarchar(255) NULL,
+    [VtasPropias] float NULL,
+    [PotTotales] float NULL,
+    [Seleccion] bit NULL
+);
+
+CREATE TABLE dbo.[PV_Ventas_potencial_cuotas] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[SegmentacionOficial_Empresa] (
+    [empresa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[TasasGeotipos] (
+    [ID_USUARIO] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
+    [ID_USUARIO] nvarchar(255) NULL
+);

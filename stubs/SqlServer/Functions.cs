@@ -372,7 +372,20 @@ static class Functions
         c.CreateFunction<object, string, string, object>("tsql_format", Format, true);
         c.CreateFunction<object, object, object>("tsql_like", (p, s) => p == null || s == null ? null : Like(T(s), T(p), null) ? 1L : 0L, true);
         c.CreateFunction<object, object, object, object>("tsql_like", (p, s, e) => p == null || s == null ? null : Like(T(s), T(p), T(e)) ? 1L : 0L, true);
+        c.CreateFunction<object, object, object>("tsql_xmlnodes", (x, path) => x == null ? null : XmlNodes(T(x), T(path)), true);
+        c.CreateFunction<object, object, string, object>("tsql_xmlvalue", (v, path, type) => v == null ? null : Values.Coerce(T(path) == "." ? T(v) : throw new SqlError(9400, "XQuery path not handled: " + T(path)), type), true);
         c.CreateAggregate("tsql_avg", new List<object>(), (List<object> acc, object v) => { if (v != null) acc.Add(v); return acc; }, acc => Avg(acc), true);
+    }
+
+    // the string values of the elements that a simple path ('/M', 'M', '/a/b') selects, as a JSON array
+    static string XmlNodes(string xml, string path)
+    {
+        System.Xml.Linq.XElement root;
+        try { root = System.Xml.Linq.XElement.Parse("<__root>" + xml + "</__root>"); }
+        catch (System.Xml.XmlException e) { throw new SqlError(9400, "XML parsing: " + e.Message); }
+        IEnumerable<System.Xml.Linq.XElement> cur = new[] { root };
+        foreach (var step in path.Split('/', StringSplitOptions.RemoveEmptyEntries)) cur = cur.SelectMany(e => e.Elements(step));
+        return System.Text.Json.JsonSerializer.Serialize(cur.Select(e => e.Value).ToArray());
     }
 
     static int PatIndex(string pattern, string s)

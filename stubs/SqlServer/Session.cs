@@ -125,6 +125,8 @@ sealed class Session : IDisposable
             Console.Error.WriteLine(e);
             WriteError(8114, "Error converting data type: " + e.Message); failed = true;
         }
+        foreach (var tv in _tableVars) { try { Exec("DROP TABLE IF EXISTS " + tv); } catch (SqliteException) { } }
+        _tableVars.Clear();
         if (inProc)
         {
             w.ReturnStatus(failed ? -6 : 0);
@@ -286,6 +288,19 @@ sealed class Session : IDisposable
                 _w.EnvChange(1, CurrentDatabase, old);
                 break;
             }
+            case DeclareTableVariableStatement dtv:
+            {
+                string name = dtv.Body.VariableName.Value;
+                string phys = Translator.TableVariable(name);
+                NonQuery("DROP TABLE IF EXISTS " + phys, tr);
+                CreateTable(phys, dtv.Body.Definition, name, tr);
+                _tableVars.Add(phys);
+                _vars[name.TrimStart('@')] = (null, "table");
+                break;
+            }
+            case ExecuteStatement ex when IsExecuteSql(ex):
+                RunExecuteSql(ex.ExecuteSpecification, tr);
+                break;
             case ExecuteStatement ex:
             {
                 string proc = ex.ExecuteSpecification?.ExecutableEntity is ExecutableProcedureReference epr && epr.ProcedureReference?.ProcedureReference?.Name != null
@@ -298,6 +313,50 @@ sealed class Session : IDisposable
             default:
                 throw Translator.Unsupported(st);
         }
+    }
+
+    readonly List<string> _tableVars = new();
+
+    static bool IsExecuteSql(ExecuteStatement ex) =>
+        ex.ExecuteSpecification?.ExecutableEntity is ExecutableProcedureReference p &&
+        p.ProcedureReference?.ProcedureReference?.Name?.BaseIdentifier.Value.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase) == true;
+
+    // EXEC sp_executesql @stmt, N'@a int, @b nvarchar(10)', @a = 1, @b = 'x': the statement runs with its own variables
+    void RunExecuteSql(ExecuteSpecification spec, Translator tr)
+    {
+        var p = (ExecutableProcedureReference)spec.ExecutableEntity;
+        var args = p.Parameters;
+        if (args.Count == 0) throw new SqlError(201, "Procedure or function 'sp_executesql' expects parameter '@statement', which was not supplied.");
+        string stmt = Values.ToText(Scalar(tr.Expr(args[0].ParameterValue), tr));
+        var decls = new List<(string name, string type)>();
+        if (args.Count > 1)
+        {
+            string def = Values.ToText(Scalar(tr.Expr(args[1].ParameterValue), tr)) ?? "";
+            foreach (System.Text.RegularExpressions.Match m in System.Text.RegularExpressions.Regex.Matches(def, @"@(\w+)\s+([A-Za-z]+(\s*\([^)]*\))?)"))
+                decls.Add((m.Groups[1].Value, m.Groups[2].Value.Replace(" ", "")));
+        }
+        var inner = new Dictionary<string, (object, string)>(StringComparer.OrdinalIgnoreCase);
+        for (int i = 2; i < args.Count; i++)
+        {
+            if (args[i].IsOutput) throw Translator.Unsupported(args[i], "OUTPUT parameter");
+            string name = args[i].Variable?.Name.TrimStart('@') ?? (i - 2 < decls.Count ? decls[i - 2].name : null);
+            if (name == null) throw new SqlError(8144, "Procedure or function has too many arguments specified.");
+            var type = decls.FirstOrDefault(d => d.name.Equals(name, StringComparison.OrdinalIgnoreCase)).type;
+            if (type == null) throw new SqlError(8145, $"@{name} is not a parameter for procedure sp_executesql.");
+            inner[name] = (Values.Coerce(Scalar(tr.Expr(args[i].ParameterValue), tr), type), type);
+        }
+        foreach (var d in decls) if (!inner.ContainsKey(d.name)) inner[d.name] = (null, d.type);
+        var saved = _vars;
+        _vars = inner;
+        try
+        {
+            var frag = new TSql160Parser(true).Parse(new StringReader(stmt ?? ""), out var errors);
+            if (errors.Count > 0) throw new SqlError(102, $"Incorrect syntax near '{Near(stmt, errors[0])}'.");
+            foreach (var batch in ((TSqlScript)frag).Batches)
+                foreach (var st in batch.Statements) { Run(st); if (_return) break; }
+            _return = false;
+        }
+        finally { _vars = saved; }
     }
 
     static object Assign(object cur, object v, AssignmentKind kind)
@@ -512,10 +571,12 @@ sealed class Session : IDisposable
     {
         var spec = ins.InsertSpecification;
         if (spec.OutputClause != null || spec.OutputIntoClause != null) throw Translator.Unsupported(spec.OutputClause ?? (TSqlFragment)spec.OutputIntoClause, "OUTPUT");
-        if (spec.Target is not NamedTableReference nt) throw Translator.Unsupported(spec.Target);
-        string target = tr.Table(nt.SchemaObject);
+        string target, display;
+        if (spec.Target is NamedTableReference nt) { target = tr.Table(nt.SchemaObject); display = nt.SchemaObject.BaseIdentifier.Value; }
+        else if (spec.Target is VariableTableReference vt) { target = Translator.TableVariable(vt.Variable.Name); display = vt.Variable.Name; }
+        else throw Translator.Unsupported(spec.Target);
         var tcols = Columns(target);
-        if (tcols.Count == 0) throw new SqlError(208, $"Invalid object name '{nt.SchemaObject.BaseIdentifier.Value}'.");
+        if (tcols.Count == 0) throw new SqlError(208, $"Invalid object name '{display}'.");
         List<string> colNames = spec.Columns.Count > 0
             ? spec.Columns.Select(c => c.MultiPartIdentifier.Identifiers.Last().Value).ToList()
             : tcols.Where(c => !c.identity).Select(c => c.name).ToList();
@@ -625,6 +686,11 @@ sealed class Session : IDisposable
     // the target of UPDATE/DELETE (a table or an alias in FROM) and the rest of FROM as join pieces
     (string phys, string alias, List<(TableReference tref, BooleanExpression on, QualifiedJoinType kind)> rest) ResolveTarget(TableReference target, FromClause from, Translator tr)
     {
+        if (target is VariableTableReference vtr)
+        {
+            if (from != null && from.TableReferences.Count > 0) throw Translator.Unsupported(target, "table variable with FROM");
+            return (Translator.TableVariable(vtr.Variable.Name), vtr.Variable.Name, null);
+        }
         if (target is not NamedTableReference nt) throw Translator.Unsupported(target);
         if (from == null || from.TableReferences.Count == 0)
             return (tr.Table(nt.SchemaObject), nt.Alias?.Value ?? nt.SchemaObject.BaseIdentifier.Value, null);
@@ -703,7 +769,7 @@ sealed class Session : IDisposable
         string phys = tr.Table(nt.SchemaObject);
         string talias = m.TableAlias?.Value ?? nt.Alias?.Value ?? nt.SchemaObject.BaseIdentifier.Value;
         var tcols = Columns(phys);
-        string src = tr.TableRef(m.TableReference);
+        string src = m.TableReference is QueryDerivedTable { Columns.Count: > 0 } ? null : tr.TableRef(m.TableReference);
         string srcAlias = m.TableReference switch
         {
             NamedTableReference s => s.Alias?.Value ?? s.SchemaObject.BaseIdentifier.Value,
@@ -761,9 +827,13 @@ sealed class Session : IDisposable
     void RunCreateTable(CreateTableStatement ct, Translator tr)
     {
         string phys = tr.Table(ct.SchemaObjectName);
-        bool temp = phys.StartsWith("temp.");
         if (TableExists(phys)) throw new SqlError(2714, $"There is already an object named '{ct.SchemaObjectName.BaseIdentifier.Value}' in the database.");
-        var def = ct.Definition;
+        CreateTable(phys, ct.Definition, ct.SchemaObjectName.BaseIdentifier.Value, tr);
+    }
+
+    void CreateTable(string phys, TableDefinition def, string display, Translator tr)
+    {
+        bool temp = phys.StartsWith("temp.");
         bool hasIdentity = def.ColumnDefinitions.Any(c => c.IdentityOptions != null);
         var parts = new List<string>();
         foreach (var c in def.ColumnDefinitions)
@@ -822,7 +892,9 @@ sealed class Session : IDisposable
             "datetime" or "date" or "smalldatetime" or "datetime2" or "datetimeoffset" or "time" => b + "_text",
             "char" or "varchar" or "nchar" or "nvarchar" or "text" or "ntext" or "sysname" or "xml" => b + args + " COLLATE NOCASE",
             "uniqueidentifier" => "uniqueidentifier_text COLLATE NOCASE",
+            "geometry" or "geography" => b + "_text",
             "int" or "bigint" or "smallint" or "tinyint" or "bit" or "real" or "varbinary" or "binary" or "image" => b + args,
+            "integer" => "int",
             _ => throw new SqlError(2715, $"Column, parameter, or variable: Cannot find data type {type}.")
         };
     }

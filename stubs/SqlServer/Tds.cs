@@ -80,16 +80,30 @@ sealed class TdsConnection
                 int type = ReadMessage(out var data);
                 if (type < 0) break;
                 if ((_lastStatus & 0x08) != 0 || (_lastStatus & 0x10) != 0) _session.Reset();
-                switch (type)
+                byte[] answer;
+                try
                 {
-                    case 0x12: Send(4, PreloginAnswer()); break;
-                    case 0x10: Send(4, Login(data)); break;
-                    case 0x01: Send(4, Batch(data)); break;
-                    case 0x03: Send(4, Rpc(data)); break;
-                    case 0x0E: Send(4, TransactionManager(data)); break;
-                    case 0x06: { var w = new TokenWriter(); w.Done(0x20, 0, 0); Send(4, w.ToArray()); break; }
-                    default: throw new InvalidOperationException("unknown TDS packet type " + type);
+                    switch (type)
+                    {
+                        case 0x12: answer = PreloginAnswer(); break;
+                        case 0x10: answer = Login(data); break;
+                        case 0x01: answer = Batch(data); break;
+                        case 0x03: answer = Rpc(data); break;
+                        case 0x0E: answer = TransactionManager(data); break;
+                        case 0x06: { var w = new TokenWriter(); w.Done(0x20, 0, 0); answer = w.ToArray(); break; }
+                        default: throw new InvalidOperationException("unknown TDS packet type " + type);
+                    }
                 }
+                catch (Exception ex) when (type is 0x01 or 0x03)
+                {
+                    // a request the stand-in could not read: answer with an error, keep the connection
+                    Console.Error.WriteLine(ex);
+                    var w = new TokenWriter();
+                    w.Error(50000, "The stand-in could not process the request: " + ex.Message, 16);
+                    w.Done(0x02, 0, 0);
+                    answer = w.ToArray();
+                }
+                Send(4, answer);
             }
         }
         catch (IOException) { }
@@ -323,16 +337,12 @@ static class ParamReader
                 byte[] raw = max == 0xFFFF ? ReadPlp(d, ref p) : ReadUs(d, ref p);
                 return (raw, "varbinary");
             }
-            case 0x63: case 0x23: case 0x22: // NTEXT TEXT IMAGE
+            case 0x63: case 0x23: case 0x22: // NTEXT TEXT IMAGE: max length, collation, then a 4-byte length and the bytes
             {
-                p += 4; // max length
-                if (t != 0x22) p += 5; // collation
-                int parts = d[p++];
-                for (int i = 0; i < parts; i++) { int l = BitConverter.ToUInt16(d, p); p += 2 + l * 2; }
-                int tl = d[p++]; // text pointer length
-                if (tl == 0) return (null, "ntext");
-                p += tl + 8;
+                p += 4;
+                if (t != 0x22) p += 5;
                 int vl = BitConverter.ToInt32(d, p); p += 4;
+                if (vl < 0) return (null, t == 0x63 ? "ntext" : t == 0x23 ? "text" : "image");
                 var raw = d.AsSpan(p, vl).ToArray(); p += vl;
                 return t == 0x63 ? (Encoding.Unicode.GetString(raw), "ntext") : t == 0x23 ? (Encoding.Latin1.GetString(raw), "text") : (raw, "image");
             }

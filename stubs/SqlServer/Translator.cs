@@ -14,6 +14,9 @@ sealed class Translator
     public readonly HashSet<string> UsedVariables = new(StringComparer.OrdinalIgnoreCase);
     static readonly CultureInfo Inv = CultureInfo.InvariantCulture;
     int _noname;
+    readonly HashSet<string> _xmlNodes = new(StringComparer.OrdinalIgnoreCase);
+
+    public static string TableVariable(string name) => "temp." + Q(name.ToLowerInvariant());
 
     public Translator(Session s) { _s = s; }
 
@@ -183,6 +186,16 @@ sealed class Translator
             case UnqualifiedJoin uj:
                 if (uj.UnqualifiedJoinType == UnqualifiedJoinType.CrossJoin)
                     return TableRef(uj.FirstTableReference) + " CROSS JOIN " + TableRef(uj.SecondTableReference);
+                if (uj.SecondTableReference is SchemaObjectFunctionTableReference xf && xf.SchemaObject.BaseIdentifier.Value.Equals("nodes", StringComparison.OrdinalIgnoreCase)
+                    && xf.SchemaObject.SchemaIdentifier != null && xf.Parameters.Count == 1 && xf.Alias != null)
+                {
+                    // xmlColumn.nodes('/M') AS x(a): one row per element, read back with x.a.value('.', type)
+                    var ids = xf.SchemaObject.Identifiers.Take(xf.SchemaObject.Identifiers.Count - 1).ToList();
+                    string col = ids.Count == 1 ? Q(ids[0].Value) : Q(ids[ids.Count - 2].Value) + "." + Q(ids[ids.Count - 1].Value);
+                    _xmlNodes.Add(xf.Alias.Value);
+                    string fn = "json_each(tsql_xmlnodes(" + col + ", " + Expr(xf.Parameters[0]) + ")) AS " + Q(xf.Alias.Value);
+                    return TableRef(uj.FirstTableReference) + (uj.UnqualifiedJoinType == UnqualifiedJoinType.CrossApply ? " CROSS JOIN " + fn : " LEFT JOIN " + fn + " ON 1");
+                }
                 throw Unsupported(uj, "CROSS/OUTER APPLY");
             case QueryDerivedTable qd:
             {
@@ -198,6 +211,8 @@ sealed class Translator
             }
             case JoinParenthesisTableReference jp:
                 return "(" + TableRef(jp.Join) + ")";
+            case VariableTableReference vt:
+                return TableVariable(vt.Variable.Name) + " AS " + Q(vt.Alias?.Value ?? vt.Variable.Name);
         }
         throw Unsupported(t);
     }
@@ -387,7 +402,20 @@ sealed class Translator
 
     string Function(FunctionCall fc)
     {
-        if (fc.CallTarget != null) throw Unsupported(fc, "method call");
+        if (fc.CallTarget != null)
+        {
+            // geometry values are kept as well-known text: ToString() / STAsText() give it back as it is
+            string m = fc.FunctionName.Value.ToLowerInvariant();
+            if (fc.CallTarget is MultiPartIdentifierCallTarget xm && m == "value" && fc.Parameters.Count == 2 && xm.MultiPartIdentifier.Identifiers.Count == 2
+                && _xmlNodes.Contains(xm.MultiPartIdentifier.Identifiers[0].Value))
+                return "tsql_xmlvalue(" + Q(xm.MultiPartIdentifier.Identifiers[0].Value) + ".\"value\", " + Expr(fc.Parameters[0]) + ", " + Expr(fc.Parameters[1]) + ")";
+            if (fc.CallTarget is MultiPartIdentifierCallTarget mp && fc.Parameters.Count == 0 && (m == "tostring" || m == "stastext"))
+            {
+                var ids = mp.MultiPartIdentifier.Identifiers;
+                return ids.Count == 1 ? Q(ids[0].Value) : Q(ids[ids.Count - 2].Value) + "." + Q(ids[ids.Count - 1].Value);
+            }
+            throw Unsupported(fc, "method call");
+        }
         string name = fc.FunctionName.Value.ToLowerInvariant();
         var a = fc.Parameters;
         string Args() => string.Join(", ", a.Select(Expr));

@@ -127,7 +127,7 @@ static class Values
         var (baseType, len, scale) = SplitType(type);
         switch (baseType)
         {
-            case "int": case "bigint": case "smallint": case "tinyint":
+            case "int": case "bigint": case "smallint": case "tinyint": case "integer":
                 if (v is string si && si.Trim().Length == 0) return 0L;
                 if (v is string sd && LooksLikeStoredDate(sd)) return (long)(ToDate(sd) - new DateTime(1900, 1, 1)).TotalDays;
                 return ToLong(v);
@@ -154,7 +154,7 @@ static class Values
                 if ((baseType == "char" || baseType == "nchar") && len > 0 && s.Length < len) s = s.PadRight(len);
                 return s;
             }
-            case "uniqueidentifier": return ToText(v);
+            case "uniqueidentifier": case "geometry": case "geography": case "xml": return ToText(v);
             case "varbinary": case "binary": case "image":
                 return v is byte[] ? v : System.Text.Encoding.Unicode.GetBytes(ToText(v));
         }
@@ -226,7 +226,7 @@ static class Values
             case "nvarchar": case "varchar": case "nchar": case "char": case "sysname":
                 c.Kind = len == -2 ? ColKind.NVarCharMax : ColKind.NVarChar;
                 c.MaxBytes = len > 0 ? Math.Min(len * 2, 8000) : 8000; break;
-            case "text": case "ntext": case "xml": c.Kind = ColKind.NVarCharMax; break;
+            case "text": case "ntext": case "xml": case "geometry": case "geography": c.Kind = ColKind.NVarCharMax; break;
             case "time": c.Kind = ColKind.NVarChar; c.MaxBytes = 32; break;
             default: return null;
         }

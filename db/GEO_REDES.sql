@@ -1,0 +1,9 @@
+-- Schema of the GEO_REDES database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
+-- Tables and columns as the program's queries read and write them.
+
+-- further tables, with the columns the queries name
+
+CREATE TABLE dbo.[REDES] (
+    [MARCA] nvarchar(255) NULL,
+    [PRODUCT] nvarchar(255) NULL
+);
