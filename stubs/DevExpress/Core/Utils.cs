@@ -107,7 +107,18 @@ namespace DevExpress.Utils
         readonly ImageList list = new ImageList { ColorDepth = ColorDepth.Depth32Bit };
         public ImageCollection() { }
         public ImageCollection(IContainer container) { container?.Add(this); }
-        public ImageList.ImageCollection Images { get { return list.Images; } }
+        public Images Images { get { return images ?? (images = new Images(list)); } }
+        Images images;
+        public void InsertImage(Image image, string name, Type resourceType, int index)
+        {
+            var rest = new List<Image>(); var keys = new List<string>();
+            for (int i = index; i < list.Images.Count; i++) { rest.Add(list.Images[i]); keys.Add(list.Images.Keys[i]); }
+            for (int i = list.Images.Count - 1; i >= index; i--) list.Images.RemoveAt(i);
+            list.Images.Add(name, image ?? new Bitmap(Math.Max(1, ImageSize.Width), Math.Max(1, ImageSize.Height)));
+            for (int i = 0; i < rest.Count; i++) list.Images.Add(keys[i] ?? "", rest[i]);
+        }
+        public void AddImage(Image image) { list.Images.Add(image); }
+        public void AddImage(Image image, string name) { list.Images.Add(name, image); }
         public Size ImageSize { get { return list.ImageSize; } set { list.ImageSize = value; } }
         public ImageCollectionStreamer ImageStream
         {
@@ -116,6 +127,30 @@ namespace DevExpress.Utils
         }
         public ImageList ImageList { get { return list; } }
         public static implicit operator ImageList(ImageCollection c) { return c?.list; }
+    }
+
+    public class ImageInfo
+    {
+        internal ImageInfo(string name, Image image) { Name = name; Image = image; }
+        public string Name { get; private set; }
+        public Image Image { get; private set; }
+    }
+
+    /// <summary>The images of an ImageCollection, by index or key.</summary>
+    public class Images : IEnumerable
+    {
+        readonly ImageList list;
+        internal Images(ImageList list) { this.list = list; }
+        public int Count { get { return list.Images.Count; } }
+        public Image this[int index] { get { return list.Images[index]; } }
+        public Image this[string key] { get { return list.Images[key]; } }
+        public void SetKeyName(int index, string name) { if (index >= 0 && index < list.Images.Count) list.Images.SetKeyName(index, name); }
+        public int Add(Image image) { list.Images.Add(image); return list.Images.Count - 1; }
+        public int Add(Image image, string name) { list.Images.Add(name, image); return list.Images.Count - 1; }
+        public void Clear() { list.Images.Clear(); }
+        public string[] Keys { get { var k = new string[list.Images.Count]; list.Images.Keys.CopyTo(k, 0); return k; } }
+        public List<ImageInfo> InnerImages { get { var l = new List<ImageInfo>(); for (int i = 0; i < list.Images.Count; i++) l.Add(new ImageInfo(list.Images.Keys[i], list.Images[i])); return l; } }
+        public IEnumerator GetEnumerator() { return list.Images.GetEnumerator(); }
     }
 
     /// <summary>The images of an ImageCollection as a designer resource stores them.</summary>

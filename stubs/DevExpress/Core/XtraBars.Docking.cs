@@ -76,6 +76,17 @@ namespace DevExpress.XtraBars.Docking
             get { return visibility; }
             set { visibility = value; base.Visible = value != DockVisibility.Hidden; VisibilityChanged?.Invoke(this, new VisibilityChangedEventArgs(this, value)); }
         }
+        public int Index { get { return Parent == null ? -1 : Parent.Controls.GetChildIndex(this); } set { Parent?.Controls.SetChildIndex(this, value); } }
+        /// <summary>Docks this panel to a side of another panel's place.</summary>
+        public void DockTo(DockPanel panel, DockingStyle dock)
+        {
+            var host = panel.Parent;
+            if (host == null) return;
+            if (Parent != host) host.Controls.Add(this);
+            Dock = dock;
+            host.Controls.SetChildIndex(this, host.Controls.GetChildIndex(panel));
+        }
+        public void DockTo(DockingStyle dock) { Dock = dock; }
         public new void Show() { Visibility = DockVisibility.Visible; }
         public new void Hide() { Visibility = DockVisibility.Hidden; }
         public void Close()
@@ -145,7 +156,8 @@ namespace DevExpress.XtraBars.Docking2010.Views
         public Image Image { get; set; }
         public object Tag { get; set; }
         public DocumentProperties Properties { get; } = new DocumentProperties();
-        public BaseDocument Form { get { return this; } }
+        public void BeginUpdate() { }
+        public void EndUpdate() { }
     }
     public class DocumentProperties
     {
@@ -186,9 +198,10 @@ namespace DevExpress.XtraBars.Docking2010.Views
         public void EndInit() { }
         public void BeginUpdate() { }
         public void EndUpdate() { }
-        public virtual BaseDocument AddDocument(Control control)
+        public BaseDocument AddDocument(Control control) { return AddDocument(control, null); }
+        public virtual BaseDocument AddDocument(Control control, string caption)
         {
-            var d = new BaseDocument { Control = control, Caption = control.Text };
+            var d = new BaseDocument { Control = control, Caption = caption ?? control.Text };
             Documents.Add(d);
             return d;
         }
@@ -236,6 +249,13 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         public void AddRange(DocumentGroup[] groups) { foreach (var g in groups) Add(g); }
     }
 
+    public class DocumentGroupProperties
+    {
+        public DevExpress.XtraTabbedMdi.CloseTabOnMiddleClick CloseTabOnMiddleClick { get; set; }
+        public bool ShowDocumentSelectorButton { get; set; } = true;
+        public bool ShowTabHeader { get; set; } = true;
+    }
+
     public class DockingContainer
     {
         public DocumentGroup Element { get; set; }
@@ -255,6 +275,7 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         public DocumentGroupCollection DocumentGroups { get; } = new DocumentGroupCollection();
         public DockingContainer RootContainer { get; } = new DockingContainer();
         public DevExpress.XtraBars.Docking2010.Views.DocumentProperties DocumentProperties { get; } = new DevExpress.XtraBars.Docking2010.Views.DocumentProperties();
+        public DocumentGroupProperties DocumentGroupProperties { get; } = new DocumentGroupProperties();
         internal override void Attach(Control container)
         {
             if (tabs.Parent == null) { container.Controls.Add(tabs); tabs.BringToFront(); }
@@ -286,6 +307,11 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
     }
 }
 
+namespace DevExpress.XtraTabbedMdi
+{
+    public enum CloseTabOnMiddleClick { Never, OnMouseDown, OnMouseUp }
+}
+
 namespace DevExpress.XtraBars.Docking2010.Views.NoDocuments
 {
     public class NoDocumentsView : DevExpress.XtraBars.Docking2010.Views.BaseView
@@ -304,6 +330,7 @@ namespace DevExpress.XtraBars.Docking2010
         public DocumentManager() { }
         public DocumentManager(IContainer container) { container?.Add(this); }
         public Control ContainerControl { get { return container; } set { container = value; Attach(); } }
+        public Control ClientControl { get; set; }
         public Form MdiParent { get; set; }
         public DevExpress.XtraBars.Docking2010.Views.BaseView View { get { return view; } set { view = value; if (view != null) view.Manager = this; Attach(); } }
         public DevExpress.XtraBars.Docking2010.Views.BaseViewCollection ViewCollection { get; } = new DevExpress.XtraBars.Docking2010.Views.BaseViewCollection();

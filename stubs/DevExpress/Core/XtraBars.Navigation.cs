@@ -36,6 +36,7 @@ namespace DevExpress.XtraBars.Navigation
         internal NavElementImageOptions(NavElement owner) { this.owner = owner; }
         public Image Image { get { return owner.Glyph; } set { owner.Glyph = value; } }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
+        public NavButtonAlignment Alignment { get; set; }
     }
 
     public class DropDownOptions
@@ -46,16 +47,11 @@ namespace DevExpress.XtraBars.Navigation
     }
 
     /// <summary>The tile that stands for an element in its drop-down.</summary>
-    public class TileNavTile
+    public class TileNavTile : TileItem
     {
-        public string Name { get; set; }
-        public TileItemElementCollection Elements { get; } = new TileItemElementCollection();
         public DropDownOptions DropDownOptions { get; } = new DropDownOptions();
-        public TileBarItemSize ItemSize { get; set; }
+        public new TileBarItemSize ItemSize { get; set; }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
-        public TileItemAppearances AppearanceItem { get; } = new TileItemAppearances();
-        public bool Visible { get; set; } = true;
-        public object Tag { get; set; }
     }
 
     /// <summary>A button, category, item or sub-item of a tile navigation pane.</summary>
@@ -109,6 +105,8 @@ namespace DevExpress.XtraBars.Navigation
     public class TileNavElement : NavElement
     {
         public TileNavTile Tile { get; } = new TileNavTile();
+        public string TileText { get { return Tile.Text; } set { Tile.Text = value; } }
+        public string GroupName { get; set; }
         public object OwnerCollection { get; set; }
         public DropDownOptions OptionsDropDown { get; } = new DropDownOptions();
     }

@@ -13,6 +13,9 @@ using DevExpress.Utils;
 using DevExpress.XtraEditors.Controls;
 using DevExpress.XtraEditors.Mask;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("DevExpress.Stub.Grid")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("DevExpress.Stub.Charts")]
+
 namespace DevExpress.XtraEditors.Mask
 {
     public enum MaskType { None, DateTime, DateTimeAdvancingCaret, Numeric, RegEx, Regular, Simple, Custom }
@@ -30,7 +33,7 @@ namespace DevExpress.XtraEditors.Controls
     public enum ButtonPredefines { Ellipsis, Glyph, Combo, SpinUp, SpinDown, SpinRight, SpinLeft, Close, OK, Plus, Minus, Redo, Undo, Down, Up, Left, Right, Delete, DropDown, Search, Clear, Separator }
     public enum TextEditStyles { Standard, DisableTextEditor, HideTextEditor }
     public enum CheckStyles { Standard, Radio, Style1, Style2, Style3, Style4, Style5, Style6, Style7, Style8, Style9, Style10, Style11, Style12, Style13, Style14, Style15, Style16, UserDefined, Default }
-    public enum StyleIndeterminate { Grayed, Unchecked, Inactive, InactiveChecked }
+    public enum StyleIndeterminate { Default, Grayed, Unchecked, Inactive, InactiveChecked }
     public enum EditValueChangedFiringMode { Default, Buffered }
     public enum PictureSizeMode { Clip, Stretch, Zoom, StretchHorizontal, StretchVertical, Squeeze }
     public enum ProgressViewStyle { Solid, Broken }
@@ -345,6 +348,9 @@ namespace DevExpress.XtraEditors.Repository
         public object ValueUnchecked { get; set; } = false;
         public object ValueGrayed { get; set; }
         public bool AllowGrayed { get; set; }
+        public event EventHandler CheckedChanged;
+        public event EventHandler CheckStateChanged;
+        internal void RaiseCheckStateChanged(object sender) { CheckedChanged?.Invoke(sender, EventArgs.Empty); CheckStateChanged?.Invoke(sender, EventArgs.Empty); }
     }
 
     public class RepositoryItemToggleSwitch : RepositoryItemCheckEdit
@@ -480,8 +486,20 @@ namespace DevExpress.XtraEditors.Repository
     }
 }
 
+namespace DevExpress.XtraEditors.Container
+{
+    /// <summary>A control that owns in-place editors (the grid derives from it).</summary>
+    public class EditorContainer : Control
+    {
+        public DevExpress.XtraEditors.Repository.RepositoryItemCollection RepositoryItems { get; } = new DevExpress.XtraEditors.Repository.RepositoryItemCollection();
+        public object MenuManager { get; set; }
+        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
+    }
+}
+
 namespace DevExpress.XtraEditors
 {
     public enum ImageLocation { Default, TopCenter, TopLeft, TopRight, MiddleCenter, MiddleLeft, MiddleRight, BottomCenter, BottomLeft, BottomRight }
     public enum RadioGroupItemsLayout { Default, Column, Flow }
 }
+

@@ -187,6 +187,8 @@ namespace DevExpress.XtraEditors
         public bool AllowGlyphSkinning { get; set; }
         public bool AllowFocus { get; set; } = true;
         public string ToolTip { get; set; }
+        public string ToolTipTitle { get; set; }
+        public ToolTipIconType ToolTipIconType { get; set; }
         public SuperToolTip SuperTip { get; set; }
         public object PaintStyle { get; set; }
         public bool AllowHtmlDraw { get; set; }
@@ -489,7 +491,7 @@ namespace DevExpress.XtraEditors
         protected override void OnCheckStateChanged(EventArgs e)
         {
             base.OnCheckStateChanged(e);
-            EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
+            EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); Properties.RaiseCheckStateChanged(this);
         }
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
@@ -733,7 +735,9 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public int ItemCount { get { return Items.Count; } }
         public object GetItem(int index) { return Items[index]; }
-        public object GetItemValue(int index) { return FilterItemOnProperty(Items[index], ValueMember); }
+        public object GetItemValue(int index) { var it = Items[index]; return it is ListBoxItem li ? li.Value : FilterItemOnProperty(it, ValueMember); }
+        public void UnSelectAll() { ClearSelected(); }
+        public void SelectAll() { for (int i = 0; i < Items.Count; i++) SetSelected(i, true); }
         public new string GetItemText(int index) { return base.GetItemText(Items[index]); }
         public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
@@ -743,45 +747,52 @@ namespace DevExpress.XtraEditors
         public new BorderStyles BorderStyle { get; set; }
     }
 
-    public class ImageListBoxItem
-    {
-        public ImageListBoxItem() { }
-        public ImageListBoxItem(object value) { Value = value; }
-        public ImageListBoxItem(object value, int imageIndex) { Value = value; ImageIndex = imageIndex; }
-        public ImageListBoxItem(object value, string description, int imageIndex) { Value = value; Description = description; ImageIndex = imageIndex; }
-        public object Value { get; set; }
-        public string Description { get; set; }
-        public int ImageIndex { get; set; } = -1;
-        public override string ToString() { return Description ?? Convert.ToString(Value); }
-    }
-
     public class ImageListBoxControl : ListBoxControl
     {
         public object ImageList { get; set; }
     }
 
-    public class CheckedListBoxItem
+    /// <summary>The items of a checked list box: a CheckedListBoxItem added keeps its check state in step with the box.</summary>
+    public class CheckedListBoxItemCollection : IEnumerable
     {
-        public CheckedListBoxItem() { }
-        public CheckedListBoxItem(object value) { Value = value; }
-        public CheckedListBoxItem(object value, bool isChecked) { Value = value; CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; }
-        public CheckedListBoxItem(object value, string description) { Value = value; Description = description; }
-        public CheckedListBoxItem(object value, string description, CheckState checkState) : this(value, description) { CheckState = checkState; }
-        public object Value { get; set; }
-        public string Description { get; set; }
-        public CheckState CheckState { get; set; }
-        public bool Enabled { get; set; } = true;
-        public override string ToString() { return Description ?? Convert.ToString(Value); }
+        readonly CheckedListBoxControl owner;
+        internal CheckedListBoxItemCollection(CheckedListBoxControl owner) { this.owner = owner; }
+        CheckedListBox.ObjectCollection Base { get { return owner.BaseItems; } }
+        public int Count { get { return Base.Count; } }
+        public object this[int index] { get { return Base[index]; } set { Base[index] = value; } }
+        public int Add(object item)
+        {
+            if (item is CheckedListBoxItem c) { c.Owner = owner; return Base.Add(c, c.CheckState); }
+            return Base.Add(item);
+        }
+        public int Add(object item, bool isChecked) { if (item is CheckedListBoxItem c) { c.Owner = owner; c.CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; } return Base.Add(item, isChecked); }
+        public int Add(object item, CheckState state) { if (item is CheckedListBoxItem c) { c.Owner = owner; c.CheckState = state; } return Base.Add(item, state); }
+        public int Add(object value, string description) { return Add(new CheckedListBoxItem(value, description)); }
+        public int Add(object value, string description, CheckState state, bool enabled) { return Add(new CheckedListBoxItem(value, description, state) { Enabled = enabled }); }
+        public void AddRange(object[] items) { foreach (var i in items) Add(i); }
+        public void Insert(int index, object item) { if (item is CheckedListBoxItem c) c.Owner = owner; Base.Insert(index, item); }
+        public void Remove(object item) { Base.Remove(item); }
+        public void RemoveAt(int index) { Base.RemoveAt(index); }
+        public void Clear() { Base.Clear(); }
+        public bool Contains(object item) { return Base.Contains(item); }
+        public int IndexOf(object item) { return Base.IndexOf(item); }
+        public void BeginUpdate() { owner.BeginUpdate(); }
+        public void EndUpdate() { owner.EndUpdate(); }
+        public IEnumerator GetEnumerator() { return Base.GetEnumerator(); }
     }
 
     /// <summary>A checked list box; ItemCheck fires after the item's state has changed.</summary>
     public class CheckedListBoxControl : CheckedListBox
     {
         bool silent;
-        public CheckedListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
+        public CheckedListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); Items = new CheckedListBoxItemCollection(this); }
+        internal ObjectCollection BaseItems { get { return base.Items; } }
+        public new CheckedListBoxItemCollection Items { get; private set; }
+        public void ForceInitialize() { CreateControl(); }
+        internal void SyncCheck(CheckedListBoxItem item) { int i = base.Items.IndexOf(item); if (i >= 0 && GetItemCheckState(i) != item.CheckState) SetItemCheckState(i, item.CheckState); }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
-        public int ItemCount { get { return Items.Count; } }
+        public int ItemCount { get { return base.Items.Count; } }
         public CheckStyles CheckStyle { get; set; }
         public bool AllowGrayed { get; set; }
         public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
@@ -790,12 +801,12 @@ namespace DevExpress.XtraEditors
         public new BorderStyles BorderStyle { get; set; }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
         public bool HotTrackItems { get; set; }
-        public object GetItemValue(int index) { var it = Items[index]; return it is CheckedListBoxItem c ? c.Value : FilterItemOnProperty(it, ValueMember); }
-        public new string GetItemText(int index) { return base.GetItemText(Items[index]); }
-        public object GetItem(int index) { return Items[index]; }
+        public object GetItemValue(int index) { var it = base.Items[index]; return it is ListBoxItem c ? c.Value : FilterItemOnProperty(it, ValueMember); }
+        public new string GetItemText(int index) { return base.GetItemText(base.Items[index]); }
+        public object GetItem(int index) { return base.Items[index]; }
         public CheckState GetItemCheckState(int index, bool ignored) { return GetItemCheckState(index); }
-        public void CheckAll() { silent = true; try { for (int i = 0; i < Items.Count; i++) SetItemChecked(i, true); } finally { silent = false; } }
-        public void UnCheckAll() { silent = true; try { for (int i = 0; i < Items.Count; i++) SetItemChecked(i, false); } finally { silent = false; } }
+        public void CheckAll() { silent = true; try { for (int i = 0; i < base.Items.Count; i++) SetItemChecked(i, true); } finally { silent = false; } }
+        public void UnCheckAll() { silent = true; try { for (int i = 0; i < base.Items.Count; i++) SetItemChecked(i, false); } finally { silent = false; } }
         public new event DevExpress.XtraEditors.Controls.ItemCheckEventHandler ItemCheck;
         public event DevExpress.XtraEditors.Controls.ItemCheckingEventHandler ItemChecking;
         protected override void OnItemCheck(System.Windows.Forms.ItemCheckEventArgs ice)
@@ -807,6 +818,7 @@ namespace DevExpress.XtraEditors
                 if (e.Cancel) { ice.NewValue = ice.CurrentValue; return; }
             }
             base.OnItemCheck(ice);
+            if (ice.Index >= 0 && ice.Index < base.Items.Count && base.Items[ice.Index] is CheckedListBoxItem it) it.SetState(ice.NewValue);
             if (silent || ItemCheck == null) return;
             int index = ice.Index; var state = ice.NewValue;
             if (IsHandleCreated) BeginInvoke((Action)(() => ItemCheck?.Invoke(this, new DevExpress.XtraEditors.Controls.ItemCheckEventArgs(index, state))));
@@ -834,6 +846,48 @@ namespace DevExpress.XtraEditors
 
 namespace DevExpress.XtraEditors.Controls
 {
+    /// <summary>An item of a list box: a value and the text shown for it.</summary>
+    public class ListBoxItem
+    {
+        public ListBoxItem() { }
+        public ListBoxItem(object value) { Value = value; }
+        public ListBoxItem(object value, object tag) { Value = value; Tag = tag; }
+        public object Value { get; set; }
+        public object Tag { get; set; }
+        public override string ToString() { return Convert.ToString(Value); }
+    }
+
+    public class ImageListBoxItem : ListBoxItem
+    {
+        public ImageListBoxItem() { }
+        public ImageListBoxItem(object value) : base(value) { }
+        public ImageListBoxItem(object value, int imageIndex) : base(value) { ImageIndex = imageIndex; }
+        public ImageListBoxItem(object value, string description, int imageIndex) : base(value) { Description = description; ImageIndex = imageIndex; }
+        public ImageListBoxItem(object value, int imageIndex, object tag) : base(value, tag) { ImageIndex = imageIndex; }
+        public string Description { get; set; }
+        public int ImageIndex { get; set; } = -1;
+        public override string ToString() { return Description ?? base.ToString(); }
+    }
+
+    /// <summary>An item of a checked list box; its CheckState follows the box it is in.</summary>
+    public class CheckedListBoxItem : ListBoxItem
+    {
+        CheckState state;
+        internal DevExpress.XtraEditors.CheckedListBoxControl Owner;
+        public CheckedListBoxItem() { }
+        public CheckedListBoxItem(object value) : base(value) { }
+        public CheckedListBoxItem(object value, bool isChecked) : base(value) { state = isChecked ? CheckState.Checked : CheckState.Unchecked; }
+        public CheckedListBoxItem(object value, CheckState checkState) : base(value) { state = checkState; }
+        public CheckedListBoxItem(object value, string description) : base(value) { Description = description; }
+        public CheckedListBoxItem(object value, string description, CheckState checkState) : this(value, description) { state = checkState; }
+        public CheckedListBoxItem(object value, string description, CheckState checkState, bool enabled) : this(value, description, checkState) { Enabled = enabled; }
+        public string Description { get; set; }
+        public bool Enabled { get; set; } = true;
+        public CheckState CheckState { get { return state; } set { state = value; Owner?.SyncCheck(this); } }
+        internal void SetState(CheckState value) { state = value; }
+        public override string ToString() { return Description ?? base.ToString(); }
+    }
+
     public class ItemCheckEventArgs : EventArgs
     {
         public ItemCheckEventArgs(int index, CheckState state) { Index = index; State = state; }

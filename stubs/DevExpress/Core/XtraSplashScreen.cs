@@ -73,6 +73,11 @@ namespace DevExpress.XtraSplashScreen
     {
         static readonly SplashScreenManager instance = new SplashScreenManager();
         Form form;
+        SplashScreenManager() { }
+        public SplashScreenManager(Form parentForm, Type splashFormType, bool useFadeIn, bool useFadeOut) { ParentForm = parentForm; SplashFormType = splashFormType; }
+        public Form ParentForm { get; set; }
+        public Type SplashFormType { get; set; }
+        public int ClosingDelay { get; set; }
         public static SplashScreenManager Default { get { return instance; } }
         public bool IsSplashFormVisible { get { return form != null && !form.IsDisposed && form.Visible; } }
 
