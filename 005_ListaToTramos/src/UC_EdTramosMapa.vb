@@ -185,7 +185,7 @@ Public Class UC_EdTramosMapa
         CalculoTramos(r)
     End Sub
 
-    Private Sub rgPaletas_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub rgPaletas_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rgPaletas.SelectedIndexChanged
         SepararColores()
         If Not Inicializado Then
             Inicializar()
