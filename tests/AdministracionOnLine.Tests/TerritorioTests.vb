@@ -1,0 +1,30 @@
+''' <summary>getProvinciasDT and getInfoCP routes of TerritorioManager.</summary>
+Public Class TerritorioTests
+
+    <Fact>
+    Public Sub GetProvinciasDT_SoloHastaLa52_PorNombre()
+        Dim nombre As String = Datos.Unico("zz")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (52, @p0, -2.9, 35.3)", nombre & "a")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (53, @p0, 0, 0)", nombre & "b")
+
+        Dim territorio As TerritorioManager = TerritorioManager.Instance
+        Dim nombres As String() = territorio.getProvinciasDT().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("provincia"))).ToArray()
+
+        Assert.Contains(nombre & "a", nombres)
+        Assert.DoesNotContain(nombre & "b", nombres)
+        Assert.Equal(nombres.OrderBy(Function(n) n, StringComparer.Ordinal).ToArray(), nombres)
+    End Sub
+
+    <Fact>
+    Public Sub GetInfoCP_FilasDelCodigoPostal()
+        Dim muni As String = Datos.Unico("m")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA, POB) VALUES ('42', @p0, 42999, 'Soria', 120)", muni)
+
+        Dim territorio As TerritorioManager = TerritorioManager.Instance
+        Dim dt As DataTable = territorio.getInfoCP("42999")
+
+        Assert.Contains(muni, dt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NMUNI"))))
+        Assert.Equal(0, territorio.getInfoCP("99999").Rows.Count)
+    End Sub
+
+End Class
