@@ -1,0 +1,162 @@
+// Stands in for DevExpress (DevExpress.XtraGrid.GridControl): a Windows Forms control that holds a data source
+// and shows the rows of its main view in a hosted DataGridView; exports hand on to Export.TableExport.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Windows.Forms;
+using DevExpress.LookAndFeel;
+using DevExpress.XtraEditors.Repository;
+using DevExpress.XtraGrid.Views.Base;
+
+namespace DevExpress.XtraGrid
+{
+    public class ViewCollection : List<BaseView>
+    {
+        public void AddRange(BaseView[] views) { base.AddRange(views); }
+    }
+
+    /// <summary>The record navigator under the grid: kept, not shown.</summary>
+    public class ControlNavigator
+    {
+        public AnchorStyles Anchor { get; set; }
+        public Padding Margin { get; set; }
+        public bool Visible { get; set; }
+    }
+
+    public class GridControl : UserControl, ISupportInitialize
+    {
+        internal readonly DataGridView Table;
+        internal readonly Label Caption;
+        internal readonly Label Footer;
+        object dataSource;
+        string dataMember = "";
+        BaseView mainView;
+        int updating;
+
+        public GridControl()
+        {
+            Table = new DataGridView
+            {
+                Dock = DockStyle.Fill,
+                AutoGenerateColumns = false,
+                AllowUserToAddRows = false,
+                AllowUserToDeleteRows = false,
+                RowHeadersWidth = 24,
+                BackgroundColor = SystemColors.Window,
+                SelectionMode = DataGridViewSelectionMode.FullRowSelect,
+                MultiSelect = false,
+            };
+            Caption = new Label { Dock = DockStyle.Top, Visible = false, TextAlign = ContentAlignment.MiddleCenter, Height = 22 };
+            Footer = new Label { Dock = DockStyle.Bottom, Visible = false, Height = 20, TextAlign = ContentAlignment.MiddleLeft };
+            Table.KeyDown += (s, e) => ProcessGridKey?.Invoke(this, e);
+            Controls.Add(Table);
+            Controls.Add(Caption);
+            Controls.Add(Footer);
+            Size = new Size(400, 200);
+        }
+
+        public object DataSource
+        {
+            get { return dataSource; }
+            set { dataSource = value; RefreshDataSource(); }
+        }
+
+        public string DataMember
+        {
+            get { return dataMember; }
+            set { dataMember = value ?? ""; RefreshDataSource(); }
+        }
+
+        public BaseView MainView
+        {
+            get { return mainView; }
+            set
+            {
+                mainView = value;
+                if (value != null) { value.GridControl = this; if (!ViewCollection.Contains(value)) ViewCollection.Add(value); }
+                RefreshDataSource();
+            }
+        }
+
+        /// <summary>The main view as the view that shows rows (the parts read it as a GridView).</summary>
+        public BaseView DefaultView { get { return mainView; } }
+
+        public ViewCollection ViewCollection { get; } = new ViewCollection();
+        public event KeyEventHandler ProcessGridKey;
+        public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
+        public object MenuManager { get; set; }
+        public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
+        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
+        public bool UseEmbeddedNavigator { get; set; }
+
+        public void BeginInit() { updating++; }
+        public void EndInit() { if (updating > 0) updating--; RefreshDataSource(); }
+        public void BeginUpdate() { updating++; }
+        public void EndUpdate() { if (updating > 0) updating--; RefreshDataSource(); }
+
+        /// <summary>The rows of the data source, as a list the views index by row handle.</summary>
+        internal IList ResolveList()
+        {
+            object src = dataSource;
+            if (src is DataSet ds)
+            {
+                if (!string.IsNullOrEmpty(dataMember) && ds.Tables.Contains(dataMember)) src = ds.Tables[dataMember];
+                else if (ds.Tables.Count > 0) src = ds.Tables[0];
+                else return null;
+            }
+            if (src is DataTable dt) return dt.DefaultView;
+            if (src is IListSource ls) return ls.GetList();
+            if (src is IList list) return list;
+            if (src is IEnumerable en && !(src is string))
+            {
+                var l = new ArrayList(); foreach (var o in en) l.Add(o); return l;
+            }
+            return null;
+        }
+
+        public void RefreshDataSource()
+        {
+            if (updating > 0) return;
+            if (mainView is ColumnView cv) cv.Bind(ResolveList());
+        }
+
+        public override void Refresh()
+        {
+            if (mainView is ColumnView cv) cv.Reshow();
+            base.Refresh();
+        }
+
+        public void ForceInitialize() { RefreshDataSource(); }
+
+        // Exports write the rows and values the main view shows.
+        public void ExportToXlsx(string filePath) { Export.TableExport.Xlsx(ShownTable(), filePath, MainTitle()); }
+        public void ExportToXlsx(string filePath, DevExpress.XtraPrinting.XlsxExportOptions options) { ExportToXlsx(filePath); }
+        public void ExportToXls(string filePath) { Export.TableExport.Xlsx(ShownTable(), filePath, MainTitle()); }
+        public void ExportToXls(string filePath, DevExpress.XtraPrinting.XlsExportOptions options) { ExportToXls(filePath); }
+        public void ExportToCsv(string filePath) { Export.TableExport.Text(ShownTable(), filePath, ";"); }
+        public void ExportToText(string filePath) { Export.TableExport.Text(ShownTable(), filePath, "\t"); }
+        public void ExportToHtml(string filePath) { Export.TableExport.Html(ShownTable(), filePath, MainTitle()); }
+        public void ExportToPdf(string filePath) { Export.TableExport.Pdf(ShownTable(), filePath, MainTitle()); }
+
+        public void ShowPrintPreview() { Preview().ShowPreview(); }
+        public void ShowRibbonPrintPreview() { Preview().ShowRibbonPreview(); }
+        public void Print() { Preview().Print(); }
+
+        DevExpress.XtraPrinting.PrintableComponentLink Preview()
+        {
+            return new DevExpress.XtraPrinting.PrintableComponentLink(new DevExpress.XtraPrinting.PrintingSystem()) { Component = this };
+        }
+
+        string MainTitle() { return (mainView as ColumnView)?.ShownCaption; }
+
+        /// <summary>What the main view shows: the visible columns' captions and display texts.</summary>
+        internal DataTable ShownTable()
+        {
+            var cv = mainView as ColumnView;
+            return cv == null ? new DataTable() : cv.ShownTable();
+        }
+    }
+}

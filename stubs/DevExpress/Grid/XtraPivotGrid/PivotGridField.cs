@@ -1,0 +1,429 @@
+// Stands in for DevExpress (DevExpress.XtraPivotGrid fields, options, enumerations and event arguments): a pivot
+// field names a data column, its area and order, how its values group and how its data values are summarized.
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing;
+using System.Linq;
+using DevExpress.Data;
+using DevExpress.Data.PivotGrid;
+using DevExpress.Utils;
+using DevExpress.XtraEditors.Repository;
+
+namespace DevExpress.XtraPivotGrid
+{
+    public enum PivotArea { RowArea, ColumnArea, FilterArea, DataArea }
+    public enum PivotDataArea { None, ColumnArea, RowArea }
+    [Flags] public enum PivotGridAllowedAreas { None = 0, RowArea = 1, ColumnArea = 2, FilterArea = 4, DataArea = 8, All = 15 }
+    public enum PivotGroupInterval { Default, Date, DateDay, DateDayOfWeek, DateDayOfYear, DateWeekOfMonth, DateWeekOfYear, DateMonth, DateQuarter, DateYear, YearAge, MonthAge, WeekAge, DayAge, Alphabetical, Numeric, Hour, Custom }
+    public enum PivotSortOrder { Ascending, Descending }
+    public enum PivotSortBySummaryOrder { Default, Ascending, Descending }
+    public enum PivotTotalsVisibility { AutomaticTotals, CustomTotals, None }
+    public enum PivotRowTotalsLocation { Near, Far, Tree }
+    public enum PivotTotalsLocation { Near, Far }
+    public enum PivotFilterType { Excluded, Included }
+    public enum PivotGridValueType { Value, Total, GrandTotal, CustomTotal }
+    public enum DataFieldUnboundExpressionMode { Default, UseSummaryValues }
+    public enum AllowHideFieldsType { Never, Always, WhenCustomizationFormVisible }
+    public enum PivotGridScrolling { Control, CellsArea }
+    public enum ExcelFilterNumericValuesTabFilterType { Default, List, Range }
+    public enum PivotChartFieldValuesProvideMode { Default, Value, DisplayText }
+    public enum PivotGridStyleFormatConditionApplyTo { Cell }
+
+    public class PivotGridFieldOptions
+    {
+        public bool ShowUnboundExpressionMenu { get; set; }
+        public bool AllowEdit { get; set; } = true;
+        public bool AllowDrag { get; set; } = true;
+        public bool AllowFilter { get; set; } = true;
+        public bool AllowSort { get; set; } = true;
+        public bool ShowGrandTotal { get; set; } = true;
+        public bool ShowTotals { get; set; } = true;
+        public bool AllowExpand { get; set; } = true;
+        public bool ShowInCustomizationForm { get; set; } = true;
+        public bool ReadOnly { get; set; }
+    }
+
+    public class PivotGridFieldAppearances
+    {
+        public AppearanceObject Cell { get; } = new AppearanceObject();
+        public AppearanceObject CellTotal { get; } = new AppearanceObject();
+        public AppearanceObject CellGrandTotal { get; } = new AppearanceObject();
+        public AppearanceObject Value { get; } = new AppearanceObject();
+        public AppearanceObject ValueTotal { get; } = new AppearanceObject();
+        public AppearanceObject ValueGrandTotal { get; } = new AppearanceObject();
+        public AppearanceObject Header { get; } = new AppearanceObject();
+    }
+
+    public class PivotGridFieldOptionsView
+    {
+        public void ShowAllTotals() { }
+        public void HideAllTotals() { }
+    }
+
+    public class PivotGridFieldSortBySummaryInfo
+    {
+        public PivotGridField Field { get; set; }
+        public string FieldName { get; set; }
+        public PivotSummaryType SummaryType { get; set; }
+    }
+
+    /// <summary>The values a filter-area or other field keeps (Included) or drops (Excluded).</summary>
+    public class PivotGridFieldFilterValues
+    {
+        internal readonly List<object> Values = new List<object>();
+        internal PivotGridField Field;
+        public PivotFilterType FilterType { get; set; } = PivotFilterType.Excluded;
+        public void Add(object value) { Values.Add(value); Field?.Changed(); }
+        public void Clear() { Values.Clear(); FilterType = PivotFilterType.Excluded; Field?.Changed(); }
+        public void Remove(object value) { Values.Remove(value); Field?.Changed(); }
+        public bool Contains(object value) { return Values.Any(v => Equals(v, value) || (v != null && value != null && v.ToString() == value.ToString())); }
+        public int Count { get { return Values.Count; } }
+        public bool HasFilter { get { return Values.Count > 0 || FilterType == PivotFilterType.Included; } }
+        public object[] ValuesIncluded { get { return FilterType == PivotFilterType.Included ? Values.ToArray() : new object[0]; } set { Values.Clear(); Values.AddRange(value); FilterType = PivotFilterType.Included; Field?.Changed(); } }
+        public object[] ValuesExcluded { get { return FilterType == PivotFilterType.Excluded ? Values.ToArray() : new object[0]; } set { Values.Clear(); Values.AddRange(value); FilterType = PivotFilterType.Excluded; Field?.Changed(); } }
+        public void SetValues(object[] values, PivotFilterType type, bool showBlanks) { Values.Clear(); Values.AddRange(values); FilterType = type; Field?.Changed(); }
+        internal bool Passes(object value)
+        {
+            if (!HasFilter) return true;
+            bool inList = Contains(value);
+            return FilterType == PivotFilterType.Included ? inList : !inList;
+        }
+    }
+
+    public class PivotGridField : Component
+    {
+        PivotArea area;
+        int areaIndex = -1;
+        bool visible = true;
+        string fieldName = "", caption;
+
+        public PivotGridField() { FilterValues.Field = this; }
+        public PivotGridField(string fieldName, PivotArea area) : this() { this.fieldName = fieldName ?? ""; this.area = area; }
+
+        internal PivotGridControl Owner { get; set; }
+        public PivotGridControl PivotGrid { get { return Owner; } }
+        public string Name { get; set; }
+        public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Changed(); } }
+        public string Caption { get { return caption ?? ""; } set { caption = value; Changed(); } }
+        public PivotArea Area { get { return area; } set { area = value; Changed(); } }
+        public int AreaIndex
+        {
+            get { return areaIndex; }
+            set { areaIndex = value; Changed(); }
+        }
+        public bool Visible
+        {
+            get { return visible; }
+            set
+            {
+                if (visible == value) return;
+                visible = value;
+                Changed();
+                Owner?.RaiseFieldVisibleChanged(this);
+            }
+        }
+        public PivotGridAllowedAreas AllowedAreas { get; set; } = PivotGridAllowedAreas.All;
+        PivotSummaryType summaryType = PivotSummaryType.Sum;
+        public PivotSummaryType SummaryType { get { return summaryType; } set { summaryType = value; Changed(); } }
+        PivotSummaryDisplayType displayType;
+        public PivotSummaryDisplayType SummaryDisplayType { get { return displayType; } set { displayType = value; Changed(); } }
+        PivotGroupInterval groupInterval;
+        public PivotGroupInterval GroupInterval { get { return groupInterval; } set { groupInterval = value; Changed(); } }
+        public int GroupIntervalNumericRange { get; set; } = 10;
+        PivotSortOrder sortOrder;
+        public PivotSortOrder SortOrder { get { return sortOrder; } set { sortOrder = value; Changed(); } }
+        public PivotGridFieldSortBySummaryInfo SortBySummaryInfo { get; } = new PivotGridFieldSortBySummaryInfo();
+        int top;
+        public int TopValueCount { get { return top; } set { top = value; Changed(); } }
+        public bool TopValueShowOthers { get; set; }
+        public PivotTotalsVisibility TotalsVisibility { get; set; }
+        public bool RunningTotal { get; set; }
+        UnboundColumnType unboundType;
+        public UnboundColumnType UnboundType { get { return unboundType; } set { unboundType = value; Changed(); } }
+        string expr;
+        public string UnboundExpression { get { return expr; } set { expr = value; Changed(); } }
+        public string UnboundFieldName { get; set; }
+        /// <summary>The name an unbound expression uses for this field: [name].</summary>
+        public string ExpressionFieldName { get { return !string.IsNullOrEmpty(Name) ? Name : FieldName; } }
+        public FormatInfo CellFormat { get; } = new FormatInfo();
+        public FormatInfo ValueFormat { get; } = new FormatInfo();
+        public FormatInfo TotalCellFormat { get; } = new FormatInfo();
+        public FormatInfo GrandTotalCellFormat { get; } = new FormatInfo();
+        public PivotGridFieldAppearances Appearance { get; } = new PivotGridFieldAppearances();
+        public PivotGridFieldOptions Options { get; } = new PivotGridFieldOptions();
+        public PivotGridFieldOptionsView OptionsView { get; } = new PivotGridFieldOptionsView();
+        public PivotGridFieldFilterValues FilterValues { get; } = new PivotGridFieldFilterValues();
+        public RepositoryItem FieldEdit { get; set; }
+        public int Width { get; set; } = 100;
+        public int MinWidth { get; set; }
+        public object Tag { get; set; }
+        public string DisplayFolder { get; set; }
+        public int Index { get { return Owner == null ? -1 : Owner.Fields.IndexOf(this); } }
+        public bool IsDataField { get { return Area == PivotArea.DataArea; } }
+
+        /// <summary>The distinct values of this field in the rows shown, in the order they are shown.</summary>
+        public List<object> GetVisibleValues() { return Owner == null ? new List<object>() : Owner.VisibleValuesOf(this); }
+        public object[] GetUniqueValues() { return GetVisibleValues().ToArray(); }
+        public void BestFit() { }
+        public void ExpandAll() { }
+        public void CollapseAll() { }
+        public void SetAreaPosition(PivotArea area, int areaIndex) { this.area = area; AreaIndex = areaIndex; }
+
+        internal void Changed() { Owner?.FieldsChanged(); }
+
+        public override string ToString() { return !string.IsNullOrEmpty(Caption) ? Caption : FieldName; }
+    }
+
+    public class PivotGridFieldCollection : Collection<PivotGridField>
+    {
+        readonly PivotGridControl owner;
+        internal PivotGridFieldCollection(PivotGridControl owner) { this.owner = owner; }
+
+        /// <summary>The field with this field name, else with this name.</summary>
+        public PivotGridField this[string fieldName]
+        {
+            get
+            {
+                return this.FirstOrDefault(f => string.Equals(f.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
+                    ?? this.FirstOrDefault(f => string.Equals(f.Name, fieldName, StringComparison.OrdinalIgnoreCase));
+            }
+        }
+        public PivotGridField GetFieldByName(string name) { return this.FirstOrDefault(f => f.Name == name); }
+        public PivotGridField Add(string fieldName, PivotArea area) { var f = new PivotGridField(fieldName, area); Add(f); return f; }
+        public void AddRange(PivotGridField[] fields) { foreach (var f in fields) Add(f); }
+
+        protected override void InsertItem(int index, PivotGridField item)
+        {
+            item.Owner = owner;
+            if (item.AreaIndex < 0) item.AreaIndex = this.Count(f => f.Area == item.Area);
+            base.InsertItem(index, item);
+            owner.FieldsChanged();
+        }
+        protected override void RemoveItem(int index) { this[index].Owner = null; base.RemoveItem(index); owner.FieldsChanged(); }
+        protected override void ClearItems() { foreach (var f in this) f.Owner = null; base.ClearItems(); owner.FieldsChanged(); }
+    }
+
+    /// <summary>A cell style rule of the pivot grid.</summary>
+    public class PivotGridStyleFormatCondition
+    {
+        public AppearanceObject Appearance { get; } = new AppearanceObject();
+        public PivotGridField Field { get; set; }
+        public DevExpress.XtraGrid.FormatConditionEnum Condition { get; set; }
+        public object Value1 { get; set; }
+        public object Value2 { get; set; }
+        public bool ApplyToCell { get; set; } = true;
+        public bool ApplyToTotalCell { get; set; } = true;
+        public bool ApplyToGrandTotalCell { get; set; } = true;
+        public bool ApplyToCustomTotalCell { get; set; } = true;
+        public string Caption { get; set; }
+        public string Name { get; set; }
+        public object Tag { get; set; }
+
+        internal bool Matches(object value)
+        {
+            var c = Compare(value, Value1);
+            switch (Condition)
+            {
+                case DevExpress.XtraGrid.FormatConditionEnum.Equal: return c == 0;
+                case DevExpress.XtraGrid.FormatConditionEnum.NotEqual: return c != 0;
+                case DevExpress.XtraGrid.FormatConditionEnum.Greater: return c > 0;
+                case DevExpress.XtraGrid.FormatConditionEnum.GreaterOrEqual: return c >= 0;
+                case DevExpress.XtraGrid.FormatConditionEnum.Less: return c < 0 && c != int.MinValue;
+                case DevExpress.XtraGrid.FormatConditionEnum.LessOrEqual: return c <= 0 && c != int.MinValue;
+                case DevExpress.XtraGrid.FormatConditionEnum.Between: return c >= 0 && c != int.MinValue && Compare(value, Value2) <= 0;
+                case DevExpress.XtraGrid.FormatConditionEnum.NotBetween: return c != int.MinValue && (c < 0 || Compare(value, Value2) > 0);
+                default: return false;
+            }
+        }
+
+        static int Compare(object a, object b)
+        {
+            if (a == null || a is DBNull || b == null) return int.MinValue;
+            try
+            {
+                if (Export.TableExport.IsNumber(a) || Export.TableExport.IsNumber(b))
+                    return Convert.ToDecimal(a).CompareTo(Convert.ToDecimal(b));
+            }
+            catch (Exception) { }
+            return string.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCulture);
+        }
+    }
+
+    public class PivotGridFormatConditionCollection : Collection<PivotGridStyleFormatCondition>
+    {
+        public void AddRange(PivotGridStyleFormatCondition[] items) { foreach (var i in items) Add(i); }
+    }
+
+    // ---- event arguments ----
+    public delegate void PivotCellEventHandler(object sender, PivotCellEventArgs e);
+    public delegate void PivotCellDisplayTextEventHandler(object sender, PivotCellDisplayTextEventArgs e);
+    public delegate void PivotCellValueEventHandler(object sender, PivotCellValueEventArgs e);
+    public delegate void PivotCustomDrawCellEventHandler(object sender, PivotCustomDrawCellEventArgs e);
+    public delegate void PivotGridCustomSummaryEventHandler(object sender, PivotGridCustomSummaryEventArgs e);
+    public delegate void PivotFieldEventHandler(object sender, PivotFieldEventArgs e);
+    public delegate void CustomEditValueEventHandler(object sender, CustomEditValueEventArgs e);
+
+    /// <summary>A cell of the pivot grid: its fields, values and totals.</summary>
+    public class PivotCellEventArgsBase : EventArgs
+    {
+        internal readonly PivotGridControl Grid;
+        internal readonly PivotEngine.Cell CellInfo;
+        internal PivotCellEventArgsBase(PivotGridControl grid, PivotEngine.Cell cell) { Grid = grid; CellInfo = cell; }
+
+        public PivotGridField DataField { get { return CellInfo.DataField; } }
+        public PivotGridField ColumnField { get { return CellInfo.Column.LastField; } }
+        public PivotGridField RowField { get { return CellInfo.Row.LastField; } }
+        public int ColumnIndex { get { return CellInfo.ColumnIndex; } }
+        public int RowIndex { get { return CellInfo.RowIndex; } }
+        public PivotGridValueType ColumnValueType { get { return CellInfo.Column.ValueType; } }
+        public PivotGridValueType RowValueType { get { return CellInfo.Row.ValueType; } }
+        public virtual object Value { get { return Grid.Engine.ShownValue(CellInfo); } }
+        public object SummaryValue { get { return Value; } }
+        public PivotSummaryType SummaryType { get { return DataField?.SummaryType ?? PivotSummaryType.Sum; } }
+        public bool Focused { get { return false; } }
+        public bool Selected { get { return false; } }
+
+        public PivotGridField[] GetColumnFields() { return Grid.Engine.ColumnFields.ToArray(); }
+        public PivotGridField[] GetRowFields() { return Grid.Engine.RowFields.ToArray(); }
+        /// <summary>The value of a row or column field at this cell (Nothing on a total of that field).</summary>
+        public object GetFieldValue(PivotGridField field) { return Grid.Engine.FieldValueAt(CellInfo, field); }
+        public object GetFieldValue(PivotGridField field, int cellIndex) { return GetFieldValue(field); }
+        public bool IsOthersFieldValue(PivotGridField field) { return false; }
+        public bool IsFieldValueExpanded(PivotGridField field) { return true; }
+        /// <summary>The summary of another data field at this cell.</summary>
+        public object GetCellValue(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, CellInfo.Column, dataField); }
+        public object GetCellValue(object[] columnValues, object[] rowValues, PivotGridField dataField) { return Grid.GetCellValue(columnValues, rowValues, dataField); }
+        public object GetColumnGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, CellInfo.Column, dataField); }
+        public object GetRowGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, Grid.Engine.ColumnRoot, dataField); }
+        public object GetGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, Grid.Engine.ColumnRoot, dataField); }
+        /// <summary>The source rows behind this cell.</summary>
+        public PivotDrillDownDataSource CreateDrillDownDataSource() { return Grid.Engine.DrillDown(CellInfo.Row, CellInfo.Column); }
+    }
+
+    public class PivotCellEventArgs : PivotCellEventArgsBase
+    {
+        internal PivotCellEventArgs(PivotGridControl grid, PivotEngine.Cell cell) : base(grid, cell) { }
+        public string DisplayText { get { return Grid.Engine.DisplayText(CellInfo); } }
+        public System.Windows.Forms.MouseButtons Button { get; internal set; } = System.Windows.Forms.MouseButtons.Left;
+    }
+
+    public class PivotCellDisplayTextEventArgs : PivotCellEventArgsBase
+    {
+        internal PivotCellDisplayTextEventArgs(PivotGridControl grid, PivotEngine.Cell cell, object value, string text) : base(grid, cell) { this.value = value; DisplayText = text; }
+        readonly object value;
+        public override object Value { get { return value; } }
+        public string DisplayText { get; set; }
+    }
+
+    public class PivotCellValueEventArgs : PivotCellEventArgsBase
+    {
+        object value;
+        internal PivotCellValueEventArgs(PivotGridControl grid, PivotEngine.Cell cell, object value) : base(grid, cell) { this.value = value; }
+        public new object Value { get { return value; } set { this.value = value; } }
+    }
+
+    public class PivotCustomDrawCellEventArgs : PivotCellEventArgsBase
+    {
+        internal PivotCustomDrawCellEventArgs(PivotGridControl grid, PivotEngine.Cell cell, string text, AppearanceObject appearance) : base(grid, cell) { DisplayText = text; Appearance = appearance; }
+        public string DisplayText { get; }
+        public AppearanceObject Appearance { get; }
+        public bool Handled { get; set; }
+        public Graphics Graphics { get { return null; } }
+        public Rectangle Bounds { get { return Rectangle.Empty; } }
+    }
+
+    public class CustomEditValueEventArgs : PivotCellEventArgsBase
+    {
+        object value;
+        internal CustomEditValueEventArgs(PivotGridControl grid, PivotEngine.Cell cell, object value) : base(grid, cell) { this.value = value; }
+        public new object Value { get { return value; } set { this.value = value; } }
+    }
+
+    public class PivotFieldEventArgs : EventArgs
+    {
+        public PivotFieldEventArgs(PivotGridField field) { Field = field; }
+        public PivotGridField Field { get; }
+    }
+
+    /// <summary>A data field's summary before it is customized: count, sum, min, max, average of the rows.</summary>
+    public class PivotSummaryValue
+    {
+        internal PivotSummaryValue(int count, decimal sum, object min, object max) { Count = count; Summary = sum; Min = min; Max = max; }
+        public int Count { get; }
+        public decimal Summary { get; }
+        public object Min { get; }
+        public object Max { get; }
+        public object Average { get { return Count == 0 ? (object)null : Summary / Count; } }
+    }
+
+    public class PivotGridCustomSummaryEventArgs : EventArgs
+    {
+        readonly PivotEngine engine;
+        readonly PivotEngine.Header row, column;
+        internal PivotGridCustomSummaryEventArgs(PivotEngine engine, PivotEngine.Header row, PivotEngine.Header column, PivotGridField dataField, PivotSummaryValue summary)
+        {
+            this.engine = engine; this.row = row; this.column = column; DataField = dataField; SummaryValue = summary;
+        }
+        public PivotGridField DataField { get; }
+        public PivotGridField ColumnField { get { return column.LastField; } }
+        public PivotGridField RowField { get { return row.LastField; } }
+        public object ColumnFieldValue { get { return column.Level > 0 ? column.Values[column.Level - 1] : null; } }
+        public object RowFieldValue { get { return row.Level > 0 ? row.Values[row.Level - 1] : null; } }
+        public string FieldName { get { return DataField?.FieldName; } }
+        public PivotSummaryValue SummaryValue { get; }
+        public object CustomValue { get; set; }
+        public PivotDrillDownDataSource CreateDrillDownDataSource() { return engine.DrillDown(row, column); }
+    }
+
+    /// <summary>The source rows behind a cell, as a list a grid can show.</summary>
+    public class PivotDrillDownDataSource : System.Collections.IList, ITypedList
+    {
+        readonly DataView view;
+        readonly List<DataRow> rows;
+        internal PivotDrillDownDataSource(DataTable table, List<DataRow> rows)
+        {
+            this.rows = rows;
+            var copy = table.Clone();
+            foreach (var r in rows) copy.ImportRow(r);
+            view = copy.DefaultView;
+        }
+        public int RowCount { get { return rows.Count; } }
+        public PivotDrillDownDataRow this[int index] { get { return new PivotDrillDownDataRow(this, rows[index], index); } }
+        public object GetValue(int rowIndex, string fieldName) { return rows[rowIndex][fieldName]; }
+        public object GetValue(int rowIndex, PivotGridField field) { return rows[rowIndex][field.FieldName]; }
+
+        // List of the copied rows, for a grid's DataSource.
+        public int Count { get { return view.Count; } }
+        object System.Collections.IList.this[int index] { get { return view[index]; } set { throw new NotSupportedException(); } }
+        public bool IsReadOnly { get { return true; } }
+        public bool IsFixedSize { get { return true; } }
+        public object SyncRoot { get { return this; } }
+        public bool IsSynchronized { get { return false; } }
+        public int Add(object value) { throw new NotSupportedException(); }
+        public void Clear() { throw new NotSupportedException(); }
+        public bool Contains(object value) { return ((System.Collections.IList)view).Contains(value); }
+        public int IndexOf(object value) { return ((System.Collections.IList)view).IndexOf(value); }
+        public void Insert(int index, object value) { throw new NotSupportedException(); }
+        public void Remove(object value) { throw new NotSupportedException(); }
+        public void RemoveAt(int index) { throw new NotSupportedException(); }
+        public void CopyTo(Array array, int index) { ((System.Collections.ICollection)view).CopyTo(array, index); }
+        public System.Collections.IEnumerator GetEnumerator() { return view.GetEnumerator(); }
+        public PropertyDescriptorCollection GetItemProperties(PropertyDescriptor[] listAccessors) { return ((ITypedList)view).GetItemProperties(listAccessors); }
+        public string GetListName(PropertyDescriptor[] listAccessors) { return ((ITypedList)view).GetListName(listAccessors); }
+    }
+
+    public class PivotDrillDownDataRow
+    {
+        readonly DataRow row;
+        internal PivotDrillDownDataRow(PivotDrillDownDataSource source, DataRow row, int index) { DataSource = source; this.row = row; Index = index; }
+        public PivotDrillDownDataSource DataSource { get; }
+        public int Index { get; }
+        public int ListSourceRowIndex { get { return row.Table.Rows.IndexOf(row); } }
+        public object this[string fieldName] { get { return row[fieldName]; } }
+        public object this[int index] { get { return row[index]; } }
+        public object this[PivotGridField field] { get { return row[field.FieldName]; } }
+    }
+}
