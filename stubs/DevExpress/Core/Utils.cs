@@ -144,7 +144,13 @@ namespace DevExpress.Utils
         public int Count { get { return list.Images.Count; } }
         public Image this[int index] { get { return list.Images[index]; } }
         public Image this[string key] { get { return list.Images[key]; } }
-        public void SetKeyName(int index, string name) { if (index >= 0 && index < list.Images.Count) list.Images.SetKeyName(index, name); }
+        /// <summary>Names an image; an index past the end (its image missing from the resources) gets a blank placeholder image.</summary>
+        public void SetKeyName(int index, string name)
+        {
+            if (index < 0) return;
+            while (list.Images.Count <= index) list.Images.Add(new Bitmap(list.ImageSize.Width, list.ImageSize.Height));
+            list.Images.SetKeyName(index, name);
+        }
         public int Add(Image image) { list.Images.Add(image); return list.Images.Count - 1; }
         public int Add(Image image, string name) { list.Images.Add(name, image); return list.Images.Count - 1; }
         public void Clear() { list.Images.Clear(); }

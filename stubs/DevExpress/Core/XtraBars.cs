@@ -570,7 +570,8 @@ namespace DevExpress.XtraBars
 namespace DevExpress.XtraBars.Alerter
 {
     public enum AlertFormLocation { TopLeft, TopRight, BottomLeft, BottomRight }
-    public enum AlertFormControlBoxPosition { Top, Right }
+    public enum AlertFormShowingEffect { FadeIn, SlideHorizontal, SlideVertical, MoveHorizontal, MoveVertical }
+    public enum AlertFormDisplaySpeed { Slow, Moderate, Fast }
 
     public class AlertInfo
     {
@@ -579,60 +580,61 @@ namespace DevExpress.XtraBars.Alerter
         public string Caption { get; set; }
         public string Text { get; set; }
         public Image Image { get; set; }
-        public string HotTrackedText { get; set; }
-        public object Tag { get; set; }
     }
 
-    public class AlertFormLoadEventArgs : EventArgs
+    /// <summary>The small window of an alert: caption, text and image.</summary>
+    public class AlertForm : Form
     {
-        internal AlertFormLoadEventArgs(Form form) { AlertForm = form; }
-        public Form AlertForm { get; private set; }
-        public Size Size { get { return AlertForm.Size; } set { AlertForm.Size = value; } }
+        public AlertForm(AlertInfo info)
+        {
+            FormBorderStyle = FormBorderStyle.FixedToolWindow; ShowInTaskbar = false; TopMost = true; StartPosition = FormStartPosition.Manual;
+            Size = new Size(320, 110); Text = info.Caption;
+            Controls.Add(new Label { Text = info.Text, Dock = DockStyle.Fill, Padding = new Padding(6) });
+            if (info.Image != null) Controls.Add(new PictureBox { Image = info.Image, Dock = DockStyle.Left, Width = 48, SizeMode = PictureBoxSizeMode.CenterImage });
+        }
+        public double OpacityLevel { get { return Opacity; } set { Opacity = value; } }
     }
-    public delegate void AlertFormLoadEventHandler(object sender, AlertFormLoadEventArgs e);
 
-    public class AlertButtonCollection : List<object> { }
+    public class AlertFormEventArgs : EventArgs
+    {
+        public AlertFormEventArgs(AlertForm form) { AlertForm = form; }
+        public AlertForm AlertForm { get; private set; }
+    }
+    public delegate void AlertFormEventHandler(object sender, AlertFormEventArgs e);
 
-    /// <summary>Shows a small borderless window with a caption and text near a corner of the screen, closed after AutoFormDelay.</summary>
+    /// <summary>Shows alert windows near a corner of the screen, each closed after AutoFormDelay.</summary>
     public class AlertControl : Component
     {
+        readonly List<AlertForm> open = new List<AlertForm>();
         public AlertControl() { }
         public AlertControl(IContainer container) { container?.Add(this); }
         public AlertFormLocation FormLocation { get; set; } = AlertFormLocation.BottomRight;
         public int AutoFormDelay { get; set; } = 7000;
         public bool AllowHtmlText { get; set; }
-        public bool ShowPinButton { get; set; } = true;
-        public bool ShowCloseButton { get; set; } = true;
-        public AlertFormControlBoxPosition ControlBoxPosition { get; set; }
-        public object FormShowingEffect { get; set; }
-        public int FormDisplaySpeed { get; set; }
-        public AppearanceObject AppearanceCaption { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceText { get; } = new AppearanceObject();
-        public AlertButtonCollection Buttons { get; } = new AlertButtonCollection();
-        public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
-        public event AlertFormLoadEventHandler BeforeFormShow;
-        public event EventHandler FormLoad;
+        public int FormMaxCount { get; set; }
+        public AlertFormShowingEffect FormShowingEffect { get; set; }
+        public AlertFormDisplaySpeed FormDisplaySpeed { get; set; }
+        public event AlertFormEventHandler BeforeFormShow;
 
-        public void Show(Form owner, AlertInfo info) { Show(owner, info.Caption, info.Text, "", info.Image, info.Tag); }
-        public void Show(Form owner, string caption, string text) { Show(owner, caption, text, "", null, null); }
-        public void Show(Form owner, string caption, string text, Image image) { Show(owner, caption, text, "", image, null); }
-        public void Show(Form owner, string caption, string text, string hotTrackedText, Image image, object tag)
+        public void Show(Form owner, AlertInfo info)
         {
-            var f = new Form { FormBorderStyle = FormBorderStyle.FixedToolWindow, ShowInTaskbar = false, TopMost = true, StartPosition = FormStartPosition.Manual, Size = new Size(320, 110), Text = caption };
-            var pic = new PictureBox { Image = image, Dock = DockStyle.Left, Width = image != null ? 48 : 0, SizeMode = PictureBoxSizeMode.CenterImage };
-            var lbl = new Label { Text = text, Dock = DockStyle.Fill, Padding = new Padding(6) };
-            if (AppearanceText.Options.UseFont) lbl.Font = AppearanceText.Font;
-            f.Controls.Add(lbl); f.Controls.Add(pic);
-            var e = new AlertFormLoadEventArgs(f);
-            BeforeFormShow?.Invoke(this, e);
+            open.RemoveAll(f => f.IsDisposed);
+            if (FormMaxCount > 0 && open.Count >= FormMaxCount) open[0].Close();
+            var form = new AlertForm(info);
+            BeforeFormShow?.Invoke(this, new AlertFormEventArgs(form));
             var wa = Screen.PrimaryScreen.WorkingArea;
-            f.Location = new Point(FormLocation == AlertFormLocation.TopLeft || FormLocation == AlertFormLocation.BottomLeft ? wa.Left : wa.Right - f.Width,
-                                   FormLocation == AlertFormLocation.TopLeft || FormLocation == AlertFormLocation.TopRight ? wa.Top : wa.Bottom - f.Height);
+            int stack = open.Count(f => !f.IsDisposed) * form.Height;
+            bool left = FormLocation == AlertFormLocation.TopLeft || FormLocation == AlertFormLocation.BottomLeft;
+            bool top = FormLocation == AlertFormLocation.TopLeft || FormLocation == AlertFormLocation.TopRight;
+            form.Location = new Point(left ? wa.Left : wa.Right - form.Width, top ? wa.Top + stack : wa.Bottom - form.Height - stack);
             var t = new Timer { Interval = Math.Max(1, AutoFormDelay) };
-            t.Tick += (s, a) => { t.Stop(); t.Dispose(); f.Close(); };
-            f.Shown += (s, a) => t.Start();
-            if (owner != null && !owner.IsDisposed) f.Show(owner); else f.Show();
-            FormLoad?.Invoke(this, EventArgs.Empty);
+            t.Tick += (s, a) => { t.Stop(); t.Dispose(); form.Close(); };
+            form.FormClosed += (s, a) => { t.Dispose(); open.Remove(form); };
+            form.Shown += (s, a) => t.Start();
+            open.Add(form);
+            if (owner != null && !owner.IsDisposed && owner.Visible) form.Show(owner); else form.Show();
         }
+        public void Show(Form owner, string caption, string text) { Show(owner, new AlertInfo(caption, text)); }
+        public void Show(Form owner, string caption, string text, Image image) { Show(owner, new AlertInfo(caption, text, image)); }
     }
 }
