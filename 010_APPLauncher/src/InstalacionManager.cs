@@ -298,7 +298,7 @@ namespace APP_Launcher
         /// </summary>
         private static bool EstaDentroDe(string ruta, string carpetaBase)
         {
-            var baseCompleta = Path.GetFullPath(carpetaBase).TrimEnd('\\') + "\\";
+            var baseCompleta = Path.GetFullPath(carpetaBase).TrimEnd('\\', Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar;
             return Path.GetFullPath(ruta).StartsWith(baseCompleta, StringComparison.OrdinalIgnoreCase);
         }
 
