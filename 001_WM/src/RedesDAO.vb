@@ -42,7 +42,7 @@ Public Class RedesDAO
 
         If (adminRed = False) Then
             query += "and VISIBLE = 1 "
-            query = "Select * from Redes_7 where EMPRESA = @Red and VISIBLE = 1 "
+            query = "Select * from [SchemaDataBase].dbo.Redes_7 where EMPRESA = @Red and VISIBLE = 1 "
             paramNames = New String() {"Red"}
             paramValues = New Object() {red}
         End If

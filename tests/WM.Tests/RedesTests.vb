@@ -1,0 +1,43 @@
+''' <summary>_WM/Red routes: the networks a user may open, and the user's change of network.</summary>
+Public Class RedesTests
+
+    Private ReadOnly redes As New RedesManager()
+
+    Private Shared Sub Red(empresa As String, carpeta As String, nombre As String, visible As Integer)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, CARPETA, NOMBRE, VISIBLE, ES_OFICIAL) VALUES (@p0, @p1, @p2, @p3, 0)", empresa, carpeta, nombre, visible)
+    End Sub
+
+    <Fact>
+    Public Sub GetRedesPorUserInfo_AdminVeTodasLasDeLaEmpresa_ElRestoLasVisiblesDeSuRed()
+        Dim empresa As String = Datos.Unico("E")
+        Red(empresa, "B", "Norte", 1)
+        Red(empresa, "A", "Sur", 0)
+        Red(empresa, "A", "Este", 1)
+        Red(Datos.Unico("E"), "A", "Otra", 1)
+
+        Dim admin As DataTable = redes.getRedesPorUserInfo(True, empresa, "galvalia_2012", empresa)
+        Dim usuario As DataTable = redes.getRedesPorUserInfo(False, empresa, "galvalia_2012", Datos.Unico("E"))
+
+        Assert.Equal(New String() {"Este", "Sur", "Norte"}, admin.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE"))).ToArray())
+        Assert.Equal(New String() {"Este", "Norte"}, usuario.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE"))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub UserInfoCambioDeRed_ApuntaAlUsuarioALaNuevaRedYDevuelveSuNombre()
+        Dim empresa As String = Datos.Unico("E")
+        Red(empresa, "A", "Primera", 1)
+        Red(empresa, "A", "Segunda", 1)
+        Dim ids As DataTable = Datos.Sql.getDataTable("SELECT ID_RED, NOMBRE FROM galvalia_2012.dbo.Redes_7 WHERE EMPRESA = @e ORDER BY NOMBRE", {"e"}, {empresa})
+        Dim idPrimera As String = ids.Rows(0)("ID_RED").ToString(), idSegunda As String = ids.Rows(1)("ID_RED").ToString()
+        Dim usuario As String = Datos.Unico("PC-")
+
+        Assert.Equal("Primera", redes.userInfoCambioDeRed(usuario, idPrimera, "galvalia_2012"))
+        Assert.Equal("Segunda", redes.userInfoCambioDeRed(usuario, idSegunda, "galvalia_2012"))
+
+        Dim filas As DataTable = Datos.Sql.getDataTable("SELECT ID_RED FROM galvalia_2012.dbo.Redes_Usuarios WHERE ID_USER = @u", {"u"}, {usuario})
+        Assert.Equal(1, filas.Rows.Count)
+        Assert.Equal(idSegunda, filas.Rows(0)("ID_RED").ToString())
+        Assert.Equal("Primera", redes.getUserInfoNombreRed(idPrimera, "galvalia_2012"))
+    End Sub
+
+End Class
