@@ -123,6 +123,7 @@ CREATE TABLE dbo.usrDatosMapas (
     NMUNI nvarchar(255) NULL,
     CPOST nvarchar(10) NULL,
     MATRICUL float NULL,
+    PRODUCTO nvarchar(50) NULL,
     MERCADO nvarchar(100) NULL,
     SEG nvarchar(100) NULL,
     SUBSEG nvarchar(100) NULL
@@ -143,17 +144,41 @@ CREATE TABLE dbo.ProvinciasDefaultOnline (
     LATITUD float NULL
 );
 
+-- statistics of each report query (002/012 frmSeleccion_new, 009 estadisticasDAO)
+CREATE TABLE dbo.estadisticasOnline (
+    IdUser nvarchar(50) NULL,
+    Password nvarchar(50) NULL,
+    Product nvarchar(50) NULL,
+    BbDd nvarchar(50) NULL,
+    DateTimeQuery datetime NULL,
+    DateTimeEnd datetime NULL,
+    SqlCubo nvarchar(max) NULL,
+    VarCuboV nvarchar(max) NULL,
+    VarCuboH nvarchar(max) NULL,
+    VarCuboF nvarchar(max) NULL,
+    VarCuboM nvarchar(max) NULL,
+    Inicio nvarchar(max) NULL,
+    Final nvarchar(max) NULL,
+    TableQuery nvarchar(255) NULL,
+    NumReg int NULL,
+    ExecutionTime float NULL,
+    ServerTime float NULL,
+    ConnectionTime float NULL,
+    LastQueryTime float NULL,
+    KBytesReceived float NULL
+);
+
 -- further tables, with the columns the queries name
 
 CREATE TABLE dbo.[BDactualizaciones] (
     [Hora_Actualizacion] datetime NULL,
-    [fecha_HASTA] nvarchar(255) NULL,
+    [fecha_HASTA] datetime NULL,
     [Product] nvarchar(255) NULL,
     [BbDd] nvarchar(255) NULL,
     [txtActualizacion] nvarchar(255) NULL,
     [IdUser] nvarchar(255) NULL,
     [PassUser] nvarchar(255) NULL,
-    [Fecha_DESDE] nvarchar(255) NULL
+    [Fecha_DESDE] datetime NULL
 );
 
 CREATE TABLE dbo.[CANAL_SUBCANAL] (
@@ -172,12 +197,13 @@ CREATE TABLE dbo.[claves] (
 );
 
 CREATE TABLE dbo.[DiasLaborablesPais] (
-    [dia] nvarchar(255) NULL,
-    [laborable] nvarchar(255) NULL,
+    [DIA] int NULL,
+    [LABORABLE] int NULL,
     [AÑO] int NULL,
     [MES] int NULL,
-    [PAIS] nvarchar(255) NULL,
-    [diasemana] nvarchar(255) NULL
+    [PAIS] nvarchar(5) NULL,
+    [DIASEMANA] int NULL,
+    [FECHA] datetime NULL
 );
 
 CREATE TABLE dbo.[DICCIONARIO_MUNICIPIOS] (
@@ -187,7 +213,10 @@ CREATE TABLE dbo.[DICCIONARIO_MUNICIPIOS] (
 
 CREATE TABLE dbo.[DICCIONARIO_MUNICIPIOS_CP] (
     [NMUNI_ORIGEN] nvarchar(255) NULL,
-    [CP_ORIGEN] nvarchar(255) NULL
+    [CP_ORIGEN] nvarchar(255) NULL,
+    [PROV_PELRAVEL] nvarchar(255) NULL,
+    [NMUNI_PELRAVEL] nvarchar(255) NULL,
+    [CP_PELRAVEL] nvarchar(10) NULL
 );
 
 CREATE TABLE dbo.[DICCIONARIO_PROVINCIAS] (
@@ -199,7 +228,8 @@ CREATE TABLE dbo.[dimsmeds] (
     [dom] int NULL,
     [iddimmed] nvarchar(255) NULL,
     [DimMed] nvarchar(255) NULL,
-    [producto] nvarchar(255) NULL
+    [producto] nvarchar(255) NULL,
+    [VERSION] nvarchar(50) NULL
 );
 
 CREATE TABLE dbo.[EmailLista] (
@@ -208,11 +238,6 @@ CREATE TABLE dbo.[EmailLista] (
     [Email] nvarchar(255) NULL,
     [Asunto] nvarchar(255) NULL,
     [Mensaje] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[estadisticasOnline] (
-    [DateTimeQuery] datetime NULL,
-    [NumReg] int NULL
 );
 
 CREATE TABLE dbo.[estadoBD] (
@@ -293,8 +318,8 @@ CREATE TABLE dbo.[territorio_7] (
     [IDPROV] nvarchar(255) NULL,
     [NMUNI] nvarchar(255) NULL,
     [CPOST] int NULL,
-    [LATITUD] nvarchar(255) NULL,
-    [LONGITUD] nvarchar(255) NULL,
+    [LATITUD] float NULL,
+    [LONGITUD] float NULL,
     [INE] nvarchar(255) NULL,
     [PROVINCIA] nvarchar(255) NULL,
     [CP_TERR] nvarchar(255) NULL,
@@ -415,9 +440,24 @@ CREATE TABLE dbo.[usrDefSubcanalesEmpresa] (
     [campo] nvarchar(255) NULL
 );
 
+CREATE TABLE dbo.[usrDefVersiones] (
+    [MARCA] nvarchar(100) NULL,
+    [MODELO] nvarchar(100) NULL,
+    [MODELONEW] nvarchar(100) NULL,
+    [MODELO_VENTAS] nvarchar(100) NULL,
+    [PREF_VERSION] nvarchar(100) NULL,
+    [PRICARID] nvarchar(50) NULL
+);
+
 CREATE TABLE dbo.[usrDefVersionesUsers] (
     [EMPRESA] nvarchar(255) NULL,
-    [USUARIO] nvarchar(255) NULL
+    [USUARIO] nvarchar(255) NULL,
+    [MARCA] nvarchar(100) NULL,
+    [MODELO] nvarchar(100) NULL,
+    [MODELONEW] nvarchar(100) NULL,
+    [MODELO_VENTAS] nvarchar(100) NULL,
+    [PREF_VERSION] nvarchar(100) NULL,
+    [PRICARID] nvarchar(50) NULL
 );
 
 CREATE TABLE dbo.[usrEmpresaOpcionesOnline] (
@@ -435,12 +475,18 @@ CREATE TABLE dbo.[usrFechasOnline] (
 
 CREATE TABLE dbo.[usrfotosOnline] (
     [Product] nvarchar(255) NULL,
-    [marca] nvarchar(255) NULL
+    [marca] nvarchar(255) NULL,
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [BbDd] nvarchar(50) NULL
 );
 
 CREATE TABLE dbo.[usrfotosOnlineNEW] (
     [Product] nvarchar(255) NULL,
-    [marca] nvarchar(255) NULL
+    [marca] nvarchar(255) NULL,
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [BbDd] nvarchar(50) NULL
 );
 
 CREATE TABLE dbo.[usrGrpdimsmedsOnline] (
@@ -452,7 +498,12 @@ CREATE TABLE dbo.[usrGrpdimsmedsOnline] (
     [passuser] nvarchar(255) NULL,
     [bbdd] nvarchar(255) NULL,
     [posgrp] nvarchar(255) NULL,
-    [grpexpand] nvarchar(255) NULL
+    [grpexpand] nvarchar(255) NULL,
+    [itemdom] int NULL,
+    [itemindex] int NULL,
+    [itemiconindex] int NULL,
+    [itemttag] nvarchar(255) NULL,
+    [itemposgrp] int NULL
 );
 
 CREATE TABLE dbo.[usrGruposmarcasOnline] (
@@ -611,4 +662,13 @@ CREATE TABLE dbo.[usr_liderProvincialMarcas] (
     [IdUser] nvarchar(255) NULL,
     [listaMarcas] nvarchar(255) NULL,
     [marcaCuotaMapa] nvarchar(255) NULL
+);
+
+CREATE TABLE dbo.[DiasLaborables] (
+    [PROVINCIA] nvarchar(100) NULL,
+    [FECHA] datetime NULL,
+    [AÑO] int NULL,
+    [MES] int NULL,
+    [DIA] int NULL,
+    [LABORABLE] int NULL
 );

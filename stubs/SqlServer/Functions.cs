@@ -285,6 +285,8 @@ static class Functions
 
     public static void Register(SqliteConnection c)
     {
+        // SQL Server's default collation: case-insensitive, accent-sensitive, in dictionary order
+        c.CreateCollation("TSQL", (a, b) => string.Compare(a, b, CultureInfo.InvariantCulture, CompareOptions.IgnoreCase));
         c.CreateFunction<object, object, object>("tsql_add", Add, true);
         c.CreateFunction<object, object, object>("tsql_sub", Sub, true);
         c.CreateFunction<object, object, object>("tsql_div", Div, true);
@@ -374,6 +376,8 @@ static class Functions
         c.CreateFunction<object, object, object, object>("tsql_like", (p, s, e) => p == null || s == null ? null : Like(T(s), T(p), T(e)) ? 1L : 0L, true);
         c.CreateFunction<object, object, object>("tsql_xmlnodes", (x, path) => x == null ? null : XmlNodes(T(x), T(path)), true);
         c.CreateFunction<object, object, string, object>("tsql_xmlvalue", (v, path, type) => v == null ? null : Values.Coerce(T(path) == "." ? T(v) : throw new SqlError(9400, "XQuery path not handled: " + T(path)), type), true);
+        // administracionOnline.dbo.padleft(text, pad character, length)
+        c.CreateFunction<object, object, object, object>("udf_padleft", (v, ch, n) => v == null ? null : T(v).PadLeft((int)Values.ToLong(n), (T(ch) ?? " ").FirstOrDefault(' ')), true);
         c.CreateAggregate("tsql_avg", new List<object>(), (List<object> acc, object v) => { if (v != null) acc.Add(v); return acc; }, acc => Avg(acc), true);
     }
 

@@ -153,13 +153,14 @@ sealed class Session : IDisposable
     (int, string) MapSqlite(SqliteException e)
     {
         string m = e.Message;
+        if (SqlError.Last != null && m.Contains(SqlError.Last.Message)) return (SqlError.Last.Number, SqlError.Last.Message);
         int i = m.IndexOf("'", StringComparison.Ordinal);
         string detail = m.Contains(": ") ? m.Substring(m.LastIndexOf(": ", StringComparison.Ordinal) + 2).TrimEnd('.', '\'') : m;
         if (m.Contains("no such table")) return (208, $"Invalid object name '{ShowName(detail)}'.");
         if (m.Contains("no such column"))
         {
-            var cm = System.Text.RegularExpressions.Regex.Match(m, @"no such column: ""?([^""\s]+)");
-            return (207, $"Invalid column name '{cm.Groups[1].Value.Split('.').Last()}'.");
+            var cm = System.Text.RegularExpressions.Regex.Match(m, @"no such column: ""?([^""'\s]+)");
+            return (207, $"Invalid column name '{cm.Groups[1].Value.TrimEnd('.').Split('.').Last()}'.");
         }
         if (m.Contains("UNIQUE constraint failed")) return (2627, $"Violation of PRIMARY KEY constraint. Cannot insert duplicate key ({detail}).");
         if (m.Contains("NOT NULL constraint failed")) return (515, $"Cannot insert the value NULL into column '{detail.Split('.').Last()}'; column does not allow nulls. INSERT fails.");
@@ -538,7 +539,7 @@ sealed class Session : IDisposable
                 string name = r.GetName(i);
                 if (name.StartsWith("__noname")) throw new SqlError(1038, "An object or column name is missing or empty. For SELECT INTO statements, verify each column has a name.");
                 var c = ColumnOf(name, decl[i], namesMatch ? hints[i] : null, rows, i);
-                cols.Add(Translator.Q(name) + " " + StorageType(c));
+                cols.Add(Translator.Q(name) + " " + StorageType(c)); // folded like every other identifier
             }
         }
         string create = (target.StartsWith("temp.") ? "CREATE TEMP TABLE " + target.Substring(5) : "CREATE TABLE " + target) + " (" + string.Join(", ", cols) + ")";
@@ -560,9 +561,9 @@ sealed class Session : IDisposable
         ColKind.DateTime => "datetime_text",
         ColKind.Decimal => $"decimal_real_{c.Precision}_{c.Scale}",
         ColKind.Money => "money_real",
-        ColKind.NVarChar => $"nvarchar_{Math.Max(1, c.MaxBytes / 2)} COLLATE NOCASE",
-        ColKind.NVarCharMax => "nvarchar_max COLLATE NOCASE",
-        ColKind.Guid => "uniqueidentifier_text COLLATE NOCASE",
+        ColKind.NVarChar => $"nvarchar_{Math.Max(1, c.MaxBytes / 2)} COLLATE TSQL",
+        ColKind.NVarCharMax => "nvarchar_max COLLATE TSQL",
+        ColKind.Guid => "uniqueidentifier_text COLLATE TSQL",
         _ => "varbinary"
     };
 
@@ -644,6 +645,7 @@ sealed class Session : IDisposable
         if (with != null) throw Translator.Unsupported(with);
         var (phys, alias, rest) = ResolveTarget(spec.Target, spec.FromClause, tr);
         var tcols = Columns(phys);
+        if (tcols.Count == 0) throw new SqlError(208, $"Invalid object name '{ShowName(phys)}'.");
         var sets = new List<string>();
         var varSets = new List<AssignmentSetClause>();
         foreach (var sc in spec.SetClauses)
@@ -890,8 +892,8 @@ sealed class Session : IDisposable
             "money" or "smallmoney" => b + "_real",
             "float" => "float",
             "datetime" or "date" or "smalldatetime" or "datetime2" or "datetimeoffset" or "time" => b + "_text",
-            "char" or "varchar" or "nchar" or "nvarchar" or "text" or "ntext" or "sysname" or "xml" => b + args + " COLLATE NOCASE",
-            "uniqueidentifier" => "uniqueidentifier_text COLLATE NOCASE",
+            "char" or "varchar" or "nchar" or "nvarchar" or "text" or "ntext" or "sysname" or "xml" => b + args + " COLLATE TSQL",
+            "uniqueidentifier" => "uniqueidentifier_text COLLATE TSQL",
             "geometry" or "geography" => b + "_text",
             "int" or "bigint" or "smallint" or "tinyint" or "bit" or "real" or "varbinary" or "binary" or "image" => b + args,
             "integer" => "int",

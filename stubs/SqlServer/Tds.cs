@@ -234,7 +234,10 @@ sealed class TdsConnection
 sealed class SqlError : Exception
 {
     public int Number { get; }
-    public SqlError(int number, string message) : base(message) { Number = number; }
+    public SqlError(int number, string message) : base(message) { Number = number; Last = this; }
+
+    // the last one raised on this thread: SQLite wraps an error raised inside a function into its own exception
+    [ThreadStatic] public static SqlError Last;
 }
 
 // reads one RPC parameter value (TYPE_INFO + value) into a CLR value; returns the T-SQL type name beside it

@@ -26,7 +26,16 @@ sealed class Translator
         return new SqlError(102, $"Incorrect syntax near '{near}' (not handled by the stand-in: {what ?? f?.GetType().Name}).");
     }
 
-    public static string Q(string id) => "\"" + id.Replace("\"", "\"\"") + "\"";
+    // SQLite compares identifiers without regard to case for ASCII letters only: others (ñ, á) are folded to upper case
+    public static string Q(string id) => "\"" + Fold(id).Replace("\"", "\"\"") + "\"";
+    public static string QAlias(string id) => "\"" + id.Replace("\"", "\"\"") + "\"";
+
+    public static string Fold(string id)
+    {
+        foreach (char c in id)
+            if (c > 127) return new string(id.Select(ch => ch > 127 ? char.ToUpperInvariant(ch) : ch).ToArray());
+        return id;
+    }
     static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
 
     // ---------- names ----------
@@ -103,6 +112,8 @@ sealed class Translator
 
     string QuerySpec(QuerySpecification qs, List<string> names, List<string> hints)
     {
+        // FROM first: it names the aliases (xml nodes) that the select list reads
+        string from = qs.FromClause != null ? " FROM " + string.Join(", ", qs.FromClause.TableReferences.Select(TableRef)) : "";
         var sb = new StringBuilder("SELECT ");
         if (qs.UniqueRowFilter == UniqueRowFilter.Distinct) sb.Append("DISTINCT ");
         var parts = new List<string>();
@@ -121,7 +132,7 @@ sealed class Translator
                     if (name == null && sse.Expression is ColumnReferenceExpression cr && cr.MultiPartIdentifier != null)
                         name = cr.MultiPartIdentifier.Identifiers.Last().Value;
                     if (name == null) parts.Add(expr + " AS " + Q("__noname" + (_noname++)));
-                    else parts.Add(expr + " AS " + Q(name));
+                    else parts.Add(expr + " AS " + QAlias(name));
                     names?.Add(name ?? ""); hints?.Add(TypeHint(sse.Expression));
                     break;
                 }
@@ -133,7 +144,7 @@ sealed class Translator
             }
         }
         sb.Append(string.Join(", ", parts));
-        if (qs.FromClause != null) sb.Append(" FROM " + string.Join(", ", qs.FromClause.TableReferences.Select(TableRef)));
+        sb.Append(from);
         if (qs.WhereClause != null) sb.Append(" WHERE " + Bool(qs.WhereClause.SearchCondition));
         if (qs.GroupByClause != null)
         {
@@ -241,7 +252,7 @@ sealed class Translator
                     _ => throw Unsupported(bc)
                 };
                 var (l, r) = Comparable(bc.FirstExpression, bc.SecondExpression);
-                return "(" + l + " " + op + " " + r + " COLLATE NOCASE)";
+                return "(" + l + " " + op + " " + r + " COLLATE TSQL)";
             }
             case BooleanIsNullExpression bi: return "(" + Expr(bi.Expression) + (bi.IsNot ? " IS NOT NULL)" : " IS NULL)");
             case InPredicate ip:
@@ -249,7 +260,7 @@ sealed class Translator
                 string left = Expr(ip.Expression);
                 string right = ip.Subquery != null ? Query(ip.Subquery.QueryExpression, null, null)
                     : string.Join(", ", ip.Values.Select(v => Comparable(ip.Expression, v).Item2));
-                return "(" + left + " COLLATE NOCASE" + (ip.NotDefined ? " NOT IN (" : " IN (") + right + "))";
+                return "(" + left + " COLLATE TSQL" + (ip.NotDefined ? " NOT IN (" : " IN (") + right + "))";
             }
             case LikePredicate lp:
             {
@@ -261,7 +272,7 @@ sealed class Translator
             {
                 var (a, lo) = Comparable(bt.FirstExpression, bt.SecondExpression);
                 var (_, hi) = Comparable(bt.FirstExpression, bt.ThirdExpression);
-                return "(" + a + (bt.TernaryExpressionType == BooleanTernaryExpressionType.NotBetween ? " NOT" : "") + " BETWEEN " + lo + " COLLATE NOCASE AND " + hi + " COLLATE NOCASE)";
+                return "(" + a + (bt.TernaryExpressionType == BooleanTernaryExpressionType.NotBetween ? " NOT" : "") + " BETWEEN " + lo + " COLLATE TSQL AND " + hi + " COLLATE TSQL)";
             }
             case ExistsPredicate ep: return "EXISTS (" + Query(ep.Subquery.QueryExpression, null, null) + ")";
         }
@@ -359,7 +370,7 @@ sealed class Translator
             }
             case SimpleCaseExpression sc2:
             {
-                var sb = new StringBuilder("(CASE " + Expr(sc2.InputExpression) + " COLLATE NOCASE");
+                var sb = new StringBuilder("(CASE " + Expr(sc2.InputExpression) + " COLLATE TSQL");
                 foreach (var w in sc2.WhenClauses) sb.Append(" WHEN " + Expr(w.WhenExpression) + " THEN " + Expr(w.ThenExpression));
                 if (sc2.ElseExpression != null) sb.Append(" ELSE " + Expr(sc2.ElseExpression));
                 return sb.Append(" END)").ToString();
@@ -414,6 +425,9 @@ sealed class Translator
                 var ids = mp.MultiPartIdentifier.Identifiers;
                 return ids.Count == 1 ? Q(ids[0].Value) : Q(ids[ids.Count - 2].Value) + "." + Q(ids[ids.Count - 1].Value);
             }
+            if (fc.CallTarget is MultiPartIdentifierCallTarget udf && udf.MultiPartIdentifier.Identifiers.Count >= 1
+                && udf.MultiPartIdentifier.Identifiers.Last().Value.Equals("dbo", StringComparison.OrdinalIgnoreCase))
+                return UserFunction(fc, udf);
             throw Unsupported(fc, "method call");
         }
         string name = fc.FunctionName.Value.ToLowerInvariant();
@@ -458,6 +472,14 @@ sealed class Translator
             case "choose": return "tsql_choose(" + Args() + ")";
         }
         throw new SqlError(195, $"'{fc.FunctionName.Value}' is not a recognized built-in function name.");
+    }
+
+    // a database's own scalar function (db.dbo.f(...)): the ones the program calls are registered as udf_*
+    string UserFunction(FunctionCall fc, MultiPartIdentifierCallTarget target)
+    {
+        string name = fc.FunctionName.Value.ToLowerInvariant();
+        if (name == "padleft" && fc.Parameters.Count == 3) return "udf_padleft(" + string.Join(", ", fc.Parameters.Select(Expr)) + ")";
+        throw new SqlError(4121, $"Cannot find either column \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}\" or the user-defined function or aggregate \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}.{fc.FunctionName.Value}\", or the name is ambiguous.");
     }
 
     string ObjectId(FunctionCall fc)
