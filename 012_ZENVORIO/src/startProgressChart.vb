@@ -5,7 +5,7 @@ Imports DevExpress.XtraEditors
 ''' Settings live in module-level fields, so only one threaded indicator can be configured at a
 ''' time; each call overwrites the previous values.
 ''' </summary>
-Module startProgressChart
+Public Module startProgressChart
     Public cancelProgress As New System.Threading.ManualResetEvent(False)
     Public progressIsCanceled As New System.Threading.ManualResetEvent(False)
     Public Property _mostrarPorcentaje As Boolean
