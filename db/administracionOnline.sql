@@ -314,6 +314,13 @@ CREATE TABLE dbo.[sqlCompose] (
     [VALOR] nvarchar(255) NULL
 );
 
+CREATE TABLE dbo.[territorio] (
+    [CPOST] int NULL,
+    [LONGITUD] float NULL,
+    [LATITUD] float NULL,
+    [IDPROV] nvarchar(255) NULL
+);
+
 CREATE TABLE dbo.[territorio_7] (
     [IDPROV] nvarchar(255) NULL,
     [NMUNI] nvarchar(255) NULL,

@@ -360,7 +360,11 @@ CREATE TABLE dbo.[puntosventa_Ptes_7] (
 );
 
 CREATE TABLE dbo.[puntosventa_Redes_dr_tmp] (
-    [ID_USUARIO] nvarchar(255) NULL
+    [ID_USUARIO] nvarchar(255) NULL,
+    [IDZONA] int NULL,
+    [IDCONCESION] int NULL,
+    [IDPV] int NULL,
+    [cp] int NULL
 );
 
 CREATE TABLE dbo.[PV_Simulacion] (
@@ -377,7 +381,11 @@ CREATE TABLE dbo.[PV_Ventas_potencial] (
 );
 
 CREATE TABLE dbo.[PV_Ventas_potencial_cuotas] (
-    [ID_USUARIO] nvarchar(255) NULL
+    [ID_USUARIO] nvarchar(255) NULL,
+    [CP_CONCE] nvarchar(255) NULL,
+    [VtasPropias] float NULL,
+    [PotTotales] float NULL,
+    [Seleccion] bit NULL
 );
 
 CREATE TABLE dbo.[SegmentacionOficial_Empresa] (
@@ -391,3 +399,13 @@ CREATE TABLE dbo.[TasasGeotipos] (
 CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
     [ID_USUARIO] nvarchar(255) NULL
 );
+
+-- 001 InformesSIMMIX_DAO (cube of a SIMMIX_Model): registrations by version (PRICARID) and date; mmesa holds the
+-- year before. matrix_s is the table with territory and channel, matrix_m/matrix_am the national ones with mmesa
+-- (matrix_am the last year only).
+CREATE TABLE dbo.matrix_s (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL,
+    nmuni nvarchar(255) NULL, cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL);
+CREATE TABLE dbo.matrix_m (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
+    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);
+CREATE TABLE dbo.matrix_am (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
+    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);

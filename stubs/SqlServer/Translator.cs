@@ -285,8 +285,13 @@ sealed class Translator
         string l = Expr(a), r = Expr(b);
         if (b is StringLiteral sb2 && IsDateExpr(a) && Values.TryParseDate(sb2.Value, 0, out var d1)) r = Lit(Values.DateToText(d1));
         else if (a is StringLiteral sa && IsDateExpr(b) && Values.TryParseDate(sa.Value, 0, out var d2)) l = Lit(Values.DateToText(d2));
+        else if (IsTextVariable(b) && IsDateExpr(a)) r = "tsql_convert('datetime', " + r + ", 0)";
+        else if (IsTextVariable(a) && IsDateExpr(b)) l = "tsql_convert('datetime', " + l + ", 0)";
         return (l, r);
     }
+
+    bool IsTextVariable(ScalarExpression e) =>
+        e is VariableReference v && _s.VariableType(v.Name) is string t && (t.Contains("char") || t.Contains("text"));
 
     bool IsDateExpr(ScalarExpression e)
     {
