@@ -617,12 +617,12 @@ Salir:
             End If
         End If
 
+Salir2:
         If isMapa Then
             sql = sqlMapas
         Else
             sql = sqlCubo
         End If
-Salir2:
 final:
         Return sql
     End Function
