@@ -398,6 +398,11 @@ CREATE TABLE dbo.[usrconsultasOnline_7] (
     [CARPETA11] nvarchar(255) NULL
 );
 
+CREATE TABLE dbo.[usrDefAños] (
+    [Dimension] nvarchar(100) NULL,
+    [Año] int NULL
+);
+
 CREATE TABLE dbo.[usrDefConcesionesEmpresa_7] (
     [EMPRESA] nvarchar(255) NULL,
     [NUM_CAMPO] int NULL,

@@ -35,7 +35,7 @@ sealed class Engine
     {
         var c = new SqliteConnection(new SqliteConnectionStringBuilder { DataSource = _file, Pooling = false, DefaultTimeout = 30 }.ToString());
         c.Open();
-        using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout=30000; PRAGMA synchronous=OFF"; cmd.ExecuteNonQuery(); }
+        using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout=20000; PRAGMA synchronous=OFF"; cmd.ExecuteNonQuery(); }
         Functions.Register(c);
         return c;
     }

@@ -174,7 +174,7 @@ sealed class Session : IDisposable
 
     static string ShowName(string phys)
     {
-        phys = phys.Trim().Trim('"');
+        phys = phys.Trim().Replace("\"", "");
         int dot = phys.IndexOf('.');
         return dot > 0 && !phys.StartsWith("temp.") ? phys.Substring(0, dot) + ".dbo." + phys.Substring(dot + 1) : phys.Replace("temp.", "");
     }
