@@ -399,3 +399,13 @@ CREATE TABLE dbo.[TasasGeotipos] (
 CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
     [ID_USUARIO] nvarchar(255) NULL
 );
+
+-- 001 InformesSIMMIX_DAO (cube of a SIMMIX_Model): registrations by version (PRICARID) and date; mmesa holds the
+-- year before. matrix_s is the table with territory and channel, matrix_m/matrix_am the national ones with mmesa
+-- (matrix_am the last year only).
+CREATE TABLE dbo.matrix_s (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL,
+    nmuni nvarchar(255) NULL, cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL);
+CREATE TABLE dbo.matrix_m (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
+    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);
+CREATE TABLE dbo.matrix_am (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
+    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);
