@@ -102,8 +102,10 @@ namespace DevExpress.Utils
     }
 
     /// <summary>Images held by index and key; ImageStream is the designer's serialized ImageList stream.</summary>
-    public class ImageCollection : Component
+    public class ImageCollection : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         readonly ImageList list = new ImageList { ColorDepth = ColorDepth.Depth32Bit };
         public ImageCollection() { }
         public ImageCollection(IContainer container) { container?.Add(this); }

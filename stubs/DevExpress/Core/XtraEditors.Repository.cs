@@ -185,7 +185,7 @@ namespace DevExpress.XtraEditors.Controls
 namespace DevExpress.XtraEditors.Repository
 {
     /// <summary>The settings of an editor; an editor control holds one as Properties, a grid column as ColumnEdit.</summary>
-    public class RepositoryItem : Component
+    public class RepositoryItem : Component, ISupportInitialize
     {
         public RepositoryItem() { Appearance.Changed += (s, e) => OnChanged(); }
         internal event EventHandler PropertiesChanged;

@@ -213,8 +213,10 @@ namespace DevExpress.XtraEditors
         }
     }
 
-    public class PanelControl : Panel
+    public class PanelControl : Panel, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public PanelControl() { Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
@@ -227,8 +229,10 @@ namespace DevExpress.XtraEditors
         public ContentAlignment ContentImageAlignment { get; set; }
     }
 
-    public class GroupControl : GroupBox
+    public class GroupControl : GroupBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         bool showCaption = true; string caption = "";
         public GroupControl()
         {
@@ -728,8 +732,10 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A list box holding items or the rows of a DataSource.</summary>
-    public class ListBoxControl : ListBox
+    public class ListBoxControl : ListBox, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public ListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
@@ -760,13 +766,14 @@ namespace DevExpress.XtraEditors
         CheckedListBox.ObjectCollection Base { get { return owner.BaseItems; } }
         public int Count { get { return Base.Count; } }
         public object this[int index] { get { return Base[index]; } set { Base[index] = value; } }
-        public int Add(object item)
+        public int Add(object item) { return Add(item, item is CheckedListBoxItem c ? c.CheckState : CheckState.Unchecked); }
+        public int Add(object item, bool isChecked) { return Add(item, isChecked ? CheckState.Checked : CheckState.Unchecked); }
+        public int Add(object item, CheckState state)
         {
-            if (item is CheckedListBoxItem c) { c.Owner = owner; return Base.Add(c, c.CheckState); }
-            return Base.Add(item);
+            if (item is CheckedListBoxItem c) { c.SetState(state); c.Owner = owner; }
+            owner.Silent = true;
+            try { return Base.Add(item, state); } finally { owner.Silent = false; }
         }
-        public int Add(object item, bool isChecked) { if (item is CheckedListBoxItem c) { c.Owner = owner; c.CheckState = isChecked ? CheckState.Checked : CheckState.Unchecked; } return Base.Add(item, isChecked); }
-        public int Add(object item, CheckState state) { if (item is CheckedListBoxItem c) { c.Owner = owner; c.CheckState = state; } return Base.Add(item, state); }
         public int Add(object value, string description) { return Add(new CheckedListBoxItem(value, description)); }
         public int Add(object value, string description, CheckState state, bool enabled) { return Add(new CheckedListBoxItem(value, description, state) { Enabled = enabled }); }
         public void AddRange(object[] items) { foreach (var i in items) Add(i); }
@@ -782,8 +789,11 @@ namespace DevExpress.XtraEditors
     }
 
     /// <summary>A checked list box; ItemCheck fires after the item's state has changed.</summary>
-    public class CheckedListBoxControl : CheckedListBox
+    public class CheckedListBoxControl : CheckedListBox, ISupportInitialize
     {
+        internal bool Silent { get { return silent; } set { silent = value; } }
+        public void BeginInit() { }
+        public void EndInit() { }
         bool silent;
         public CheckedListBoxControl() { IntegralHeight = false; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); Items = new CheckedListBoxItemCollection(this); }
         internal ObjectCollection BaseItems { get { return base.Items; } }

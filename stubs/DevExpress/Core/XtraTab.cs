@@ -3,6 +3,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
@@ -89,8 +90,10 @@ namespace DevExpress.XtraTab
     }
 
     /// <summary>A TabControl holding XtraTabPages; SelectedPageChanged and CloseButtonClick fire as the user acts.</summary>
-    public class XtraTabControl : TabControl
+    public class XtraTabControl : TabControl, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         XtraTabPage previous; ClosePageButtonShowMode closeMode; DefaultBoolean showHeader = DefaultBoolean.Default;
         public XtraTabControl() { TabPages = new XtraTabPageCollection(this); }
         internal TabPageCollection BaseTabPages { get { return base.TabPages; } }
