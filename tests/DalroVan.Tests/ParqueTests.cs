@@ -45,10 +45,10 @@ namespace DalroVan.Tests
             var parque = (Parque_Manager)Parque_Manager.Instance;
             DataTable dt = parque.getParqueProvincias(Filtros(modelo, "No", "Si"));
 
-            var porProvincia = dt.Rows.Cast<DataRow>().ToDictionary(r => Convert.ToString(r["IdProv"]), r => Convert.ToInt32(r["Parque"]));
+            var porProvincia = dt.Rows.Cast<DataRow>().ToDictionary(r => Convert.ToInt32(r["IdProv"]), r => Convert.ToInt32(r["Parque"]));
             Assert.Equal(2, porProvincia.Count);
-            Assert.Equal(2, porProvincia["28"]);
-            Assert.Equal(1, porProvincia["08"]);
+            Assert.Equal(2, porProvincia[28]);
+            Assert.Equal(1, porProvincia[8]);
         }
 
         [Fact]
