@@ -156,36 +156,9 @@ CREATE TABLE dbo.[DATOS] (
     [CAMBIO] nvarchar(255) NULL
 );
 
-CREATE TABLE dbo.[DiasLaborables] (
-    [AÑO] int NULL,
-    [MES] int NULL,
-    [DIA] nvarchar(255) NULL,
-    [LABORABLE] int NULL,
-    [PROVINCIA] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[DiasLaborablesPais] (
-    [AÑO] int NULL,
-    [MES] int NULL,
-    [LABORABLE] nvarchar(255) NULL,
-    [PAIS] nvarchar(255) NULL,
-    [DIA] nvarchar(255) NULL,
-    [Fecha] datetime NULL,
-    [diasemana] nvarchar(255) NULL
-);
-
 CREATE TABLE dbo.[edadusado] (
     [idmes] nvarchar(255) NULL,
     [meses] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[GIS_usrPaletas] (
-    [Paleta_1] nvarchar(255) NULL,
-    [Paleta_2] nvarchar(255) NULL,
-    [Paleta_3] nvarchar(255) NULL,
-    [Paleta_Custom] nvarchar(255) NULL,
-    [iduser] nvarchar(255) NULL,
-    [password] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[matrix] (
@@ -301,11 +274,6 @@ CREATE TABLE dbo.[SUBSEG_SEGMENTACIONES] (
     [ID_SEG] int NULL,
     [N] nvarchar(255) NULL,
     [NOMBRE] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[TABLES] (
-    [TABLE_NAME] nvarchar(255) NULL,
-    [TABLE_SCHEMA] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[Asignacion_Ventas] (

@@ -175,6 +175,14 @@ sealed class Translator
     {
         switch (t)
         {
+            case NamedTableReference isv when isv.SchemaObject.SchemaIdentifier?.Value.Equals("INFORMATION_SCHEMA", StringComparison.OrdinalIgnoreCase) == true
+                                              && isv.SchemaObject.BaseIdentifier.Value.Equals("TABLES", StringComparison.OrdinalIgnoreCase):
+            {
+                // the tables of the database, from SQLite's catalogue
+                string db = _s.Engine.ResolveDatabase(DatabaseOf(isv.SchemaObject));
+                return $"(SELECT {Lit(_s.Engine.DisplayName(db))} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, substr(name, {db.Length + 2}) AS TABLE_NAME, 'BASE TABLE' AS TABLE_TYPE " +
+                       $"FROM main.sqlite_master WHERE type = 'table' AND substr(name, 1, {db.Length + 1}) = {Lit(db + ".")}) AS " + Q(isv.Alias?.Value ?? "TABLES");
+            }
             case NamedTableReference nt:
             {
                 string alias = nt.Alias?.Value ?? nt.SchemaObject.BaseIdentifier.Value;
