@@ -684,3 +684,6 @@ CREATE TABLE dbo.[DiasLaborables] (
     [DIA] int NULL,
     [LABORABLE] int NULL
 );
+
+-- 001 RedesDAO.getRedModificada_Valvivia: the statements of the modified Valvivia network report, in order.
+CREATE TABLE dbo.Valvivia_sql_PRISMA (Orden int NULL, Sql_string nvarchar(max) NULL);
