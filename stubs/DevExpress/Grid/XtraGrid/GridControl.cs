@@ -26,7 +26,7 @@ namespace DevExpress.XtraGrid
         public bool Visible { get; set; }
     }
 
-    public class GridControl : UserControl, ISupportInitialize
+    public class GridControl : DevExpress.XtraEditors.Container.EditorContainer, ISupportInitialize
     {
         internal readonly DataGridView Table;
         internal readonly Label Caption;
@@ -86,10 +86,7 @@ namespace DevExpress.XtraGrid
 
         public ViewCollection ViewCollection { get; } = new ViewCollection();
         public event KeyEventHandler ProcessGridKey;
-        public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
-        public object MenuManager { get; set; }
         public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
-        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public bool UseEmbeddedNavigator { get; set; }
 
         public void BeginInit() { updating++; }

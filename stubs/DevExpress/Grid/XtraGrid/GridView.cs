@@ -68,6 +68,16 @@ namespace DevExpress.XtraGrid.Views.Grid
     {
         public EditFormModifiedAction ActionOnModifiedRowChange { get; set; }
         public DefaultBoolean ShowOnDoubleClick { get; set; }
+        public DefaultBoolean ShowOnEnterKey { get; set; }
+        public DefaultBoolean ShowOnF2Key { get; set; }
+        public string FormCaptionFormat { get; set; }
+        public int EditFormColumnCount { get; set; } = 3;
+        public int PopupEditFormWidth { get; set; }
+    }
+
+    public class GridOptionsDetail
+    {
+        public bool EnableMasterViewMode { get; set; } = true;
     }
 
     public class GridView : ColumnView
@@ -77,6 +87,7 @@ namespace DevExpress.XtraGrid.Views.Grid
 
         public GridOptionsView OptionsView { get; } = new GridOptionsView();
         public GridOptionsEditForm OptionsEditForm { get; } = new GridOptionsEditForm();
+        public GridOptionsDetail OptionsDetail { get; } = new GridOptionsDetail();
         public GridViewAppearances Appearance { get; } = new GridViewAppearances();
         public DrawFocusRectStyle FocusRectStyle { get; set; }
         public ScrollVisibility HorzScrollVisibility { get; set; }
@@ -370,5 +381,94 @@ namespace DevExpress.XtraGrid.Views.BandedGrid.ViewInfo
         /// <summary>Band headers are drawn in the column header line here, so a header hit is a band-panel hit.</summary>
         public bool InBandPanel { get { return Band != null; } }
         public bool InBand { get { return Band != null; } }
+    }
+}
+
+namespace DevExpress.XtraGrid.Columns
+{
+    public class TileViewColumn : GridColumn { }
+}
+
+namespace DevExpress.XtraGrid.Views.Tile
+{
+    using DevExpress.XtraEditors;
+    using DevExpress.XtraGrid.Views.Tile.ViewInfo;
+
+    public class TileViewItemElementAppearances
+    {
+        public AppearanceObject Normal { get; } = new AppearanceObject();
+        public AppearanceObject Hovered { get; } = new AppearanceObject();
+        public AppearanceObject Pressed { get; } = new AppearanceObject();
+        public AppearanceObject Selected { get; } = new AppearanceObject();
+    }
+
+    /// <summary>An element of the tile template: shows the value of its column.</summary>
+    public class TileViewItemElement
+    {
+        public GridColumn Column { get; set; }
+        public string Text { get; set; }
+        public TileViewItemElementAppearances Appearance { get; } = new TileViewItemElementAppearances();
+        public DefaultBoolean AnimateTransition { get; set; }
+        public int Height { get; set; }
+        public int Width { get; set; }
+        public int MaxWidth { get; set; }
+        public int ImageToTextIndent { get; set; }
+        public bool StretchHorizontal { get; set; }
+        public bool StretchVertical { get; set; }
+        public TileItemContentAlignment TextAlignment { get; set; }
+        public Point TextLocation { get; set; }
+    }
+
+    public class TileViewItemElementCollection : List<TileViewItemElement> { }
+
+    public class TileViewOptionsTiles
+    {
+        public bool AllowItemHover { get; set; }
+        public int ColumnCount { get; set; }
+        public int RowCount { get; set; }
+        public int IndentBetweenItems { get; set; }
+        public HorzAlignment HorizontalContentAlignment { get; set; }
+        public Padding ItemPadding { get; set; }
+        public Size ItemSize { get; set; }
+        public Orientation Orientation { get; set; }
+        public Padding Padding { get; set; }
+        public bool ShowGroupText { get; set; } = true;
+    }
+
+    /// <summary>A view that shows each row as a tile: here a row of the grid with the template's column values.</summary>
+    public class TileView : ColumnView
+    {
+        public TileViewOptionsTiles OptionsTiles { get; } = new TileViewOptionsTiles();
+        public ColumnViewOptionsView OptionsView { get; } = new ColumnViewOptionsView();
+        public TileViewItemElementCollection TileTemplate { get; } = new TileViewItemElementCollection();
+        public bool AnimateArrival { get; set; }
+        internal override bool ShowHeaders { get { return false; } }
+        internal override bool AutoWidth { get { return true; } }
+
+        public TileViewHitInfo CalcHitInfo(Point pt)
+        {
+            var h = new TileViewHitInfo();
+            var t = GridControl?.Table;
+            if (t == null) return h;
+            var ht = t.HitTest(pt.X, pt.Y);
+            if (ht.Type == DataGridViewHitTestType.Cell && ht.RowIndex >= 0 && ht.RowIndex < RowCount)
+            {
+                h.RowHandle = ht.RowIndex;
+                var el = TileTemplate.FirstOrDefault(e => e.Column != null);
+                var col = el?.Column ?? VisibleColumns.FirstOrDefault();
+                h.Item = new TileItem { Text = Convert.ToString(GetRowCellValue(ht.RowIndex, col)) };
+            }
+            return h;
+        }
+    }
+}
+
+namespace DevExpress.XtraGrid.Views.Tile.ViewInfo
+{
+    public class TileViewHitInfo
+    {
+        public int RowHandle { get; internal set; } = DevExpress.XtraGrid.Views.Base.ColumnView.InvalidRowHandle;
+        public DevExpress.XtraEditors.TileItem Item { get; internal set; }
+        public bool InItem { get { return Item != null; } }
     }
 }

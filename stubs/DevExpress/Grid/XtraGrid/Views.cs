@@ -91,8 +91,8 @@ namespace DevExpress.XtraGrid.Views.Base
     {
         public bool Editable { get; set; } = true;
         public bool ReadOnly { get; set; }
-        public bool AllowAddRows { get; set; }
-        public bool AllowDeleteRows { get; set; }
+        public DefaultBoolean AllowAddRows { get; set; } = DefaultBoolean.Default;
+        public DefaultBoolean AllowDeleteRows { get; set; } = DefaultBoolean.Default;
         public EditorShowMode EditorShowMode { get; set; }
         public bool AutoPopulateColumns { get; set; } = true;
         public bool AutoSelectAllInEditor { get; set; } = true;
@@ -111,10 +111,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool EnableAppearanceOddRow { get; set; }
         public bool ShowViewCaption { get; set; }
         public bool ShowAutoFilterRow { get; set; }
-        public bool ShowHorizontalLines { get; set; } = true;
-        public bool ShowVerticalLines { get; set; } = true;
-        public DefaultBoolean ShowHorzLines { get; set; }
-        public DefaultBoolean ShowVertLines { get; set; }
+        public DefaultBoolean ShowHorizontalLines { get; set; } = DefaultBoolean.Default;
+        public DefaultBoolean ShowVerticalLines { get; set; } = DefaultBoolean.Default;
         public bool AllowCellMerge { get; set; }
         public bool RowAutoHeight { get; set; }
         public bool ShowPreview { get; set; }
@@ -135,9 +133,8 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool EnableAppearanceHideSelection { get; set; } = true;
         public bool UseIndicatorForSelection { get; set; } = true;
         public DefaultBoolean ShowCheckBoxSelectorInColumnHeader { get; set; }
-        public bool ShowCheckBoxSelectorInGroupRow { get; set; }
-        public bool ShowCheckBoxSelectorInPrintExport { get; set; }
-        public DefaultBoolean ShowCheckBoxSelectorInPrintExportDefault { get; set; }
+        public DefaultBoolean ShowCheckBoxSelectorInGroupRow { get; set; }
+        public DefaultBoolean ShowCheckBoxSelectorInPrintExport { get; set; }
     }
 
     public class ColumnViewOptionsCustomization
@@ -694,7 +691,7 @@ namespace DevExpress.XtraGrid.Views.Base
             t.CurrentCellDirtyStateChanged += (s, e) => { if (t.CurrentCell is DataGridViewCheckBoxCell) t.CommitEdit(DataGridViewDataErrorContexts.Commit); };
             t.RowValidated += (s, e) => { if (GridControl?.MainView == this && !building && e.RowIndex >= 0 && e.RowIndex < RowCount) RowUpdated?.Invoke(this, new RowObjectEventArgs(e.RowIndex, GetRow(e.RowIndex))); };
             t.DataError += (s, e) => { e.ThrowException = false; };
-            t.Click += (s, e) => { if (GridControl?.MainView == this) RaiseClick(e); };
+            t.Click += (s, e) => { if (GridControl?.MainView == this) RaiseClick(e as MouseEventArgs ?? new MouseEventArgs(Control.MouseButtons, 1, t.PointToClient(Control.MousePosition).X, t.PointToClient(Control.MousePosition).Y, 0)); };
             t.DoubleClick += (s, e) => { if (GridControl?.MainView == this) RaiseDoubleClick(e); };
             t.MouseDown += (s, e) => { if (GridControl?.MainView == this) RaiseMouseDown(e); };
             t.MouseUp += (s, e) => { if (GridControl?.MainView == this) RaiseMouseUp(e); };

@@ -171,6 +171,8 @@ namespace DevExpress.XtraPivotGrid
                 Func<Header, decimal> key = c => ToDecimal(fields == RowFields ? Summary(c, ColumnRoot, by) : Summary(RowRoot, c, by));
                 sorted = desc ? h.Children.OrderByDescending(key) : h.Children.OrderBy(key);
             }
+            else if (f.SortMode == PivotSortMode.None)
+                sorted = h.Children;
             else
             {
                 var cmp = Comparer<object>.Create(CompareValues);

@@ -248,6 +248,7 @@ namespace DevExpress.XtraPivotGrid
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public object MenuManager { get; set; }
+        public object HeaderImages { get; set; }
         public string Prefilter { get; set; }
 
         public object DataSource

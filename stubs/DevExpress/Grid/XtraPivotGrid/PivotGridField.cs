@@ -19,6 +19,7 @@ namespace DevExpress.XtraPivotGrid
     [Flags] public enum PivotGridAllowedAreas { None = 0, RowArea = 1, ColumnArea = 2, FilterArea = 4, DataArea = 8, All = 15 }
     public enum PivotGroupInterval { Default, Date, DateDay, DateDayOfWeek, DateDayOfYear, DateWeekOfMonth, DateWeekOfYear, DateMonth, DateQuarter, DateYear, YearAge, MonthAge, WeekAge, DayAge, Alphabetical, Numeric, Hour, Custom }
     public enum PivotSortOrder { Ascending, Descending }
+    public enum PivotSortMode { Default, Value, DisplayText, Custom, Key, ID, None }
     public enum PivotSortBySummaryOrder { Default, Ascending, Descending }
     public enum PivotTotalsVisibility { AutomaticTotals, CustomTotals, None }
     public enum PivotRowTotalsLocation { Near, Far, Tree }
@@ -55,6 +56,11 @@ namespace DevExpress.XtraPivotGrid
         public AppearanceObject ValueTotal { get; } = new AppearanceObject();
         public AppearanceObject ValueGrandTotal { get; } = new AppearanceObject();
         public AppearanceObject Header { get; } = new AppearanceObject();
+    }
+
+    public class PivotGridFieldOptionsFilter
+    {
+        public ExcelFilterNumericValuesTabFilterType PopupExcelFilterNumericValuesTabFilterType { get; set; }
     }
 
     public class PivotGridFieldOptionsView
@@ -155,9 +161,15 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridFieldAppearances Appearance { get; } = new PivotGridFieldAppearances();
         public PivotGridFieldOptions Options { get; } = new PivotGridFieldOptions();
         public PivotGridFieldOptionsView OptionsView { get; } = new PivotGridFieldOptionsView();
+        public PivotGridFieldOptionsFilter OptionsFilter { get; } = new PivotGridFieldOptionsFilter();
         public PivotGridFieldFilterValues FilterValues { get; } = new PivotGridFieldFilterValues();
         public RepositoryItem FieldEdit { get; set; }
         public int Width { get; set; } = 100;
+        public int ImageIndex { get; set; } = -1;
+        PivotSortMode sortMode;
+        /// <summary>None keeps the values in the order the rows give them; the other modes sort them.</summary>
+        public PivotSortMode SortMode { get { return sortMode; } set { sortMode = value; Changed(); } }
+        public string HeaderDisplayText { get { return ToString(); } }
         public int MinWidth { get; set; }
         public object Tag { get; set; }
         public string DisplayFolder { get; set; }
