@@ -223,6 +223,7 @@ namespace DevExpress.Utils
         public void ShowHint(string text, Point location) { var f = Form.ActiveForm; if (f != null) tip.Show(text, f, f.PointToClient(location), 3000); }
         public void ShowHint(string text, string title, Control control) { tip.ToolTipTitle = title; tip.Show(text, control, 3000); }
         public void ShowHint(string text) { ShowHint(text, Cursor.Position); }
+        public void ShowHint(string text, string title) { tip.ToolTipTitle = title; ShowHint(text, Cursor.Position); }
         public void ShowHint(ToolTipControllerShowEventArgs args) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", Cursor.Position); }
         public void ShowHint(ToolTipControllerShowEventArgs args, Point location) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", location); }
         public void HideHint() { var f = Form.ActiveForm; if (f != null) tip.Hide(f); }

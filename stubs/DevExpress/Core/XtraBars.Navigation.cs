@@ -14,8 +14,7 @@ using DevExpress.XtraEditors;
 
 namespace DevExpress.Utils.Animation
 {
-    public class Transition { }
-    public class Dissolve : Transition { }
+    public enum Transitions { Fade, Push, Shape, SlideFade, Cover, Comb, Dissolve, Clock }
 }
 
 namespace DevExpress.XtraBars.Navigation
@@ -271,7 +270,7 @@ namespace DevExpress.XtraBars.Navigation
         public NavigationPageCollection Pages { get; } = new NavigationPageCollection();
         public PageProperties PageProperties { get; } = new PageProperties();
         public DefaultBoolean AllowTransitionAnimation { get; set; }
-        public DevExpress.Utils.Animation.Transition TransitionType { get; set; }
+        public DevExpress.Utils.Animation.Transitions TransitionType { get; set; }
         public Size RegularSize { get; set; }
         public NavigationPaneState State { get; set; }
         public NavigationPaneButtonAppearance AppearanceButton { get; } = new NavigationPaneButtonAppearance();

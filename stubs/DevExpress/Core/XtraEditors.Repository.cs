@@ -363,7 +363,7 @@ namespace DevExpress.XtraEditors.Repository
     public class RepositoryItemDateEdit : RepositoryItemPopupBase
     {
         public RepositoryItemTimeEdit CalendarTimeProperties { get; } = new RepositoryItemTimeEdit();
-        public object CalendarView { get; set; }
+        public CalendarView CalendarView { get; set; }
         public DefaultBoolean VistaDisplayMode { get; set; }
         public DefaultBoolean VistaEditTime { get; set; }
         public object ButtonsStyle { get; set; }
@@ -374,6 +374,7 @@ namespace DevExpress.XtraEditors.Repository
     }
 
     public enum TimeEditStyle { SpinButtons, TouchUI }
+    public enum CalendarView { Default, Classic, Vista, TouchUI, Fluent }
 
     public class RepositoryItemTimeEdit : RepositoryItemButtonEdit
     {

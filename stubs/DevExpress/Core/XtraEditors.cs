@@ -792,6 +792,9 @@ namespace DevExpress.XtraEditors
     public class CheckedListBoxControl : CheckedListBox, ISupportInitialize
     {
         internal bool Silent { get { return silent; } set { silent = value; } }
+        SelectionMode selectionMode = SelectionMode.One;
+        /// <summary>Kept as set; the Windows Forms checked list box itself selects one item at a time.</summary>
+        public new SelectionMode SelectionMode { get { return selectionMode; } set { selectionMode = value; base.SelectionMode = value == SelectionMode.None ? SelectionMode.None : SelectionMode.One; } }
         public void BeginInit() { }
         public void EndInit() { }
         bool silent;
