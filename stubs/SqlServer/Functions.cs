@@ -47,6 +47,23 @@ static class Functions
         return Values.ToDouble(a) - Values.ToDouble(b);
     }
 
+    // binary values in arithmetic are read as big-endian integers, as SQL Server converts them
+    static object FromBinary(object v) => v is byte[] b ? b.TakeLast(8).Aggregate(0L, (acc, x) => (acc << 8) | x) : v;
+
+    static object Mod(object a, object b)
+    {
+        a = FromBinary(a); b = FromBinary(b);
+        if (a == null || b == null) return null;
+        if (a is string) a = Num((string)a);
+        if (b is string) b = Num((string)b);
+        if (a is long la && b is long lb)
+        {
+            if (lb == 0) throw new SqlError(8134, "Divide by zero error encountered.");
+            return la % lb;
+        }
+        return Values.ToDouble(a) % Values.ToDouble(b);
+    }
+
     static object Div(object a, object b)
     {
         if (a == null || b == null) return null;
@@ -290,6 +307,7 @@ static class Functions
         c.CreateFunction<object, object, object>("tsql_add", Add, true);
         c.CreateFunction<object, object, object>("tsql_sub", Sub, true);
         c.CreateFunction<object, object, object>("tsql_div", Div, true);
+        c.CreateFunction<object, object, object>("tsql_mod", Mod, true);
         c.CreateFunction("tsql_getdate", () => Values.DateToText(DateTime.Now), false);
         c.CreateFunction("tsql_getutcdate", () => Values.DateToText(DateTime.UtcNow), false);
         c.CreateFunction<string, object, object, object>("tsql_dateadd", DateAdd, true);
@@ -337,9 +355,9 @@ static class Functions
         c.CreateFunction<object, long, long, object>("tsql_round", Round, true);
         c.CreateFunction<object, object>("tsql_floor", v => v == null ? null : v is long ? v : Math.Floor(Values.ToDouble(v)), true);
         c.CreateFunction<object, object>("tsql_ceiling", v => v == null ? null : v is long ? v : Math.Ceiling(Values.ToDouble(v)), true);
-        c.CreateFunction<object, object>("tsql_abs", v => v == null ? null : v is long l ? Math.Abs(l) : Math.Abs(Values.ToDouble(v)), true);
-        c.CreateFunction<object, object>("tsql_sign", v => v == null ? null : v is long l ? (long)Math.Sign(l) : (double)Math.Sign(Values.ToDouble(v)), true);
-        c.CreateFunction<object, object, object>("tsql_power", (a, b) => a == null || b == null ? null : a is long la && b is long lb && lb >= 0 ? (long)Math.Pow(la, lb) : Math.Pow(Values.ToDouble(a), Values.ToDouble(b)), true);
+        c.CreateFunction<object, object>("tsql_abs", v => { v = FromBinary(v); return v == null ? null : v is long l ? (object)Math.Abs(l) : Math.Abs(Values.ToDouble(v)); }, true);
+        c.CreateFunction<object, object>("tsql_sign", v => v == null ? null : v is long l ? (object)(long)Math.Sign(l) : (double)Math.Sign(Values.ToDouble(v)), true);
+        c.CreateFunction<object, object, object>("tsql_power", (a, b) => a == null || b == null ? null : a is long la && b is long lb && lb >= 0 ? (object)(long)Math.Pow(la, lb) : Math.Pow(Values.ToDouble(a), Values.ToDouble(b)), true);
         c.CreateFunction<object, object>("tsql_square", v => v == null ? null : Math.Pow(Values.ToDouble(v), 2), true);
         c.CreateFunction<object, object>("tsql_sqrt", v => v == null ? null : Math.Sqrt(Values.ToDouble(v)), true);
         c.CreateFunction<object, object>("tsql_exp", v => v == null ? null : Math.Exp(Values.ToDouble(v)), true);

@@ -367,7 +367,7 @@ sealed class Translator
                     case BinaryExpressionType.Subtract: return "tsql_sub(" + l + ", " + r + ")";
                     case BinaryExpressionType.Multiply: return "(" + l + " * " + r + ")";
                     case BinaryExpressionType.Divide: return "tsql_div(" + l + ", " + r + ")";
-                    case BinaryExpressionType.Modulo: return "(" + l + " % " + r + ")";
+                    case BinaryExpressionType.Modulo: return "tsql_mod(" + l + ", " + r + ")";
                     case BinaryExpressionType.BitwiseAnd: return "(" + l + " & " + r + ")";
                     case BinaryExpressionType.BitwiseOr: return "(" + l + " | " + r + ")";
                 }

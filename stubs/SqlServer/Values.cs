@@ -156,7 +156,16 @@ static class Values
             }
             case "uniqueidentifier": case "geometry": case "geography": case "xml": return ToText(v);
             case "varbinary": case "binary": case "image":
-                return v is byte[] ? v : System.Text.Encoding.Unicode.GetBytes(ToText(v));
+            {
+                byte[] b = v switch
+                {
+                    byte[] raw => raw,
+                    long l => BitConverter.GetBytes(l).Reverse().ToArray(),
+                    string g when Guid.TryParse(g, out var guid) => guid.ToByteArray(),
+                    _ => System.Text.Encoding.Unicode.GetBytes(ToText(v))
+                };
+                return len > 0 && b.Length > len ? b.Take(len).ToArray() : b;
+            }
         }
         throw new SqlError(243, $"Type {type} is not a defined system type.");
     }
