@@ -67,18 +67,18 @@ Partial Public Class MapaAreasManagerManager
     Public Sub Colorear(tramosColores As List(Of Tuple(Of Single, Single, Color))) Implements IColoreable.Colorear
         _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(tramosColores)
     End Sub
-    Public Sub RemoverColores() Implements IColoreable.RemoverColores
+    Public Overloads Sub RemoverColores() Implements IColoreable.RemoverColores
         RemoverColores(Me.CapaMapa.VectorItemsLayer)
     End Sub
 
     ''' <summary>
     ''' Passes "IdArma" to the base overload as the layer key attribute.
     ''' </summary>
-    Public Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
         Return ObtenerDatosSinTerritorio(layer, "IdArma", tablaDato, claveDato)
     End Function
 
-    Public Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
         Return ObtenerTerritoriosSinDato(layer, "IdArma", tablaDato, claveDato)
     End Function
 

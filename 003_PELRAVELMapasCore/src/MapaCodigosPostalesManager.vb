@@ -81,11 +81,11 @@ Public Class MapaCodigosPostalesManager
 
 
             If colorize IsNot Nothing Then
-                CType(_CapaActual.VectorItemsLayer, DevExpress.XtraMap.VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
+                CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
             Else
                 ' Without colorize the colorizer is cleared, whereas concessions get a
                 ' DefaultColorizer.
-                CType(_CapaActual.VectorItemsLayer, DevExpress.XtraMap.VectorItemsLayerBase).Colorizer = Nothing
+                CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = Nothing
             End If
 
         End If
@@ -147,14 +147,14 @@ Public Class MapaCodigosPostalesManager
         RemoverColores(CapaMapa.VectorItemsLayer)
     End Sub
 
-    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
 
         ' Same key attribute as Colorear, so the lookups match the coloured items.
         Return ObtenerDatosSinTerritorio(layer, "COD_POSTAL", tablaDato, claveDato)
 
     End Function
 
-    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
 
 
         Return ObtenerTerritoriosSinDato(layer, "COD_POSTAL", tablaDato, claveDato)

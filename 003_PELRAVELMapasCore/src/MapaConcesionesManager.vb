@@ -58,11 +58,11 @@ Public Class MapaConcesionesManager
 
         _CapaActual = New CapaConcesiones(Data)
         If colorize IsNot Nothing Then
-            CType(_CapaActual.VectorItemsLayer, DevExpress.XtraMap.VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
+            CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
         Else
             ' Without colorize the layer still gets a DefaultColorizer; the factory clears it
             ' afterwards in BOUNDARY mode.
-            CType(_CapaActual.VectorItemsLayer, DevExpress.XtraMap.VectorItemsLayerBase).Colorizer = New DefaultColorizer()
+            CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New DefaultColorizer()
         End If
 
     End Sub
@@ -102,14 +102,14 @@ Public Class MapaConcesionesManager
         RemoverColores(CapaMapa.VectorItemsLayer)
     End Sub
 
-    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
 
         ' "IdConcesion" is the item attribute used to match territories with table rows.
         Return ObtenerDatosSinTerritorio(layer, "IdConcesion", tablaDato, claveDato)
 
     End Function
 
-    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As DataTable, claveDato As String) As List(Of String)
 
 
         Return ObtenerTerritoriosSinDato(layer, "IdConcesion", tablaDato, claveDato)

@@ -53,18 +53,18 @@ Public Class MapaMunicipiosManager
         End Try
     End Sub
 
-    Public Sub RemoverColores() Implements IColoreable.RemoverColores
+    Public Overloads Sub RemoverColores() Implements IColoreable.RemoverColores
         RemoverColores(CapaMapa.VectorItemsLayer)
     End Sub
 
     ''' <summary>
     ''' Compares the claveDato column of tablaDato against each item's "CODINE" value.
     ''' </summary>
-    Public Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         Return ObtenerDatosSinTerritorio(layer, "CODINE", tablaDato, claveDato)
     End Function
 
-    Public Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         Return ObtenerTerritoriosSinDato(layer, "CODINE", tablaDato, claveDato)
     End Function
 

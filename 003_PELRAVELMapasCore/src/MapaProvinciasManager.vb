@@ -56,15 +56,15 @@ Public Class MapaProvinciasManager
         End Try
     End Sub
 
-    Public Sub RemoverColores() Implements IColoreable.RemoverColores
+    Public Overloads Sub RemoverColores() Implements IColoreable.RemoverColores
         RemoverColores(CapaMapa.VectorItemsLayer)
     End Sub
 
-    Public Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         Return ObtenerDatosSinTerritorio(layer, "CODPROV", tablaDato, claveDato)
     End Function
 
-    Public Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         Return ObtenerTerritoriosSinDato(layer, "CODPROV", tablaDato, claveDato)
     End Function
 

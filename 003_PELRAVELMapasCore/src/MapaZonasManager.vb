@@ -54,16 +54,16 @@ Public Class MapaZonasManager
         _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(tramosColores)
     End Sub
 
-    Public Sub RemoverColores() Implements IColoreable.RemoverColores
+    Public Overloads Sub RemoverColores() Implements IColoreable.RemoverColores
         RemoverColores(CapaMapa.VectorItemsLayer)
     End Sub
 
-    Public Function ObtenerDatosSinTerritorio(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerDatosSinTerritorio(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         ' Items and rows are matched on "IdZona".
         Return ObtenerDatosSinTerritorio(layer, "IdZona", tablaDato, claveDato)
     End Function
 
-    Public Function ObtenerTerritoriosSinDato(ByRef layer As DevExpress.XtraMap.VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
+    Public Overloads Function ObtenerTerritoriosSinDato(ByRef layer As VectorItemsLayerBase, tablaDato As System.Data.DataTable, claveDato As String) As List(Of String)
         Return ObtenerTerritoriosSinDato(layer, "IdZona", tablaDato, claveDato)
     End Function
 End Class
