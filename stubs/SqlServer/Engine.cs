@@ -54,12 +54,30 @@ sealed class Engine
             foreach (var d in columnDefs)
             {
                 int sp = d.IndexOf(' ');
+                if (sp > 0 && d.StartsWith("\"")) LearnType(d.Substring(1, d.IndexOf('"', 1) - 1), d.Substring(d.IndexOf('"', 1) + 2));
                 if (sp > 0 && d.Substring(sp + 1).StartsWith("date", StringComparison.OrdinalIgnoreCase) || d.Contains(" datetime") || d.Contains(" smalldatetime"))
                     _dateColumns.Add(d.Substring(0, sp).Trim('"'));
             }
     }
 
     public void Forget(string phys) { }
+
+    // declared T-SQL type of a column name, where every table that has a column of that name agrees on it
+    readonly Dictionary<string, string> _columnTypes = new(StringComparer.OrdinalIgnoreCase);
+
+    void LearnType(string column, string storageType)
+    {
+        string t = storageType.StartsWith("integer", StringComparison.OrdinalIgnoreCase) ? "int" : Values.FromStorageName(storageType.Split(' ')[0]);
+        string b = Values.SplitType(t).Item1;
+        if (b is "nvarchar" or "varchar" or "nchar" or "char") t = "nvarchar(4000)";
+        if (_columnTypes.TryGetValue(column, out var old) && old != t) t = "";
+        _columnTypes[column] = t;
+    }
+
+    public string ColumnType(string column)
+    {
+        lock (_dateColumns) return _columnTypes.TryGetValue(Translator.Fold(column), out var t) && t.Length > 0 ? t : null;
+    }
 
     public bool IsDateColumn(string column) { lock (_dateColumns) return _dateColumns.Contains(column); }
 }

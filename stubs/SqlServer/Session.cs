@@ -502,7 +502,11 @@ sealed class Session : IDisposable
         ResultColumn c = null;
         bool generic = decl is "INTEGER" or "REAL" or "TEXT" or "BLOB" or "" or null;
         if (!generic) c = Values.ColumnFor(decl, name);
-        if (c == null && hint != null && hint != "varchar(8000)") c = Values.ColumnFor(hint, name);
+        if (c == null && hint != null && hint != "varchar(8000)")
+        {
+            c = Values.ColumnFor(hint, name);
+            if (c != null && !rows.All(r => Fits(r[i], c.Kind))) c = null;
+        }
         if (c != null)
         {
             if (c.Kind == ColKind.NVarChar && rows.Any(r => r[i] != null && Values.ToText(r[i]).Length * 2 > c.MaxBytes)) c.Kind = ColKind.NVarCharMax;
@@ -517,6 +521,16 @@ sealed class Session : IDisposable
         int max = vals.Max(v => Values.ToText(v).Length);
         return max > 4000 ? new ResultColumn { Name = name, Kind = ColKind.NVarCharMax } : new ResultColumn { Name = name, Kind = ColKind.NVarChar, MaxBytes = 8000 };
     }
+
+    // a value that a column of the hinted kind can carry
+    static bool Fits(object v, ColKind k) => v == null || k switch
+    {
+        ColKind.Int or ColKind.SmallInt or ColKind.TinyInt or ColKind.BigInt or ColKind.Bit => v is long || v is double d && d == Math.Floor(d),
+        ColKind.Float or ColKind.Real or ColKind.Decimal or ColKind.Money => v is long || v is double,
+        ColKind.DateTime => v is string s && Values.TryParseDate(s, 0, out _),
+        ColKind.VarBinary or ColKind.VarBinaryMax => v is byte[],
+        _ => v is not byte[]
+    };
 
     void RunSelectInto(SelectStatement ss, Translator tr)
     {
@@ -636,6 +650,9 @@ sealed class Session : IDisposable
         if (original is NullLiteral || original is IntegerLiteral && !t.StartsWith("datetime")) return expr;
         if (t.StartsWith("datetime") || t.StartsWith("date") || t.StartsWith("smalldatetime")) return "tsql_convert('datetime', " + expr + ", 0)";
         if (t.StartsWith("bit")) return "tsql_convert('bit', " + expr + ", 0)";
+        // numbers are checked and converted as SQL Server converts them on the way in
+        if (t == "int" || t == "bigint" || t == "smallint" || t == "tinyint") return original is IntegerLiteral ? expr : "tsql_convert('int', " + expr + ", 0)";
+        if (t == "float" || t == "real" || t.StartsWith("decimal") || t.StartsWith("money")) return original is IntegerLiteral or NumericLiteral or RealLiteral ? expr : "tsql_convert('float', " + expr + ", 0)";
         return expr;
     }
 

@@ -528,6 +528,8 @@ sealed class Translator
             case TryConvertCall tcv: return TypeName(tcv.DataType);
             case ParenthesisExpression p: return TypeHint(p.Expression);
             case StringLiteral: return "varchar(8000)";
+            case NumericLiteral nl: return "decimal(38," + (nl.Value.Contains('.') ? nl.Value.Length - nl.Value.IndexOf('.') - 1 : 0) + ")";
+            case ColumnReferenceExpression cr when cr.MultiPartIdentifier != null: return _s.Engine.ColumnType(cr.MultiPartIdentifier.Identifiers.Last().Value);
             case IntegerLiteral: return "int";
             case VariableReference vr: return _s.VariableType(vr.Name);
             case ParameterlessCall pc when pc.ParameterlessCallType == ParameterlessCallType.CurrentTimestamp: return "datetime";
@@ -540,8 +542,16 @@ sealed class Translator
                         return "int";
                     case "count_big": return "bigint";
                     case "getdate": case "sysdatetime": case "getutcdate": case "dateadd": case "eomonth": case "datefromparts": return "datetime";
-                    case "isnull": case "max": case "min": case "coalesce": case "sum":
+                    case "isnull": case "max": case "min": case "coalesce":
                         return fc.Parameters.Count > 0 ? TypeHint(fc.Parameters[0]) : null;
+                    case "sum": case "avg":
+                    {
+                        // SUM of a bit is an error in SQL Server; of tinyint/smallint/int an int; of decimal a decimal(38,s)
+                        string h = fc.Parameters.Count > 0 ? TypeHint(fc.Parameters[0]) : null;
+                        if (h == null) return null;
+                        var (b, _, sc) = Values.SplitType(h);
+                        return b is "int" or "smallint" or "tinyint" ? "int" : b is "decimal" or "numeric" ? $"decimal(38,{sc})" : b is "bigint" or "float" or "real" or "money" ? b : null;
+                    }
                     case "datename": case "left": case "right": case "substring": case "replace": case "upper": case "lower": case "ltrim": case "rtrim":
                     case "str": case "concat": case "replicate": case "space": case "stuff": case "format": case "trim":
                         return "nvarchar(4000)";
