@@ -64,8 +64,11 @@ namespace DevExpress.XtraBars.Navigation
         public string Caption { get { return caption; } set { caption = value ?? ""; foreach (var s in Shown) s.Text = caption; } }
         public Image Glyph { get { return glyph; } set { glyph = value; foreach (var s in Shown) s.Image = value; } }
         public NavElementImageOptions ImageOptions { get; private set; }
-        public bool Enabled { get { return enabled; } set { enabled = value; foreach (var s in Shown) s.Enabled = value; } }
-        public bool Visible { get { return visible; } set { visible = value; foreach (var s in Shown) s.Visible = value; } }
+        public bool Enabled { get { return enabled; } set { enabled = value; ApplyState(); } }
+        public bool Visible { get { return visible; } set { visible = value; ApplyState(); } }
+        internal virtual bool ShownVisible { get { return visible; } }
+        internal virtual bool ShownEnabled { get { return enabled; } }
+        internal void ApplyState() { foreach (var s in Shown) { s.Visible = ShownVisible; s.Enabled = ShownEnabled; } }
         public NavButtonAlignment Alignment { get; set; }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
@@ -91,7 +94,7 @@ namespace DevExpress.XtraBars.Navigation
         }
         internal void Setup(ToolStripItem t)
         {
-            t.Text = caption; t.Name = Name; t.Image = glyph; t.Enabled = enabled; t.Visible = visible; t.Tag = this;
+            t.Text = caption; t.Name = Name; t.Image = glyph; t.Enabled = ShownEnabled; t.Visible = ShownVisible; t.Tag = this;
             t.DisplayStyle = glyph != null && caption.Length > 0 ? ToolStripItemDisplayStyle.ImageAndText : glyph != null ? ToolStripItemDisplayStyle.Image : ToolStripItemDisplayStyle.Text;
             t.TextImageRelation = TextImageRelation.ImageBeforeText;
             if (Alignment == NavButtonAlignment.Right) t.Alignment = ToolStripItemAlignment.Right;
@@ -103,7 +106,11 @@ namespace DevExpress.XtraBars.Navigation
 
     public class TileNavElement : NavElement
     {
+        public TileNavElement() { Tile.StateChanged += (s, e) => ApplyState(); }
+        /// <summary>The tile stands for the element in drop-downs: hiding or disabling it hides or disables the element there.</summary>
         public TileNavTile Tile { get; } = new TileNavTile();
+        internal override bool ShownVisible { get { return base.ShownVisible && Tile.Visible; } }
+        internal override bool ShownEnabled { get { return base.ShownEnabled && Tile.Enabled; } }
         public string TileText { get { return Tile.Text; } set { Tile.Text = value; } }
         public string GroupName { get; set; }
         public object OwnerCollection { get; set; }

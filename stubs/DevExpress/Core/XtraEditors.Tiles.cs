@@ -66,10 +66,12 @@ namespace DevExpress.XtraEditors
     public class TileItem : Component
     {
         public string Name { get; set; }
-        public string Text { get { return Elements.Count > 0 ? Elements[0].Text : ""; } set { if (Elements.Count == 0) Elements.Add(new TileItemElement()); Elements[0].Text = value; } }
+        bool visible = true, enabled = true;
+        internal event EventHandler StateChanged;
+        public string Text { get { return Elements.Count > 0 ? Elements[0].Text : ""; } set { if (Elements.Count == 0) Elements.Add(new TileItemElement()); Elements[0].Text = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
         public object Tag { get; set; }
-        public bool Visible { get; set; } = true;
-        public bool Enabled { get; set; } = true;
+        public bool Visible { get { return visible; } set { visible = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
+        public bool Enabled { get { return enabled; } set { enabled = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
         public bool Checked { get; set; }
         public TileItemSize ItemSize { get; set; }
         public TileItemElementCollection Elements { get; } = new TileItemElementCollection();
