@@ -1,5 +1,8 @@
 // Stand-in for Microsoft SQL Server: `dotnet SqlServer.dll <port> <schema folder>` listens on 127.0.0.1 and serves
-// the databases whose schema scripts (db/<database>.sql) it loads at start.
+// the databases whose schema scripts (db/<database>.sql, the file name is the database name) it loads at start,
+// fresh each start. TDS (Tds.cs) as Mono's System.Data.SqlClient speaks it; each batch is parsed by ScriptDom and
+// run on SQLite (Session.cs, Translator.cs, Functions.cs). What the program's SQL does not use is answered with
+// an error (102 and the like), never with made-up rows. SQLSTANDIN_DEBUG=1 logs each SELECT's SQLite text.
 using System.Net;
 using System.Net.Sockets;
 using SqlServerStandIn;
