@@ -307,15 +307,26 @@ namespace DevExpress.XtraBars
         static void SetHosted(Control c, object value)
         {
             if (c is CheckBox cb) cb.Checked = value is bool b && b;
-            else if (c is DateTimePicker d) { if (value is DateTime dt) d.Value = dt; }
+            else if (c is DevExpress.XtraEditors.DateEdit de) de.EditValue = value;
             else if (c is ComboBox combo) combo.SelectedItem = value;
             else c.Text = Convert.ToString(value);
         }
         internal override ToolStripItem Create(BarItemLink link, bool inMenu)
         {
             Control c;
-            if (Edit is RepositoryItemCheckEdit ce) { var cb = new CheckBox { Text = ce.Caption, Checked = editValue is bool b && b }; cb.CheckedChanged += (s, e) => { editValue = cb.Checked; EditValueChanged?.Invoke(this, EventArgs.Empty); }; c = cb; }
-            else if (Edit is RepositoryItemDateEdit) { var d = new DateTimePicker { Format = DateTimePickerFormat.Short }; if (editValue is DateTime dt) d.Value = dt; d.ValueChanged += (s, e) => { editValue = d.Value; EditValueChanged?.Invoke(this, EventArgs.Empty); }; c = d; }
+            if (Edit is RepositoryItemCheckEdit ce)
+            {
+                var cb = new DevExpress.XtraEditors.CheckEdit { Text = ce.Caption, Checked = editValue is bool b && b, BackColor = Color.Transparent };
+                cb.CheckedChanged += (s, e) => { editValue = cb.Checked; EditValueChanged?.Invoke(this, EventArgs.Empty); ce.RaiseEditValueChanged(cb); ce.RaiseCheckStateChanged(cb); };
+                c = cb;
+            }
+            else if (Edit is RepositoryItemDateEdit rd)
+            {
+                var d = new DevExpress.XtraEditors.DateEdit();
+                if (editValue is DateTime dt) d.DateTime = dt;
+                d.EditValueChanged += (s, e) => { editValue = d.EditValue; EditValueChanged?.Invoke(this, EventArgs.Empty); rd.RaiseEditValueChanged(d); };
+                c = d;
+            }
             else if (Edit is RepositoryItemComboBox rc)
             {
                 var combo = new ComboBox { DropDownStyle = rc.TextEditStyle == DevExpress.XtraEditors.Controls.TextEditStyles.Standard ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList };

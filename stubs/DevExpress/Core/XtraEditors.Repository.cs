@@ -241,9 +241,10 @@ namespace DevExpress.XtraEditors.Repository
         public bool NullValuePromptShowForEmptyValue { get; set; }
         char passwordChar;
         public char PasswordChar { get { return passwordChar; } set { passwordChar = value; OnChanged(); } }
-        public bool UseSystemPasswordChar { get; set; }
+        bool systemPassword; CharacterCasing casing;
+        public bool UseSystemPasswordChar { get { return systemPassword; } set { systemPassword = value; OnChanged(); } }
         public string NullText { get; set; } = "";
-        public CharacterCasing CharacterCasing { get; set; }
+        public CharacterCasing CharacterCasing { get { return casing; } set { casing = value; OnChanged(); } }
         public bool AllowNullInput { get; set; }
     }
 

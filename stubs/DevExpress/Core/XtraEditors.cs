@@ -276,6 +276,8 @@ namespace DevExpress.XtraEditors
             ReadOnly = properties.ReadOnly;
             if (properties.MaxLength > 0) MaxLength = properties.MaxLength;
             PasswordChar = properties.PasswordChar;
+            UseSystemPasswordChar = properties.UseSystemPasswordChar;
+            CharacterCasing = properties.CharacterCasing;
             base.BorderStyle = properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
         }
         public object EditValue
