@@ -3,6 +3,7 @@
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
+using DevExpress.XtraGrid;
 using System.ComponentModel;
 using System.Linq;
 using DevExpress.Data;
@@ -33,7 +34,7 @@ namespace DevExpress.XtraGrid.Columns
         bool visible;
         int visibleIndex = -1, width = 75;
 
-        public GridColumn() { }
+        public GridColumn() { Summary.Changed = Changed; }
         public ColumnView View { get; internal set; }
         public string Name { get; set; }
         public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Changed(); } }
@@ -135,9 +136,12 @@ namespace DevExpress.XtraGrid
         {
             SummaryType = summaryType; FieldName = fieldName; DisplayFormat = displayFormat;
         }
-        public SummaryItemType SummaryType { get; set; } = SummaryItemType.None;
-        public string FieldName { get; set; }
-        public string DisplayFormat { get; set; }
+        SummaryItemType type = SummaryItemType.None;
+        string fieldName, displayFormat;
+        internal Action Changed;
+        public SummaryItemType SummaryType { get { return type; } set { type = value; Changed?.Invoke(); } }
+        public string FieldName { get { return fieldName; } set { fieldName = value; Changed?.Invoke(); } }
+        public string DisplayFormat { get { return displayFormat; } set { displayFormat = value; Changed?.Invoke(); } }
         public object Tag { get; set; }
         public object SummaryValue { get; internal set; }
     }
@@ -156,9 +160,11 @@ namespace DevExpress.XtraGrid
         public DevExpress.XtraGrid.Columns.GridColumn ShowInGroupColumnFooter { get; set; }
     }
 
-    public class GridColumnSummaryItemCollection : List<GridColumnSummaryItem>
+    public class GridColumnSummaryItemCollection : Collection<GridColumnSummaryItem>
     {
+        internal Action Changed;
         public void AddRange(GridSummaryItem[] items) { foreach (var i in items) Add(i as GridColumnSummaryItem ?? new GridColumnSummaryItem(i.SummaryType, i.FieldName, i.DisplayFormat)); }
+        protected override void InsertItem(int index, GridColumnSummaryItem item) { item.Changed = () => Changed?.Invoke(); base.InsertItem(index, item); Changed?.Invoke(); }
     }
 
     public class GridGroupSummaryItemCollection : List<GridSummaryItem>

@@ -179,7 +179,14 @@ namespace DevExpress.XtraGrid.Views.Grid
         /// <summary>Runs CustomSummaryCalculate for a custom footer summary (start, each row, finalize).</summary>
         internal void RaiseCustomSummary(GridSummaryItem item)
         {
-            if (CustomSummaryCalculate == null) return;
+            if (CustomSummaryCalculate == null || building) return;
+            building = true;
+            try { Calculate(item); } finally { building = false; }
+        }
+
+        bool building;
+        void Calculate(GridSummaryItem item)
+        {
             var e = new DevExpress.Data.CustomSummaryEventArgs(item) { SummaryProcess = DevExpress.Data.CustomSummaryProcess.Start };
             CustomSummaryCalculate(this, e);
             for (int i = 0; i < RowCount; i++)

@@ -286,6 +286,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (row == null) return;
             SetValueOf(row, fieldName, value);
             if (GridControl != null && rowHandle < GridControl.Table.Rows.Count) GridControl.Table.InvalidateRow(rowHandle);
+            if (GridControl != null && GridControl.MainView == this) ShowFooter(GridControl);
             CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(rowHandle, Columns.ColumnByFieldName(fieldName), value));
         }
         public void SetRowCellValue(int rowHandle, GridColumn column, object value) { if (column != null) SetRowCellValue(rowHandle, column.FieldName, value); }
@@ -583,15 +584,20 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         /// <summary>The footer line: each column summary over all rows.</summary>
-        void ShowFooter(GridControl g)
+        internal void ShowFooter(GridControl g)
         {
             var parts = new List<string>();
             foreach (var c in Columns)
                 foreach (var s in c.Summary)
                 {
                     if (s.SummaryType == SummaryItemType.None) continue;
-                    s.SummaryValue = Summarize(s.SummaryType, string.IsNullOrEmpty(s.FieldName) ? c.FieldName : s.FieldName);
-                    string text = s.SummaryType == SummaryItemType.Custom ? (s.DisplayFormat ?? "") : FormatValue(string.IsNullOrEmpty(s.DisplayFormat) ? "{0}" : s.DisplayFormat, s.SummaryValue);
+                    if (string.IsNullOrEmpty(s.FieldName)) s.FieldName = c.FieldName;
+                    if (s.SummaryType == SummaryItemType.Custom) s.SummaryValue = null;
+                    else s.SummaryValue = Summarize(s.SummaryType, s.FieldName);
+                    if (s.SummaryType == SummaryItemType.Custom && this is GridView gv) gv.RaiseCustomSummary(s);
+                    string text;
+                    try { text = string.Format(CultureInfo.CurrentCulture, string.IsNullOrEmpty(s.DisplayFormat) ? "{0}" : s.DisplayFormat, s.SummaryValue); }
+                    catch (FormatException) { text = Convert.ToString(s.SummaryValue, CultureInfo.CurrentCulture); }
                     parts.Add(c.Caption + ": " + text);
                 }
             g.Footer.Text = string.Join("    ", parts);
@@ -686,6 +692,7 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 if (GridControl?.MainView != this || building || e.RowIndex < 0 || e.ColumnIndex < 0) return;
                 var c = t.Columns[e.ColumnIndex].Tag as GridColumn;
+                ShowFooter(GridControl);
                 CellValueChanged?.Invoke(this, new CellValueChangedEventArgs(e.RowIndex, c, GetRowCellValue(e.RowIndex, c)));
             };
             t.CurrentCellDirtyStateChanged += (s, e) => { if (t.CurrentCell is DataGridViewCheckBoxCell) t.CommitEdit(DataGridViewDataErrorContexts.Commit); };

@@ -500,7 +500,7 @@ namespace DevExpress.XtraPivotGrid
                 if (!e.DataInRows && e.DataFields.Count > 0)
                 {
                     string df = e.DataFields[ci % nData].ToString();
-                    head = string.IsNullOrEmpty(head) || (e.DataFields.Count > 1 && h.ValueType == PivotGridValueType.GrandTotal && e.ColumnFields.Count == 0) ? df : e.DataFields.Count > 1 ? head + " | " + df : head;
+                    head = string.IsNullOrEmpty(head) || (e.DataFields.Count > 1 && h.ValueType == PivotGridValueType.GrandTotal && e.ColumnFields.Count == 0) ? df : e.DataFields.Count > 1 ? head + " - " + df : head;
                 }
                 add(head);
             }
