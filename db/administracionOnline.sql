@@ -372,13 +372,6 @@ CREATE TABLE dbo.[usrBBDDterritorio] (
     [BbDd] nvarchar(255) NULL
 );
 
-CREATE TABLE dbo.[usrconsultasOnline] (
-    [IDUSER] nvarchar(255) NULL,
-    [PASSUSER] nvarchar(255) NULL,
-    [Product] nvarchar(255) NULL,
-    [BbDd] nvarchar(255) NULL
-);
-
 CREATE TABLE dbo.[usrconsultasOnlineNew] (
     [CARPETA] nvarchar(255) NULL,
     [NOMBRE] nvarchar(255) NULL,
@@ -604,8 +597,10 @@ CREATE TABLE dbo.[usrOpcTipMatServEmpresa] (
 );
 
 CREATE TABLE dbo.[usrPasswords] (
-    [Fecha] datetime NULL,
-    [IdUser] nvarchar(255) NULL
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [Pass] nvarchar(50) NULL,
+    [Fecha] datetime NULL
 );
 
 CREATE TABLE dbo.[usrProvinciasOnline] (
@@ -637,37 +632,38 @@ CREATE TABLE dbo.[usrTipoSubempresas] (
 );
 
 CREATE TABLE dbo.[usrTramosOnline] (
-    [id] int NULL,
-    [iduser] nvarchar(255) NULL,
-    [passuser] nvarchar(255) NULL,
-    [product] nvarchar(255) NULL,
-    [bbdd] nvarchar(255) NULL,
-    [tipo] nvarchar(255) NULL,
-    [desde] nvarchar(255) NULL,
-    [hasta] nvarchar(255) NULL,
-    [sel] nvarchar(255) NULL,
-    [items] nvarchar(255) NULL
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [Product] nvarchar(50) NULL,
+    [BbDd] nvarchar(50) NULL,
+    [Tipo] nvarchar(100) NULL,
+    [Id] nvarchar(255) NULL,
+    [Sel] nvarchar(max) NULL,
+    [Desde] int NULL,
+    [Hasta] int NULL,
+    [items] nvarchar(max) NULL
 );
 
 CREATE TABLE dbo.[usrTramosOnlineGrupos] (
     [NOMBREGRUPOCOMBINACION] nvarchar(255) NULL,
-    [iduser] nvarchar(255) NULL,
-    [passuser] nvarchar(255) NULL,
-    [product] nvarchar(255) NULL,
-    [bbdd] nvarchar(255) NULL,
-    [Tipo] nvarchar(255) NULL,
-    [Id] int NULL,
-    [Sel] nvarchar(255) NULL,
-    [Desde] nvarchar(255) NULL,
-    [Hasta] nvarchar(255) NULL,
-    [items] nvarchar(255) NULL
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [Product] nvarchar(50) NULL,
+    [BbDd] nvarchar(50) NULL,
+    [Tipo] nvarchar(100) NULL,
+    [Id] nvarchar(255) NULL,
+    [Sel] nvarchar(max) NULL,
+    [Desde] int NULL,
+    [Hasta] int NULL,
+    [items] nvarchar(max) NULL
 );
 
 CREATE TABLE dbo.[usrTramosOnlineGruposUserUsed] (
-    [iduser] nvarchar(255) NULL,
-    [passuser] nvarchar(255) NULL,
-    [product] nvarchar(255) NULL,
-    [bbdd] nvarchar(255) NULL
+    [IdUser] nvarchar(50) NULL,
+    [PassUser] nvarchar(50) NULL,
+    [Product] nvarchar(50) NULL,
+    [BbDd] nvarchar(50) NULL,
+    [NOMBREGRUPOCOMBINACION] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usr_liderProvincialMarcas] (
