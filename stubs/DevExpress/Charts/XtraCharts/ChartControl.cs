@@ -26,6 +26,11 @@ namespace DevExpress.XtraCharts
         public CrosshairLabelMode CrosshairLabelMode { get; set; }
         public CrosshairSnapMode SnapMode { get; set; }
         public bool ShowCrosshairLabels { get; set; } = true;
+        public bool ShowArgumentLabels { get; set; }
+        public bool ShowValueLabels { get; set; }
+        public Color ValueLineColor { get; set; }
+        public bool ShowGroupHeaders { get; set; } = true;
+        public bool HighlightPoints { get; set; } = true;
     }
 
     public class ChartControl : Control, ISupportInitialize
@@ -37,9 +42,11 @@ namespace DevExpress.XtraCharts
         {
             SetStyle(ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.AllPaintingInWmPaint, true);
             BackColor = Color.White;
+            Series = new SeriesCollection(this);
         }
 
-        public SeriesCollection Series { get; } = new SeriesCollection();
+        public SeriesCollection Series { get; }
+        public bool ToolTipEnabled { get; set; } = true;
         public SeriesBase SeriesTemplate { get; } = new SeriesBase();
         public Legend Legend { get; } = new Legend();
         public ChartTitleCollection Titles { get; } = new ChartTitleCollection();

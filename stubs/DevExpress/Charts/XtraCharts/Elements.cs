@@ -72,6 +72,7 @@ namespace DevExpress.XtraCharts
 
     public class ChartTitle : Title
     {
+        public int Indent { get; set; }
         public ChartTitleDockStyle Dock { get; set; }
         public bool Visible { get; set; } = true;
         public string[] Lines { get => Text.Split('\n'); set => Text = string.Join("\n", value ?? new string[0]); }
@@ -121,6 +122,7 @@ namespace DevExpress.XtraCharts
     public class AxisLabel
     {
         public string TextPattern { get; set; } = "";
+        public bool Visible { get; set; } = true;
         public NumericOptions NumericOptions { get; } = new NumericOptions();
         public int Angle { get; set; }
         public DefaultBoolean Visibility { get; set; }
@@ -135,6 +137,17 @@ namespace DevExpress.XtraCharts
     }
 
     public class ScaleBreakOptions { public bool Enabled { get; set; } }
+
+    public class ScrollingRange
+    {
+        public bool SideMarginsEnabled { get; set; } = true;
+    }
+
+    public class Range
+    {
+        public bool SideMarginsEnabled { get; set; } = true;
+        public ScrollingRange ScrollingRange { get; } = new ScrollingRange();
+    }
 
     public class AxisRange
     {
@@ -157,6 +170,8 @@ namespace DevExpress.XtraCharts
         public ScaleBreakOptions AutoScaleBreaks { get; } = new ScaleBreakOptions();
         public AxisRange WholeRange { get; } = new AxisRange();
         public AxisRange VisualRange { get; } = new AxisRange();
+        public Range Range { get; } = new Range();
+        public bool Logarithmic { get; set; }
         public bool Reverse { get; set; }
         public Color Color { get; set; }
     }

@@ -11,8 +11,7 @@ namespace DevExpress.XtraCharts
 {
     public class SeriesPoint
     {
-        public SeriesPoint() { }
-        public SeriesPoint(object argument, params double[] values) { Argument = Convert.ToString(argument); NumericalArgument = argument is IConvertible c && !(argument is string) ? c.ToDouble(null) : 0; Values = values ?? new double[0]; }
+        public SeriesPoint(object argument, params double[] values) { Annotations = new SeriesPointAnnotationCollection(this); Argument = Convert.ToString(argument); NumericalArgument = argument is IConvertible c && !(argument is string) ? c.ToDouble(null) : 0; Values = values ?? new double[0]; }
         public SeriesPoint(object argument, params object[] values) : this(argument, (values ?? new object[0]).Select(v => v == null || v is DBNull ? 0 : Convert.ToDouble(v)).ToArray()) { }
         public string Argument { get; set; } = "";
         public double NumericalArgument { get; set; }
@@ -20,10 +19,41 @@ namespace DevExpress.XtraCharts
         public Color Color { get; set; }
         public object Tag { get; set; }
         public bool IsEmpty { get; set; }
+        public SeriesPointAnnotationCollection Annotations { get; }
+        internal Series Series { get; set; }
+
+        public SeriesPoint(): this(null, new double[0]) { }
+    }
+
+    /// <summary>The annotations anchored to a point; each also goes to its chart's AnnotationRepository.</summary>
+    public class SeriesPointAnnotationCollection : Collection<Annotation>
+    {
+        readonly SeriesPoint point;
+        internal SeriesPointAnnotationCollection(SeriesPoint point) { this.point = point; }
+
+        public ImageAnnotation AddImageAnnotation(string name, Image image)
+        {
+            var a = new ImageAnnotation(name, image);
+            Add(a);
+            point.Series?.Chart?.AnnotationRepository.Add(a);
+            return a;
+        }
+
+        public TextAnnotation AddTextAnnotation(string name, string text)
+        {
+            var a = new TextAnnotation(name, text);
+            Add(a);
+            point.Series?.Chart?.AnnotationRepository.Add(a);
+            return a;
+        }
     }
 
     public class SeriesPointCollection : Collection<SeriesPoint>
     {
+        readonly Series owner;
+        internal SeriesPointCollection(Series owner) { this.owner = owner; }
+        protected override void InsertItem(int index, SeriesPoint item) { item.Series = owner; base.InsertItem(index, item); }
+        protected override void SetItem(int index, SeriesPoint item) { item.Series = owner; base.SetItem(index, item); }
         public void AddRange(IEnumerable<SeriesPoint> points) { foreach (var p in points) Add(p); }
     }
 
@@ -62,10 +92,12 @@ namespace DevExpress.XtraCharts
 
     public class Series : SeriesBase
     {
-        public Series() { }
-        public Series(string name, ViewType viewType) { Name = name; ChangeView(viewType); }
+        public Series() { Points = new SeriesPointCollection(this); }
+        public Series(string name, ViewType viewType) : this() { Name = name; ChangeView(viewType); }
         public string Name { get; set; } = "";
-        public SeriesPointCollection Points { get; } = new SeriesPointCollection();
+        public int SeriesID { get; set; }
+        public SeriesPointCollection Points { get; }
+        internal ChartControl Chart { get; set; }
         public bool Visible { get; set; } = true;
         public string LegendText { get; set; } = "";
         public object DataSource { get; set; }
@@ -75,6 +107,21 @@ namespace DevExpress.XtraCharts
 
     public class SeriesCollection : Collection<Series>
     {
+        readonly ChartControl owner;
+        public SeriesCollection() { }
+        internal SeriesCollection(ChartControl owner) { this.owner = owner; }
+        protected override void InsertItem(int index, Series item) { item.Chart = owner; base.InsertItem(index, item); owner?.Invalidate(); }
+        protected override void RemoveItem(int index) { this[index].Chart = null; base.RemoveItem(index); owner?.Invalidate(); }
+        protected override void ClearItems() { foreach (var s in this) s.Chart = null; base.ClearItems(); owner?.Invalidate(); }
+
+        /// <summary>Adds a series of that name with the default view of that type.</summary>
+        public Series Add(string name, ViewType viewType)
+        {
+            var s = new Series(name, viewType);
+            Add(s);
+            return s;
+        }
+
         public void AddRange(IEnumerable<Series> series) { foreach (var s in series) Add(s); }
         public Series this[string name] => this.FirstOrDefault(s => s.Name == name);
     }
@@ -131,7 +178,13 @@ namespace DevExpress.XtraCharts
     }
 
     public class SplineSeriesView : LineSeriesView { }
-    public class AreaSeriesView : XYDiagram2DSeriesViewBase { public byte Transparency { get; set; } }
+    /// <summary>Views whose colours can be see-through (0 opaque to 255 clear).</summary>
+    public interface ISupportTransparency
+    {
+        byte Transparency { get; set; }
+    }
+
+    public class AreaSeriesView : XYDiagram2DSeriesViewBase, ISupportTransparency { public byte Transparency { get; set; } }
     public class StackedAreaSeriesView : AreaSeriesView { }
 
     public abstract class SimpleDiagramSeriesViewBase : SeriesViewBase
@@ -149,14 +202,14 @@ namespace DevExpress.XtraCharts
 
     public class RadarPointSeriesView : RadarSeriesViewBase { }
     public class RadarLineSeriesView : RadarPointSeriesView { }
-    public class RadarAreaSeriesView : RadarLineSeriesView { }
+    public class RadarAreaSeriesView : RadarLineSeriesView, ISupportTransparency { public byte Transparency { get; set; } }
 
     public abstract class SeriesView3DBase : SeriesViewBase
     {
         internal override Diagram CreateDiagram() => new XYDiagram3D();
     }
 
-    public class Bar3DSeriesView : SeriesView3DBase { }
-    public class Area3DSeriesView : SeriesView3DBase { }
+    public class Bar3DSeriesView : SeriesView3DBase, ISupportTransparency { public byte Transparency { get; set; } }
+    public class Area3DSeriesView : SeriesView3DBase, ISupportTransparency { public byte Transparency { get; set; } }
     public class Pie3DSeriesView : SeriesView3DBase { internal override Diagram CreateDiagram() => new SimpleDiagram3D(); }
 }

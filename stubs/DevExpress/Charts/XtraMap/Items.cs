@@ -40,6 +40,7 @@ namespace DevExpress.XtraMap
         public object Tag { get; set; }
         public string ToolTipPattern { get; set; }
         public Color ColorizerColor { get; set; } = Color.Empty;
+        public Color Fill { get; set; } = Color.Empty;
         /// <summary>The layer the item is shown on, once it is.</summary>
         public MapItemsLayerBase Layer { get; internal set; }
         internal bool Selected { get; set; }
@@ -65,8 +66,6 @@ namespace DevExpress.XtraMap
 
     public abstract class MapShape : MapItem
     {
-        Color fill = Color.Empty;
-        public Color Fill { get => fill; set => fill = value; }
         public Color Stroke { get; set; } = Color.Empty;
         public int StrokeWidth { get; set; } = 1;
         public string TitleOptions { get; set; }

@@ -10,7 +10,7 @@ using System.Net;
 
 namespace DevExpress.XtraMap
 {
-    public enum VisibilityMode { Auto, Visible, Hidden }
+    public enum VisibilityMode { Auto, Visible, Hidden, Default }
 
     public class MapItemStyle
     {

@@ -266,6 +266,20 @@ namespace DevExpress.XtraMap
             }
         }
 
+        /// <summary>Writes what the control shows as a picture on the first sheet of a workbook.</summary>
+        public void ExportToXlsx(string filePath)
+        {
+            using (var ms = new MemoryStream())
+            using (var wb = new ClosedXML.Excel.XLWorkbook())
+            {
+                ExportToImage(ms, ImageFormat.Png);
+                ms.Position = 0;
+                var ws = wb.Worksheets.Add("Map");
+                ws.AddPicture(ms).MoveTo(ws.Cell(1, 1));
+                wb.SaveAs(filePath);
+            }
+        }
+
         public void ExportToImage(string fileName, ImageFormat format)
         {
             using (var f = File.Create(fileName)) ExportToImage(f, format);
