@@ -69,12 +69,12 @@ Public Class SegmentacionManager
 
     ''' <summary>
     ''' Applies the same rule as chequeoFechaSegmentacionOficial, but looks the segmentation up by
-    ''' idSeg through the other getSegmentacionOficialModel overload.
+    ''' idSeg through getSegmentacion.
     ''' </summary>
     Public Function chequeoFechaSegmentacion(ByVal fecha As DateTime, ByVal dataBase As String, ByVal idSeg As Integer) As Boolean
         Try
 
-            If segmentacionDAO.getSegmentacionOficialModel(dataBase, idSeg).LAST_MOD >= fecha Then
+            If segmentacionDAO.getSegmentacion(dataBase, idSeg).LAST_MOD >= fecha Then
                 Return True
             Else
                 Return False
