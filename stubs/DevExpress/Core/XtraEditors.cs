@@ -358,7 +358,7 @@ namespace DevExpress.XtraEditors
     /// <summary>A combo box whose items come from Properties.Items.</summary>
     public class ComboBoxEdit : ComboBox
     {
-        bool syncing;
+        bool syncing; object pending;
         public ComboBoxEdit()
         {
             properties = CreateProperties();
@@ -371,20 +371,26 @@ namespace DevExpress.XtraEditors
         void SyncItems()
         {
             syncing = true;
-            try { var sel = SelectedItem; base.Items.Clear(); foreach (var i in properties.Items) base.Items.Add(i); if (sel != null && base.Items.Contains(sel)) SelectedItem = sel; }
+            try
+            {
+                var sel = SelectedItem ?? pending; base.Items.Clear(); foreach (var i in properties.Items) base.Items.Add(i);
+                if (sel != null) for (int k = 0; k < base.Items.Count; k++) if (Look.Same(base.Items[k], sel)) { SelectedIndex = k; break; }
+            }
             finally { syncing = false; }
         }
         protected virtual void OnPropertiesChanged()
         {
             Look.Apply(this, properties.Appearance);
+            var keep = EditValue ?? pending;
             DropDownStyle = properties.TextEditStyle == TextEditStyles.Standard ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
-            Enabled = Enabled;
+            if (keep != null && EditValue == null) { syncing = true; try { EditValue = keep; } finally { syncing = false; } }
         }
         public object EditValue
         {
             get { return SelectedItem ?? (string.IsNullOrEmpty(Text) ? null : Text); }
             set
             {
+                pending = value;
                 int i = -1;
                 for (int k = 0; k < base.Items.Count; k++) if (Look.Same(base.Items[k], value)) { i = k; break; }
                 if (i >= 0) SelectedIndex = i;
@@ -431,7 +437,7 @@ namespace DevExpress.XtraEditors
     /// <summary>A drop-down list of the rows of Properties.DataSource; EditValue is the ValueMember of the chosen row.</summary>
     public class LookUpEdit : ComboBox
     {
-        bool filling;
+        bool filling; object value;
         public LookUpEdit()
         {
             DropDownStyle = ComboBoxStyle.DropDownList;
@@ -441,7 +447,7 @@ namespace DevExpress.XtraEditors
         void Fill()
         {
             Look.Apply(this, Properties.Appearance);
-            object keep = EditValue;
+            object keep = value;
             filling = true;
             try
             {
@@ -452,13 +458,16 @@ namespace DevExpress.XtraEditors
             }
             finally { filling = false; }
         }
-        void SetValue(object value)
+        void SetValue(object v)
         {
+            value = v is DBNull ? null : v;
             int i = -1;
             for (int k = 0; k < base.Items.Count; k++) if (Look.Same(((LookUpRow)base.Items[k]).Value, value)) { i = k; break; }
-            SelectedIndex = i;
+            if (SelectedIndex != i) SelectedIndex = i;
+            else if (!filling) { EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); }
         }
-        public object EditValue { get { return (SelectedItem as LookUpRow)?.Value; } set { SetValue(value); } }
+        /// <summary>The ValueMember of the chosen row; a value set before the rows arrive is chosen when they do.</summary>
+        public object EditValue { get { return value; } set { SetValue(value); } }
         public object GetSelectedDataRow() { return (SelectedItem as LookUpRow)?.Row; }
         public object GetColumnValue(string fieldName) { var r = GetSelectedDataRow(); return r == null ? null : Properties.Field(r, fieldName); }
         public int ItemIndex { get { return SelectedIndex; } set { SelectedIndex = value; } }
@@ -466,6 +475,7 @@ namespace DevExpress.XtraEditors
         {
             base.OnSelectedIndexChanged(e);
             if (filling) return;
+            if (SelectedItem is LookUpRow r) value = r.Value;
             EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this);
         }
         public event EventHandler EditValueChanged;
@@ -532,7 +542,7 @@ namespace DevExpress.XtraEditors
     /// <summary>A panel of radio buttons built from Properties.Items.</summary>
     public class RadioGroup : Panel
     {
-        int selectedIndex = -1; bool building;
+        int selectedIndex = -1; bool building; object pending;
         public RadioGroup()
         {
             Properties.PropertiesChanged += (s, e) => Build();
@@ -544,6 +554,7 @@ namespace DevExpress.XtraEditors
             try
             {
                 Look.Apply(this, Properties.Appearance);
+                if (selectedIndex < 0 && pending != null) selectedIndex = Properties.Items.GetItemIndexByValue(pending);
                 Controls.Clear();
                 int n = Properties.Items.Count; if (n == 0) return;
                 int cols = Properties.Columns > 0 ? Properties.Columns : n;
@@ -578,7 +589,7 @@ namespace DevExpress.XtraEditors
         public object EditValue
         {
             get { return selectedIndex >= 0 && selectedIndex < Properties.Items.Count ? Properties.Items[selectedIndex].Value : null; }
-            set { SelectedIndex = Properties.Items.GetItemIndexByValue(value); }
+            set { pending = value; SelectedIndex = Properties.Items.GetItemIndexByValue(value); }
         }
         public event EventHandler SelectedIndexChanged;
         public event EventHandler EditValueChanged;
