@@ -88,4 +88,19 @@ Public Class MapasTests
         Assert.Equal(New String() {marca & "|1", marca & "b|9"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) r("Marca") & "|" & r("Red")).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub GetMarcasFavoritas_SoloConLaClaveYBaseDelUsuario()
+        Dim usuario As New DatosUserRequest With {.IdUser = Datos.Unico("u"), .PassUser = "clave", .Product = "galvalia_2012", .Database = "galvalia_2012"}
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrMarcasfavoritasOnline (iduser, passuser, product, bbdd, marcas) VALUES (@p0, 'clave', 'galvalia_2012', 'galvalia_2012', 'Seat')", usuario.IdUser)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrMarcasfavoritasOnline (iduser, passuser, product, bbdd, marcas) VALUES (@p0, 'clave', 'galvalia_2012', '2wm_2012', 'Yamaha')", usuario.IdUser)
+        Dim marcas As New MarcasDAO()
+
+        Dim dt As DataTable = marcas.getMarcasFavoritasDT(usuario)
+        usuario.PassUser = "otra"
+
+        Assert.Equal("MarcasFavoritas", dt.TableName)
+        Assert.Equal(New String() {"Seat"}, dt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("marcas"))).ToArray())
+        Assert.Equal(0, marcas.getMarcasFavoritasDT(usuario).Rows.Count)
+    End Sub
+
 End Class
