@@ -48,7 +48,7 @@ sealed class Session : IDisposable
 
     public void Reset()
     {
-        if (InTransaction) { try { Exec("ROLLBACK"); } catch { } InTransaction = false; }
+        if (InTransaction) { try { Exec("ROLLBACK"); } catch { } InTransaction = false; TranCount = 0; }
         var temps = new List<string>();
         using (var cmd = _db.CreateCommand())
         {
@@ -68,22 +68,27 @@ sealed class Session : IDisposable
         cmd.ExecuteNonQuery();
     }
 
+    // nested BEGIN TRAN counts up (@@TRANCOUNT); only the outermost COMMIT commits, ROLLBACK undoes all
+    public int TranCount { get; private set; }
+
     public long BeginTransaction()
     {
         if (!InTransaction) { Exec("BEGIN IMMEDIATE"); InTransaction = true; _txId++; }
+        TranCount++;
         return _txId;
     }
 
     public long CommitTransaction()
     {
         if (!InTransaction) throw new SqlError(3902, "The COMMIT TRANSACTION request has no corresponding BEGIN TRANSACTION.");
-        Exec("COMMIT"); InTransaction = false; return _txId;
+        if (--TranCount == 0) { Exec("COMMIT"); InTransaction = false; }
+        return _txId;
     }
 
     public long RollbackTransaction()
     {
         if (!InTransaction) throw new SqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.");
-        Exec("ROLLBACK"); InTransaction = false; return _txId;
+        Exec("ROLLBACK"); InTransaction = false; TranCount = 0; return _txId;
     }
 
     public bool HasVariable(string name) => _vars.ContainsKey(name.TrimStart('@'));
@@ -256,11 +261,11 @@ sealed class Session : IDisposable
             case ReturnStatement: _return = true; break;
             case BeginTransactionStatement:
                 BeginTransaction();
-                _w.EnvChangeBytes(8, BitConverter.GetBytes(_txId), Array.Empty<byte>());
+                if (TranCount == 1) _w.EnvChangeBytes(8, BitConverter.GetBytes(_txId), Array.Empty<byte>());
                 break;
             case CommitTransactionStatement:
                 CommitTransaction();
-                _w.EnvChangeBytes(9, Array.Empty<byte>(), BitConverter.GetBytes(_txId));
+                if (TranCount == 0) _w.EnvChangeBytes(9, Array.Empty<byte>(), BitConverter.GetBytes(_txId));
                 break;
             case RollbackTransactionStatement:
                 RollbackTransaction();
@@ -280,6 +285,7 @@ sealed class Session : IDisposable
                 }
                 break;
             case SetTransactionIsolationLevelStatement: break;
+            case SetTextSizeStatement: case SetStatisticsStatement: break; // change no result here
             case SetIdentityInsertStatement: break; // SQLite takes explicit values for the identity column as they come
             case UseStatement us:
             {

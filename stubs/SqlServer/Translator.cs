@@ -334,7 +334,7 @@ sealed class Translator
                     case "@@IDENTITY": return _s.LastIdentity?.ToString(Inv) ?? "NULL";
                     case "@@ROWCOUNT": return _s.LastRowCount.ToString(Inv);
                     case "@@DATEFIRST": return _s.DateFirst.ToString(Inv);
-                    case "@@TRANCOUNT": return _s.InTransaction ? "1" : "0";
+                    case "@@TRANCOUNT": return _s.TranCount.ToString(Inv);
                     case "@@ERROR": return "0";
                     case "@@SPID": return "51";
                     case "@@SERVERNAME": return "'SQLSTANDIN'";
