@@ -68,7 +68,8 @@ namespace DevExpress.XtraBars.Navigation
         public bool Visible { get { return visible; } set { visible = value; ApplyState(); } }
         internal virtual bool ShownVisible { get { return visible; } }
         internal virtual bool ShownEnabled { get { return enabled; } }
-        internal void ApplyState() { foreach (var s in Shown) { s.Visible = ShownVisible; s.Enabled = ShownEnabled; } }
+        internal virtual bool ShownChecked { get { return false; } }
+        internal void ApplyState() { foreach (var s in Shown) { s.Visible = ShownVisible; s.Enabled = ShownEnabled; if (s is ToolStripMenuItem m) m.Checked = ShownChecked; else if (s is ToolStripButton b) b.Checked = ShownChecked; } }
         public NavButtonAlignment Alignment { get; set; }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
@@ -95,6 +96,7 @@ namespace DevExpress.XtraBars.Navigation
         internal void Setup(ToolStripItem t)
         {
             t.Text = caption; t.Name = Name; t.Image = glyph; t.Enabled = ShownEnabled; t.Visible = ShownVisible; t.Tag = this;
+            if (t is ToolStripMenuItem m) m.Checked = ShownChecked; else if (t is ToolStripButton b) b.Checked = ShownChecked;
             t.DisplayStyle = glyph != null && caption.Length > 0 ? ToolStripItemDisplayStyle.ImageAndText : glyph != null ? ToolStripItemDisplayStyle.Image : ToolStripItemDisplayStyle.Text;
             t.TextImageRelation = TextImageRelation.ImageBeforeText;
             if (Alignment == NavButtonAlignment.Right) t.Alignment = ToolStripItemAlignment.Right;
@@ -111,6 +113,7 @@ namespace DevExpress.XtraBars.Navigation
         public TileNavTile Tile { get; } = new TileNavTile();
         internal override bool ShownVisible { get { return base.ShownVisible && Tile.Visible; } }
         internal override bool ShownEnabled { get { return base.ShownEnabled && Tile.Enabled; } }
+        internal override bool ShownChecked { get { return Tile.Checked; } }
         public string TileText { get { return Tile.Text; } set { Tile.Text = value; } }
         public string GroupName { get; set; }
         public object OwnerCollection { get; set; }

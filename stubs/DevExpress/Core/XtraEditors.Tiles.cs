@@ -72,7 +72,8 @@ namespace DevExpress.XtraEditors
         public object Tag { get; set; }
         public bool Visible { get { return visible; } set { visible = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
         public bool Enabled { get { return enabled; } set { enabled = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
-        public bool Checked { get; set; }
+        bool isChecked;
+        public bool Checked { get { return isChecked; } set { isChecked = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
         public TileItemSize ItemSize { get; set; }
         public TileItemElementCollection Elements { get; } = new TileItemElementCollection();
         public TileItemFrameCollection Frames { get; } = new TileItemFrameCollection();

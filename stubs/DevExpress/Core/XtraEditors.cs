@@ -608,6 +608,12 @@ namespace DevExpress.XtraEditors
             Properties.PropertiesChanged += (s, e) => Look.Apply(this, Properties.Appearance);
         }
         public RepositoryItemDateEdit Properties { get; } = new RepositoryItemDateEdit();
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            string f = Properties.DisplayFormat.FormatType != FormatType.None && !string.IsNullOrEmpty(Properties.DisplayFormat.FormatString) ? Properties.DisplayFormat.FormatString : Properties.Mask.EditMask;
+            if (!string.IsNullOrEmpty(f) && f.Length > 1) { Format = DateTimePickerFormat.Custom; CustomFormat = f; }
+        }
         public object EditValue
         {
             get { return editValue; }
@@ -635,6 +641,13 @@ namespace DevExpress.XtraEditors
     public class TimeEdit : DateTimePicker
     {
         public TimeEdit() { Format = DateTimePickerFormat.Time; ShowUpDown = true; }
+        /// <summary>A display format or mask set in the designer (such as yyyy-MM) becomes the picker's custom format.</summary>
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            string f = !string.IsNullOrEmpty(Properties.DisplayFormat.FormatString) ? Properties.DisplayFormat.FormatString : Properties.Mask.EditMask;
+            if (!string.IsNullOrEmpty(f)) { Format = DateTimePickerFormat.Custom; CustomFormat = f; }
+        }
         public RepositoryItemTimeEdit Properties { get; } = new RepositoryItemTimeEdit();
         public object EditValue { get { return Value; } set { if (value != null && !(value is DBNull)) Value = value is TimeSpan ts ? DateTime.Today.Add(ts) : Convert.ToDateTime(value); } }
         public DateTime Time { get { return Value; } set { Value = value; } }
