@@ -40,4 +40,24 @@ Public Class RedesTests
         Assert.Equal("Primera", redes.getUserInfoNombreRed(idPrimera, "galvalia_2012"))
     End Sub
 
+    <Fact>
+    Public Sub RedOficialPorSubempresa_ChoquesYCambioDeOficial()
+        Dim empresa As String = Datos.Unico("E")
+        For Each r As Object() In {New Object() {"Mia", "VN|VO"}, New Object() {"Choca", "VO| Renting"}, New Object() {"Igual", "VN|VO"}, New Object() {"Otra", "VN"}}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, SUBEMPRESA, CARPETA, NOMBRE, VISIBLE, ES_OFICIAL) VALUES (@p0, @p1, 'A', @p2, 1, 1)", empresa, r(1), r(0))
+        Next
+        Dim ids = Datos.Sql.getDataTable("SELECT ID_RED, NOMBRE FROM galvalia_2012.dbo.Redes_7 WHERE EMPRESA = @e", {"e"}, {empresa}).Rows.Cast(Of DataRow)().ToDictionary(Function(r) CStr(r("NOMBRE")), Function(r) CInt(r("ID_RED")))
+
+        ' Official networks that share the subcompany VO with "Mia" but not its whole list.
+        Dim choques As DataTable = redes.getRedesIgualSubempresa("galvalia_2012", ids("Mia"), empresa, "VN|VO", "VO").Tables(0)
+        Assert.Equal(New String() {"Choca"}, choques.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE"))).ToArray())
+        Assert.Equal("VO", CStr(choques.Rows(0)("TIPO")))
+
+        ' The client runs the statements it is given: all "VN|VO" networks stop being official, then "Mia" is again.
+        Datos.Sql.Run(redes.setRedOficialSubempresaSQL("galvalia_2012", empresa, "VN|VO", 0))
+        Datos.Sql.Run(redes.setRedOficialSubempresaSQL("galvalia_2012", empresa, "VN|VO", ids("Mia"), 1))
+        Dim oficiales As String() = Datos.Sql.getDataTable("SELECT NOMBRE FROM galvalia_2012.dbo.Redes_7 WHERE EMPRESA = @e AND ES_OFICIAL = 1 ORDER BY NOMBRE", {"e"}, {empresa}).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE"))).ToArray()
+        Assert.Equal(New String() {"Choca", "Mia", "Otra"}, oficiales)
+    End Sub
+
 End Class
