@@ -110,7 +110,16 @@ sealed class Session : IDisposable
             foreach (var batch in ((TSqlScript)frag).Batches)
                 foreach (var st in batch.Statements)
                 {
-                    if (scriptName == null) Run(st);
+                    if (scriptName == null)
+                    {
+                        // a constraint violation ends its statement only; the batch goes on, as in SQL Server
+                        try { Run(st); }
+                        catch (SqliteException e) when (MapSqlite(e).Item1 is 2627 or 515 or 547)
+                        {
+                            var (n, m) = MapSqlite(e);
+                            WriteError(n, m); failed = true;
+                        }
+                    }
                     else
                     {
                         // a schema script: report a statement that fails and go on with the next
