@@ -364,12 +364,17 @@ CREATE TABLE dbo.[usrBBDDred] (
     [iduser] nvarchar(255) NULL,
     [PassUser] nvarchar(255) NULL,
     [Product] nvarchar(255) NULL,
-    [BbDd] nvarchar(255) NULL
+    [BbDd] nvarchar(255) NULL,
+    [BBDDRED] nvarchar(50) NULL,
+    [tablaTerritorio] nvarchar(100) NULL,
+    [ID_SEG] int NULL
 );
 
 CREATE TABLE dbo.[usrBBDDterritorio] (
     [Product] nvarchar(255) NULL,
-    [BbDd] nvarchar(255) NULL
+    [BbDd] nvarchar(255) NULL,
+    [tablaTerritorio] nvarchar(100) NULL,
+    [ID_SEG] int NULL
 );
 
 CREATE TABLE dbo.[usrconsultasOnlineNew] (
@@ -459,15 +464,36 @@ CREATE TABLE dbo.[usrdefmodelos] (
 );
 
 CREATE TABLE dbo.[usrDefModelosEmpresa] (
-    [EMPRESA] nvarchar(255) NULL
+    [EMPRESA] nvarchar(255) NULL,
+    [MARCA] nvarchar(100) NULL,
+    [MODELO] nvarchar(100) NULL,
+    [MODELONEW] nvarchar(100) NULL,
+    [MODELO_VENTAS] nvarchar(100) NULL
 );
 
 CREATE TABLE dbo.[usrDefModelosVentas] (
-    [EMPRESA] nvarchar(255) NULL
+    [EMPRESA] nvarchar(255) NULL,
+    [MARCA] nvarchar(100) NULL,
+    [MODELO] nvarchar(100) NULL,
+    [MODELO_VENTAS] nvarchar(100) NULL
 );
 
 CREATE TABLE dbo.[usrDefNivelesRedEmpresa] (
-    [empresa] nvarchar(255) NULL
+    [empresa] nvarchar(255) NULL,
+    [NIVEL1] nvarchar(100) NULL,
+    [NIVEL1_ID] nvarchar(100) NULL,
+    [NIVEL2] nvarchar(100) NULL,
+    [NIVEL2_ID] nvarchar(100) NULL,
+    [NIVEL3] nvarchar(100) NULL,
+    [NIVEL3_ID] nvarchar(100) NULL,
+    [NIVEL3_COD] nvarchar(100) NULL,
+    [NIVEL3_DIMCONC] nvarchar(100) NULL,
+    [NIVEL4] nvarchar(100) NULL,
+    [NIVEL4_ID] nvarchar(100) NULL,
+    [NIVEL4_COD] nvarchar(100) NULL,
+    [NIVEL4_DIMCONC] nvarchar(100) NULL,
+    [SEGMENTO3] nvarchar(100) NULL,
+    [SEGMENTO4] nvarchar(100) NULL
 );
 
 CREATE TABLE dbo.[usrDefPuntosVentaEmpresa_7] (
@@ -481,11 +507,15 @@ CREATE TABLE dbo.[usrDefPuntosVentaEmpresa_7] (
 );
 
 CREATE TABLE dbo.[usrDefSegmento3Empresa] (
-    [Empresa] nvarchar(255) NULL
+    [Empresa] nvarchar(255) NULL,
+    [SEGMENTO3] nvarchar(100) NULL,
+    [VALOR] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usrDefSegmento4Empresa] (
-    [Empresa] nvarchar(255) NULL
+    [Empresa] nvarchar(255) NULL,
+    [SEGMENTO4] nvarchar(100) NULL,
+    [VALOR] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usrDefSubcanalesEmpresa] (
@@ -516,14 +546,23 @@ CREATE TABLE dbo.[usrDefVersionesUsers] (
 CREATE TABLE dbo.[usrEmpresaOpcionesOnline] (
     [Product] nvarchar(255) NULL,
     [BbDd] nvarchar(255) NULL,
-    [EMPRESA] nvarchar(255) NULL
+    [EMPRESA] nvarchar(255) NULL,
+    [TIPO] nvarchar(100) NULL,
+    [VALOR] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usrFechasOnline] (
     [IdUser] nvarchar(255) NULL,
     [PassUser] nvarchar(255) NULL,
     [Product] nvarchar(255) NULL,
-    [BbDd] nvarchar(255) NULL
+    [BbDd] nvarchar(255) NULL,
+    [tipoContrato] nvarchar(50) NULL,
+    [anodesde] int NULL,
+    [mesdesde] int NULL,
+    [anohasta] int NULL,
+    [meshasta] int NULL,
+    [FECHADESDE] datetime NULL,
+    [FECHAHASTA] datetime NULL
 );
 
 CREATE TABLE dbo.[usrfotosOnline] (
@@ -641,7 +680,9 @@ CREATE TABLE dbo.[usrOpcionesOnline] (
 
 CREATE TABLE dbo.[usrOpcTipMatServEmpresa] (
     [Product] nvarchar(255) NULL,
-    [Empresa] nvarchar(255) NULL
+    [Empresa] nvarchar(255) NULL,
+    [TIPO] nvarchar(100) NULL,
+    [VALOR] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usrPasswords] (
