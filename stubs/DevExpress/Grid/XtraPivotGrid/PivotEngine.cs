@@ -22,6 +22,7 @@ namespace DevExpress.XtraPivotGrid
             public PivotGridValueType ValueType;
             public Header Parent;
             public List<Header> Children = new List<Header>();
+            public Dictionary<object, Header> ChildIndex = new Dictionary<object, Header>();
             public List<int> Rows = new List<int>();
             public List<PivotGridField> Fields;
             public int Id;
@@ -134,6 +135,8 @@ namespace DevExpress.XtraPivotGrid
             return v;
         }
 
+        static readonly object NullKey = new object();
+
         Header BuildTree(List<PivotGridField> fields)
         {
             var root = new Header { Values = new object[fields.Count], Level = 0, ValueType = PivotGridValueType.GrandTotal, Fields = fields, Id = ids++ };
@@ -144,13 +147,13 @@ namespace DevExpress.XtraPivotGrid
                 for (int l = 0; l < fields.Count; l++)
                 {
                     object v = GroupValue(fields[l], Source[i]);
-                    var child = h.Children.FirstOrDefault(c => Equals(c.Values[l], v));
-                    if (child == null)
+                    if (!h.ChildIndex.TryGetValue(v ?? NullKey, out var child))
                     {
                         var vals = (object[])h.Values.Clone();
                         vals[l] = v;
                         child = new Header { Values = vals, Level = l + 1, ValueType = PivotGridValueType.Value, Parent = h, Fields = fields, Id = ids++ };
                         h.Children.Add(child);
+                        h.ChildIndex[v ?? NullKey] = child;
                     }
                     child.Rows.Add(i);
                     h = child;

@@ -280,10 +280,23 @@ namespace DevExpress.XtraPivotGrid
         public void BeginUpdate() { updating++; }
         public void EndUpdate() { if (updating > 0) updating--; FieldsChanged(); }
 
+        bool posted, pending;
+
+        /// <summary>A change is shown once, after the calls that make it (the data is rebuilt on its next use).</summary>
         internal void FieldsChanged()
         {
             dirty = true;
-            if (updating == 0) Reshow();
+            if (updating > 0) return;
+            if (!IsHandleCreated) { pending = true; return; }
+            if (posted) return;
+            posted = true;
+            BeginInvoke((Action)(() => { posted = false; Reshow(); }));
+        }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            if (pending || Table.Columns.Count == 0) { pending = false; Reshow(); }
         }
 
         DataTable SourceTable()
@@ -302,9 +315,9 @@ namespace DevExpress.XtraPivotGrid
             Engine.Build(SourceTable());
         }
 
-        public void RefreshData() { dirty = true; Reshow(); }
+        public void RefreshData() { dirty = true; if (IsHandleCreated) Reshow(); else pending = true; }
         public override void Refresh() { RefreshData(); base.Refresh(); }
-        public void BestFit() { Table.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells); }
+        public void BestFit() { if (IsHandleCreated) { Reshow(); Table.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells); } }
         public void BestFit(PivotGridField field) { BestFit(); }
         public void BestFitColumnArea() { BestFit(); }
         public void BestFitRowArea() { BestFit(); }

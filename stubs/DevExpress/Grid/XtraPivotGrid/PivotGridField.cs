@@ -114,12 +114,24 @@ namespace DevExpress.XtraPivotGrid
         public string Name { get; set; }
         public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Changed(); } }
         public string Caption { get { return caption ?? ""; } set { caption = value; Changed(); } }
-        public PivotArea Area { get { return area; } set { area = value; Changed(); } }
+        /// <summary>Moving a field to another area puts it last there.</summary>
+        public PivotArea Area
+        {
+            get { return area; }
+            set
+            {
+                if (area == value) return;
+                area = value;
+                if (Owner != null) Owner.Fields.Place(this, int.MaxValue); else Changed();
+            }
+        }
+        /// <summary>The field's position in its area; the other fields of the area move to make room.</summary>
         public int AreaIndex
         {
             get { return areaIndex; }
-            set { areaIndex = value; Changed(); }
+            set { if (Owner != null) Owner.Fields.Place(this, value); else areaIndex = value; }
         }
+        internal void SetAreaIndex(int index) { areaIndex = index; }
         public bool Visible
         {
             get { return visible; }
@@ -209,9 +221,17 @@ namespace DevExpress.XtraPivotGrid
 
         protected override void InsertItem(int index, PivotGridField item)
         {
-            item.Owner = owner;
-            if (item.AreaIndex < 0) item.AreaIndex = this.Count(f => f.Area == item.Area);
             base.InsertItem(index, item);
+            item.Owner = owner;
+            Place(item, item.AreaIndex < 0 ? int.MaxValue : item.AreaIndex);
+        }
+
+        /// <summary>Puts a field at a position among the fields of its area and renumbers them 0, 1, 2...</summary>
+        internal void Place(PivotGridField field, int index)
+        {
+            var others = this.Where(f => f != field && f.Area == field.Area).OrderBy(f => f.AreaIndex < 0 ? int.MaxValue : f.AreaIndex).ToList();
+            others.Insert(Math.Max(0, Math.Min(index, others.Count)), field);
+            for (int i = 0; i < others.Count; i++) others[i].SetAreaIndex(i);
             owner.FieldsChanged();
         }
         protected override void RemoveItem(int index) { this[index].Owner = null; base.RemoveItem(index); owner.FieldsChanged(); }
