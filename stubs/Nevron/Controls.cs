@@ -9,14 +9,19 @@ using Nevron.UI;
 
 namespace Nevron.UI.WinForm.Controls
 {
+    /// <summary>Nevron's controls paint with their palette, not with their parent's colours.</summary>
     public class NButton : Button
     {
+        public NButton() { BackColor = SystemColors.Control; ForeColor = SystemColors.ControlText; }
+
         public NButtonProperties ButtonProperties { get; } = new NButtonProperties();
         public NPalette Palette { get; } = new NPalette();
     }
 
     public class NRadioButton : RadioButton
     {
+        public NRadioButton() { BackColor = SystemColors.Control; ForeColor = SystemColors.ControlText; }
+
         public NButtonProperties ButtonProperties { get; } = new NButtonProperties();
         public NPalette Palette { get; } = new NPalette();
     }
@@ -57,6 +62,8 @@ namespace Nevron.UI.WinForm.Controls
         public NExpander()
         {
             SetStyle(ControlStyles.ResizeRedraw | ControlStyles.OptimizedDoubleBuffer, true);
+            BackColor = SystemColors.Window;
+            ForeColor = SystemColors.ControlText;
         }
 
         public NAnimationInfo AnimationInfo { get; } = new NAnimationInfo();
