@@ -4,15 +4,14 @@ Public Class TerritorioTests
     <Fact>
     Public Sub GetProvinciasDT_SoloHastaLa52_PorNombre()
         Dim nombre As String = Datos.Unico("zz")
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (52, @p0, -2.9, 35.3)", nombre & "a")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (52, @p0, -2.9, 35.3)", nombre & "c")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (1, @p0, -2.6, 42.8)", nombre & "a")
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia, LONGITUD, LATITUD) VALUES (53, @p0, 0, 0)", nombre & "b")
 
         Dim territorio As TerritorioManager = TerritorioManager.Instance
         Dim nombres As String() = territorio.getProvinciasDT().Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("provincia"))).ToArray()
 
-        Assert.Contains(nombre & "a", nombres)
-        Assert.DoesNotContain(nombre & "b", nombres)
-        Assert.Equal(nombres.OrderBy(Function(n) n, StringComparer.Ordinal).ToArray(), nombres)
+        Assert.Equal(New String() {nombre & "a", nombre & "c"}, nombres.Where(Function(n) n.StartsWith(nombre)).ToArray())
     End Sub
 
     <Fact>
