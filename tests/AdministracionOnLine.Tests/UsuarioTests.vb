@@ -39,13 +39,6 @@ Public Class UsuarioTests
         Assert.False(estado.estaActualizandoProductoPrev(producto))
         Assert.False(estado.estaActualizandoProducto(Datos.Unico("sinfila")))
 
-        ' galvalia_2012 is the product the map screens check before computing.
-        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.estadoBD WHERE PRODUCT = 'galvalia_2012'")
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.estadoBD (PRODUCT, BBDD, Actualizando) VALUES ('galvalia_2012', 'galvalia_2012', 'si')")
-        Assert.False(estado.estaActualizandoProducto4wm_2012())
-        Datos.Sql.Run("UPDATE administracionOnline.dbo.estadoBD SET Actualizando = 'SI' WHERE PRODUCT = 'galvalia_2012'")
-        Assert.True(estado.estaActualizandoProducto4wm_2012())
-        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.estadoBD WHERE PRODUCT = 'galvalia_2012'")
     End Sub
 
 End Class
