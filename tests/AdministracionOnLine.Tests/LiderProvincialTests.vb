@@ -75,4 +75,27 @@ Public Class LiderProvincialTests
         Assert.Equal(New String() {"00010001 Venta", "00010002 Taller"}, servicios)
     End Sub
 
+    <Fact>
+    Public Sub GetCuotaConcesion_CuotaPorConcesionDeLaRedSegunSuReparto()
+        Dim usuario As String = Datos.Unico("u")
+        Dim id As String = "PC1-20240101-" & usuario & "-1"
+        Dim prov As String = Datos.Unico("Prov")
+        Dim idRed As Integer = New Random().Next(1000000, 9000000)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (42, @p0)", prov)
+        For Each c As Object() In {New Object() {1, "Centro", 28001, 100}, New Object() {2, "Norte", 28002, 50}, New Object() {1, "Centro", 28002, 50}}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT) VALUES (@p0, 'E', 1, 1, @p1, 42, 'M', @p2, 0, @p3)", idRed, c(0), c(2), c(3))
+        Next
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, 'E', 1, 1, 1, 'Centro')", idRed)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, 'E', 1, 1, 2, 'Norte')", idRed)
+        For Each d As Object() In {New Object() {"28001", "Seat", 30}, New Object() {"28001", "Kia", 10}, New Object() {"28002", "Kia", 30}}
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDatosMapas (PRODUCTO, IDUNICO, MERCADO, SEG, SUBSEG, MARCA, NPROV, NMUNI, CPOST, MATRICUL) " &
+                          "VALUES ('galvalia_2012', @p0, 'Turismos', 'C', 'C1', @p1, @p2, 'M', @p3, @p4)", id, d(1), prov, d(0), d(2))
+        Next
+
+        Dim dt As DataTable = mapas.getCuotaConcesion(New LiderProvincialMarcas_Model With {.IdUnico = id, .IdRed = idRed, .ListaMarcas = New List(Of String)})
+
+        Dim filas = dt.Rows.Cast(Of DataRow)().Select(Function(r) String.Format(Globalization.CultureInfo.InvariantCulture, "{0}|{1}|{2:0.##}|{3:0.##}|{4}", r("Concesion"), r("Marca"), r("Mat"), r("MS"), r("Ranking"))).ToArray()
+        Assert.Equal(New String() {"Centro|Seat|30|0.55|1", "Centro|Kia|25|0.45|2", "Norte|Kia|15|1|1"}, filas)
+    End Sub
+
 End Class
