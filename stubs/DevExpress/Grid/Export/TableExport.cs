@@ -13,6 +13,10 @@ namespace DevExpress.Export
 {
     internal static class TableExport
     {
+        /// <summary>Marks a table whose rows already hold their captions (a document of several tables).</summary>
+        public const string NoHeader = "NoHeader";
+        static bool Headed(DataTable t) { return !t.ExtendedProperties.ContainsKey(NoHeader); }
+
         public static void Xlsx(DataTable table, string path, string title = null)
         {
             using (var wb = new XLWorkbook())
@@ -27,7 +31,14 @@ namespace DevExpress.Export
             using (var wb = new XLWorkbook())
             {
                 Fill(wb.Worksheets.Add(SheetName(table.TableName)), table, title);
-                wb.SaveAs(stream);
+                string tmp = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".xlsx");
+                try
+                {
+                    wb.SaveAs(tmp);
+                    var bytes = File.ReadAllBytes(tmp);
+                    stream.Write(bytes, 0, bytes.Length);
+                }
+                finally { if (File.Exists(tmp)) File.Delete(tmp); }
             }
         }
 
@@ -36,11 +47,13 @@ namespace DevExpress.Export
         {
             int r = 1;
             if (!string.IsNullOrEmpty(title)) { ws.Cell(r, 1).Value = title; ws.Cell(r, 1).Style.Font.Bold = true; r++; }
-            for (int c = 0; c < table.Columns.Count; c++)
-            {
-                ws.Cell(r, c + 1).Value = table.Columns[c].Caption;
-                ws.Cell(r, c + 1).Style.Font.Bold = true;
-            }
+            if (Headed(table))
+                for (int c = 0; c < table.Columns.Count; c++)
+                {
+                    ws.Cell(r, c + 1).Value = table.Columns[c].Caption;
+                    ws.Cell(r, c + 1).Style.Font.Bold = true;
+                }
+            else r--;
             foreach (DataRow row in table.Rows)
             {
                 r++;
@@ -74,7 +87,7 @@ namespace DevExpress.Export
         public static void Text(DataTable table, string path, string separator)
         {
             var sb = new StringBuilder();
-            sb.AppendLine(string.Join(separator, table.Columns.Cast<DataColumn>().Select(c => Quote(c.Caption, separator))));
+            if (Headed(table)) sb.AppendLine(string.Join(separator, table.Columns.Cast<DataColumn>().Select(c => Quote(c.Caption, separator))));
             foreach (DataRow row in table.Rows)
                 sb.AppendLine(string.Join(separator, row.ItemArray.Select(v => Quote(Convert.ToString(v is DBNull ? null : v, CultureInfo.CurrentCulture), separator))));
             File.WriteAllText(path, sb.ToString(), Encoding.UTF8);
@@ -96,9 +109,13 @@ namespace DevExpress.Export
             var sb = new StringBuilder();
             sb.Append("<html><head><meta charset=\"utf-8\"><title>").Append(WebUtility.HtmlEncode(title ?? table.TableName)).Append("</title></head><body>");
             if (!string.IsNullOrEmpty(title)) sb.Append("<h3>").Append(WebUtility.HtmlEncode(title)).Append("</h3>");
-            sb.Append("<table border=\"1\" cellspacing=\"0\"><tr>");
-            foreach (DataColumn c in table.Columns) sb.Append("<th>").Append(WebUtility.HtmlEncode(c.Caption)).Append("</th>");
-            sb.Append("</tr>");
+            sb.Append("<table border=\"1\" cellspacing=\"0\">");
+            if (Headed(table))
+            {
+                sb.Append("<tr>");
+                foreach (DataColumn c in table.Columns) sb.Append("<th>").Append(WebUtility.HtmlEncode(c.Caption)).Append("</th>");
+                sb.Append("</tr>");
+            }
             foreach (DataRow row in table.Rows)
             {
                 sb.Append("<tr>");
@@ -125,7 +142,7 @@ namespace DevExpress.Export
                 return b.ToString();
             };
             var sb = new StringBuilder("{\\rtf1\\ansi\\deff0{\\fonttbl{\\f0 Arial;}}\\f0\\fs18 ");
-            sb.Append("\\b ").Append(string.Join("\\tab ", table.Columns.Cast<DataColumn>().Select(c => esc(c.Caption)))).Append("\\b0\\par ");
+            if (Headed(table)) sb.Append("\\b ").Append(string.Join("\\tab ", table.Columns.Cast<DataColumn>().Select(c => esc(c.Caption)))).Append("\\b0\\par ");
             foreach (DataRow row in table.Rows)
                 sb.Append(string.Join("\\tab ", row.ItemArray.Select(v => esc(Convert.ToString(v is DBNull ? null : v, CultureInfo.CurrentCulture))))).Append("\\par ");
             return sb.Append('}').ToString();
@@ -144,7 +161,7 @@ namespace DevExpress.Export
             }));
             var lines = new System.Collections.Generic.List<string>();
             if (!string.IsNullOrEmpty(title)) { lines.Add(title); lines.Add(""); }
-            lines.Add(line(table.Columns.Cast<DataColumn>().Select(c => (object)c.Caption).ToArray()));
+            if (Headed(table)) lines.Add(line(table.Columns.Cast<DataColumn>().Select(c => (object)c.Caption).ToArray()));
             foreach (DataRow r in table.Rows) lines.Add(line(r.ItemArray));
             int maxChars = Math.Max(80, lines.Max(l => l.Length));
             double fontSize = Math.Max(4, Math.Min(10, 800.0 / (maxChars * 0.6)));

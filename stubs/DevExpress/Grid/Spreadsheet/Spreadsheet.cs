@@ -71,6 +71,7 @@ namespace DevExpress.Spreadsheet
     {
         internal XLWorkbook Book;
         int updates;
+        string savePath;
 
         public Workbook() { Book = new XLWorkbook(); Book.Worksheets.Add("Sheet1"); Worksheets = new WorksheetCollection(this); Sheets = new SheetCollection(this); Styles = new StyleCollection(this); }
         internal Workbook(XLWorkbook book) : this() { Attach(book); }
@@ -85,6 +86,7 @@ namespace DevExpress.Spreadsheet
 
         void Attach(XLWorkbook book)
         {
+            savePath = null;
             Book?.Dispose();
             Book = book;
             Worksheets.Reset();
@@ -184,7 +186,14 @@ namespace DevExpress.Spreadsheet
                 w.Flush();
                 return;
             }
-            Book.SaveAs(stream);
+            // Under Mono the package writer closes the stream it is given: the workbook is saved to a
+            // file of its own and copied to the caller's stream.
+            // (ClosedXML then reads the workbook's parts back from that file, so it stays until the workbook is disposed.)
+            if (savePath == null) savePath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".xlsx");
+            Book.SaveAs(savePath);
+            var bytes = File.ReadAllBytes(savePath);
+            stream.Write(bytes, 0, bytes.Length);
+            stream.Flush();
         }
 
         public void CalculateFull() { foreach (var ws in Book.Worksheets) { var u = ws.RangeUsed(); if (u != null) foreach (var c in u.CellsUsed(x => x.HasFormula)) { var _ = c.Value; } } }
@@ -205,7 +214,11 @@ namespace DevExpress.Spreadsheet
             Export.TableExport.Pdf(ws.ToTable(), fileName, ws.Name);
         }
 
-        public void Dispose() { Book?.Dispose(); Book = null; }
+        public void Dispose()
+        {
+            Book?.Dispose(); Book = null;
+            if (savePath != null && File.Exists(savePath)) File.Delete(savePath);
+        }
     }
 
     public class WorksheetCollection : IEnumerable<Worksheet>

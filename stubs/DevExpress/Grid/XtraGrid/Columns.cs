@@ -69,7 +69,19 @@ namespace DevExpress.XtraGrid.Columns
         public ShowButtonModeEnum ShowButtonMode { get; set; }
         public UnboundColumnType UnboundType { get; set; }
         public string UnboundExpression { get; set; }
-        public ColumnSortOrder SortOrder { get; set; }
+        ColumnSortOrder sortOrder;
+        /// <summary>Setting an order sorts the rows by this column (after any column already sorted).</summary>
+        public ColumnSortOrder SortOrder
+        {
+            get { return sortOrder; }
+            set
+            {
+                sortOrder = value;
+                if (value != ColumnSortOrder.None && SortIndex < 0) SortIndex = View == null ? 0 : View.Columns.Max(c => c.SortIndex) + 1;
+                if (value == ColumnSortOrder.None) SortIndex = -1;
+                Changed();
+            }
+        }
         public int SortIndex { get; set; } = -1;
         public int GroupIndex { get; set; } = -1;
         public object Tag { get; set; }

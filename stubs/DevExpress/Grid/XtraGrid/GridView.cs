@@ -324,6 +324,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public BandedGridView() { Bands = new GridBandCollection(this, null); }
         public BandedGridView(GridControl grid) : this() { GridControl = grid; }
         public GridBandCollection Bands { get; }
+        internal override bool HeaderSorts { get { return false; } }
         public int BandPanelRowHeight { get; set; }
         public int MinBandPanelRowCount { get; set; }
 

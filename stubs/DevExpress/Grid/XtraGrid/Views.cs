@@ -507,7 +507,9 @@ namespace DevExpress.XtraGrid.Views.Base
         public void EndSort() { EndUpdate(); }
         public void ClearSorting()
         {
-            foreach (var c in Columns) c.SortOrder = ColumnSortOrder.None;
+            building = true;
+            try { foreach (var c in Columns) c.SortOrder = ColumnSortOrder.None; }
+            finally { building = false; }
             if (list is DataView dv) dv.Sort = "";
             Reshow();
         }
@@ -541,6 +543,7 @@ namespace DevExpress.XtraGrid.Views.Base
                     dc.DataPropertyName = HasField(c.FieldName) ? c.FieldName : "";
                     dc.ReadOnly = !OptionsBehavior.Editable || OptionsBehavior.ReadOnly || !c.OptionsColumn.AllowEdit || c.OptionsColumn.ReadOnly;
                     dc.Frozen = c.Fixed == FixedStyle.Left;
+                    dc.SortMode = HeaderSorts && OptionsCustomization.AllowSort && c.OptionsColumn.AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.Programmatic;
                     var a = c.AppearanceCell.TextOptions.HAlignment;
                     if (a == HorzAlignment.Center) dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
                     else if (a == HorzAlignment.Far) dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
@@ -560,6 +563,8 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         internal virtual bool ShowHeaders { get { return true; } }
+        /// <summary>A click on a column header sorts by it (a banded view's header is its band's: the code sorts).</summary>
+        internal virtual bool HeaderSorts { get { return true; } }
         internal virtual bool AutoWidth { get { return false; } }
         internal virtual bool ShowCaption { get { return false; } }
         internal virtual bool FooterShown { get { return false; } }
