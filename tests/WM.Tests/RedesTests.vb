@@ -60,4 +60,26 @@ Public Class RedesTests
         Assert.Equal(New String() {"Choca", "Mia", "Otra"}, oficiales)
     End Sub
 
+    <Fact>
+    Public Sub GrabarRedDesdeMantenimiento_CopiaLasTablasDeTrabajoDelUsuarioALaRed()
+        Dim empresa As String = Datos.Unico("E"), idUnico As String = Datos.Unico("PC-")
+        Dim idRed As Integer = New Random().Next(1000000, 9000000)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, @p1, 1, 1, 9, 'Antigua')", idRed, empresa)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, 1, 'Norte')", empresa, idUnico)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, 1, 1, 'Galicia')", empresa, idUnico)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, NOMBRE, PROVINCIA) VALUES (@p0, @p1, 1, 1, 1, 'Lugo Motor', 'Lugo')", empresa, idUnico)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, NOMBRE, PROVINCIA) VALUES (@p0, @p1, 1, 1, 2, 'Otro usuario', 'Lugo')", empresa, idUnico & "x")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, IDPROV, NMUNI, CPOST, SPLIT) VALUES (@p0, @p1, 1, 1, 1, 0, 27, 'Lugo', 27001, 100)", idUnico, empresa)
+
+        Datos.Sql.Run(New RedesManager().grabarRedDesdeMantenimientoSQL("galvalia_2012", empresa, idRed, idUnico))
+
+        Dim concesiones As String() = Datos.Sql.getDataTable("SELECT NOMBRE FROM galvalia_2012.dbo.Concesion_Redes_7 WHERE ID_RED = @r", {"r"}, {idRed}).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE"))).ToArray()
+        Assert.Equal(New String() {"Lugo Motor"}, concesiones)
+        Dim red As DataTable = Datos.Sql.getDataTable("SELECT EMPRESA, CPOST, SPLIT FROM galvalia_2012.dbo.Red_Redes_7 WHERE ID_RED = @r", {"r"}, {idRed})
+        Assert.Equal(1, red.Rows.Count)
+        Assert.Equal(empresa, CStr(red.Rows(0)("EMPRESA")))
+        Assert.Equal(27001, CInt(red.Rows(0)("CPOST")))
+        Assert.Equal(1, Datos.Sql.getDataTable("SELECT NOMBRE FROM galvalia_2012.dbo.Zona_Redes_7 WHERE ID_RED = @r AND IDARMA = 1", {"r"}, {idRed}).Rows.Count)
+    End Sub
+
 End Class
