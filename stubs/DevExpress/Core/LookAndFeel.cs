@@ -16,10 +16,7 @@ namespace DevExpress.LookAndFeel
         public bool UseDefaultLookAndFeel { get; set; } = true;
         public LookAndFeelStyle Style { get; set; } = LookAndFeelStyle.Skin;
         public Color SkinMaskColor { get; set; }
-        public Color SkinMaskColor2 { get; set; }
-        public bool UseWindowsXPTheme { get; set; }
         public void SetSkinStyle(string skinName) { SkinName = skinName; Style = LookAndFeelStyle.Skin; UseDefaultLookAndFeel = false; }
-        public string ActiveSkinName { get { return UseDefaultLookAndFeel && this != Default ? Default.SkinName : SkinName; } }
     }
 
     /// <summary>The application-wide look and feel component.</summary>
@@ -42,7 +39,6 @@ namespace DevExpress.Skins
         public static SkinManager Default { get; } = new SkinManager();
         public SkinContainerCollection Skins { get; } = new SkinContainerCollection();
         public static void EnableFormSkins() { }
-        public static void EnableMdiFormSkins() { }
     }
 }
 

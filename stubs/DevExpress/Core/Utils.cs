@@ -32,7 +32,7 @@ namespace DevExpress.Utils
         public WordWrap WordWrap { get { return w; } set { w = value; Changed?.Invoke(); } }
         public Trimming Trimming { get { return t; } set { t = value; Changed?.Invoke(); } }
 
-        public ContentAlignment ToContentAlignment()
+        internal ContentAlignment ToContentAlignment()
         {
             int col = h == HorzAlignment.Center ? 1 : h == HorzAlignment.Far ? 2 : 0;
             int row = v == VertAlignment.Top ? 0 : v == VertAlignment.Bottom ? 2 : 1;
@@ -69,7 +69,6 @@ namespace DevExpress.Utils
         public int ImageIndex { get; set; }
         public object ImageList { get; set; }
         public FontStyle FontStyleDelta { get; set; }
-        public int FontSizeDelta { get; set; }
         public TextOptions TextOptions { get; private set; }
         public AppearanceOptions Options { get; private set; }
     }
@@ -119,8 +118,6 @@ namespace DevExpress.Utils
             list.Images.Add(name, image ?? new Bitmap(Math.Max(1, ImageSize.Width), Math.Max(1, ImageSize.Height)));
             for (int i = 0; i < rest.Count; i++) list.Images.Add(keys[i] ?? "", rest[i]);
         }
-        public void AddImage(Image image) { list.Images.Add(image); }
-        public void AddImage(Image image, string name) { list.Images.Add(name, image); }
         public Size ImageSize { get { return list.ImageSize; } set { list.ImageSize = value; } }
         public ImageCollectionStreamer ImageStream
         {
@@ -181,7 +178,6 @@ namespace DevExpress.Utils
 
     public class ToolTipItemCollection : List<BaseToolTipItem>
     {
-        public ToolTipTitleItem AddTitle(string text) { var t = new ToolTipTitleItem { Text = text }; Add(t); return t; }
     }
 
     /// <summary>A tool tip of several items; shown as plain text by the owners.</summary>
@@ -196,18 +192,6 @@ namespace DevExpress.Utils
         }
     }
 
-    public class ToolTipControllerShowEventArgs : EventArgs
-    {
-        public string ToolTip { get; set; }
-        public string Title { get; set; }
-        public SuperToolTip SuperTip { get; set; }
-        public ToolTipIconType IconType { get; set; }
-        public ToolTipType ToolTipType { get; set; }
-        public ToolTipLocation ToolTipLocation { get; set; }
-        public bool AllowHtmlText { get; set; }
-    }
-    public enum ToolTipType { Default, Standard, SuperTip, Flyout }
-    public enum ToolTipLocation { Default, BottomLeft, BottomCenter, BottomRight, TopLeft, TopCenter, TopRight, LeftTop, LeftCenter, LeftBottom, RightTop, RightCenter, RightBottom }
 
     /// <summary>Shows hints through a Windows Forms ToolTip.</summary>
     public class ToolTipController : Component
@@ -218,87 +202,13 @@ namespace DevExpress.Utils
         public bool AllowHtmlText { get; set; }
         public int InitialDelay { get { return tip.InitialDelay; } set { tip.InitialDelay = value; } }
         public int AutoPopDelay { get { return tip.AutoPopDelay; } set { tip.AutoPopDelay = value; } }
-        public ToolTipType ToolTipType { get; set; }
 
         public void ShowHint(string text, Point location) { var f = Form.ActiveForm; if (f != null) tip.Show(text, f, f.PointToClient(location), 3000); }
         public void ShowHint(string text, string title, Control control) { tip.ToolTipTitle = title; tip.Show(text, control, 3000); }
         public void ShowHint(string text) { ShowHint(text, Cursor.Position); }
         public void ShowHint(string text, string title) { tip.ToolTipTitle = title; ShowHint(text, Cursor.Position); }
-        public void ShowHint(ToolTipControllerShowEventArgs args) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", Cursor.Position); }
-        public void ShowHint(ToolTipControllerShowEventArgs args, Point location) { ShowHint(args.ToolTip ?? args.SuperTip?.ToString() ?? "", location); }
         public void HideHint() { var f = Form.ActiveForm; if (f != null) tip.Hide(f); }
-        public ToolTipControllerShowEventArgs CreateShowArgs() { return new ToolTipControllerShowEventArgs(); }
         public void SetToolTip(Control control, string text) { tip.SetToolTip(control, text); }
-        public void SetSuperTip(Control control, SuperToolTip superTip) { tip.SetToolTip(control, superTip?.ToString()); }
-    }
-}
-
-namespace DevExpress.Utils.Menu
-{
-    /// <summary>A context-menu item; DXPopupMenu turns them into a ContextMenuStrip.</summary>
-    public class DXMenuItem
-    {
-        public DXMenuItem() { }
-        public DXMenuItem(string caption) { Caption = caption; }
-        public DXMenuItem(string caption, EventHandler click) { Caption = caption; if (click != null) Click += click; }
-        public DXMenuItem(string caption, EventHandler click, Image image) : this(caption, click) { Image = image; }
-        public string Caption { get; set; }
-        public Image Image { get; set; }
-        public object Tag { get; set; }
-        public bool Enabled { get; set; } = true;
-        public bool Visible { get; set; } = true;
-        public bool BeginGroup { get; set; }
-        public event EventHandler Click;
-        public void PerformClick() { Click?.Invoke(this, EventArgs.Empty); }
-        internal virtual ToolStripItem ToToolStrip()
-        {
-            var t = new ToolStripMenuItem(Caption, Image) { Enabled = Enabled, Visible = Visible, Tag = Tag };
-            t.Click += (s, e) => PerformClick();
-            return t;
-        }
-    }
-
-    public class DXMenuCheckItem : DXMenuItem
-    {
-        public DXMenuCheckItem() { }
-        public DXMenuCheckItem(string caption) : base(caption) { }
-        public DXMenuCheckItem(string caption, bool check) : base(caption) { Checked = check; }
-        public bool Checked { get; set; }
-        public event EventHandler CheckedChanged;
-        internal override ToolStripItem ToToolStrip()
-        {
-            var t = new ToolStripMenuItem(Caption, Image) { Checked = Checked, CheckOnClick = true, Enabled = Enabled, Visible = Visible };
-            t.CheckedChanged += (s, e) => { Checked = t.Checked; CheckedChanged?.Invoke(this, EventArgs.Empty); };
-            t.Click += (s, e) => PerformClick();
-            return t;
-        }
-    }
-
-    public class DXMenuItemCollection : List<DXMenuItem> { }
-
-    public class DXSubMenuItem : DXMenuItem
-    {
-        public DXSubMenuItem() { }
-        public DXSubMenuItem(string caption) : base(caption) { }
-        public DXMenuItemCollection Items { get; } = new DXMenuItemCollection();
-        internal override ToolStripItem ToToolStrip()
-        {
-            var t = (ToolStripMenuItem)base.ToToolStrip();
-            foreach (var i in Items) t.DropDownItems.Add(i.ToToolStrip());
-            return t;
-        }
-    }
-
-    public class DXPopupMenu : DXSubMenuItem
-    {
-        public DXPopupMenu() { }
-        public ContextMenuStrip ToContextMenu()
-        {
-            var m = new ContextMenuStrip();
-            foreach (var i in Items) { if (i.BeginGroup && m.Items.Count > 0) m.Items.Add(new ToolStripSeparator()); m.Items.Add(i.ToToolStrip()); }
-            return m;
-        }
-        public void ShowPopup(Control control, Point location) { ToContextMenu().Show(control, location); }
     }
 }
 

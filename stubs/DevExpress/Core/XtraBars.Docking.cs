@@ -21,32 +21,7 @@ namespace DevExpress.XtraBars.Docking
     public class DockPanelOptions
     {
         public bool ShowCloseButton { get; set; } = true;
-        public bool ShowAutoHideButton { get; set; } = true;
-        public bool ShowMaximizeButton { get; set; } = true;
-        public bool AllowFloating { get; set; } = true;
-        public bool AllowDockFill { get; set; } = true;
-        public bool FloatOnDblClick { get; set; } = true;
     }
-
-    public class DockPanelCancelEventArgs : CancelEventArgs
-    {
-        public DockPanelCancelEventArgs(DockPanel panel) { Panel = panel; }
-        public DockPanel Panel { get; private set; }
-    }
-    public delegate void DockPanelCancelEventHandler(object sender, DockPanelCancelEventArgs e);
-    public class DockPanelEventArgs : EventArgs
-    {
-        public DockPanelEventArgs(DockPanel panel) { Panel = panel; }
-        public DockPanel Panel { get; private set; }
-    }
-    public delegate void DockPanelEventHandler(object sender, DockPanelEventArgs e);
-    public class VisibilityChangedEventArgs : EventArgs
-    {
-        public VisibilityChangedEventArgs(DockPanel panel, DockVisibility visibility) { Panel = panel; Visibility = visibility; }
-        public DockPanel Panel { get; private set; }
-        public DockVisibility Visibility { get; private set; }
-    }
-    public delegate void VisibilityChangedEventHandler(object sender, VisibilityChangedEventArgs e);
 
     /// <summary>A panel docked to a side of the form, with its caption above its ControlContainer.</summary>
     public class DockPanel : Panel
@@ -61,6 +36,7 @@ namespace DevExpress.XtraBars.Docking
             set { dock = value; base.Dock = value == DockingStyle.Top ? DockStyle.Top : value == DockingStyle.Bottom ? DockStyle.Bottom : value == DockingStyle.Right ? DockStyle.Right : value == DockingStyle.Fill ? DockStyle.Fill : value == DockingStyle.Float ? DockStyle.None : DockStyle.Left; }
         }
         public Guid ID { get; set; }
+        public DockPanelOptions Options { get; } = new DockPanelOptions();
         public Size OriginalSize { get; set; }
         public Point FloatLocation { get; set; }
         public Size FloatSize { get; set; }
@@ -68,13 +44,12 @@ namespace DevExpress.XtraBars.Docking
         public DockingStyle SavedDock { get; set; }
         public bool SavedMdiDocument { get; set; }
         public bool DockedAsTabbedDocument { get; set; }
-        public DockPanelOptions Options { get; } = new DockPanelOptions();
         public DockManager DockManager { get; internal set; }
         public ControlContainer ControlContainer { get { return Controls.OfType<ControlContainer>().FirstOrDefault(); } }
         public DockVisibility Visibility
         {
             get { return visibility; }
-            set { visibility = value; base.Visible = value != DockVisibility.Hidden; VisibilityChanged?.Invoke(this, new VisibilityChangedEventArgs(this, value)); }
+            set { visibility = value; base.Visible = value != DockVisibility.Hidden; }
         }
         public int Index { get { return Parent == null ? -1 : Parent.Controls.GetChildIndex(this); } set { Parent?.Controls.SetChildIndex(this, value); } }
         /// <summary>Docks this panel to a side of another panel's place.</summary>
@@ -87,17 +62,7 @@ namespace DevExpress.XtraBars.Docking
             host.Controls.SetChildIndex(this, host.Controls.GetChildIndex(panel));
         }
         public void DockTo(DockingStyle dock) { Dock = dock; }
-        public new void Show() { Visibility = DockVisibility.Visible; }
-        public new void Hide() { Visibility = DockVisibility.Hidden; }
-        public void Close()
-        {
-            var e = new DockPanelCancelEventArgs(this); ClosingPanel?.Invoke(this, e); if (e.Cancel) return;
-            Visibility = DockVisibility.Hidden; ClosedPanel?.Invoke(this, new DockPanelEventArgs(this));
-        }
         protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); if (e.Control is ControlContainer c) { c.Dock = DockStyle.Fill; c.BringToFront(); } }
-        public event VisibilityChangedEventHandler VisibilityChanged;
-        public event DockPanelCancelEventHandler ClosingPanel;
-        public event DockPanelEventHandler ClosedPanel;
     }
 
     public class DockPanelCollection : Collection<DockPanel>
@@ -117,7 +82,6 @@ namespace DevExpress.XtraBars.Docking
         public DockPanelCollection HiddenPanels { get; } = new DockPanelCollection();
         public DockPanelCollection Panels { get { var all = new DockPanelCollection(); foreach (var p in RootPanels.Concat(HiddenPanels)) all.Add(p); return all; } }
         public List<string> TopZIndexControls { get; } = new List<string>();
-        public DockingStyle DockingOptionsStyle { get; set; }
         public object MenuManager { get; set; }
         public void BeginInit() { }
         public void EndInit()
@@ -132,8 +96,6 @@ namespace DevExpress.XtraBars.Docking
             foreach (var name in TopZIndexControls) { var c = Form.Controls.Find(name, false).FirstOrDefault(); c?.BringToFront(); }
         }
         public DockPanel AddPanel(DockingStyle dock) { var p = new DockPanel { Dock = dock, DockManager = this }; RootPanels.Add(p); Form?.Controls.Add(p); return p; }
-        public event DockPanelCancelEventHandler ClosingPanel;
-        public event DockPanelEventHandler ClosedPanel;
     }
 }
 
@@ -164,7 +126,6 @@ namespace DevExpress.XtraBars.Docking2010.Views
         public DefaultBoolean AllowClose { get; set; }
         public DefaultBoolean AllowFloat { get; set; }
         public DefaultBoolean AllowFloatOnDoubleClick { get; set; }
-        public DefaultBoolean AllowActivate { get; set; }
     }
 
     public class BaseDocumentCollection : Collection<BaseDocument>
@@ -180,7 +141,6 @@ namespace DevExpress.XtraBars.Docking2010.Views
         internal ViewController(BaseView view) { this.view = view; }
         public DocumentManager Manager { get { return view.Manager; } }
         public bool Activate(BaseDocument document) { return view.Activate(document); }
-        public bool Close(BaseDocument document) { return view.Close(document); }
     }
 
     /// <summary>A view: lays out the documents of a DocumentManager.</summary>
@@ -191,7 +151,6 @@ namespace DevExpress.XtraBars.Docking2010.Views
         public DocumentManager Manager { get; internal set; }
         public BaseDocumentCollection Documents { get; } = new BaseDocumentCollection();
         public ViewController Controller { get; private set; }
-        public BaseDocument ActiveDocument { get; protected set; }
         public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public void BeginInit() { }
@@ -206,19 +165,9 @@ namespace DevExpress.XtraBars.Docking2010.Views
             return d;
         }
         internal virtual void OnDocumentAdded(BaseDocument d) { }
-        internal virtual bool Activate(BaseDocument d) { ActiveDocument = d; DocumentActivated?.Invoke(this, new DocumentEventArgs(d)); return true; }
-        internal virtual bool Close(BaseDocument d) { Documents.Remove(d); DocumentClosed?.Invoke(this, new DocumentEventArgs(d)); return true; }
+        internal virtual bool Activate(BaseDocument d) { return true; }
         internal virtual void Attach(Control container) { }
-        public event DocumentEventHandler DocumentActivated;
-        public event DocumentEventHandler DocumentClosed;
     }
-
-    public class DocumentEventArgs : EventArgs
-    {
-        public DocumentEventArgs(BaseDocument document) { Document = document; }
-        public BaseDocument Document { get; private set; }
-    }
-    public delegate void DocumentEventHandler(object sender, DocumentEventArgs e);
 
     public class BaseViewCollection : Collection<BaseView>
     {
@@ -299,11 +248,6 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
             if (d?.Page != null) tabs.SelectedTab = d.Page;
             return base.Activate(d);
         }
-        internal override bool Close(DevExpress.XtraBars.Docking2010.Views.BaseDocument d)
-        {
-            if (d.Page != null) tabs.TabPages.Remove(d.Page);
-            return base.Close(d);
-        }
     }
 }
 
@@ -331,12 +275,10 @@ namespace DevExpress.XtraBars.Docking2010
         public DocumentManager(IContainer container) { container?.Add(this); }
         public Control ContainerControl { get { return container; } set { container = value; Attach(); } }
         public Control ClientControl { get; set; }
-        public Form MdiParent { get; set; }
         public DevExpress.XtraBars.Docking2010.Views.BaseView View { get { return view; } set { view = value; if (view != null) view.Manager = this; Attach(); } }
         public DevExpress.XtraBars.Docking2010.Views.BaseViewCollection ViewCollection { get; } = new DevExpress.XtraBars.Docking2010.Views.BaseViewCollection();
         public BarAndDockingController BarAndDockingController { get; set; }
         public object MenuManager { get; set; }
-        public bool ShowThumbnailsInTaskBar { get; set; }
         public void BeginInit() { }
         public void EndInit() { Attach(); }
         void Attach() { if (view != null && container != null) view.Attach(container); }

@@ -49,7 +49,7 @@ namespace DevExpress.XtraBars.Navigation
     public class TileNavTile : TileItem
     {
         public DropDownOptions DropDownOptions { get; } = new DropDownOptions();
-        public new TileBarItemSize ItemSize { get; set; }
+        public TileBarItemSize ItemSize { get; set; }
         public DefaultBoolean AllowGlyphSkinning { get; set; }
     }
 
@@ -77,7 +77,6 @@ namespace DevExpress.XtraBars.Navigation
         public AppearanceObject AppearanceHovered { get; } = new AppearanceObject();
         public AppearanceObject AppearanceSelected { get; } = new AppearanceObject();
         public SuperToolTip SuperTip { get; set; }
-        public bool IsMain { get; set; }
         public event NavElementClickEventHandler ElementClick;
         internal TileNavPane Pane;
         internal void RaiseClick()
@@ -198,9 +197,8 @@ namespace DevExpress.XtraBars.Navigation
         public Padding ButtonPadding { get; set; }
         public TileNavPaneDropDownOptions OptionsPrimaryDropDown { get; } = new TileNavPaneDropDownOptions();
         public TileNavPaneDropDownOptions OptionsSecondaryDropDown { get; } = new TileNavPaneDropDownOptions();
-        public NavElement SelectedElement { get; set; }
         public event NavElementClickEventHandler ElementClick;
-        internal void RaiseElementClick(NavElementEventArgs e) { SelectedElement = e.Element; ElementClick?.Invoke(this, e); }
+        internal void RaiseElementClick(NavElementEventArgs e) { ElementClick?.Invoke(this, e); }
         public void BeginInit() { initializing = true; }
         public void EndInit() { initializing = false; Rebuild(); }
         public void HideDropDownWindow()
@@ -218,18 +216,10 @@ namespace DevExpress.XtraBars.Navigation
     // Navigation pane and pages
     public class SelectedPageChangedEventArgs : EventArgs
     {
-        public SelectedPageChangedEventArgs(INavigationPageBase oldPage, INavigationPageBase page) { OldPage = oldPage; Page = page; }
-        public INavigationPageBase OldPage { get; private set; }
+        public SelectedPageChangedEventArgs(INavigationPageBase page) { Page = page; }
         public INavigationPageBase Page { get; private set; }
     }
     public delegate void SelectedPageChangedEventHandler(object sender, SelectedPageChangedEventArgs e);
-    public class SelectedPageChangingEventArgs : CancelEventArgs
-    {
-        public SelectedPageChangingEventArgs(INavigationPageBase oldPage, INavigationPageBase page) { OldPage = oldPage; Page = page; }
-        public INavigationPageBase OldPage { get; private set; }
-        public INavigationPageBase Page { get; set; }
-    }
-    public delegate void SelectedPageChangingEventHandler(object sender, SelectedPageChangingEventArgs e);
 
     public interface INavigationPageBase { string Caption { get; set; } }
 
@@ -237,7 +227,6 @@ namespace DevExpress.XtraBars.Navigation
     {
         public bool ShowCollapseButton { get; set; } = true;
         public bool ShowExpandButton { get; set; } = true;
-        public DefaultBoolean ShowMode { get; set; }
         public object AppearanceCaption { get; set; }
     }
 
@@ -255,8 +244,6 @@ namespace DevExpress.XtraBars.Navigation
 
     public class NavigationPage : NavigationPageBase
     {
-        public string PageText { get; set; }
-        public Image ImageUri { get; set; }
     }
 
     public class NavigationPageCollection : Collection<NavigationPageBase>
@@ -282,11 +269,9 @@ namespace DevExpress.XtraBars.Navigation
         public DefaultBoolean AllowTransitionAnimation { get; set; }
         public DevExpress.Utils.Animation.Transitions TransitionType { get; set; }
         public Size RegularSize { get; set; }
-        public NavigationPaneState State { get; set; }
         public NavigationPaneButtonAppearance AppearanceButton { get; } = new NavigationPaneButtonAppearance();
         public DevExpress.LookAndFeel.UserLookAndFeel LookAndFeel { get; } = new DevExpress.LookAndFeel.UserLookAndFeel();
         public event SelectedPageChangedEventHandler SelectedPageChanged;
-        public event SelectedPageChangingEventHandler SelectedPageChanging;
         public INavigationPageBase SelectedPage
         {
             get { return selected; }
@@ -294,15 +279,13 @@ namespace DevExpress.XtraBars.Navigation
             {
                 var page = value as NavigationPageBase;
                 if (page == selected) return;
-                if (SelectedPageChanging != null) { var c = new SelectedPageChangingEventArgs(selected, page); SelectedPageChanging(this, c); if (c.Cancel) return; }
-                var old = selected; selected = page;
+                selected = page;
                 foreach (var p in Pages) p.Visible = p == page;
                 page?.BringToFront();
                 foreach (Control b in buttons.Controls) b.Font = new Font(b.Font, b.Tag == page ? FontStyle.Bold : FontStyle.Regular);
-                SelectedPageChanged?.Invoke(this, new SelectedPageChangedEventArgs(old, page));
+                SelectedPageChanged?.Invoke(this, new SelectedPageChangedEventArgs(page));
             }
         }
-        public int SelectedPageIndex { get { return selected == null ? -1 : Pages.IndexOf(selected); } set { SelectedPage = value >= 0 && value < Pages.Count ? Pages[value] : null; } }
         void BuildButtons()
         {
             buttons.Controls.Clear();
@@ -321,29 +304,10 @@ namespace DevExpress.XtraBars.Navigation
         public void BeginInit() { }
         public void EndInit() { BuildButtons(); if (selected != null) selected.BringToFront(); }
     }
-    public enum NavigationPaneState { Default, Regular, Collapsed, Expanded }
     public class NavigationPaneButtonAppearance
     {
         public AppearanceObject Normal { get; } = new AppearanceObject();
         public AppearanceObject Hovered { get; } = new AppearanceObject();
         public AppearanceObject Pressed { get; } = new AppearanceObject();
-    }
-
-    /// <summary>Shows one of its pages at a time, without buttons.</summary>
-    public class NavigationFrame : Panel, ISupportInitialize
-    {
-        NavigationPageBase selected;
-        public NavigationFrame() { Pages.Changed += (s, e) => { foreach (var p in Pages) if (p.Parent != this) { Controls.Add(p); p.Visible = p == selected; } }; }
-        public NavigationPageCollection Pages { get; } = new NavigationPageCollection();
-        public DefaultBoolean AllowTransitionAnimation { get; set; }
-        public INavigationPageBase SelectedPage
-        {
-            get { return selected; }
-            set { var old = selected; selected = value as NavigationPageBase; foreach (var p in Pages) p.Visible = p == selected; SelectedPageChanged?.Invoke(this, new SelectedPageChangedEventArgs(old, selected)); }
-        }
-        public int SelectedPageIndex { get { return selected == null ? -1 : Pages.IndexOf(selected); } set { SelectedPage = value >= 0 && value < Pages.Count ? Pages[value] : null; } }
-        public event SelectedPageChangedEventHandler SelectedPageChanged;
-        public void BeginInit() { }
-        public void EndInit() { }
     }
 }

@@ -19,7 +19,6 @@ namespace DevExpress.XtraBars
     public enum BarItemLinkAlignment { Default, Left, Right, Near, Far }
     public enum BarButtonStyle { Default, Check, DropDown, CheckDropDown }
     [Flags] public enum BarLinkUserDefines { None = 0, Caption = 1, PaintStyle = 2, Glyph = 4, Width = 8, KeyTip = 16 }
-    public enum BarCheckStyles { Standard, Radio }
 
     public class ItemClickEventArgs : EventArgs
     {
@@ -90,7 +89,7 @@ namespace DevExpress.XtraBars
         { UserDefine = userDefine; Item = item; Caption = caption; BeginGroup = beginGroup; Visible = visible; Width = width; PaintStyle = paintStyle; }
         public BarItem Item { get; set; }
         public bool BeginGroup { get; set; }
-        public BarLinkUserDefines UserDefine { get; set; }
+        internal BarLinkUserDefines UserDefine { get; set; }
         public string Caption { get; set; }
         public bool Visible { get; set; } = true;
         public int Width { get; set; }
@@ -138,13 +137,10 @@ namespace DevExpress.XtraBars
         public BarItemPaintStyle PaintStyle { get; set; }
         public bool AllowGlyphSkinning { get; set; }
         public BarItemAppearance ItemAppearance { get; } = new BarItemAppearance();
-        public BarItemAppearance ItemInMenuAppearance { get; } = new BarItemAppearance();
         public int Width { get; set; }
-        public BarShortcut ItemShortcut { get; set; }
         public string Description { get; set; }
         public event ItemClickEventHandler ItemClick;
         public event ItemClickEventHandler ItemDoubleClick;
-        public void PerformClick() { RaiseClick(new BarItemLink(this, null, false)); }
         internal void RaiseClick(BarItemLink link)
         {
             var e = new ItemClickEventArgs(this, link);
@@ -186,12 +182,6 @@ namespace DevExpress.XtraBars
         }
     }
 
-    public class BarShortcut
-    {
-        public BarShortcut(Keys key) { Key = key; }
-        public Keys Key { get; private set; }
-    }
-
     public class BarButtonItem : BarItem
     {
         public BarButtonItem() { }
@@ -200,12 +190,9 @@ namespace DevExpress.XtraBars
         public BarButtonStyle ButtonStyle { get; set; }
         public bool Down { get; set; }
         public int GroupIndex { get; set; }
-        public bool AllowAllUp { get; set; }
         public PopupMenu DropDownControl { get; set; }
         public bool ActAsDropDown { get; set; }
     }
-
-    public class BarLargeButtonItem : BarButtonItem { }
 
     public class BarCheckItem : BarItem
     {
@@ -224,8 +211,6 @@ namespace DevExpress.XtraBars
             }
         }
         public int GroupIndex { get; set; }
-        public BarCheckStyles CheckStyle { get; set; }
-        public DefaultBoolean CheckBoxVisibility { get; set; }
         public event ItemClickEventHandler CheckedChanged;
         internal override ToolStripItem Create(BarItemLink link, bool inMenu)
         {
@@ -247,14 +232,11 @@ namespace DevExpress.XtraBars
     {
         public StringAlignment TextAlignment { get; set; }
         public bool AutoSize { get; set; } = true;
-        public bool AllowRightClickInMenu { get; set; }
         internal override ToolStripItem Create(BarItemLink link, bool inMenu)
         {
             var t = new ToolStripLabel(); Setup(t, link); t.Click += (s, e) => RaiseClick(link); return t;
         }
     }
-
-    public class BarHeaderItem : BarStaticItem { }
 
     /// <summary>An item that opens a sub-menu of links.</summary>
     public class BarLinkContainerItem : BarItem
@@ -263,10 +245,7 @@ namespace DevExpress.XtraBars
         public BarItemLinkCollection ItemLinks { get; private set; }
         public LinksInfo LinksPersistInfo { get; private set; }
         public BarItemLink AddItem(BarItem item) { return ItemLinks.Add(item); }
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public void ClearLinks() { ItemLinks.Clear(); }
         public event EventHandler Popup;
-        public event EventHandler CloseUp;
         internal override ToolStripItem Create(BarItemLink link, bool inMenu)
         {
             ToolStripDropDownItem t = inMenu ? (ToolStripDropDownItem)new ToolStripMenuItem() : new ToolStripDropDownButton();
@@ -277,7 +256,6 @@ namespace DevExpress.XtraBars
                 Popup?.Invoke(this, EventArgs.Empty);
                 BarManager.Fill(t.DropDownItems, ItemLinks);
             };
-            t.DropDownClosed += (s, e) => CloseUp?.Invoke(this, EventArgs.Empty);
             t.DropDownItems.Add(new ToolStripMenuItem(""));
             return t;
         }
@@ -287,7 +265,6 @@ namespace DevExpress.XtraBars
     {
         public BarSubItem() { }
         public BarSubItem(BarManager manager, string caption) { Manager = manager; Caption = caption; manager?.Items.Add(this); }
-        public DefaultBoolean MenuDrawMode { get; set; }
     }
 
     /// <summary>An editor placed in a bar; Edit names its settings, EditValue holds its value.</summary>
@@ -296,14 +273,12 @@ namespace DevExpress.XtraBars
         object editValue;
         public RepositoryItem Edit { get; set; }
         public int EditWidth { get; set; } = 100;
-        public int EditHeight { get; set; }
         public object EditValue
         {
             get { return editValue; }
             set { editValue = value; foreach (var s in Shown) if (s is ToolStripControlHost h) SetHosted(h.Control, value); EditValueChanged?.Invoke(this, EventArgs.Empty); }
         }
         public event EventHandler EditValueChanged;
-        public event EventHandler ShownEditor;
         static void SetHosted(Control c, object value)
         {
             if (c is CheckBox cb) cb.Checked = value is bool b && b;
@@ -355,7 +330,6 @@ namespace DevExpress.XtraBars
         public bool DisableCustomization { get; set; }
         public bool DrawBorder { get; set; } = true;
         public bool AllowRename { get; set; }
-        public bool RotateWhenVertical { get; set; } = true;
     }
 
     public class BarAppearance
@@ -386,9 +360,6 @@ namespace DevExpress.XtraBars
         public LinksInfo LinksPersistInfo { get; private set; }
         public StandaloneBarDockControl StandaloneBarDockControl { get; set; }
         public BarItemLink AddItem(BarItem item) { return ItemLinks.Add(item); }
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public void ClearLinks() { ItemLinks.Clear(); }
-        public void ApplyDockRowCol() { }
     }
 
     public class Bars : Collection<Bar>
@@ -420,7 +391,6 @@ namespace DevExpress.XtraBars
     public class StandaloneBarDockControl : BarDockControl
     {
         public bool AutoSizeInLayoutControl { get; set; }
-        public bool IsVertical { get; set; }
     }
 
     public class BarDockControls : Collection<BarDockControl>
@@ -437,7 +407,6 @@ namespace DevExpress.XtraBars
     public class BarAndDockingControllerDockingProperties
     {
         public DevExpress.XtraBars.Docking2010.Views.DockingViewStyle ViewStyle { get; set; }
-        public bool ShowCaptionImage { get; set; }
     }
 
     public class BarAndDockingController : Component, ISupportInitialize
@@ -469,17 +438,13 @@ namespace DevExpress.XtraBars
         public Bar StatusBar { get; set; }
         public Font DockWindowTabFont { get; set; }
         public BarAndDockingController Controller { get; set; }
-        public bool AllowCustomization { get; set; }
         public bool AllowQuickCustomization { get; set; }
-        public bool AllowShowToolbarsPopup { get; set; }
-        public bool ShowFullMenus { get; set; }
         public DevExpress.XtraBars.Docking.DockManager DockManager { get; set; }
         public ToolTipController ToolTipController { get; set; }
         public event ItemClickEventHandler ItemClick;
         public event ItemClickEventHandler ItemDoubleClick;
         internal void RaiseItemClick(ItemClickEventArgs e) { ItemClick?.Invoke(this, e); }
         internal void RaiseItemDoubleClick(ItemClickEventArgs e) { ItemDoubleClick?.Invoke(this, e); }
-        public int GetNewItemId() { return MaxItemId++; }
         public void BeginUpdate() { }
         public void EndUpdate() { if (built) Build(); }
         public void BeginInit() { initializing = true; }
@@ -539,7 +504,6 @@ namespace DevExpress.XtraBars
     {
         public AppearanceObject MenuCaption { get; } = new AppearanceObject();
         public AppearanceObject Menu { get; } = new AppearanceObject();
-        public AppearanceObject SideStrip { get; } = new AppearanceObject();
     }
 
     /// <summary>A context menu of bar items, shown as a ContextMenuStrip.</summary>
@@ -558,25 +522,19 @@ namespace DevExpress.XtraBars
         public object Tag { get; set; }
         public string Name { get; set; }
         public bool Visible { get { return menu != null && menu.Visible; } }
-        public event CancelEventHandler BeforePopup;
         public event EventHandler Popup;
-        public event EventHandler CloseUp;
         public BarItemLink AddItem(BarItem item) { return ItemLinks.Add(item); }
-        public void AddItems(BarItem[] items) { foreach (var i in items) ItemLinks.Add(i); }
-        public void ClearLinks() { ItemLinks.Clear(); }
         public void ShowPopup(Point screenPoint)
         {
-            var c = new CancelEventArgs(); BeforePopup?.Invoke(this, c); if (c.Cancel) return;
             menu?.Dispose();
             menu = new ContextMenuStrip();
             if (ShowCaption && !string.IsNullOrEmpty(MenuCaption)) { menu.Items.Add(new ToolStripLabel(MenuCaption) { Font = new Font(Control.DefaultFont, FontStyle.Bold) }); menu.Items.Add(new ToolStripSeparator()); }
             BarManager.Fill(menu.Items, ItemLinks);
-            menu.Closed += (s, e) => CloseUp?.Invoke(this, EventArgs.Empty);
             Popup?.Invoke(this, EventArgs.Empty);
             menu.Show(screenPoint);
         }
         public void ShowPopup(BarManager manager, Point screenPoint) { Manager = manager; ShowPopup(screenPoint); }
-        public void HidePopup() { menu?.Close(); }
+        internal void HidePopup() { menu?.Close(); }
     }
 }
 

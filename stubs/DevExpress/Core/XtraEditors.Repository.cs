@@ -38,7 +38,6 @@ namespace DevExpress.XtraEditors.Controls
     public enum PictureSizeMode { Clip, Stretch, Zoom, StretchHorizontal, StretchVertical, Squeeze }
     public enum ProgressViewStyle { Solid, Broken }
     public enum CameraMenuItemVisibility { Auto, Always, Never }
-    public enum PopupFilterModeControls { Default }
 
     public class EditorButtonImageOptions
     {
@@ -53,17 +52,15 @@ namespace DevExpress.XtraEditors.Controls
         public EditorButton() : this(ButtonPredefines.Ellipsis) { }
         public EditorButton(ButtonPredefines kind) { Kind = kind; Visible = true; Enabled = true; }
         public EditorButton(ButtonPredefines kind, string caption, int width, bool enabled, bool visible, bool isLeft, ImageLocation imageLocation, Image image, KeyShortcut shortcut, SerializableAppearanceObject appearance, string toolTip, object tag, SuperToolTip superTip, bool enableImageTransparency)
-        { Kind = kind; Caption = caption; Width = width; Enabled = enabled; Visible = visible; IsLeft = isLeft; Image = image; Shortcut = shortcut; ToolTip = toolTip; Tag = tag; SuperTip = superTip; ImageOptions.Location = imageLocation; ImageOptions.Image = image; }
+        { Kind = kind; Caption = caption; Width = width; Enabled = enabled; Visible = visible; Image = image; ToolTip = toolTip; Tag = tag; SuperTip = superTip; ImageOptions.Location = imageLocation; ImageOptions.Image = image; }
         public EditorButton(ButtonPredefines kind, string caption, int width, bool enabled, bool visible, bool isLeft, EditorButtonImageOptions imageOptions, KeyShortcut shortcut, SerializableAppearanceObject appearance, SerializableAppearanceObject appearanceHovered, SerializableAppearanceObject appearancePressed, SerializableAppearanceObject appearanceDisabled, string toolTip, object tag, SuperToolTip superTip, DefaultBoolean enableImageTransparency)
-        { Kind = kind; Caption = caption; Width = width; Enabled = enabled; Visible = visible; IsLeft = isLeft; if (imageOptions != null) ImageOptions = imageOptions; Image = ImageOptions.Image; Shortcut = shortcut; ToolTip = toolTip; Tag = tag; SuperTip = superTip; }
+        { Kind = kind; Caption = caption; Width = width; Enabled = enabled; Visible = visible; if (imageOptions != null) ImageOptions = imageOptions; Image = ImageOptions.Image; ToolTip = toolTip; Tag = tag; SuperTip = superTip; }
         public ButtonPredefines Kind { get; set; }
         public string Caption { get; set; } = "";
         public int Width { get; set; } = -1;
         public bool Enabled { get; set; }
         public bool Visible { get; set; }
-        public bool IsLeft { get; set; }
         public Image Image { get; set; }
-        public KeyShortcut Shortcut { get; set; }
         public string ToolTip { get; set; }
         public object Tag { get; set; }
         public SuperToolTip SuperTip { get; set; }
@@ -75,35 +72,9 @@ namespace DevExpress.XtraEditors.Controls
         public void AddRange(EditorButton[] buttons) { foreach (var b in buttons) Add(b); }
     }
 
-    public class ButtonPressedEventArgs : EventArgs
-    {
-        public ButtonPressedEventArgs(EditorButton button) { Button = button; }
-        public EditorButton Button { get; private set; }
-    }
-    public delegate void ButtonPressedEventHandler(object sender, ButtonPressedEventArgs e);
 
-    public class ChangingEventArgs : CancelEventArgs
-    {
-        public ChangingEventArgs(object oldValue, object newValue) { OldValue = oldValue; NewValue = newValue; }
-        public object OldValue { get; private set; }
-        public object NewValue { get; set; }
-    }
-    public delegate void ChangingEventHandler(object sender, ChangingEventArgs e);
 
-    public class ConvertEditValueEventArgs : EventArgs
-    {
-        public ConvertEditValueEventArgs(object value) { Value = value; }
-        public object Value { get; set; }
-        public bool Handled { get; set; }
-    }
 
-    public class CustomDisplayTextEventArgs : EventArgs
-    {
-        public CustomDisplayTextEventArgs(object value, string displayText) { Value = value; DisplayText = displayText; }
-        public object Value { get; private set; }
-        public string DisplayText { get; set; }
-    }
-    public delegate void CustomDisplayTextEventHandler(object sender, CustomDisplayTextEventArgs e);
 
     /// <summary>An item of a radio group: a value and its caption.</summary>
     public class RadioGroupItem
@@ -135,7 +106,7 @@ namespace DevExpress.XtraEditors.Controls
     public class RadioGroupItemCollection : ObservableList<RadioGroupItem>
     {
         public void AddRange(RadioGroupItem[] items) { base.AddRange(items); }
-        public int GetItemIndexByValue(object value)
+        internal int GetItemIndexByValue(object value)
         {
             for (int i = 0; i < Count; i++) if (Equals(this[i].Value, value) || (this[i].Value != null && value != null && this[i].Value.ToString() == value.ToString())) return i;
             return -1;
@@ -197,34 +168,17 @@ namespace DevExpress.XtraEditors.Repository
         BorderStyles border;
         public BorderStyles BorderStyle { get { return border; } set { border = value; OnChanged(); } }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceReadOnly { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceFocused { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceDisabled { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public EditValueChangedFiringMode EditValueChangedFiringMode { get; set; }
-        public int EditValueChangedDelay { get; set; }
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public FormatInfo EditFormat { get; } = new FormatInfo();
         public object Tag { get; set; }
         public event EventHandler EditValueChanged;
-        public event ChangingEventHandler EditValueChanging;
-        public event CustomDisplayTextEventHandler CustomDisplayText;
-        public event EventHandler Click;
-        public event EventHandler DoubleClick;
         internal void RaiseEditValueChanged(object sender) { EditValueChanged?.Invoke(sender, EventArgs.Empty); }
-        internal bool RaiseEditValueChanging(object sender, object oldValue, object newValue)
-        {
-            if (EditValueChanging == null) return true;
-            var e = new ChangingEventArgs(oldValue, newValue); EditValueChanging(sender, e); return !e.Cancel;
-        }
-        internal void RaiseClick(object sender) { Click?.Invoke(sender, EventArgs.Empty); }
-        internal void RaiseDoubleClick(object sender) { DoubleClick?.Invoke(sender, EventArgs.Empty); }
 
         public virtual string GetDisplayText(object editValue)
         {
-            string text = DisplayFormat.GetDisplayText(editValue);
-            if (CustomDisplayText != null) { var e = new CustomDisplayTextEventArgs(editValue, text); CustomDisplayText(this, e); text = e.DisplayText; }
-            return text;
+            return DisplayFormat.GetDisplayText(editValue);
         }
         public void BeginInit() { }
         public void EndInit() { }
@@ -238,14 +192,11 @@ namespace DevExpress.XtraEditors.Repository
         int maxLength;
         public int MaxLength { get { return maxLength; } set { maxLength = value; OnChanged(); } }
         public string NullValuePrompt { get; set; }
-        public bool NullValuePromptShowForEmptyValue { get; set; }
         char passwordChar;
         public char PasswordChar { get { return passwordChar; } set { passwordChar = value; OnChanged(); } }
-        bool systemPassword; CharacterCasing casing;
+        bool systemPassword;
         public bool UseSystemPasswordChar { get { return systemPassword; } set { systemPassword = value; OnChanged(); } }
         public string NullText { get; set; } = "";
-        public CharacterCasing CharacterCasing { get { return casing; } set { casing = value; OnChanged(); } }
-        public bool AllowNullInput { get; set; }
     }
 
     public class RepositoryItemButtonEdit : RepositoryItemTextEdit
@@ -253,31 +204,24 @@ namespace DevExpress.XtraEditors.Repository
         public EditorButtonCollection Buttons { get; } = new EditorButtonCollection();
         TextEditStyles style;
         public TextEditStyles TextEditStyle { get { return style; } set { style = value; OnChanged(); } }
-        public event ButtonPressedEventHandler ButtonClick;
-        internal void RaiseButtonClick(object sender, EditorButton b) { ButtonClick?.Invoke(sender, new ButtonPressedEventArgs(b)); }
     }
 
     public class RepositoryItemPopupBase : RepositoryItemButtonEdit
     {
         public int DropDownRows { get; set; } = 7;
-        public bool ShowDropDown { get; set; } = true;
         public object PopupFilterMode { get; set; }
-        public Size PopupFormMinSize { get; set; }
     }
 
     public class RepositoryItemComboBox : RepositoryItemPopupBase
     {
         public ComboBoxItemCollection Items { get; } = new ComboBoxItemCollection();
         public bool Sorted { get; set; }
-        public bool AutoComplete { get; set; } = true;
     }
 
     public class RepositoryItemImageComboBox : RepositoryItemPopupBase
     {
         public ImageComboBoxItemCollection Items { get; } = new ImageComboBoxItemCollection();
         public HorzAlignment GlyphAlignment { get; set; }
-        public object SmallImages { get; set; }
-        public object LargeImages { get; set; }
         public override string GetDisplayText(object editValue)
         {
             foreach (var i in Items) if (Equals(i.Value, editValue)) return i.Description;
@@ -294,11 +238,6 @@ namespace DevExpress.XtraEditors.Repository
         public string ValueMember { get { return valueMember; } set { valueMember = value ?? ""; OnChanged(); } }
         public bool ShowHeader { get; set; } = true;
         public bool ShowFooter { get; set; } = true;
-        public bool ShowLines { get; set; } = true;
-        public int DropDownItemHeight { get; set; }
-        public int PopupWidth { get; set; }
-        public bool ImmediatePopup { get; set; }
-        public object SearchMode { get; set; }
 
         internal IList Rows()
         {
@@ -314,16 +253,11 @@ namespace DevExpress.XtraEditors.Repository
             var p = TypeDescriptor.GetProperties(row)[member];
             return p == null ? null : p.GetValue(row);
         }
-        public object GetDataSourceRowByKeyValue(object keyValue)
+        internal object GetDataSourceRowByKeyValue(object keyValue)
         {
             var rows = Rows(); if (rows == null) return null;
             foreach (var r in rows) { var v = Field(r, valueMember); if (Equals(v, keyValue) || (v != null && keyValue != null && v.ToString() == keyValue.ToString())) return r; }
             return null;
-        }
-        public object GetDataSourceValue(string fieldName, int rowIndex)
-        {
-            var rows = Rows(); if (rows == null || rowIndex < 0 || rowIndex >= rows.Count) return null;
-            return Field(rows[rowIndex], fieldName);
         }
         public override string GetDisplayText(object editValue)
         {
@@ -335,7 +269,6 @@ namespace DevExpress.XtraEditors.Repository
     public class RepositoryItemLookUpEdit : RepositoryItemLookUpEditBase
     {
         public LookUpColumnInfoCollection Columns { get; } = new LookUpColumnInfoCollection();
-        public string NullText2 { get; set; }
     }
 
     public class RepositoryItemCheckEdit : RepositoryItem
@@ -345,9 +278,6 @@ namespace DevExpress.XtraEditors.Repository
         public CheckStyles CheckStyle { get; set; }
         public StyleIndeterminate NullStyle { get; set; }
         public HorzAlignment GlyphAlignment { get; set; }
-        public object ValueChecked { get; set; } = true;
-        public object ValueUnchecked { get; set; } = false;
-        public object ValueGrayed { get; set; }
         public bool AllowGrayed { get; set; }
         public event EventHandler CheckedChanged;
         public event EventHandler CheckStateChanged;
@@ -358,7 +288,6 @@ namespace DevExpress.XtraEditors.Repository
     {
         public string OnText { get; set; } = "On";
         public string OffText { get; set; } = "Off";
-        public bool ShowText { get; set; } = true;
     }
 
     public class RepositoryItemDateEdit : RepositoryItemPopupBase
@@ -366,12 +295,9 @@ namespace DevExpress.XtraEditors.Repository
         public RepositoryItemTimeEdit CalendarTimeProperties { get; } = new RepositoryItemTimeEdit();
         public CalendarView CalendarView { get; set; }
         public DefaultBoolean VistaDisplayMode { get; set; }
-        public DefaultBoolean VistaEditTime { get; set; }
         public object ButtonsStyle { get; set; }
         public DateTime MinValue { get; set; } = DateTime.MinValue;
         public DateTime MaxValue { get; set; } = DateTime.MaxValue;
-        public bool ShowToday { get; set; } = true;
-        public bool ShowClear { get; set; } = true;
     }
 
     public enum TimeEditStyle { SpinButtons, TouchUI }
@@ -392,8 +318,6 @@ namespace DevExpress.XtraEditors.Repository
 
     public class RepositoryItemMemoEdit : RepositoryItemTextEdit
     {
-        public ScrollBars ScrollBars { get; set; } = ScrollBars.Vertical;
-        public bool WordWrap { get; set; } = true;
     }
 
     public class RepositoryItemRadioGroup : RepositoryItem
@@ -404,7 +328,6 @@ namespace DevExpress.XtraEditors.Repository
         public int Columns { get { return columns; } set { columns = value; OnChanged(); } }
         public HorzAlignment GlyphAlignment { get; set; }
         public RadioGroupItemsLayout ItemsLayout { get; set; }
-        public bool EnableFocusRect { get; set; }
         public override string GetDisplayText(object editValue)
         {
             int i = Items.GetItemIndexByValue(editValue);
@@ -417,9 +340,6 @@ namespace DevExpress.XtraEditors.Repository
         public PictureSizeMode SizeMode { get; set; }
         public float ZoomAccelerationFactor { get; set; }
         public DefaultBoolean ShowCameraMenuItem { get; set; }
-        public bool ShowMenu { get; set; } = true;
-        public object PictureStoreMode { get; set; }
-        public object NullText { get; set; }
     }
 
     public class RepositoryItemImageEdit : RepositoryItemPopupBase
@@ -445,34 +365,16 @@ namespace DevExpress.XtraEditors.Repository
 
     public class RepositoryItemMarqueeProgressBar : RepositoryItemBaseProgressBar
     {
-        public int MarqueeAnimationSpeed { get; set; } = 100;
     }
 
-    public class RepositoryItemTrackBar : RepositoryItem
-    {
-        public int Minimum { get; set; }
-        public int Maximum { get; set; } = 10;
-        public int SmallChange { get; set; } = 1;
-        public int LargeChange { get; set; } = 5;
-        public TickStyle TickStyle { get; set; } = TickStyle.BottomRight;
-        public bool ShowValueToolTip { get; set; }
-    }
 
-    public class RepositoryItemColorEdit : RepositoryItemPopupBase
+    public class RepositoryItemColorPickEdit : RepositoryItemPopupBase
     {
         public bool ShowWebColors { get; set; } = true;
         public bool ShowSystemColors { get; set; } = true;
-        public bool ShowCustomColors { get; set; } = true;
         public HorzAlignment ColorAlignment { get; set; }
-        public bool StoreColorAsInteger { get; set; }
     }
-    public class RepositoryItemColorPickEdit : RepositoryItemColorEdit { }
 
-    public class RepositoryItemHyperLinkEdit : RepositoryItemButtonEdit
-    {
-        public string Caption { get; set; }
-        public bool SingleClick { get; set; }
-    }
 
     /// <summary>The in-place editors of a grid or bar manager.</summary>
     public class RepositoryItemCollection : Collection<RepositoryItem>
@@ -480,12 +382,6 @@ namespace DevExpress.XtraEditors.Repository
         public void AddRange(RepositoryItem[] items) { foreach (var i in items) Add(i); }
     }
 
-    public class PersistentRepository : Component
-    {
-        public PersistentRepository() { }
-        public PersistentRepository(IContainer container) { container?.Add(this); }
-        public RepositoryItemCollection Items { get; } = new RepositoryItemCollection();
-    }
 }
 
 namespace DevExpress.XtraEditors.Container

@@ -10,7 +10,6 @@ namespace DevExpress.XtraEditors
 {
     public enum TileItemContentAlignment { Default, TopLeft, TopCenter, TopRight, MiddleLeft, MiddleCenter, MiddleRight, BottomLeft, BottomCenter, BottomRight, Manual }
     public enum TileControlImageToTextAlignment { None, Left, Top, Right, Bottom }
-    public enum TileItemSize { Default, Small, Medium, Wide, Large }
 
     public class TileItemElementImageOptions
     {
@@ -55,13 +54,6 @@ namespace DevExpress.XtraEditors
 
     public class TileItemFrameCollection : Collection<TileItemFrame> { }
 
-    public class TileItemEventArgs : EventArgs
-    {
-        public TileItemEventArgs(TileItem item) { Item = item; }
-        public TileItem Item { get; private set; }
-    }
-    public delegate void TileItemClickEventHandler(object sender, TileItemEventArgs e);
-
     /// <summary>A tile: its elements and animation frames.</summary>
     public class TileItem : Component
     {
@@ -74,13 +66,10 @@ namespace DevExpress.XtraEditors
         public bool Enabled { get { return enabled; } set { enabled = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
         bool isChecked;
         public bool Checked { get { return isChecked; } set { isChecked = value; StateChanged?.Invoke(this, EventArgs.Empty); } }
-        public TileItemSize ItemSize { get; set; }
         public TileItemElementCollection Elements { get; } = new TileItemElementCollection();
         public TileItemFrameCollection Frames { get; } = new TileItemFrameCollection();
         public int FrameAnimationInterval { get; set; }
         public TileItemAppearances AppearanceItem { get; } = new TileItemAppearances();
-        public event TileItemClickEventHandler ItemClick;
-        public void PerformItemClick() { ItemClick?.Invoke(this, new TileItemEventArgs(this)); }
     }
 
     public class TileItemCollection : Collection<TileItem>

@@ -22,7 +22,6 @@ namespace DevExpress.XtraEditors
     public enum HotTrackSelectMode { SelectItemOnHotTrack, SelectItemOnHotTrackEx, SelectItemOnClick }
     public enum PopupFilterMode { Default, StartsWith, Contains }
     public enum SplitPanelVisibility { Both, Panel1, Panel2 }
-    public enum SplitFixedPanel { None, Panel1, Panel2 }
 
     /// <summary>Applies an appearance to a Windows Forms control.</summary>
     internal static class Look
@@ -63,32 +62,25 @@ namespace DevExpress.XtraEditors
 
     public class XtraForm : Form
     {
-        public XtraForm() { }
+        public XtraForm() { IconOptions = new FormIconOptions(this); }
+        public FormIconOptions IconOptions { get; private set; }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public FormBorderEffect FormBorderEffect { get; set; }
-        public bool AllowFormSkin { get; set; } = true;
-        public FormIconOptions IconOptions { get; } = new FormIconOptions();
-        public Color InactiveGlowColor { get; set; }
-        public Color ActiveGlowColor { get; set; }
     }
+    /// <summary>The form's icon, as the designer sets it.</summary>
     public class FormIconOptions
     {
-        public Icon Icon { get; set; }
+        readonly Form owner;
+        internal FormIconOptions(Form owner) { this.owner = owner; }
+        public Icon Icon { get { return owner.Icon; } set { if (value != null) owner.Icon = value; } }
         public Image Image { get; set; }
-        public bool ShowIcon { get; set; } = true;
+        public bool ShowIcon { get { return owner.ShowIcon; } set { owner.ShowIcon = value; } }
     }
 
     public class XtraUserControl : UserControl
     {
         public XtraUserControl() { Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
-        public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
-        public AppearanceObject Appearance { get; } = new AppearanceObject();
-    }
-
-    public class XtraScrollableControl : ScrollableControl
-    {
-        public XtraScrollableControl() { AutoScroll = true; Appearance.Changed += (s, e) => Look.Apply(this, Appearance); }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
     }
@@ -139,12 +131,10 @@ namespace DevExpress.XtraEditors
             set { base.BorderStyle = value == BorderStyles.NoBorder || value == BorderStyles.Default ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle; }
         }
         public bool AllowGlyphSkinning { get; set; }
-        public bool AllowHtmlString { get; set; }
         public bool LineVisible { get; set; }
         public LabelLineOrientation LineOrientation { get; set; }
         public LineLocation LineLocation { get; set; }
         public ImageAlignToText ImageAlignToText { get; set; }
-        public bool ShowLineShadow { get; set; }
         public SuperToolTip SuperTip { get; set; }
         public string ToolTip { get; set; }
     }
@@ -160,7 +150,6 @@ namespace DevExpress.XtraEditors
         public bool AllowGlyphSkinning { get; set; }
         public Size ImageToTextIndent { get; set; }
         public DevExpress.Utils.Svg.SvgImage SvgImage { get; set; }
-        public Size SvgImageSize { get; set; }
     }
 
     public class SimpleButton : Button
@@ -175,7 +164,6 @@ namespace DevExpress.XtraEditors
         public new AppearanceObject Appearance { get; } = new AppearanceObject();
         public AppearanceObject AppearanceHovered { get; } = new AppearanceObject();
         public AppearanceObject AppearancePressed { get; } = new AppearanceObject();
-        public AppearanceObject AppearanceDisabled { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public SimpleButtonImageOptions ImageOptions { get; private set; }
         public BorderStyles ButtonStyle { get; set; }
@@ -191,7 +179,6 @@ namespace DevExpress.XtraEditors
         public ToolTipIconType ToolTipIconType { get; set; }
         public SuperToolTip SuperTip { get; set; }
         public object PaintStyle { get; set; }
-        public bool AllowHtmlDraw { get; set; }
     }
 
     public class CheckButton : SimpleButton
@@ -252,8 +239,6 @@ namespace DevExpress.XtraEditors
         public ContentAlignment ContentImageAlignment { get; set; }
         public Locations CaptionLocation { get; set; }
         public DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButtonCollection CustomHeaderButtons { get; } = new DevExpress.XtraEditors.ButtonsPanelControl.GroupBoxButtonCollection();
-        public event DevExpress.XtraBars.Docking2010.BaseButtonEventHandler CustomButtonClick;
-        internal void RaiseCustomButtonClick(DevExpress.XtraEditors.ButtonPanel.IBaseButton b) { CustomButtonClick?.Invoke(this, new DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(b)); }
     }
     public class CaptionImageUri { public string Uri { get; set; } }
 
@@ -277,7 +262,6 @@ namespace DevExpress.XtraEditors
             if (properties.MaxLength > 0) MaxLength = properties.MaxLength;
             PasswordChar = properties.PasswordChar;
             UseSystemPasswordChar = properties.UseSystemPasswordChar;
-            CharacterCasing = properties.CharacterCasing;
             base.BorderStyle = properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
         }
         public object EditValue
@@ -286,7 +270,6 @@ namespace DevExpress.XtraEditors
             set
             {
                 if (Look.Same(editValue, value) && editValue?.GetType() == value?.GetType()) return;
-                if (!properties.RaiseEditValueChanging(this, editValue, value)) return;
                 editValue = value;
                 setting = true; try { Text = properties.GetDisplayText(value); } finally { setting = false; }
                 OnEditValueChanged();
@@ -303,40 +286,12 @@ namespace DevExpress.XtraEditors
             properties.RaiseEditValueChanged(this);
         }
         public event EventHandler EditValueChanged;
-        public event ChangingEventHandler EditValueChanging { add { properties.EditValueChanging += value; } remove { properties.EditValueChanging -= value; } }
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
         public string ToolTip { get; set; }
         public SuperToolTip SuperTip { get; set; }
         public bool AutoSizeInLayoutControl { get; set; }
-        public bool IsModified { get; set; }
-        public string ErrorText { get; set; }
         public new BorderStyles BorderStyle { get { return properties.BorderStyle; } set { properties.BorderStyle = value; } }
-    }
-
-    public class ButtonEdit : TextEdit
-    {
-        public ButtonEdit() { Properties.Buttons.Add(new EditorButton()); }
-        protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemButtonEdit(); }
-        public new RepositoryItemButtonEdit Properties { get { return (RepositoryItemButtonEdit)base.Properties; } }
-        protected override void OnPropertiesChanged()
-        {
-            base.OnPropertiesChanged();
-            ReadOnly = Properties.ReadOnly || Properties.TextEditStyle != TextEditStyles.Standard;
-        }
-        protected override void OnCreateControl()
-        {
-            base.OnCreateControl();
-            foreach (var b in Properties.Buttons)
-            {
-                if (!b.Visible) continue;
-                var btn = new Button { Text = string.IsNullOrEmpty(b.Caption) ? "…" : b.Caption, Image = b.Image, Dock = b.IsLeft ? DockStyle.Left : DockStyle.Right, Width = b.Width > 0 ? b.Width : 20, Enabled = b.Enabled, Cursor = Cursors.Default };
-                var eb = b; btn.Click += (s, e) => { Properties.RaiseButtonClick(this, eb); ButtonClick?.Invoke(this, new ButtonPressedEventArgs(eb)); };
-                Controls.Add(btn);
-            }
-        }
-        public event ButtonPressedEventHandler ButtonClick;
-        public event ButtonPressedEventHandler ButtonPressed;
     }
 
     public class MemoEdit : TextEdit
@@ -344,15 +299,6 @@ namespace DevExpress.XtraEditors
         public MemoEdit() { Multiline = true; ScrollBars = ScrollBars.Vertical; AcceptsReturn = true; }
         protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemMemoEdit(); }
         public new RepositoryItemMemoEdit Properties { get { return (RepositoryItemMemoEdit)base.Properties; } }
-    }
-
-    public class HyperLinkEdit : TextEdit
-    {
-        public HyperLinkEdit() { ReadOnly = true; ForeColor = Color.Blue; Cursor = Cursors.Hand; }
-        protected override RepositoryItemTextEdit CreateProperties() { return new RepositoryItemHyperLinkEdit(); }
-        public new RepositoryItemHyperLinkEdit Properties { get { return (RepositoryItemHyperLinkEdit)base.Properties; } }
-        protected override void OnClick(EventArgs e) { base.OnClick(e); OpenLink?.Invoke(this, EventArgs.Empty); }
-        public event EventHandler OpenLink;
     }
 
     /// <summary>A combo box whose items come from Properties.Items.</summary>
@@ -405,26 +351,6 @@ namespace DevExpress.XtraEditors
         public object StyleController { get; set; }
         public string ToolTip { get; set; }
         public SuperToolTip SuperTip { get; set; }
-        public void ShowPopup() { DroppedDown = true; }
-        public void ClosePopup() { DroppedDown = false; }
-    }
-
-    public class ImageComboBoxEdit : ComboBox
-    {
-        public ImageComboBoxEdit()
-        {
-            DropDownStyle = ComboBoxStyle.DropDownList;
-            Properties.Items.CollectionChanged += (s, e) => { Items.Clear(); foreach (var i in Properties.Items) Items.Add(i); };
-        }
-        public RepositoryItemImageComboBox Properties { get; } = new RepositoryItemImageComboBox();
-        public object EditValue
-        {
-            get { return (SelectedItem as ImageComboBoxItem)?.Value; }
-            set { SelectedIndex = -1; for (int k = 0; k < Items.Count; k++) if (Look.Same(((ImageComboBoxItem)Items[k]).Value, value)) { SelectedIndex = k; break; } }
-        }
-        protected override void OnSelectedIndexChanged(EventArgs e) { base.OnSelectedIndexChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); }
-        public event EventHandler EditValueChanged;
-        public object MenuManager { get; set; }
     }
 
     /// <summary>Row shown by a lookup editor: its display text and the row it stands for.</summary>
@@ -468,8 +394,6 @@ namespace DevExpress.XtraEditors
         }
         /// <summary>The ValueMember of the chosen row; a value set before the rows arrive is chosen when they do.</summary>
         public object EditValue { get { return value; } set { SetValue(value); } }
-        public object GetSelectedDataRow() { return (SelectedItem as LookUpRow)?.Row; }
-        public object GetColumnValue(string fieldName) { var r = GetSelectedDataRow(); return r == null ? null : Properties.Field(r, fieldName); }
         public int ItemIndex { get { return SelectedIndex; } set { SelectedIndex = value; } }
         protected override void OnSelectedIndexChanged(EventArgs e)
         {
@@ -481,8 +405,6 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public void ShowPopup() { DroppedDown = true; }
-        public void ClosePopup() { DroppedDown = false; }
     }
 
     public class CheckEdit : CheckBox
@@ -496,12 +418,11 @@ namespace DevExpress.XtraEditors
         public override string Text { get { return Properties.Caption; } set { Properties.Caption = value; } }
         public object EditValue
         {
-            get { return CheckState == CheckState.Indeterminate ? Properties.ValueGrayed : Checked ? Properties.ValueChecked : Properties.ValueUnchecked; }
+            get { return CheckState == CheckState.Indeterminate ? null : (object)Checked; }
             set
             {
                 if (value == null || value is DBNull) CheckState = Properties.AllowGrayed ? CheckState.Indeterminate : CheckState.Unchecked;
-                else if (value is bool b) Checked = b;
-                else Checked = Look.Same(value, Properties.ValueChecked);
+                else Checked = value is bool b ? b : Convert.ToBoolean(value);
             }
         }
         protected override void OnCheckStateChanged(EventArgs e)
@@ -631,9 +552,8 @@ namespace DevExpress.XtraEditors
             base.OnValueChanged(e);
             if (editValue == null || Convert.ToDateTime(editValue) != base.Value) { editValue = base.Value; OnEditValueChanged(); }
         }
-        void OnEditValueChanged() { EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); DateTimeChanged?.Invoke(this, EventArgs.Empty); }
+        void OnEditValueChanged() { EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); }
         public event EventHandler EditValueChanged;
-        public event EventHandler DateTimeChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
     }
@@ -733,28 +653,10 @@ namespace DevExpress.XtraEditors
     {
         public ProgressBarControl() { Properties.PropertiesChanged += (s, e) => { Minimum = Properties.Minimum; Maximum = Properties.Maximum; Step = Properties.Step; }; }
         public RepositoryItemProgressBar Properties { get; } = new RepositoryItemProgressBar();
-        public int Position { get { return Value; } set { Value = Math.Max(Minimum, Math.Min(Maximum, value)); PositionChanged?.Invoke(this, EventArgs.Empty); } }
+        public int Position { get { return Value; } set { Value = Math.Max(Minimum, Math.Min(Maximum, value)); } }
         public object EditValue { get { return Value; } set { Position = value == null || value is DBNull ? 0 : Convert.ToInt32(value); } }
         public void Increment(int value) { Position = Position + value; }
         public new void PerformStep() { Position = Position + Step; }
-        public event EventHandler PositionChanged;
-    }
-
-    public class MarqueeProgressBarControl : ProgressBar
-    {
-        public MarqueeProgressBarControl() { Style = ProgressBarStyle.Marquee; }
-        public RepositoryItemMarqueeProgressBar Properties { get; } = new RepositoryItemMarqueeProgressBar();
-        public object EditValue { get; set; }
-    }
-
-    public class TrackBarControl : TrackBar
-    {
-        public TrackBarControl() { Properties.PropertiesChanged += (s, e) => { Minimum = Properties.Minimum; Maximum = Properties.Maximum; SmallChange = Properties.SmallChange; LargeChange = Properties.LargeChange; TickStyle = Properties.TickStyle; }; }
-        public RepositoryItemTrackBar Properties { get; } = new RepositoryItemTrackBar();
-        public object EditValue { get { return Value; } set { Value = value == null || value is DBNull ? Minimum : Math.Max(Minimum, Math.Min(Maximum, Convert.ToInt32(value))); } }
-        protected override void OnValueChanged(EventArgs e) { base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); }
-        public event EventHandler EditValueChanged;
-        public object MenuManager { get; set; }
     }
 
     /// <summary>A list box holding items or the rows of a DataSource.</summary>
@@ -767,13 +669,10 @@ namespace DevExpress.XtraEditors
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public int ItemCount { get { return Items.Count; } }
         public object GetItem(int index) { return Items[index]; }
-        public object GetItemValue(int index) { var it = Items[index]; return it is ListBoxItem li ? li.Value : FilterItemOnProperty(it, ValueMember); }
         public void UnSelectAll() { ClearSelected(); }
         public void SelectAll() { for (int i = 0; i < Items.Count; i++) SetSelected(i, true); }
-        public new string GetItemText(int index) { return base.GetItemText(Items[index]); }
         public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
-        public bool HotTrackItems { get; set; }
         public object StyleController { get; set; }
         public bool AutoSizeInLayoutControl { get; set; }
         public new BorderStyles BorderStyle { get; set; }
@@ -839,23 +738,12 @@ namespace DevExpress.XtraEditors
         public bool AutoSizeInLayoutControl { get; set; }
         public new BorderStyles BorderStyle { get; set; }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
-        public bool HotTrackItems { get; set; }
-        public object GetItemValue(int index) { var it = base.Items[index]; return it is ListBoxItem c ? c.Value : FilterItemOnProperty(it, ValueMember); }
-        public new string GetItemText(int index) { return base.GetItemText(base.Items[index]); }
         public object GetItem(int index) { return base.Items[index]; }
-        public CheckState GetItemCheckState(int index, bool ignored) { return GetItemCheckState(index); }
         public void CheckAll() { silent = true; try { for (int i = 0; i < base.Items.Count; i++) SetItemChecked(i, true); } finally { silent = false; } }
         public void UnCheckAll() { silent = true; try { for (int i = 0; i < base.Items.Count; i++) SetItemChecked(i, false); } finally { silent = false; } }
         public new event DevExpress.XtraEditors.Controls.ItemCheckEventHandler ItemCheck;
-        public event DevExpress.XtraEditors.Controls.ItemCheckingEventHandler ItemChecking;
         protected override void OnItemCheck(System.Windows.Forms.ItemCheckEventArgs ice)
         {
-            if (ItemChecking != null && !silent)
-            {
-                var e = new DevExpress.XtraEditors.Controls.ItemCheckingEventArgs(ice.Index, ice.NewValue, ice.CurrentValue);
-                ItemChecking(this, e);
-                if (e.Cancel) { ice.NewValue = ice.CurrentValue; return; }
-            }
             base.OnItemCheck(ice);
             if (ice.Index >= 0 && ice.Index < base.Items.Count && base.Items[ice.Index] is CheckedListBoxItem it) it.SetState(ice.NewValue);
             if (silent || ItemCheck == null) return;
@@ -876,10 +764,7 @@ namespace DevExpress.XtraEditors
             get { return visibility; }
             set { visibility = value; Panel1Collapsed = value == SplitPanelVisibility.Panel2; Panel2Collapsed = value == SplitPanelVisibility.Panel1; }
         }
-        public SplitFixedPanel CollapsePanel { get; set; }
-        public new SplitFixedPanel FixedPanel { get { return (SplitFixedPanel)(int)base.FixedPanel; } set { base.FixedPanel = (FixedPanel)(int)value; } }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
-        public bool Collapsed { get { return Panel1Collapsed || Panel2Collapsed; } set { if (CollapsePanel == SplitFixedPanel.Panel2) Panel2Collapsed = value; else Panel1Collapsed = value; } }
     }
 }
 
@@ -934,14 +819,6 @@ namespace DevExpress.XtraEditors.Controls
         public CheckState State { get; private set; }
     }
     public delegate void ItemCheckEventHandler(object sender, ItemCheckEventArgs e);
-    public class ItemCheckingEventArgs : CancelEventArgs
-    {
-        public ItemCheckingEventArgs(int index, CheckState newValue, CheckState oldValue) { Index = index; NewValue = newValue; OldValue = oldValue; }
-        public int Index { get; private set; }
-        public CheckState NewValue { get; set; }
-        public CheckState OldValue { get; private set; }
-    }
-    public delegate void ItemCheckingEventHandler(object sender, ItemCheckingEventArgs e);
 }
 
 namespace DevExpress.XtraEditors.ButtonPanel
@@ -972,12 +849,3 @@ namespace DevExpress.XtraEditors.ButtonsPanelControl
     }
 }
 
-namespace DevExpress.XtraBars.Docking2010
-{
-    public class BaseButtonEventArgs : EventArgs
-    {
-        public BaseButtonEventArgs(DevExpress.XtraEditors.ButtonPanel.IBaseButton button) { Button = button; }
-        public DevExpress.XtraEditors.ButtonPanel.IBaseButton Button { get; private set; }
-    }
-    public delegate void BaseButtonEventHandler(object sender, BaseButtonEventArgs e);
-}

@@ -18,7 +18,6 @@ namespace DevExpress.XtraLayout.Utils
         public int Top { get; set; }
         public int Bottom { get; set; }
     }
-    public enum LayoutVisibility { Always, Never, OnlyInCustomization, OnlyInRuntime }
 }
 
 namespace DevExpress.XtraLayout
@@ -42,8 +41,6 @@ namespace DevExpress.XtraLayout
         public int ImageToTextDistance { get; set; }
         public DevExpress.XtraLayout.Utils.Padding Spacing { get; set; }
         public DevExpress.XtraLayout.Utils.Padding Padding { get; set; }
-        public AppearanceObject AppearanceItemCaption { get; } = new AppearanceObject();
-        public DevExpress.XtraLayout.Utils.LayoutVisibility Visibility { get; set; }
         internal abstract Control Make();
     }
 
@@ -62,7 +59,6 @@ namespace DevExpress.XtraLayout
             label = label ?? new Label();
             label.Text = Text; label.AutoSize = TextAlignMode == TextAlignModeItem.AutoSize;
             if (!label.AutoSize) label.Size = Size;
-            if (AppearanceItemCaption.Options.UseFont) label.Font = AppearanceItemCaption.Font;
             return label;
         }
     }

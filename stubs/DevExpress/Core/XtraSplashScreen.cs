@@ -7,21 +7,6 @@ using System.Windows.Forms;
 
 namespace DevExpress.XtraWaitForm
 {
-    /// <summary>Shows a caption and a description under a marquee bar.</summary>
-    public class ProgressPanel : Control
-    {
-        readonly Label caption = new Label { Dock = DockStyle.Top, Height = 22, Font = new Font(Control.DefaultFont, FontStyle.Bold), TextAlign = ContentAlignment.MiddleLeft };
-        readonly Label description = new Label { Dock = DockStyle.Fill, TextAlign = ContentAlignment.TopLeft };
-        readonly ProgressBar bar = new ProgressBar { Dock = DockStyle.Left, Width = 40, Style = ProgressBarStyle.Marquee };
-        public ProgressPanel() { Controls.Add(description); Controls.Add(caption); Controls.Add(bar); Padding = new Padding(6); }
-        public string Caption { get { return caption.Text; } set { caption.Text = value; } }
-        public string Description { get { return description.Text; } set { description.Text = value; } }
-        public bool ShowCaption { get { return caption.Visible; } set { caption.Visible = value; } }
-        public bool ShowDescription { get { return description.Visible; } set { description.Visible = value; } }
-        public DevExpress.Utils.AppearanceObject AppearanceCaption { get; } = new DevExpress.Utils.AppearanceObject();
-        public DevExpress.Utils.AppearanceObject AppearanceDescription { get; } = new DevExpress.Utils.AppearanceObject();
-    }
-
     /// <summary>The base of the wait forms that SplashScreenManager shows.</summary>
     public class WaitForm : DevExpress.XtraEditors.XtraForm
     {
@@ -32,7 +17,6 @@ namespace DevExpress.XtraWaitForm
         }
         public virtual void SetCaption(string caption) { }
         public virtual void SetDescription(string description) { }
-        public virtual void ProcessCommand(Enum cmd, object arg) { }
     }
 }
 
@@ -43,9 +27,7 @@ namespace DevExpress.XtraSplashScreen
     public class OverlayWindowOptions
     {
         public OverlayWindowOptions(bool fadeIn, bool fadeOut, Color backColor, object foreColor, double opacity, Image image, object customPainter, string skinName, object useDirectX, int animationInterval, Size imageSize)
-        { FadeIn = fadeIn; FadeOut = fadeOut; BackColor = backColor; Opacity = opacity; Image = image; SkinName = skinName; ImageSize = imageSize; }
-        public bool FadeIn { get; set; }
-        public bool FadeOut { get; set; }
+        { BackColor = backColor; Opacity = opacity; Image = image; SkinName = skinName; ImageSize = imageSize; }
         public Color BackColor { get; set; }
         public double Opacity { get; set; }
         public Image Image { get; set; }
@@ -74,12 +56,10 @@ namespace DevExpress.XtraSplashScreen
         static readonly SplashScreenManager instance = new SplashScreenManager();
         Form form;
         SplashScreenManager() { }
-        public SplashScreenManager(Form parentForm, Type splashFormType, bool useFadeIn, bool useFadeOut) { ParentForm = parentForm; SplashFormType = splashFormType; }
-        public Form ParentForm { get; set; }
-        public Type SplashFormType { get; set; }
+        public SplashScreenManager(Form parentForm, Type splashFormType, bool useFadeIn, bool useFadeOut) { }
         public int ClosingDelay { get; set; }
         public static SplashScreenManager Default { get { return instance; } }
-        public bool IsSplashFormVisible { get { return form != null && !form.IsDisposed && form.Visible; } }
+        internal bool IsSplashFormVisible { get { return form != null && !form.IsDisposed && form.Visible; } }
 
         public static void ShowForm(Type type) { ShowForm(null, type, true, true, false); }
         public static void ShowForm(Form parentForm, Type type) { ShowForm(parentForm, type, true, true, false); }
@@ -112,7 +92,6 @@ namespace DevExpress.XtraSplashScreen
         public static void CloseForm(bool throwExceptionIfAlreadyClosed, int closingDelay, Form parentForm) { CloseForm(throwExceptionIfAlreadyClosed); }
         public void SetWaitFormCaption(string caption) { if (form is DevExpress.XtraWaitForm.WaitForm w && !w.IsDisposed) { w.SetCaption(caption); Application.DoEvents(); } }
         public void SetWaitFormDescription(string description) { if (form is DevExpress.XtraWaitForm.WaitForm w && !w.IsDisposed) { w.SetDescription(description); Application.DoEvents(); } }
-        public void SendCommand(Enum cmd, object arg) { if (form is DevExpress.XtraWaitForm.WaitForm w && !w.IsDisposed) w.ProcessCommand(cmd, arg); }
         public static IOverlaySplashScreenHandle ShowOverlayForm(Control owner) { return new OverlayHandle(owner, null); }
         public static IOverlaySplashScreenHandle ShowOverlayForm(Control owner, OverlayWindowOptions options) { return new OverlayHandle(owner, options); }
         public static void CloseOverlayForm(IOverlaySplashScreenHandle handle) { handle?.Close(); }

@@ -14,26 +14,23 @@ namespace DevExpress.XtraTab
 {
     public enum ClosePageButtonShowMode { Default, InAllTabPageHeaders, InActiveTabPageHeader, InTabControlHeader, InAllTabPagesAndTabControlHeader, InActiveTabPageAndTabControlHeader, InActiveTabPageHeaderAndOnMouseHover }
     public enum TabButtonShowMode { Default, Always, Never, WhenNeeded }
-    public enum TabHeaderLocation { Top, Bottom, Left, Right }
 
     public class TabPageChangedEventArgs : EventArgs
     {
-        public TabPageChangedEventArgs(XtraTabPage prevPage, XtraTabPage page) { PrevPage = prevPage; Page = page; }
-        public XtraTabPage PrevPage { get; private set; }
+        public TabPageChangedEventArgs(XtraTabPage page) { Page = page; }
         public XtraTabPage Page { get; private set; }
     }
     public delegate void TabPageChangedEventHandler(object sender, TabPageChangedEventArgs e);
     public class TabPageChangingEventArgs : TabPageChangedEventArgs
     {
-        public TabPageChangingEventArgs(XtraTabPage prevPage, XtraTabPage page) : base(prevPage, page) { }
+        public TabPageChangingEventArgs(XtraTabPage page) : base(page) { }
         public bool Cancel { get; set; }
     }
     public delegate void TabPageChangingEventHandler(object sender, TabPageChangingEventArgs e);
 
     public class ClosePageButtonEventArgs : EventArgs
     {
-        public ClosePageButtonEventArgs(XtraTabPage prevPage, XtraTabPage page) { PrevPage = prevPage; Page = page; }
-        public XtraTabPage PrevPage { get; private set; }
+        public ClosePageButtonEventArgs(XtraTabPage page) { Page = page; }
         public XtraTabPage Page { get; private set; }
     }
 
@@ -103,7 +100,6 @@ namespace DevExpress.XtraTab
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public TabButtonShowMode HeaderButtonsShowMode { get; set; }
-        public TabHeaderLocation HeaderLocation { get { return (TabHeaderLocation)(int)Alignment; } set { Alignment = (TabAlignment)(int)value; } }
         public DefaultBoolean ShowTabHeader
         {
             get { return showHeader; }
@@ -121,7 +117,7 @@ namespace DevExpress.XtraTab
         {
             base.OnSelecting(e);
             if (SelectedPageChanging == null) return;
-            var c = new TabPageChangingEventArgs(SelectedTabPage, e.TabPage as XtraTabPage);
+            var c = new TabPageChangingEventArgs(e.TabPage as XtraTabPage);
             SelectedPageChanging(this, c); e.Cancel = c.Cancel;
         }
         protected override void OnSelectedIndexChanged(EventArgs e)
@@ -129,8 +125,8 @@ namespace DevExpress.XtraTab
             base.OnSelectedIndexChanged(e);
             var page = SelectedTabPage;
             if (page == previous) return;
-            var prev = previous; previous = page;
-            SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(prev, page));
+            previous = page;
+            SelectedPageChanged?.Invoke(this, new TabPageChangedEventArgs(page));
         }
         Rectangle CloseBox(int index) { var r = GetTabRect(index); return new Rectangle(r.Right - 16, r.Top + (r.Height - 12) / 2, 12, 12); }
         protected override void OnDrawItem(DrawItemEventArgs e)
@@ -147,7 +143,7 @@ namespace DevExpress.XtraTab
             base.OnMouseUp(e);
             if (closeMode == ClosePageButtonShowMode.Default) return;
             for (int i = 0; i < BaseTabPages.Count; i++)
-                if (CloseBox(i).Contains(e.Location)) { CloseButtonClick?.Invoke(this, new ClosePageButtonEventArgs(SelectedTabPage, BaseTabPages[i] as XtraTabPage)); return; }
+                if (CloseBox(i).Contains(e.Location)) { CloseButtonClick?.Invoke(this, new ClosePageButtonEventArgs(BaseTabPages[i] as XtraTabPage)); return; }
         }
     }
 }
