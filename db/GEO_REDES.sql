@@ -5,5 +5,14 @@
 
 CREATE TABLE dbo.[REDES] (
     [MARCA] nvarchar(255) NULL,
-    [PRODUCT] nvarchar(255) NULL
+    [PRODUCT] nvarchar(255) NULL,
+    [NOMBRE_INS] nvarchar(255) NULL,
+    [TIPO] nvarchar(255) NULL,
+    [NOMBRE_INS_PPAL] nvarchar(255) NULL,
+    [PROVINCIA] nvarchar(255) NULL,
+    [MUNICIPIO] nvarchar(255) NULL,
+    [CP] nvarchar(5) NULL,
+    [DIRECCION] nvarchar(255) NULL,
+    [LATITUD] float NULL,
+    [LONGITUD] float NULL
 );
