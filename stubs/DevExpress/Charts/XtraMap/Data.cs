@@ -40,8 +40,8 @@ namespace DevExpress.XtraMap
         public string Longitude { get; set; }
     }
 
-    /// <summary>One dot for each row of DataSource, at its Latitude/Longitude columns, with the
-    /// mapped columns as attributes.</summary>
+    /// <summary>One custom element (the item type the code's click handlers expect) for each row of
+    /// DataSource, at its Latitude/Longitude columns, with the mapped columns as attributes.</summary>
     public class ListSourceDataAdapter : MapDataAdapterBase
     {
         object dataSource;
@@ -64,10 +64,10 @@ namespace DevExpress.XtraMap
             if (rows == null) return items;
             foreach (var row in rows)
             {
-                var dot = new MapDot { Location = new GeoPoint(ToDouble(Field(row, Mappings.Latitude)), ToDouble(Field(row, Mappings.Longitude))) };
+                var element = new MapCustomElement { Location = new GeoPoint(ToDouble(Field(row, Mappings.Latitude)), ToDouble(Field(row, Mappings.Longitude))) };
                 foreach (var m in AttributeMappings)
-                    dot.Attributes.Add(new MapItemAttribute { Name = m.Name, Value = Field(row, m.Member) });
-                items.Add(dot);
+                    element.Attributes.Add(new MapItemAttribute { Name = m.Name, Value = Field(row, m.Member) });
+                items.Add(element);
             }
             return items;
         }

@@ -52,7 +52,8 @@ namespace DevExpress.XtraMap
     /// <summary>An item shown at one point.</summary>
     public abstract class MapPointer : MapItem
     {
-        public CoordPoint Location { get; set; } = new GeoPoint();
+        CoordPoint location = new GeoPoint();
+        public CoordPoint Location { get => location; set { location = value; Layer?.Map?.Invalidate(); } }
         public string Text { get; set; } = "";
         public Image Image { get; set; }
         public int ImageIndex { get; set; } = -1;

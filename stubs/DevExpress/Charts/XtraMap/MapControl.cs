@@ -118,7 +118,7 @@ namespace DevExpress.XtraMap
         {
             foreach (var layer in VisibleItemLayers.Reverse())
                 foreach (var item in layer.ShownItems.Reverse())
-                    if (item.Visible && Hit(item, point)) return new MapHitInfo(item);
+                    if (item.Visible && Hit(item, point)) { item.Layer = layer; return new MapHitInfo(item); }
             return new MapHitInfo(null);
         }
 
