@@ -43,6 +43,8 @@ namespace DevExpress.XtraCharts
             SetStyle(ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.AllPaintingInWmPaint, true);
             BackColor = Color.White;
             Series = new SeriesCollection(this);
+            // The series made from DataSource take the template's view when it changes.
+            SeriesTemplate.ViewChanged = () => { if (dataSource != null) RefreshData(); };
         }
 
         public SeriesCollection Series { get; }

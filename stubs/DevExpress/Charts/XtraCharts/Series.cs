@@ -70,7 +70,8 @@ namespace DevExpress.XtraCharts
     {
         SeriesViewBase view = new SideBySideBarSeriesView();
 
-        public SeriesViewBase View { get => view; set => view = value ?? new SideBySideBarSeriesView(); }
+        public SeriesViewBase View { get => view; set { view = value ?? new SideBySideBarSeriesView(); ViewChanged?.Invoke(); } }
+        internal Action ViewChanged;
         public SeriesLabelBase Label { get; } = new SeriesLabelBase();
         public DefaultBoolean LabelsVisibility { get; set; } = DefaultBoolean.Default;
         public string LegendTextPattern { get; set; } = "";
