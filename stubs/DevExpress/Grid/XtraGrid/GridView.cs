@@ -325,6 +325,8 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public BandedGridView(GridControl grid) : this() { GridControl = grid; }
         public GridBandCollection Bands { get; }
         internal override bool HeaderSorts { get { return false; } }
+        /// <summary>The header line shows the bands (and the column captions where column headers are shown).</summary>
+        internal override bool ShowHeaders { get { return OptionsView.ShowBands || OptionsView.ShowColumnHeaders; } }
         public int BandPanelRowHeight { get; set; }
         public int MinBandPanelRowCount { get; set; }
 
@@ -355,7 +357,7 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
             var parts = new List<string>();
             for (var b = (c as BandedGridColumn)?.OwnerBand; b != null; b = b.ParentBand)
                 if (!string.IsNullOrEmpty(b.Caption)) parts.Insert(0, b.Caption);
-            string own = base.HeaderOf(c);
+            string own = OptionsView.ShowColumnHeaders ? base.HeaderOf(c) : "";
             if (!string.IsNullOrEmpty(own)) parts.Add(own);
             return string.Join(" / ", parts);
         }

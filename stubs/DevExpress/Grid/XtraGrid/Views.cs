@@ -162,7 +162,7 @@ namespace DevExpress.XtraGrid.Views.Base
     }
 
     /// <summary>Any view of a grid.</summary>
-    public abstract class BaseView : Component
+    public abstract class BaseView : Component, ISupportInitialize
     {
         GridControl grid;
         public string Name { get; set; }
@@ -173,8 +173,8 @@ namespace DevExpress.XtraGrid.Views.Base
             set { grid = value; OnGridChanged(); }
         }
         internal virtual void OnGridChanged() { }
-        public void BeginInit() { }
-        public void EndInit() { }
+        public void BeginInit() { BeginUpdate(); }
+        public void EndInit() { EndUpdate(); }
         public virtual void BeginUpdate() { }
         public virtual void EndUpdate() { }
         public void Invalidate() { GridControl?.Invalidate(); }
