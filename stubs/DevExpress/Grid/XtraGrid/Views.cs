@@ -703,6 +703,8 @@ namespace DevExpress.XtraGrid.Views.Base
             t.CurrentCellDirtyStateChanged += (s, e) => { if (t.CurrentCell is DataGridViewCheckBoxCell) t.CommitEdit(DataGridViewDataErrorContexts.Commit); };
             t.RowValidated += (s, e) => { if (GridControl?.MainView == this && !building && e.RowIndex >= 0 && e.RowIndex < RowCount) RowUpdated?.Invoke(this, new RowObjectEventArgs(e.RowIndex, GetRow(e.RowIndex))); };
             t.DataError += (s, e) => { e.ThrowException = false; };
+            // a check-box selection starts empty (the table would select its first row)
+            t.DataBindingComplete += (s, e) => { if (GridControl?.MainView == this && OptionsSelection.MultiSelect && OptionsSelection.MultiSelectMode == GridMultiSelectMode.CheckBoxRowSelect) t.ClearSelection(); };
             t.Click += (s, e) => { if (GridControl?.MainView == this) RaiseClick(e as MouseEventArgs ?? new MouseEventArgs(Control.MouseButtons, 1, t.PointToClient(Control.MousePosition).X, t.PointToClient(Control.MousePosition).Y, 0)); };
             t.DoubleClick += (s, e) => { if (GridControl?.MainView == this) RaiseDoubleClick(e); };
             t.MouseDown += (s, e) => { if (GridControl?.MainView == this) RaiseMouseDown(e); };
