@@ -25,6 +25,7 @@ Public Module Declaraciones
     Public IdPest_2 As Integer = 0
     Public MyConexion As New NorraNix.Conexion_BBDD
     Public dateUser As New DataUser
+    Public objSIMMIX_Global As NorraNix.SIMMIX_Model
     Public fechaFinAñoMovil As String = ""
 #Disable warning BC42105 ' No se puede establecer un inicializador de variable local estática
 #Disable warning BC42106 ' No se puede establecer un inicializador de variable local estática

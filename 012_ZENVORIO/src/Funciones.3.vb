@@ -4,7 +4,7 @@ Imports DevExpress.XtraEditors
 Imports DevExpress.XtraSpreadsheet.Model.DocumentModel
 Imports System.Text
 Imports NorraNix
-Imports ZENVORIO.Declaraciones.VarProducto
+Imports ZENVORIO.Declaraciones
 Imports System.Text.RegularExpressions
 Imports System.Reflection
 Imports DevExpress.Utils
@@ -271,7 +271,7 @@ Partial Module Funciones
         '-----------------------------------------------------------
 
         ''LICENCIAS
-        If Var_Licencias <> "" Then WhereG &= " bodytype in(" & Var_Licencias & ") and "
+        If VarProducto.Var_Licencias <> "" Then WhereG &= " bodytype in(" & VarProducto.Var_Licencias & ") and "
         'CANALES
 
         If [UserInfo].UsarCanalesMarca And Not String.IsNullOrEmpty([UserInfo].CanalesMarca) Then
@@ -279,33 +279,33 @@ Partial Module Funciones
             If VarCanales.Var_Canales <> "" Then WhereG &= " canales in (" & VarCanales.Var_Canales & ") and"
         End If
         ' A product filter is skipped when agrProducto names that same level.
-        If Not String.IsNullOrEmpty(Var_Mercado) AndAlso agrProducto <> "mercado" Then WhereG &= " mercado in (" & Var_Mercado & ") and "
+        If Not String.IsNullOrEmpty(VarProducto.Var_Mercado) AndAlso agrProducto <> "mercado" Then WhereG &= " mercado in (" & VarProducto.Var_Mercado & ") and "
 
-        If Not String.IsNullOrEmpty(Var_SEG_CC) Then WhereG &= Var_SEG_CC & " and "
-        If Not String.IsNullOrEmpty(Var_Seg) AndAlso agrProducto <> "seg" Then WhereG &= " SEG_ID_SEGMENTACIONES.seg in (" & Var_Seg & ") and "
-        If Not String.IsNullOrEmpty(Var_SubSeg) AndAlso agrProducto <> "subseg" Then WhereG &= " SEG_ID_SEGMENTACIONES.subseg in (" & Var_SubSeg & ") and "
-        If Not String.IsNullOrEmpty(Var_Marca) AndAlso agrProducto <> "marca" Then WhereG &= " marca in (" & Var_Marca & ") and"
-        If Not String.IsNullOrEmpty(Var_Modelo) AndAlso agrProducto <> "modelo" Then WhereG &= " modelo in (" & Var_Modelo & ") and"
-        If Not String.IsNullOrEmpty(Var_ModelYear) Then WhereG &= " modelyear in (" & Var_ModelYear & ") and"
-        If Not String.IsNullOrEmpty(Var_SerieAnio) Then WhereG &= " serieanio in (" & Var_SerieAnio & ") and"
-        If Not String.IsNullOrEmpty(Var_SerieMes) Then WhereG &= " seriemes in (" & Var_SerieMes & ") and"
-        If Not String.IsNullOrEmpty(Var_BodyType) Then WhereG &= " bodytype in (" & Var_BodyType & ") and"
-        If Not String.IsNullOrEmpty(Var_Batalla) Then WhereG &= " batalla in (" & Var_Batalla & ") and"
-        If Not String.IsNullOrEmpty(Var_NPtas) Then WhereG &= " nptas in (" & Var_NPtas & ") and"
-        If Not String.IsNullOrEmpty(Var_Traccion) Then WhereG &= " traccion in (" & Var_Traccion & ") and"
-        If Not String.IsNullOrEmpty(Var_Fuel) Then WhereG &= " fuel in (" & Var_Fuel & ") and"
-        If Not String.IsNullOrEmpty(Var_CC) Then WhereG &= " CC in (" & Var_CC & ") and"
-        If Not String.IsNullOrEmpty(Var_NumCil) Then WhereG &= " numcil in (" & Var_NumCil & ") and"
-        If Not String.IsNullOrEmpty(Var_CV) Then WhereG &= " CV in (" & Var_CV & ") and"
-        If Not String.IsNullOrEmpty(Var_Cambio) Then WhereG &= " cambio in (" & Var_Cambio & ") and"
-        If Not String.IsNullOrEmpty(Var_Peso) Then WhereG &= " peso in (" & Var_Peso & ") and"
-        If Not String.IsNullOrEmpty(Var_PMA) Then WhereG &= " pma in (" & Var_PMA & ") and"
-        If Not String.IsNullOrEmpty(Var_Precio) Then WhereG &= " precio in (" & Var_Precio & ") and"
-        If Not String.IsNullOrEmpty(Var_Promocion) Then WhereG &= " promocion in (" & Var_Promocion & ") and"
-        If Not String.IsNullOrEmpty(Var_Emisiones) Then WhereG &= " emisiones in (" & Var_Emisiones & ") and"
-        If Not String.IsNullOrEmpty(Var_Acabados) Then WhereG &= " acabado in (" & Var_Acabados & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_SEG_CC) Then WhereG &= VarProducto.Var_SEG_CC & " and "
+        If Not String.IsNullOrEmpty(VarProducto.Var_Seg) AndAlso agrProducto <> "seg" Then WhereG &= " SEG_ID_SEGMENTACIONES.seg in (" & VarProducto.Var_Seg & ") and "
+        If Not String.IsNullOrEmpty(VarProducto.Var_SubSeg) AndAlso agrProducto <> "subseg" Then WhereG &= " SEG_ID_SEGMENTACIONES.subseg in (" & VarProducto.Var_SubSeg & ") and "
+        If Not String.IsNullOrEmpty(VarProducto.Var_Marca) AndAlso agrProducto <> "marca" Then WhereG &= " marca in (" & VarProducto.Var_Marca & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Modelo) AndAlso agrProducto <> "modelo" Then WhereG &= " modelo in (" & VarProducto.Var_Modelo & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_ModelYear) Then WhereG &= " modelyear in (" & VarProducto.Var_ModelYear & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_SerieAnio) Then WhereG &= " serieanio in (" & VarProducto.Var_SerieAnio & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_SerieMes) Then WhereG &= " seriemes in (" & VarProducto.Var_SerieMes & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_BodyType) Then WhereG &= " bodytype in (" & VarProducto.Var_BodyType & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Batalla) Then WhereG &= " batalla in (" & VarProducto.Var_Batalla & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_NPtas) Then WhereG &= " nptas in (" & VarProducto.Var_NPtas & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Traccion) Then WhereG &= " traccion in (" & VarProducto.Var_Traccion & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Fuel) Then WhereG &= " fuel in (" & VarProducto.Var_Fuel & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_CC) Then WhereG &= " CC in (" & VarProducto.Var_CC & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_NumCil) Then WhereG &= " numcil in (" & VarProducto.Var_NumCil & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_CV) Then WhereG &= " CV in (" & VarProducto.Var_CV & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Cambio) Then WhereG &= " cambio in (" & VarProducto.Var_Cambio & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Peso) Then WhereG &= " peso in (" & VarProducto.Var_Peso & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_PMA) Then WhereG &= " pma in (" & VarProducto.Var_PMA & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Precio) Then WhereG &= " precio in (" & VarProducto.Var_Precio & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Promocion) Then WhereG &= " promocion in (" & VarProducto.Var_Promocion & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Emisiones) Then WhereG &= " emisiones in (" & VarProducto.Var_Emisiones & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Acabados) Then WhereG &= " acabado in (" & VarProducto.Var_Acabados & ") and"
         '---------------------------------CAMPOS-------------------------------------------------------
-        If Not String.IsNullOrEmpty(Var_Version) AndAlso agrProducto <> "version" Then WhereG &= " version in (" & Var_Version & ") and"
+        If Not String.IsNullOrEmpty(VarProducto.Var_Version) AndAlso agrProducto <> "version" Then WhereG &= " version in (" & VarProducto.Var_Version & ") and"
         '----------------------------------FIN CAMPOS-----------------------------------------------------
         WhereG = Left(WhereG, Len(WhereG) - 4)
 

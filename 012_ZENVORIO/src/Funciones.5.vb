@@ -18,7 +18,7 @@ Partial Module Funciones
     '~~~~~~~~~~~~~~~~~
     'SELECCIONAR PROVINCIAS DEL USUARIO EN PUSH BUTTON
     '~~~~~~~~~~~~~~~~~
-    Public Sub seleccionarProvinciasUsuario(ByRef Lst As ListBox)
+    Public Sub seleccionarProvinciasUsuario(ByRef Lst As ListBoxControl)
 
         Try
             ' A failing UnselectAll is ignored, and the list is then matched as it stands.

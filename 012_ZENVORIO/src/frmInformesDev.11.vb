@@ -68,7 +68,7 @@ Partial Public Class frmInformesDev
                     ruta = dlgGuardar.FileName
                     ' The folder is saved as soon as a file name is chosen, so it is remembered
                     ' even if the export then fails.
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(dlgGuardar.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(dlgGuardar.FileName))
 
 
                     'Determinamos las pozopciones para la exportacion a XLS
@@ -168,7 +168,7 @@ Partial Public Class frmInformesDev
 
                     Dim ruta As String
                     ruta = dlgGuardar.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(dlgGuardar.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(dlgGuardar.FileName))
 
                     'Determinamos las pozopciones para la exportacion a XLS
                     Dim opcionesXls As New XlsExportOptions

@@ -221,7 +221,7 @@ Partial Public Class frmInformesDev
         }
         If sfd.ShowDialog() = DialogResult.OK Then
             Dim rutaFichero As String = sfd.FileName
-            SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+            SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
             Cursor.Current = Cursors.WaitCursor
             Try
                 ' The selected tab is read again after the dialog closes, and the Help check is
@@ -294,7 +294,7 @@ Partial Public Class frmInformesDev
                 }
                 If sfd.ShowDialog() = DialogResult.OK Then
                     Dim rutaFichero As String = sfd.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
                     p.ExportToHtml(rutaFichero)
                     ' The file is opened with its associated application only if the export
                     ' actually wrote it.
@@ -345,7 +345,7 @@ Partial Public Class frmInformesDev
                 }
                 If sfd.ShowDialog() = DialogResult.OK Then
                     Dim rutaFichero As String = sfd.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
                     Dim options As New XlsxExportOptions()
                     ' Native mode exports raw values with grid lines instead of the formatted
                     ' layout.
@@ -416,7 +416,7 @@ Partial Public Class frmInformesDev
                 }
                 If sfd.ShowDialog() = DialogResult.OK Then
                     Dim rutaFichero As String = sfd.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
                     p.ExportToCsv(rutaFichero)
                     If File.Exists(rutaFichero) Then Process.Start(rutaFichero)
                 End If
@@ -439,7 +439,7 @@ Partial Public Class frmInformesDev
                 }
                 If sfd.ShowDialog() = DialogResult.OK Then
                     Dim rutaFichero As String = sfd.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
                     p.ExportToPdf(rutaFichero)
                     If File.Exists(rutaFichero) Then Process.Start(rutaFichero)
                 End If
@@ -461,7 +461,7 @@ Partial Public Class frmInformesDev
                 }
                 If sfd.ShowDialog() = DialogResult.OK Then
                     Dim rutaFichero As String = sfd.FileName
-                    SaveSetting("Simmix", "USUARIO", "DirInformes", Path.GetDirectoryName(sfd.FileName))
+                    SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
                     p.ExportToText(rutaFichero)
                     If File.Exists(rutaFichero) Then Process.Start(rutaFichero)
                 End If

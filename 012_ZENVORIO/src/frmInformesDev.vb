@@ -11,8 +11,8 @@ Partial Public Class frmInformesDev
     Private components As System.ComponentModel.IContainer
 
     Private WithEvents BtnFilters As DevExpress.XtraBars.BarButtonItem
-    Private WithEvents GrpChart As DevExpress.XtraEditors.GroupControl
-    Private WithEvents ChartDev As DevExpress.XtraCharts.ChartControl
+    Friend WithEvents GrpChart As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents ChartDev As DevExpress.XtraCharts.ChartControl
     Private WithEvents lblChartPreview As DevExpress.XtraEditors.LabelControl
     Private WithEvents chkMedMovil As DevExpress.XtraEditors.CheckEdit
     Private WithEvents spinMedMov As DevExpress.XtraEditors.SpinEdit

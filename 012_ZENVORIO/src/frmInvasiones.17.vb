@@ -247,6 +247,7 @@ Partial Public Class frmInvasiones
                     .BtnGraphics.Enabled = UserInfo.Graficos
                     .BtnExcel.Enabled = UserInfo.ExpExcel
                     .BtnEmail.Enabled = UserInfo.Email
+                    .cargarInformationInCube()
                     DevTab.Controls.Add(GenerarCubosDev.Pgrid)
                     Application.DoEvents()
                     If .ChkGraphics.Checked Then

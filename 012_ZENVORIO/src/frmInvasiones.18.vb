@@ -195,20 +195,21 @@ Partial Public Class frmInvasiones
                         frm.BtnGraphics.Enabled = UserInfo.Graficos
                         frm.BtnExcel.Enabled = UserInfo.ExpExcel
                         frm.BtnEmail.Enabled = UserInfo.Email
-                        DevTab.Controls.Add(Me.GenerarCubosDev.Pgrid)
+                        frm.cargarInformationInCube()
+                        DevTab.Controls.Add(GenerarCubosDev.Pgrid)
                         If frm.ChkGraphics.Checked Then
                             frm.GrpChart.Visible = True
                             If frm.ChkGraphics.Checked Then
                                 frm.ChartDev.Series.Clear()
-                                frm.ChartDev.DataSource = Me.GenerarCubosDev.Pgrid
-                                frm.OpcionesGrafico(Me.GenerarCubosDev.Pgrid)
+                                frm.ChartDev.DataSource = GenerarCubosDev.Pgrid
+                                frm.OpcionesGrafico(GenerarCubosDev.Pgrid)
                                 frm.CmbChart_SelectedIndexChanged(Nothing, Nothing)
                             End If
                         End If
                         frm.Focus()
                     End If
                     Try
-                        Me.GenerarCubosDev.Pgrid.Dock = DockStyle.Fill
+                        GenerarCubosDev.Pgrid.Dock = DockStyle.Fill
                         Dim t As TimeSpan = UserInfo.EndQuery - UserInfo.StartQuery
                         UserInfo.LastQueryTime = t.TotalMilliseconds / 1000
                         Dim lstFiltros As New List(Of String)

@@ -59,7 +59,7 @@ Partial Public Class frmMapaSeleccion
             ' The layer is loaded only if it is missing, so repeated clicks do not stack copies.
             ' The boundaries and tooltip below are applied again every time.
             If Not _MapControlManager.HayCapa(MapCtrl, NombreCapa.CodPostales) Then
-                _MapaManager.MostrarMapaCodigosPostales(MapCtrl, NombreCapa.CodPostales)
+                _MapaManager.MostrarMapaCodigosPostales(MapCtrl, NombreCapa.CodPostales, CapaBase.ViewModeEnum.Territorio)
             End If
 
             frmMapasHelper.definirBoundaries(MapCtrl, NombreCapa.CodPostales, Color.FromArgb(100, 255, 0, 0), 1, Color.FromArgb(128, 137, 131, 131))

@@ -56,15 +56,15 @@ Partial Public Class frmMapaSeleccion
                 Nivel3 = ""
                 If Nivel2 <> Ds.Tables("Table").Rows(ind).Item("ZNOMBRE") Then
                     Nivel3 = ""
-                    BarSubItem_nivel1 = Funciones.CargarSubMenuBasket(PopupMenu1, Ds.Tables("Table").Rows(ind).Item("ANOMBRE"), Ds.Tables("Table").Rows(ind).Item("ANOMBRE"), "ANOMBRE", primerNivel)
+                    BarSubItem_nivel1 = SIMMIX_RED.Funciones.CargarSubMenuBasket(PopupMenu1, Ds.Tables("Table").Rows(ind).Item("ANOMBRE"), Ds.Tables("Table").Rows(ind).Item("ANOMBRE"), "ANOMBRE", primerNivel)
                     Nivel1 = Ds.Tables("Table").Rows(ind).Item("ANOMBRE")
-                    BarSubItem_nivel2 = Funciones.CargarSubMenuBasket(BarSubItem_nivel1, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), "ZNOMBRE", primerNivel)
+                    BarSubItem_nivel2 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel1, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), "ZNOMBRE", primerNivel)
                     Nivel2 = Ds.Tables("Table").Rows(ind).Item("ZNOMBRE")
-                    BarSubItem_nivel3 = Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
+                    BarSubItem_nivel3 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
                     Nivel3 = Ds.Tables("Table").Rows(ind).Item("CNOMBRE")
                 Else
                     If Nivel3 <> Ds.Tables("Table").Rows(ind).Item("CNOMBRE") Then
-                        BarSubItem_nivel3 = Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
+                        BarSubItem_nivel3 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
                         Nivel3 = Ds.Tables("Table").Rows(ind).Item("CNOMBRE")
 
                     End If
@@ -73,15 +73,15 @@ Partial Public Class frmMapaSeleccion
                 ' Same manager but a new zone: a zone submenu and a dealership submenu are created
                 ' under the current manager.
                 If Nivel2 <> Ds.Tables("Table").Rows(ind).Item("ZNOMBRE") Then
-                    BarSubItem_nivel2 = Funciones.CargarSubMenuBasket(BarSubItem_nivel1, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), "ZNOMBRE", primerNivel)
+                    BarSubItem_nivel2 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel1, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), "ZNOMBRE", primerNivel)
                     Nivel2 = Ds.Tables("Table").Rows(ind).Item("ZNOMBRE")
-                    BarSubItem_nivel3 = Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
+                    BarSubItem_nivel3 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
                     Nivel3 = Ds.Tables("Table").Rows(ind).Item("CNOMBRE")
                 Else
                     ' Same manager and zone: a new dealership submenu is created only when the
                     ' dealership name changes.
                     If Nivel3 <> Ds.Tables("Table").Rows(ind).Item("CNOMBRE") Then
-                        BarSubItem_nivel3 = Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
+                        BarSubItem_nivel3 = SIMMIX_RED.Funciones.CargarSubMenuBasket(BarSubItem_nivel2, Ds.Tables("Table").Rows(ind).Item("ZNOMBRE"), Ds.Tables("Table").Rows(ind).Item("CNOMBRE"), "CNOMBRE", primerNivel)
                         Nivel3 = Ds.Tables("Table").Rows(ind).Item("CNOMBRE")
 
                     End If
@@ -121,11 +121,11 @@ Partial Public Class frmMapaSeleccion
                     Exit Sub
 
                 End Try
-                Dim IdsAsig As New Funciones.IdsAsignClass
+                Dim IdsAsig As New SIMMIX_RED.Funciones.IdsAsignClass
 
                 ' IdsAsig comes from the four-part tag. The INSERT below uses the levels in a
                 ' different order than the tag: 2, 3, 4, then 1 last.
-                IdsAsig = Funciones.RecogerIdsAsign(myBarSubItem.Tag.ToString)
+                IdsAsig = SIMMIX_RED.Funciones.RecogerIdsAsign(myBarSubItem.Tag.ToString)
                 For Each cp As String In lista
                     Dim codigoPostal As Long
                     ' NumberStyles.None accepts digits only, so codes with a sign, spaces or

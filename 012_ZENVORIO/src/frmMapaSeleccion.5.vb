@@ -291,7 +291,7 @@ Partial Public Class frmMapaSeleccion
     Public Sub iluminarRadioDeConducción(lstCps As DataTable, Optional soloBuscar As Boolean = False)
         Try
 
-            Dim cargarMapType As NombreCapa = NombreCapa.CodPostales
+            Dim cargarMapType As String = NombreCapa.CodPostales
 
             'Tenemos que dibujar los poligonos
             Dim shapeLayer As VectorItemsLayer = _MapControlManager.ObtieneCapaPorNombre(Me.MapCtrl, cargarMapType)

@@ -122,13 +122,13 @@ Partial Public Class UC_SeleccionDR
             End If
 
             ' FUNCION QUE GENERA EL CAMPO WHERE PARA LA CUSTODIA
-            Funciones.PopulateRecordset("", "", False, False)
+            ZENVORIO.Funciones.PopulateRecordset("", "", False, False)
 
             If GetSetting("SIMMIX", "Entorno", "Mensajes", "NO") = "SI" Then
                 DevExpress.XtraEditors.XtraMessageBox.Show("11")
             End If
 
-            objSIMMIX_Global = Funciones.crearObjetoSIMMIX_Model()
+            objSIMMIX_Global = ZENVORIO.Funciones.crearObjetoSIMMIX_Model()
 
             Return (Not m_fetchData.crearDatosUsrMapas(objSIMMIX_Global) = 0)
 
@@ -156,10 +156,10 @@ Partial Public Class UC_SeleccionDR
 
             ' The start is always day 1 of the chosen month, parsed with the current culture. For
             ' 2023 and a month where NumeroDesdeMes gives 3, the string is "2023/03/01".
-            .FechaDesdeFormat = Convert.ToDateTime(String.Format("{0}/{1}/01", Dev_LstAñoDesde.SelectedItem.ToString(), Format(Funciones.NumeroDesdeMes(Dev_LstMesDesde.SelectedItem.ToString()), "00")))
+            .FechaDesdeFormat = Convert.ToDateTime(String.Format("{0}/{1}/01", Dev_LstAñoDesde.SelectedItem.ToString(), Format(ZENVORIO.Funciones.NumeroDesdeMes(Dev_LstMesDesde.SelectedItem.ToString()), "00")))
             ' The Hasta value goes to fechaFinMesActual as yyyyMM01, for example "20230201", and
             ' its result must be an eight-digit yyyyMMdd string or ParseExact throws.
-            .FechaHastaFormat = Date.ParseExact(PELRAVEL_Base.FechasHelper.fechaFinMesActual(Dev_LstAñoHasta.SelectedItem.ToString() & Format(Funciones.NumeroDesdeMes(Dev_LstMesHasta.SelectedItem.ToString()), "00") & "01"), "yyyyMMdd", Nothing)
+            .FechaHastaFormat = Date.ParseExact(PELRAVEL_Base.FechasHelper.fechaFinMesActual(Dev_LstAñoHasta.SelectedItem.ToString() & Format(ZENVORIO.Funciones.NumeroDesdeMes(Dev_LstMesHasta.SelectedItem.ToString()), "00") & "01"), "yyyyMMdd", Nothing)
 
             ' With a start of 1 March 2023, FechaDesde is "01-03-2023" and FechaDesdeFormat2 is
             ' "20230301".
@@ -171,8 +171,8 @@ Partial Public Class UC_SeleccionDR
 
             .SelAñoDesde = Dev_LstAñoDesde.SelectedItem.ToString
             .SelAñoHasta = Dev_LstAñoHasta.SelectedItem.ToString
-            .SelMesDesde = Funciones.NumeroDesdeMes(Dev_LstMesDesde.SelectedItem.ToString)
-            .SelMesHasta = Funciones.NumeroDesdeMes(Dev_LstMesHasta.SelectedItem.ToString)
+            .SelMesDesde = ZENVORIO.Funciones.NumeroDesdeMes(Dev_LstMesDesde.SelectedItem.ToString)
+            .SelMesHasta = ZENVORIO.Funciones.NumeroDesdeMes(Dev_LstMesHasta.SelectedItem.ToString)
 
             'evalua que la fecha de inicio no es mayor a la fecha de fin
             If (.FechaDesdeFormat > .FechaHastaFormat) Then

@@ -19,7 +19,7 @@ Partial Class UC_SeleccionDR
         Dim TileItemElement10 As DevExpress.XtraEditors.TileItemElement = New DevExpress.XtraEditors.TileItemElement()
         Me.pnlSeleccion = New DevExpress.XtraEditors.PanelControl()
         Me.pcDatos = New DevExpress.XtraEditors.PanelControl()
-        Me.UC_SelectorDatosMapa1 = New ZENVORIO.SIMMIX_MAP.UC_SelectorDatosMapa()
+        Me.UC_SelectorDatosMapa1 = New ZENVORIO.UC_SelectorDatosMapa()
         Me.LabelControl2 = New DevExpress.XtraEditors.LabelControl()
         Me.Dev_LstAñoHasta = New DevExpress.XtraEditors.ListBoxControl()
         Me.Dev_LstMesHasta = New DevExpress.XtraEditors.ListBoxControl()

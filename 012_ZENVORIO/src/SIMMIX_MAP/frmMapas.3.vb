@@ -395,7 +395,7 @@ Partial Public Class frmMapas
         ElseIf Not mapaControlManager.HayCapa(Me.MapCtrl, NombreCapa.BRegiones) Then
             ' Only the regions taken from VarTerritorio.Var_Region are requested for the base
             ' layer.
-            mapaManager.MostrarMapaRegiones(MapCtrl, NombreCapa.BRegiones, New MapaRegionRequest With {.BBDD = UserInfo.DataBase, .IdRed = CInt(UserInfo.idRed), .Regiones = crearListaRegiones(VarTerritorio.Var_Region)}, Nothing, Nothing, Nothing, CapaBase.ViewModeEnum.Territorio)
+            mapaManager.MostrarMapaRegiones(MapCtrl, NombreCapa.BRegiones, New MapaRegionRequest With {.BBDD = UserInfo.DataBase, .IdRed = CInt(UserInfo.idRed), .Regiones = frmMapasHelper.crearListaRegiones(VarTerritorio.Var_Region)}, Nothing, Nothing, Nothing, CapaBase.ViewModeEnum.Territorio)
             territorioRegiones.Tile.Checked = True
             toggleTerritorioRegiones = True
         Else

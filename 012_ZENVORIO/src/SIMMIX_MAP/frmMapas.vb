@@ -42,7 +42,7 @@ Partial Public Class frmMapas
     Friend WithEvents lbSenderOwner As DevExpress.XtraEditors.LabelControl
     Friend WithEvents ContextMenu1 As ContextMenuStrip
     Friend WithEvents DefaultLookAndFeel1 As DevExpress.LookAndFeel.DefaultLookAndFeel
-    Friend WithEvents TimerAct As Timer
+    Friend WithEvents TimerAct As System.Windows.Forms.Timer
     Friend WithEvents bntLider As DevExpress.XtraEditors.CheckButton
     Friend WithEvents btnDato As DevExpress.XtraEditors.CheckButton
     Friend WithEvents tnpMenu As DevExpress.XtraBars.Navigation.TileNavPane

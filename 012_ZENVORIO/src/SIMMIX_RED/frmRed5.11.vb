@@ -147,7 +147,7 @@ Partial Public Class frmRed5
                             LLastName = xlbl.Name
 
                             xCheckListCtr.CheckOnClick = False
-                            xCheckListCtr.SelectionMode = SelectionMode.MultiSimple
+                            xCheckListCtr.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
                             xCheckListCtr.AllowGrayed = False
                             yPos = BuscarLocY(control, LLastName)
                             xCheckListCtr.Location = New Point(xPos, yPos)
