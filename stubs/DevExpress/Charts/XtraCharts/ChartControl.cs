@@ -95,6 +95,7 @@ namespace DevExpress.XtraCharts
         /// <summary>Rebuilds the series taken from DataSource.</summary>
         public void RefreshData()
         {
+            foreach (var s in Series) s.Bind(true);
             if (dataSource == null) { Invalidate(); return; }
             if (dataSource is PivotGridControl pivot) FromPivot(pivot);
             else if (!string.IsNullOrEmpty(SeriesTemplate.ArgumentDataMember) && SeriesTemplate.ValueDataMembers.Count > 0) FromList();
@@ -149,19 +150,17 @@ namespace DevExpress.XtraCharts
         static string Names(PivotCellEventArgs cell, PivotGridField[] fields) =>
             string.Join(" | ", fields.Select(f => Convert.ToString(cell.GetFieldValue(f))).Where(s => s != ""));
 
+        internal static IEnumerable Rows(object source) =>
+            (source is IListSource ls ? ls.GetList() : source as IEnumerable) ?? new object[0];
+
+        internal static object Field(object row, string member) => TypeDescriptor.GetProperties(row).Find(member, true)?.GetValue(row);
+
         void FromList()
         {
-            IEnumerable rows = dataSource is IListSource ls ? ls.GetList() : dataSource as IEnumerable;
-            if (rows == null) return;
             Series.Clear();
             var series = NewSeries(SeriesTemplate.ValueDataMembers[0]);
-            foreach (var row in rows)
-            {
-                var props = TypeDescriptor.GetProperties(row);
-                var arg = props.Find(SeriesTemplate.ArgumentDataMember, true)?.GetValue(row);
-                var vals = SeriesTemplate.ValueDataMembers.Select(m => props.Find(m, true)?.GetValue(row)).Select(v => v == null || v is DBNull ? 0 : Convert.ToDouble(v)).ToArray();
-                series.Points.Add(new SeriesPoint(arg, vals));
-            }
+            foreach (var row in Rows(dataSource))
+                series.Points.Add(new SeriesPoint(Field(row, SeriesTemplate.ArgumentDataMember), SeriesTemplate.ValueDataMembers.Select(m => Field(row, m)).ToArray()));
             Series.Add(series);
         }
 

@@ -93,12 +93,29 @@ namespace DevExpress.XtraCharts
 
     public class Series : SeriesBase
     {
-        public Series() { Points = new SeriesPointCollection(this); }
+        readonly SeriesPointCollection points;
+        string boundTo;
+
+        public Series() { points = new SeriesPointCollection(this); }
         public Series(string name, ViewType viewType) : this() { Name = name; ChangeView(viewType); }
         public string Name { get; set; } = "";
         public int SeriesID { get; set; }
-        public SeriesPointCollection Points { get; }
+        /// <summary>The points; a series with ArgumentDataMember and ValueDataMembers takes them from
+        /// its DataSource, or else the chart's, one point per row.</summary>
+        public SeriesPointCollection Points { get { Bind(false); return points; } }
         internal ChartControl Chart { get; set; }
+
+        internal void Bind(bool again)
+        {
+            var source = DataSource ?? Chart?.DataSource;
+            if (source == null || source is DevExpress.XtraPivotGrid.PivotGridControl || string.IsNullOrEmpty(ArgumentDataMember) || ValueDataMembers.Count == 0) return;
+            string key = System.Runtime.CompilerServices.RuntimeHelpers.GetHashCode(source) + "|" + ArgumentDataMember + "|" + string.Join(",", ValueDataMembers);
+            if (!again && key == boundTo) return;
+            boundTo = key;
+            points.Clear();
+            foreach (var row in ChartControl.Rows(source))
+                points.Add(new SeriesPoint(ChartControl.Field(row, ArgumentDataMember), ValueDataMembers.Select(m => ChartControl.Field(row, m)).ToArray()));
+        }
         public bool Visible { get; set; } = true;
         public string LegendText { get; set; } = "";
         public object DataSource { get; set; }
