@@ -90,10 +90,11 @@ namespace DevExpress.XtraBars.Docking
             foreach (var p in RootPanels.Concat(HiddenPanels))
             {
                 p.DockManager = this;
-                if (p.Parent == null) { Form.Controls.Add(p); if (p.Dock != DockingStyle.Fill) p.BringToFront(); }
+                if (p.Parent == null) Form.Controls.Add(p);
                 if (HiddenPanels.Contains(p)) p.Visibility = DockVisibility.Hidden;
             }
-            foreach (var name in TopZIndexControls) { var c = Form.Controls.Find(name, false).FirstOrDefault(); c?.BringToFront(); }
+            // The controls of the types named here (bar dock controls, tile nav panes...) keep the outer edges: they dock before the panels.
+            foreach (var c in Form.Controls.Cast<Control>().Where(c => TopZIndexControls.Contains(c.GetType().FullName) || TopZIndexControls.Contains(c.GetType().BaseType?.FullName)).ToList()) c.SendToBack();
         }
         public DockPanel AddPanel(DockingStyle dock) { var p = new DockPanel { Dock = dock, DockManager = this }; RootPanels.Add(p); Form?.Controls.Add(p); return p; }
     }

@@ -349,7 +349,7 @@ namespace DevExpress.XtraBars
         public string Text { get; set; }
         public int DockCol { get; set; }
         public int DockRow { get; set; }
-        public BarDockStyle DockStyle { get; set; }
+        public BarDockStyle DockStyle { get; set; } = BarDockStyle.Top;
         public Point FloatLocation { get; set; }
         public Size FloatSize { get; set; }
         public bool Visible { get { return visible; } set { visible = value; if (Strip != null) Strip.Visible = value; } }
