@@ -5,7 +5,9 @@ Namespace PELRAVEL_Base
     ''' <summary>
     ''' Data access base of the managers' DAOs: parameterised T-SQL on SQL Server. Parameter names are
     ''' given without "@" and matched case-insensitively against the statement. The trailing Object of
-    ''' the longer forms, when it is a list, fills the "@In" placeholder of the statement.
+    ''' the longer forms, when it is a list, fills the "@In" placeholder of the statement. Their Boolean
+    ''' (conEsquema, True in a few calls) changes nothing here: every table comes with the column types
+    ''' the server gives.
     ''' </summary>
     Public Class SqlBase
 
