@@ -49,3 +49,20 @@ Public Class ConvertidoresDatatableTests
     End Sub
 
 End Class
+
+Public Class DocManagerBaseTests
+
+    <Fact>
+    Public Sub DevuelveElControlDelDocumentoConEseTitulo()
+        Dim vista As New DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView()
+        Dim mapa As New UserControl() With {.Name = "mapa"}
+        Dim grid As New UserControl() With {.Name = "grid"}
+        vista.AddDocument(mapa).Caption = "Mapa"
+        vista.AddDocument(grid).Caption = "Grid Coberturas"
+
+        Assert.Same(grid, DocManagerBase.getUserControlFromTabbedView(vista, "Grid Coberturas"))
+        Assert.Same(mapa, DocManagerBase.getUserControlFromTabbedView(vista, "Mapa"))
+        Assert.Null(DocManagerBase.getUserControlFromTabbedView(vista, "Geotipos"))
+    End Sub
+
+End Class
