@@ -116,17 +116,18 @@ INSERT INTO dbo.EmailSender (SERVER, EMAIL, NAME, USUARIO, PASSWORD, TIEMPO, AUT
 VALUES ('127.0.0.1', 'simmix@localhost', 'SIMMIX', '', '', 5, 0);
 
 -- maps of the user's data (009 UsrDatosMapasDAO)
+-- in the order of 001 InformesSIMMIX_DAO.crearUsrDatosMapas's INSERT ... SELECT (by position)
 CREATE TABLE dbo.usrDatosMapas (
+    PRODUCTO nvarchar(50) NULL,
     IDUNICO nvarchar(100) NULL,
+    MERCADO nvarchar(100) NULL,
+    SEG nvarchar(100) NULL,
+    SUBSEG nvarchar(100) NULL,
     MARCA nvarchar(100) NULL,
     NPROV nvarchar(100) NULL,
     NMUNI nvarchar(255) NULL,
     CPOST nvarchar(10) NULL,
-    MATRICUL float NULL,
-    PRODUCTO nvarchar(50) NULL,
-    MERCADO nvarchar(100) NULL,
-    SEG nvarchar(100) NULL,
-    SUBSEG nvarchar(100) NULL
+    MATRICUL float NULL
 );
 
 CREATE TABLE dbo.MarcasColores (

@@ -161,34 +161,6 @@ CREATE TABLE dbo.[edadusado] (
     [meses] nvarchar(255) NULL
 );
 
-CREATE TABLE dbo.[matrix] (
-    [PRICARID] nvarchar(255) NULL,
-    [fecha] datetime NULL,
-    [mmes] int NULL
-);
-
-CREATE TABLE dbo.[matrix_a] (
-    [canales] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[matrix_as] (
-    [mmes] float NULL,
-    [idprov] nvarchar(255) NULL,
-    [nmuni] nvarchar(255) NULL,
-    [cpost] int NULL,
-    [CANALES] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[matrix_asm] (
-    [fecha] datetime NULL,
-    [MMES] int NULL
-);
-
-CREATE TABLE dbo.[matrix_sm] (
-    [fecha] datetime NULL,
-    [canales] nvarchar(255) NULL
-);
-
 CREATE TABLE dbo.[previx_sm] (
     [fecha] datetime NULL
 );
@@ -356,8 +328,10 @@ CREATE TABLE dbo.[PV_Ventas_potencial_cuotas] (
     [Seleccion] bit NULL
 );
 
+-- the official segmentation of a company: 001 SegmentacionDAO reads SEG_ID as the second column of SELECT *
 CREATE TABLE dbo.[SegmentacionOficial_Empresa] (
-    [empresa] nvarchar(255) NULL
+    [empresa] nvarchar(255) NULL,
+    [SEG_ID] int NULL
 );
 
 CREATE TABLE dbo.[TasasGeotipos] (
@@ -368,12 +342,67 @@ CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
     [ID_USUARIO] nvarchar(255) NULL
 );
 
--- 001 InformesSIMMIX_DAO (cube of a SIMMIX_Model): registrations by version (PRICARID) and date; mmesa holds the
--- year before. matrix_s is the table with territory and channel, matrix_m/matrix_am the national ones with mmesa
--- (matrix_am the last year only).
-CREATE TABLE dbo.matrix_s (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL,
-    nmuni nvarchar(255) NULL, cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL);
-CREATE TABLE dbo.matrix_m (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
-    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);
-CREATE TABLE dbo.matrix_am (PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, CANALES nvarchar(255) NULL,
-    SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL);
+-- 001 InformesSIMMIX_DAO and 002/012 Funciones (cubes of a SIMMIX_Model): registrations by version (PRICARID), date and
+-- territory (idprov, nmuni, cpost), channel (CANALES, SUBCANAL, TIPO_DATO) and the measures the cube queries weigh by
+-- mmes; mmesa holds the year before. The builders swap one table name for another (matrix -> matrix_s, _sm, _sp, _m,
+-- _p; the last year's _a, _as, _asm, _asp, _am, _ap), so every one of them has the same columns.
+CREATE TABLE dbo.matrix (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_s (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_m (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_p (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_sm (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_sp (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_a (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_as (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_am (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_ap (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_asm (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+CREATE TABLE dbo.matrix_asp (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, mmes float NULL, mmesa float NULL, idprov int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
+    promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);

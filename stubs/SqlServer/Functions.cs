@@ -396,7 +396,18 @@ static class Functions
         c.CreateFunction<object, object, string, object>("tsql_xmlvalue", (v, path, type) => v == null ? null : Values.Coerce(T(path) == "." ? T(v) : throw new SqlError(9400, "XQuery path not handled: " + T(path)), type), true);
         // administracionOnline.dbo.padleft(text, pad character, length)
         c.CreateFunction<object, object, object, object>("udf_padleft", (v, ch, n) => v == null ? null : T(v).PadLeft((int)Values.ToLong(n), (T(ch) ?? " ").FirstOrDefault(' ')), true);
+        // administracionOnline.dbo.getcolor(row number): a colour a row, hues a golden angle apart so that neighbours differ
+        c.CreateFunction<object, object>("udf_getcolor", n => n == null ? null : ColorOf(Values.ToLong(n)), true);
         c.CreateAggregate("tsql_avg", new List<object>(), (List<object> acc, object v) => { if (v != null) acc.Add(v); return acc; }, acc => Avg(acc), true);
+    }
+
+    static string ColorOf(long n)
+    {
+        double h = (n * 137.508) % 360 / 60, s = 0.6, v = 0.9;
+        double c = v * s, x = c * (1 - Math.Abs(h % 2 - 1)), m = v - c;
+        var (r, g, b) = ((int)h) switch { 0 => (c, x, 0.0), 1 => (x, c, 0.0), 2 => (0.0, c, x), 3 => (0.0, x, c), 4 => (x, 0.0, c), _ => (c, 0.0, x) };
+        int B(double d) => (int)Math.Round((d + m) * 255);
+        return $"#{B(r):X2}{B(g):X2}{B(b):X2}";
     }
 
     // the string values of the elements that a simple path ('/M', 'M', '/a/b') selects, as a JSON array

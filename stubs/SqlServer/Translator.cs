@@ -14,6 +14,7 @@ sealed class Translator
     public readonly HashSet<string> UsedVariables = new(StringComparer.OrdinalIgnoreCase);
     static readonly CultureInfo Inv = CultureInfo.InvariantCulture;
     int _noname;
+    readonly Dictionary<string, string> _derivedTypes = new(StringComparer.OrdinalIgnoreCase);
     readonly HashSet<string> _xmlNodes = new(StringComparer.OrdinalIgnoreCase);
 
     public static string TableVariable(string name) => "temp." + Q(name.ToLowerInvariant());
@@ -218,7 +219,11 @@ sealed class Translator
                 throw Unsupported(uj, "CROSS/OUTER APPLY");
             case QueryDerivedTable qd:
             {
-                string s = "(" + Query(qd.QueryExpression, null, null) + ") AS " + Q(qd.Alias?.Value ?? "__derived");
+                // the types its columns carry, for the select list that reads them
+                var dn = new List<string>(); var dh = new List<string>();
+                string s = "(" + Query(qd.QueryExpression, dn, dh) + ") AS " + Q(qd.Alias?.Value ?? "__derived");
+                for (int i = 0; i < dn.Count && i < dh.Count; i++)
+                    if (!string.IsNullOrEmpty(dn[i]) && dh[i] != null) _derivedTypes[dn[i]] = _derivedTypes[(qd.Alias?.Value ?? "") + "." + dn[i]] = dh[i];
                 if (qd.Columns.Count > 0) throw Unsupported(qd, "derived table column list");
                 return s;
             }
@@ -232,6 +237,8 @@ sealed class Translator
                 return "(" + TableRef(jp.Join) + ")";
             case VariableTableReference vt:
                 return TableVariable(vt.Variable.Name) + " AS " + Q(vt.Alias?.Value ?? vt.Variable.Name);
+            case SchemaObjectFunctionTableReference tf when tf.SchemaObject.SchemaIdentifier?.Value.Equals("dbo", StringComparison.OrdinalIgnoreCase) == true:
+                return UserTableFunction(tf);
         }
         throw Unsupported(t);
     }
@@ -495,6 +502,17 @@ sealed class Translator
         throw new SqlError(4121, $"Cannot find either column \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}\" or the user-defined function or aggregate \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}.{fc.FunctionName.Value}\", or the name is ambiguous.");
     }
 
+    // a database's own table-valued function (db.dbo.f(...)) in FROM: the ones the program reads
+    string UserTableFunction(SchemaObjectFunctionTableReference tf)
+    {
+        string name = tf.SchemaObject.BaseIdentifier.Value.ToLowerInvariant();
+        string alias = Q(tf.Alias?.Value ?? tf.SchemaObject.BaseIdentifier.Value);
+        // getcolor(row): one row, the colour (#RRGGBB) of the row number
+        if (name == "getcolor" && tf.Parameters.Count == 1) return "(SELECT udf_getcolor(" + Expr(tf.Parameters[0]) + ") AS \"hex\") AS " + alias;
+        string full = string.Join(".", tf.SchemaObject.Identifiers.Select(i => i.Value));
+        throw new SqlError(208, $"Invalid object name '{full}'.");
+    }
+
     string ObjectId(FunctionCall fc)
     {
         if (fc.Parameters.Count < 1 || fc.Parameters[0] is not StringLiteral sl) throw Unsupported(fc, "OBJECT_ID argument");
@@ -529,7 +547,12 @@ sealed class Translator
             case ParenthesisExpression p: return TypeHint(p.Expression);
             case StringLiteral: return "varchar(8000)";
             case NumericLiteral nl: return "decimal(38," + (nl.Value.Contains('.') ? nl.Value.Length - nl.Value.IndexOf('.') - 1 : 0) + ")";
-            case ColumnReferenceExpression cr when cr.MultiPartIdentifier != null: return _s.Engine.ColumnType(cr.MultiPartIdentifier.Identifiers.Last().Value);
+            case ColumnReferenceExpression cr when cr.MultiPartIdentifier != null:
+            {
+                var ids = cr.MultiPartIdentifier.Identifiers;
+                string key = ids.Count == 1 ? ids[0].Value : ids[ids.Count - 2].Value + "." + ids[ids.Count - 1].Value;
+                return _derivedTypes.TryGetValue(key, out var dt) ? dt : _s.Engine.ColumnType(ids.Last().Value);
+            }
             case IntegerLiteral: return "int";
             case VariableReference vr: return _s.VariableType(vr.Name);
             case ParameterlessCall pc when pc.ParameterlessCallType == ParameterlessCallType.CurrentTimestamp: return "datetime";
