@@ -60,7 +60,6 @@ namespace DevExpress.XtraCharts
         public ElementSelectionMode SelectionMode { get; set; }
         public SeriesSelectionMode SeriesSelectionMode { get; set; }
         public ChartAnimationMode AnimationStartMode { get; set; }
-        public string SeriesDataMember { get; set; } = "";
         public string PaletteName { get; set; } = "";
 
         public event EventHandler BoundDataChanged;

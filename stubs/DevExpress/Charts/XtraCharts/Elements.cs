@@ -36,9 +36,6 @@ namespace DevExpress.XtraCharts
     public enum SeriesSelectionMode { Point, Series, Argument }
     public enum RadarDiagramRotationDirection { Clockwise, Counterclockwise }
     public enum ValueLevel { Value, Value_1, Value_2, Low, High, Open, Close }
-    public enum LegendDirection { TopToBottom, BottomToTop, LeftToRight, RightToLeft }
-    public enum LegendAlignmentHorizontal { Left, LeftOutside, Center, Right, RightOutside }
-    public enum LegendAlignmentVertical { Top, TopOutside, Center, Bottom, BottomOutside }
     public enum ChartTitleDockStyle { Top, Bottom, Left, Right }
 
     /// <summary>The base of the elements the designers initialise in BeginInit/EndInit pairs.</summary>
@@ -66,7 +63,6 @@ namespace DevExpress.XtraCharts
         public DefaultBoolean Visibility { get; set; }
         public DefaultBoolean EnableAntialiasing { get; set; }
         public Font Font { get; set; }
-        public Color TextColor { get; set; }
         public StringAlignment Alignment { get; set; } = StringAlignment.Center;
     }
 
@@ -75,7 +71,6 @@ namespace DevExpress.XtraCharts
         public int Indent { get; set; }
         public ChartTitleDockStyle Dock { get; set; }
         public bool Visible { get; set; } = true;
-        public string[] Lines { get => Text.Split('\n'); set => Text = string.Join("\n", value ?? new string[0]); }
     }
 
     public class ChartTitleCollection : Collection<ChartTitle>
@@ -90,11 +85,6 @@ namespace DevExpress.XtraCharts
         public DefaultBoolean Visibility { get; set; } = DefaultBoolean.Default;
         public bool Visible { get => Visibility != DefaultBoolean.False; set => Visibility = value ? DefaultBoolean.True : DefaultBoolean.False; }
         public LegendMarkerMode MarkerMode { get; set; } = LegendMarkerMode.Marker;
-        public LegendDirection Direction { get; set; }
-        public LegendAlignmentHorizontal AlignmentHorizontal { get; set; } = LegendAlignmentHorizontal.RightOutside;
-        public LegendAlignmentVertical AlignmentVertical { get; set; } = LegendAlignmentVertical.Top;
-        public Font Font { get; set; }
-        public Color TextColor { get; set; }
     }
 
     public class ConstantLine : ChartElement
@@ -124,7 +114,6 @@ namespace DevExpress.XtraCharts
         public string TextPattern { get; set; } = "";
         public bool Visible { get; set; } = true;
         public NumericOptions NumericOptions { get; } = new NumericOptions();
-        public int Angle { get; set; }
         public DefaultBoolean Visibility { get; set; }
         public Font Font { get; set; }
     }
@@ -132,7 +121,6 @@ namespace DevExpress.XtraCharts
     public class GridLines
     {
         public bool Visible { get; set; }
-        public bool MinorVisible { get; set; }
         public Color Color { get; set; }
     }
 
@@ -143,18 +131,15 @@ namespace DevExpress.XtraCharts
         public bool SideMarginsEnabled { get; set; } = true;
     }
 
+    public class AxisRange
+    {
+        public bool Auto { get; set; } = true;
+    }
+
     public class Range
     {
         public bool SideMarginsEnabled { get; set; } = true;
         public ScrollingRange ScrollingRange { get; } = new ScrollingRange();
-    }
-
-    public class AxisRange
-    {
-        public bool Auto { get; set; } = true;
-        public object MinValue { get; private set; }
-        public object MaxValue { get; private set; }
-        public void SetMinMaxValues(object min, object max) { MinValue = min; MaxValue = max; Auto = false; }
     }
 
     public class AxisBase
@@ -168,11 +153,9 @@ namespace DevExpress.XtraCharts
         public GridLines GridLines { get; } = new GridLines();
         public ConstantLineCollection ConstantLines { get; } = new ConstantLineCollection();
         public ScaleBreakOptions AutoScaleBreaks { get; } = new ScaleBreakOptions();
-        public AxisRange WholeRange { get; } = new AxisRange();
-        public AxisRange VisualRange { get; } = new AxisRange();
         public Range Range { get; } = new Range();
+        public AxisRange VisualRange { get; } = new AxisRange();
         public bool Logarithmic { get; set; }
-        public bool Reverse { get; set; }
         public Color Color { get; set; }
     }
 
@@ -192,13 +175,8 @@ namespace DevExpress.XtraCharts
         public bool Rotated { get; set; }
         public PaneLayoutDirection PaneLayoutDirection { get => PaneLayout.Direction; set => PaneLayout.Direction = value; }
         public PaneLayout PaneLayout { get; } = new PaneLayout();
-        public bool EnableAxisXScrolling { get; set; }
-        public bool EnableAxisXZooming { get; set; }
-        public bool EnableAxisYScrolling { get; set; }
-        public bool EnableAxisYZooming { get; set; }
     }
 
-    public class SwiftPlotDiagram : XYDiagram { }
 
     public class RadarDiagram : Diagram
     {
@@ -207,7 +185,6 @@ namespace DevExpress.XtraCharts
         public RadarDiagramRotationDirection RotationDirection { get; set; }
     }
 
-    public class PolarDiagram : RadarDiagram { }
     public class SimpleDiagram : Diagram { }
     public class SimpleDiagram3D : Diagram { }
 
@@ -216,7 +193,6 @@ namespace DevExpress.XtraCharts
         public bool RuntimeRotation { get; set; }
         public bool RuntimeZooming { get; set; }
         public bool RuntimeScrolling { get; set; }
-        public int ZoomPercent { get; set; } = 100;
     }
 
     public class XYDiagram3D : Diagram3D { }
@@ -243,12 +219,6 @@ namespace DevExpress.XtraCharts
         public SimpleMovingAverage() { }
         public SimpleMovingAverage(string name) { Name = name; }
         public SimpleMovingAverage(string name, ValueLevel valueLevel) { Name = name; ValueLevel = valueLevel; }
-    }
-
-    public class ExponentialMovingAverage : MovingAverage
-    {
-        public ExponentialMovingAverage() { }
-        public ExponentialMovingAverage(string name) { Name = name; }
     }
 
     public class IndicatorCollection : Collection<Indicator>

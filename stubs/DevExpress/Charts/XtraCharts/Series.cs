@@ -11,14 +11,12 @@ namespace DevExpress.XtraCharts
 {
     public class SeriesPoint
     {
-        public SeriesPoint(object argument, params double[] values) { Annotations = new SeriesPointAnnotationCollection(this); Argument = Convert.ToString(argument); NumericalArgument = argument is IConvertible c && !(argument is string) ? c.ToDouble(null) : 0; Values = values ?? new double[0]; }
+        public SeriesPoint(object argument, params double[] values) { Annotations = new SeriesPointAnnotationCollection(this); Argument = Convert.ToString(argument); Values = values ?? new double[0]; }
         public SeriesPoint(object argument, params object[] values) : this(argument, (values ?? new object[0]).Select(v => v == null || v is DBNull ? 0 : Convert.ToDouble(v)).ToArray()) { }
         public string Argument { get; set; } = "";
-        public double NumericalArgument { get; set; }
         public double[] Values { get; set; } = new double[0];
         public Color Color { get; set; }
         public object Tag { get; set; }
-        public bool IsEmpty { get; set; }
         public SeriesPointAnnotationCollection Annotations { get; }
         internal Series Series { get; set; }
 
@@ -62,7 +60,6 @@ namespace DevExpress.XtraCharts
         public string TextPattern { get; set; } = "";
         public DefaultBoolean Visible { get; set; }
         public Font Font { get; set; }
-        public Color TextColor { get; set; }
         public Color BackColor { get; set; }
     }
 
@@ -120,7 +117,6 @@ namespace DevExpress.XtraCharts
         public string LegendText { get; set; } = "";
         public object DataSource { get; set; }
         public object Tag { get; set; }
-        public bool CheckedInLegend { get; set; } = true;
     }
 
     public class SeriesCollection : Collection<Series>
@@ -182,7 +178,7 @@ namespace DevExpress.XtraCharts
         public IndicatorCollection Indicators { get; } = new IndicatorCollection();
     }
 
-    public class BarSeriesView : XYDiagram2DSeriesViewBase { public double BarWidth { get; set; } = 0.6; }
+    public class BarSeriesView : XYDiagram2DSeriesViewBase { }
     public class SideBySideBarSeriesView : BarSeriesView { }
     public class StackedBarSeriesView : BarSeriesView { }
     public class FullStackedBarSeriesView : BarSeriesView { }
@@ -192,7 +188,6 @@ namespace DevExpress.XtraCharts
     public class LineSeriesView : PointSeriesView
     {
         public LineStyle LineStyle { get; } = new LineStyle();
-        public DefaultBoolean MarkerVisibility { get; set; }
     }
 
     public class SplineSeriesView : LineSeriesView { }

@@ -57,19 +57,16 @@ namespace DevExpress.XtraMap
         public string Text { get; set; } = "";
         public Image Image { get; set; }
         public int ImageIndex { get; set; } = -1;
-        public Color TextColor { get; set; } = Color.Empty;
         public Font Font { get; set; }
     }
 
     public class MapPushpin : MapPointer { }
-    public class MapCallout : MapPointer { }
     public class MapCustomElement : MapPointer { }
 
     public abstract class MapShape : MapItem
     {
         public Color Stroke { get; set; } = Color.Empty;
         public int StrokeWidth { get; set; } = 1;
-        public string TitleOptions { get; set; }
     }
 
     public class MapDot : MapShape
@@ -86,11 +83,6 @@ namespace DevExpress.XtraMap
     public class MapPath : MapShape
     {
         public List<MapPathSegment> Segments { get; } = new List<MapPathSegment>();
-    }
-
-    public class MapPolygon : MapShape
-    {
-        public List<CoordPoint> Points { get; } = new List<CoordPoint>();
     }
 
     public class MapItemCollection : Collection<MapItem>

@@ -152,7 +152,6 @@ namespace DevExpress.XtraMap
     public class OpenStreetMapDataProvider : MapDataProviderBase
     {
         public OpenStreetMapKind Kind { get; set; }
-        public string TileUriTemplate { get; set; }
     }
 
     public abstract class InformationDataProviderBase

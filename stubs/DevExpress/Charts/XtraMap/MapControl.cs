@@ -37,9 +37,8 @@ namespace DevExpress.XtraMap
 
     public class MapItemClickEventArgs : EventArgs
     {
-        internal MapItemClickEventArgs(MapItem item, MouseEventArgs mouse) { Item = item; MouseArgs = mouse; }
+        internal MapItemClickEventArgs(MapItem item) { Item = item; }
         public MapItem Item { get; }
-        public MouseEventArgs MouseArgs { get; }
         public bool Handled { get; set; }
     }
 
@@ -60,7 +59,6 @@ namespace DevExpress.XtraMap
         public object[] HitObjects { get; }
         public bool InMapPushpin => HitObjects.FirstOrDefault() is MapPushpin;
         public bool InMapCustomElement => HitObjects.FirstOrDefault() is MapCustomElement;
-        public bool InMapPath => HitObjects.FirstOrDefault() is MapPath;
         public MapPushpin MapPushpin => HitObjects.FirstOrDefault() as MapPushpin;
         public MapCustomElement MapCustomElement => HitObjects.FirstOrDefault() as MapCustomElement;
     }
@@ -89,7 +87,6 @@ namespace DevExpress.XtraMap
         public RenderMode RenderMode { get; set; }
         public bool EnableAnimation { get; set; } = true;
         public bool EnableScrolling { get; set; } = true;
-        public bool EnableZooming { get; set; } = true;
 
         public CoordPoint CenterPoint { get => centerPoint; set { centerPoint = value ?? new GeoPoint(); Invalidate(); } }
         public double ZoomLevel { get => zoomLevel; set { zoomLevel = value; Invalidate(); } }
@@ -151,7 +148,7 @@ namespace DevExpress.XtraMap
             base.OnMouseClick(e);
             var item = CalcHitInfo(e.Location).HitObjects.FirstOrDefault() as MapItem;
             if (item == null) return;
-            MapItemClick?.Invoke(this, new MapItemClickEventArgs(item, e));
+            MapItemClick?.Invoke(this, new MapItemClickEventArgs(item));
             var layer = item.Layer;
             if (layer == null || !layer.EnableSelection) return;
             var selection = new List<object> { item };
@@ -209,8 +206,7 @@ namespace DevExpress.XtraMap
                 if (image != null) g.DrawImage(image, p.X - image.Width / 2f, p.Y - image.Height);
                 else g.FillEllipse(Brushes.IndianRed, p.X - 5, p.Y - 5, 10, 10);
                 if (!string.IsNullOrEmpty(pointer.Text))
-                    using (var b = new SolidBrush(pointer.TextColor != Color.Empty ? pointer.TextColor : Color.Black))
-                        g.DrawString(pointer.Text, pointer.Font ?? Font, b, p.X + 8, p.Y - 8);
+                        g.DrawString(pointer.Text, pointer.Font ?? Font, Brushes.Black, p.X + 8, p.Y - 8);
             }
         }
 
