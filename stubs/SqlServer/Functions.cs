@@ -398,7 +398,25 @@ static class Functions
         c.CreateFunction<object, object, object, object>("udf_padleft", (v, ch, n) => v == null ? null : T(v).PadLeft((int)Values.ToLong(n), (T(ch) ?? " ").FirstOrDefault(' ')), true);
         // administracionOnline.dbo.getcolor(row number): a colour a row, hues a golden angle apart so that neighbours differ
         c.CreateFunction<object, object>("udf_getcolor", n => n == null ? null : ColorOf(Values.ToLong(n)), true);
-        c.CreateAggregate("tsql_avg", new List<object>(), (List<object> acc, object v) => { if (v != null) acc.Add(v); return acc; }, acc => Avg(acc), true);
+        // each group starts from the null seed (a seed object would be shared by every group and every query)
+        c.CreateAggregate("tsql_avg", (List<object>)null, (List<object> acc, object v) => { acc ??= new List<object>(); if (v != null) acc.Add(v); return acc; }, acc => Avg(acc ?? new List<object>()), true);
+        // geometry::UnionAggregate(geom): the union of the group's shapes (well-known text), by NetTopologySuite
+        c.CreateAggregate("tsql_geomunion", (List<string>)null, (List<string> acc, object v) => { acc ??= new List<string>(); if (v != null) acc.Add(T(v)); return acc; }, acc => UnionOf(acc), true);
+    }
+
+    static object UnionOf(List<string> wkts)
+    {
+        if (wkts == null || wkts.Count == 0) return null;
+        var reader = new NetTopologySuite.IO.WKTReader();
+        var shapes = new List<NetTopologySuite.Geometries.Geometry>();
+        foreach (var w in wkts)
+        {
+            try { shapes.Add(reader.Read(w)); }
+            catch (Exception e) when (e is NetTopologySuite.IO.ParseException or ArgumentException or FormatException)
+            { throw new SqlError(6522, "A .NET Framework error occurred during execution of user-defined routine or aggregate \"geometry\": " + e.Message); }
+        }
+        var union = NetTopologySuite.Operation.Union.UnaryUnionOp.Union(shapes);
+        return new NetTopologySuite.IO.WKTWriter().Write(union);
     }
 
     static string ColorOf(long n)

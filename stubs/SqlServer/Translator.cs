@@ -445,6 +445,9 @@ sealed class Translator
                 var ids = mp.MultiPartIdentifier.Identifiers;
                 return ids.Count == 1 ? Q(ids[0].Value) : Q(ids[ids.Count - 2].Value) + "." + Q(ids[ids.Count - 1].Value);
             }
+            if (fc.CallTarget is UserDefinedTypeCallTarget ut && ut.SchemaObjectName.BaseIdentifier.Value.Equals("geometry", StringComparison.OrdinalIgnoreCase)
+                && m == "unionaggregate" && fc.Parameters.Count == 1)
+                return "tsql_geomunion(" + Expr(fc.Parameters[0]) + ")";
             if (fc.CallTarget is MultiPartIdentifierCallTarget udf && udf.MultiPartIdentifier.Identifiers.Count >= 1
                 && udf.MultiPartIdentifier.Identifiers.Last().Value.Equals("dbo", StringComparison.OrdinalIgnoreCase))
                 return UserFunction(fc, udf);
