@@ -22,21 +22,20 @@ namespace DevExpress.XtraCharts
         Area3D, StackedArea3D, FullStackedArea3D, Spline3D, SplineArea3D, StackedSplineArea3D, FullStackedSplineArea3D
     }
 
-    public enum ScaleType { Auto, Qualitative, Numerical, DateTime, TimeSpan }
+    public enum ScaleType { Auto, Numerical, TimeSpan }
     public enum SortingMode { None, Ascending, Descending }
-    public enum SeriesPointKey { Argument, Value_1, Value_2, Value_3, Value_4 }
-    public enum NumericFormat { General, Scientific, FixedPoint, Currency, Percent, Number }
-    public enum DashStyle { Empty, Solid, Dash, Dot, DashDot, DashDotDot }
-    public enum LegendMarkerMode { None, Marker, CheckBox, CheckBoxAndMarker }
-    public enum CrosshairLabelMode { ShowForEachSeries, ShowCommonForAllSeries, ShowForNearestSeries }
-    public enum CrosshairSnapMode { NearestArgument, NearestValue }
+    public enum SeriesPointKey { Argument, Value_1 }
+    public enum NumericFormat { General, Percent, Number }
+    public enum DashStyle { Solid, Dot }
+    public enum LegendMarkerMode { Marker }
+    public enum CrosshairLabelMode { ShowForEachSeries, ShowCommonForAllSeries }
+    public enum CrosshairSnapMode { NearestArgument }
     public enum PaneLayoutDirection { Vertical, Horizontal }
-    public enum ChartAnimationMode { OnLoad, OnDataChanged, OnDataProviderChange, OnLoadAndDataChanged }
-    public enum ElementSelectionMode { None, Single, Multiple, Extended }
-    public enum SeriesSelectionMode { Point, Series, Argument }
+    public enum ChartAnimationMode { OnLoad, OnDataProviderChange }
+    public enum ElementSelectionMode { None, Single }
+    public enum SeriesSelectionMode { Point, Series }
     public enum RadarDiagramRotationDirection { Clockwise, Counterclockwise }
-    public enum ValueLevel { Value, Value_1, Value_2, Low, High, Open, Close }
-    public enum ChartTitleDockStyle { Top, Bottom, Left, Right }
+    public enum ValueLevel { Value }
 
     /// <summary>The base of the elements the designers initialise in BeginInit/EndInit pairs.</summary>
     public abstract class ChartElement : ISupportInitialize
@@ -69,7 +68,6 @@ namespace DevExpress.XtraCharts
     public class ChartTitle : Title
     {
         public int Indent { get; set; }
-        public ChartTitleDockStyle Dock { get; set; }
         public bool Visible { get; set; } = true;
     }
 
@@ -258,5 +256,5 @@ namespace DevExpress.XtraCharts
 
 namespace DevExpress.XtraCharts.Printing
 {
-    public enum PrintSizeMode { None, Stretch, Zoom }
+    public enum PrintSizeMode { None, Zoom }
 }

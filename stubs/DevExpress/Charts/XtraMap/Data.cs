@@ -12,7 +12,7 @@ using System.Text.RegularExpressions;
 
 namespace DevExpress.XtraMap
 {
-    public enum FieldValueType { String, Double, Integer, Boolean, DateTime, Decimal }
+    public enum FieldValueType { String, Double }
 
     public abstract class MapDataAdapterBase
     {

@@ -140,8 +140,8 @@ namespace DevExpress.XtraMap
         public event MapWebRequestEventHandler WebRequest { add { } remove { } }
     }
 
-    public enum BingMapKind { Area, Road, Hybrid }
-    public enum OpenStreetMapKind { Basic, CycleMap, Transport, Hot }
+    public enum BingMapKind { Area }
+    public enum OpenStreetMapKind { Basic }
 
     public class BingMapDataProvider : MapDataProviderBase
     {
@@ -159,7 +159,7 @@ namespace DevExpress.XtraMap
         public event MapWebRequestEventHandler WebRequest { add { } remove { } }
     }
 
-    public enum RequestResultCode { Success, BadRequest, ServerError, Timeout }
+    public enum RequestResultCode { Success, ServerError }
 
     public class LocationInformation
     {
