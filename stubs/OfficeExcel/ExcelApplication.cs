@@ -28,7 +28,7 @@ namespace OfficeExcel
 
     public class Workbook
     {
-        readonly List<Worksheet> sheets = new List<Worksheet> { new Worksheet("Hoja1") };
+        readonly List<Worksheet> sheets = new List<Worksheet> { new Worksheet() };
 
         /// <summary>Worksheets(n): the n-th sheet, counted from 1.</summary>
         [IndexerName("Worksheets")]
@@ -37,10 +37,6 @@ namespace OfficeExcel
 
     public class Worksheet
     {
-        internal Worksheet(string name) { Name = name; }
-
-        public string Name { get; }
-
         /// <summary>The values written, by (row, column), both counted from 1.</summary>
         internal Dictionary<(int Row, int Column), object> Values { get; } = new Dictionary<(int, int), object>();
 
