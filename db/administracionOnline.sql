@@ -670,13 +670,20 @@ CREATE TABLE dbo.[usrMercadosOnline] (
     [posmercado] nvarchar(255) NULL
 );
 
+-- in the order of 002 frmOpciones's INSERT ... VALUES and of the login's UNION ALL with usrdefcanales
 CREATE TABLE dbo.[usrOpcionesOnline] (
-    [VALOR] nvarchar(255) NULL,
     [IdUser] nvarchar(255) NULL,
     [PassUser] nvarchar(255) NULL,
     [Product] nvarchar(255) NULL,
     [BbDd] nvarchar(255) NULL,
-    [Tipo] nvarchar(255) NULL
+    [Tipo] nvarchar(255) NULL,
+    [VALOR] nvarchar(255) NULL
+);
+
+-- a company's channel definitions (002 frmPass_new reads them as DEFCANALES options)
+CREATE TABLE dbo.[usrdefcanales] (
+    [EMPRESA] nvarchar(255) NULL,
+    [DEFINICION] nvarchar(max) NULL
 );
 
 CREATE TABLE dbo.[usrOpcTipMatServEmpresa] (
@@ -773,3 +780,7 @@ CREATE TABLE dbo.[DiasLaborables] (
 
 -- 001 RedesDAO.getRedModificada_Valvivia: the statements of the modified Valvivia network report, in order.
 CREATE TABLE dbo.Valvivia_sql_PRISMA (Orden int NULL, Sql_string nvarchar(max) NULL);
+
+-- driving routes between postcodes, in minutes (012 coverage and network simulation)
+CREATE TABLE dbo.RUTAS_CP (CP_START int NULL, CP_END int NULL, LATITUD_START float NULL, LONGITUD_START float NULL,
+    LATITUD_END float NULL, LONGITUD_END float NULL, TIEMPO float NULL);

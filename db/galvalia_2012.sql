@@ -120,17 +120,27 @@ CREATE TABLE dbo.Geom_Region_Redes_7 (IdRed int NULL, IdRegion int NULL, geom ge
 
 -- further tables, with the columns the queries name
 
+-- coverage by driving time of a brand's sales points (012 frmCobSeleccion loads a network's, frmGridCoberturas reads
+-- them with the other brands' through SELECT * ... UNION ALL SELECT *: both tables have the same columns in this order)
 CREATE TABLE dbo.[Carga_Cobertura_Marcas_Pv] (
     [MARCA] nvarchar(255) NULL,
-    [id_red] int NULL
+    [id_red] int NULL,
+    [NOMBRE] nvarchar(255) NULL,
+    [FECHA_CARGA] datetime NULL
 );
 
 CREATE TABLE dbo.[Cobertura_Marcas_GeoRedes] (
-    [marca] nvarchar(255) NULL
+    [MARCA] nvarchar(255) NULL, [ID_RED] int NULL, [IDZONA] int NULL, [IDCONCESION] int NULL, [IDPV] int NULL,
+    [PUNTOVENTA] nvarchar(255) NULL, [CP_START] nvarchar(5) NULL, [LAT_START] float NULL, [LONG_START] float NULL,
+    [CP_END] nvarchar(5) NULL, [LAT_END] float NULL, [LONG_END] float NULL, [RADIO] int NULL, [ZONA] nvarchar(255) NULL,
+    [CONCESION] nvarchar(255) NULL, [POBLACION_END] int NULL, [IS_MAPPOINT] bit NULL
 );
 
 CREATE TABLE dbo.[Cobertura_Marcas_PV] (
-    [id_red] int NULL
+    [MARCA] nvarchar(255) NULL, [ID_RED] int NULL, [IDZONA] int NULL, [IDCONCESION] int NULL, [IDPV] int NULL,
+    [PUNTOVENTA] nvarchar(255) NULL, [CP_START] nvarchar(5) NULL, [LAT_START] float NULL, [LONG_START] float NULL,
+    [CP_END] nvarchar(5) NULL, [LAT_END] float NULL, [LONG_END] float NULL, [RADIO] int NULL, [ZONA] nvarchar(255) NULL,
+    [CONCESION] nvarchar(255) NULL, [POBLACION_END] int NULL, [IS_MAPPOINT] bit NULL
 );
 
 CREATE TABLE dbo.[DATOS] (
@@ -248,98 +258,18 @@ CREATE TABLE dbo.[SUBSEG_SEGMENTACIONES] (
     [NOMBRE] nvarchar(255) NULL
 );
 
-CREATE TABLE dbo.[Asignacion_Ventas] (
-    [fecha] datetime NULL,
-    [fecha_venta] datetime NULL,
-    [mmes] int NULL
-);
-
-CREATE TABLE dbo.[Cobertura] (
-    [ID_USUARIO] nvarchar(255) NULL
-);
-
 CREATE TABLE dbo.[concesiones_Ptes_7] (
     [IDUNICO] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[CP_Ventas_potencial] (
-    [ID_USUARIO] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[CP_Ventas_potencial_cuotas] (
-    [ID_USUARIO] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[DistanciaPV_Tramos] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [CODPOS] nvarchar(255) NULL,
-    [tiempo] nvarchar(255) NULL,
-    [seleccion] bit NULL
-);
-
-CREATE TABLE dbo.[EficienciaPV] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [clase] nvarchar(255) NULL,
-    [CP_CONCE] nvarchar(255) NULL,
-    [Seleccion] bit NULL
-);
-
-CREATE TABLE dbo.[EficienciaRed] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [MS] nvarchar(255) NULL,
-    [marca] nvarchar(255) NULL,
-    [Seleccion] bit NULL
-);
-
-CREATE TABLE dbo.[PotencialCp] (
-    [CODPOS] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[puntosventa_Ptes_7] (
     [IDUNICO] nvarchar(255) NULL
 );
 
-CREATE TABLE dbo.[puntosventa_Redes_dr_tmp] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [IDZONA] int NULL,
-    [IDCONCESION] int NULL,
-    [IDPV] int NULL,
-    [cp] int NULL
-);
-
-CREATE TABLE dbo.[PV_Simulacion] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [codpos] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[PV_Ventas_potencial] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [CP_CONCE] nvarchar(255) NULL,
-    [VtasPropias] float NULL,
-    [PotTotales] float NULL,
-    [Seleccion] bit NULL
-);
-
-CREATE TABLE dbo.[PV_Ventas_potencial_cuotas] (
-    [ID_USUARIO] nvarchar(255) NULL,
-    [CP_CONCE] nvarchar(255) NULL,
-    [VtasPropias] float NULL,
-    [PotTotales] float NULL,
-    [Seleccion] bit NULL
-);
-
 -- the official segmentation of a company: 001 SegmentacionDAO reads SEG_ID as the second column of SELECT *
 CREATE TABLE dbo.[SegmentacionOficial_Empresa] (
     [empresa] nvarchar(255) NULL,
     [SEG_ID] int NULL
-);
-
-CREATE TABLE dbo.[TasasGeotipos] (
-    [ID_USUARIO] nvarchar(255) NULL
-);
-
-CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
-    [ID_USUARIO] nvarchar(255) NULL
 );
 
 -- 001 InformesSIMMIX_DAO and 002/012 Funciones (cubes of a SIMMIX_Model): registrations by version (PRICARID), date and
@@ -406,3 +336,8 @@ CREATE TABLE dbo.matrix_asp (
     cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
     clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
     promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
+
+-- the sales brand of a user (002 frmPass_new by NewPermisos.MarcasVentas, 012 InicioDll by the network's company):
+-- CodMarca names the sales database Ventas_<CodMarca>
+CREATE TABLE dbo.Ventas_Codificacion_Marcas (CodMarca nvarchar(50) NULL, NombreMarca nvarchar(255) NULL, Empresa nvarchar(100) NULL,
+    GeoRedesMarca nvarchar(100) NULL);

@@ -59,6 +59,7 @@ sealed class Session : IDisposable
         foreach (var t in temps) Exec("DROP TABLE temp." + Translator.Q(t));
         CurrentDatabase = _loginDatabase;
         DateFirst = 7; _noCount = false; LastIdentity = null;
+        _cursors.Clear(); FetchStatus = -1;
     }
 
     void Exec(string sql)
@@ -323,6 +324,47 @@ sealed class Session : IDisposable
                     ? epr.ProcedureReference.ProcedureReference.Name.BaseIdentifier.Value : "?";
                 throw new SqlError(2812, $"Could not find stored procedure '{proc}'.");
             }
+            case DeclareCursorStatement dc:
+                if (dc.CursorDefinition?.Select == null) throw Translator.Unsupported(dc);
+                _cursors[dc.Name.Value] = new CursorState { Select = dc.CursorDefinition.Select };
+                break;
+            case OpenCursorStatement oc:
+            {
+                // the cursor's rows are read once, when it opens (a static cursor)
+                var c = FindCursor(oc.Cursor);
+                if (c.Rows != null) throw new SqlError(16905, $"The cursor is already open.");
+                string sql = tr.Select(c.Select.QueryExpression, c.Select.WithCtesAndXmlNamespaces, null, null);
+                c.Rows = new List<object[]>(); c.Position = 0;
+                using var cmd = Command(sql, tr);
+                using var r = cmd.ExecuteReader();
+                while (r.Read()) { var row = new object[r.FieldCount]; for (int i = 0; i < row.Length; i++) row[i] = r.IsDBNull(i) ? null : r.GetValue(i); c.Rows.Add(row); }
+                break;
+            }
+            case FetchCursorStatement fc:
+            {
+                var c = FindCursor(fc.Cursor);
+                if (c.Rows == null) throw new SqlError(16917, "Cursor is not open.");
+                if (fc.FetchType != null && fc.FetchType.Orientation != FetchOrientation.Next && fc.FetchType.Orientation != FetchOrientation.None) throw Translator.Unsupported(fc, "FETCH other than NEXT");
+                if (fc.IntoVariables.Count == 0) throw Translator.Unsupported(fc, "FETCH without INTO");
+                if (c.Position >= c.Rows.Count) { FetchStatus = -1; break; }
+                var row = c.Rows[c.Position++];
+                if (row.Length != fc.IntoVariables.Count) throw new SqlError(16924, "Cursorfetch: The number of variables declared in the INTO list must match that of selected columns.");
+                for (int i = 0; i < row.Length; i++)
+                {
+                    string vn = fc.IntoVariables[i].Name.TrimStart('@');
+                    if (!_vars.TryGetValue(vn, out var cur)) throw new SqlError(137, $"Must declare the scalar variable \"{fc.IntoVariables[i].Name}\".");
+                    _vars[vn] = (Values.Coerce(row[i], cur.type), cur.type);
+                }
+                FetchStatus = 0;
+                break;
+            }
+            case CloseCursorStatement cc:
+                FindCursor(cc.Cursor).Rows = null;
+                break;
+            case DeallocateCursorStatement dac:
+                FindCursor(dac.Cursor);
+                _cursors.Remove(dac.Cursor.Name.Value);
+                break;
             case PrintStatement pr:
                 _w.Info(0, Values.ToText(Scalar(tr.Expr(pr.Expression), tr)) ?? "", 0, 1);
                 break;
@@ -332,6 +374,17 @@ sealed class Session : IDisposable
     }
 
     readonly List<string> _tableVars = new();
+
+    // cursors of the connection (DECLARE c CURSOR FOR SELECT ...; OPEN; FETCH NEXT ... INTO; CLOSE; DEALLOCATE)
+    sealed class CursorState { public SelectStatement Select; public List<object[]> Rows; public int Position; }
+    readonly Dictionary<string, CursorState> _cursors = new(StringComparer.OrdinalIgnoreCase);
+    public int FetchStatus { get; private set; } = -1;
+
+    CursorState FindCursor(CursorId id)
+    {
+        if (id.IsGlobal || id.Name.ValueExpression != null) throw Translator.Unsupported(id, "cursor variable or GLOBAL cursor");
+        return _cursors.TryGetValue(id.Name.Value, out var c) ? c : throw new SqlError(16916, $"A cursor with the name '{id.Name.Value}' does not exist.");
+    }
 
     static bool IsExecuteSql(ExecuteStatement ex) =>
         ex.ExecuteSpecification?.ExecutableEntity is ExecutableProcedureReference p &&
@@ -496,7 +549,7 @@ sealed class Session : IDisposable
         var cols = new List<ResultColumn>();
         for (int i = 0; i < n; i++)
         {
-            string name = namesMatch ? names[i] : r.GetName(i);
+            string name = namesMatch ? names[i] : Translator.Shown(r.GetName(i));
             if (name.StartsWith("__noname")) name = "";
             string hint = namesMatch && hints != null ? hints[i] : null;
             cols.Add(ColumnOf(name, decl[i], hint, rows, i));
@@ -565,7 +618,7 @@ sealed class Session : IDisposable
             bool namesMatch = names.Count == n && !names.Contains(null);
             for (int i = 0; i < n; i++)
             {
-                string name = r.GetName(i);
+                string name = Translator.Shown(r.GetName(i));
                 if (name.StartsWith("__noname")) throw new SqlError(1038, "An object or column name is missing or empty. For SELECT INTO statements, verify each column has a name.");
                 var c = ColumnOf(name, decl[i], namesMatch ? hints[i] : null, rows, i);
                 cols.Add(Translator.Q(name) + " " + StorageType(c)); // folded like every other identifier

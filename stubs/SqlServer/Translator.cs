@@ -29,14 +29,22 @@ sealed class Translator
 
     // SQLite compares identifiers without regard to case for ASCII letters only: others (ñ, á) are folded to upper case
     public static string Q(string id) => "\"" + Fold(id).Replace("\"", "\"\"") + "\"";
-    public static string QAlias(string id) => "\"" + id.Replace("\"", "\"\"") + "\"";
 
     public static string Fold(string id)
     {
         foreach (char c in id)
-            if (c > 127) return new string(id.Select(ch => ch > 127 ? char.ToUpperInvariant(ch) : ch).ToArray());
+            if (c > 127)
+            {
+                string f = new string(id.Select(ch => ch > 127 ? char.ToUpperInvariant(ch) : ch).ToArray());
+                Written.TryAdd(f, id);
+                return f;
+            }
         return id;
     }
+
+    // the name as first written, for a folded one that SQLite hands back as a result column's name
+    static readonly System.Collections.Concurrent.ConcurrentDictionary<string, string> Written = new();
+    public static string Shown(string name) => Written.TryGetValue(name, out var w) ? w : name;
     static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
 
     // ---------- names ----------
@@ -133,7 +141,7 @@ sealed class Translator
                     if (name == null && sse.Expression is ColumnReferenceExpression cr && cr.MultiPartIdentifier != null)
                         name = cr.MultiPartIdentifier.Identifiers.Last().Value;
                     if (name == null) parts.Add(expr + " AS " + Q("__noname" + (_noname++)));
-                    else parts.Add(expr + " AS " + QAlias(name));
+                    else parts.Add(expr + " AS " + Q(name));
                     names?.Add(name ?? ""); hints?.Add(TypeHint(sse.Expression));
                     break;
                 }
@@ -343,6 +351,7 @@ sealed class Translator
                     case "@@DATEFIRST": return _s.DateFirst.ToString(Inv);
                     case "@@TRANCOUNT": return _s.TranCount.ToString(Inv);
                     case "@@ERROR": return "0";
+                    case "@@FETCH_STATUS": return _s.FetchStatus.ToString(Inv);
                     case "@@SPID": return "51";
                     case "@@SERVERNAME": return "'SQLSTANDIN'";
                     case "@@VERSION": return "'Microsoft SQL Server (stand-in)'";
