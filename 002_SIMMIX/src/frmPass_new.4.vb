@@ -248,9 +248,9 @@ Partial Public Class frmPass_new
                     auxmes = "0" & Month(fechahora)
                 End If
                 UserInfo.AccessDateTime = String.Format("{0}-{1}", Year(fechahora), auxmes)
-                auxmes = Day(fechahora)
-                If Day(fechahora) < 10 Then
-                    auxmes = "0" & Day(fechahora).ToString
+                auxmes = DateAndTime.Day(fechahora)
+                If DateAndTime.Day(fechahora) < 10 Then
+                    auxmes = "0" & DateAndTime.Day(fechahora).ToString
                 End If
                 UserInfo.AccessDateTime = String.Format("{0}-{1}", UserInfo.AccessDateTime, auxmes)
                 auxmes = Hour(fechahora)

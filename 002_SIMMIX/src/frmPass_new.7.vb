@@ -319,7 +319,7 @@ Partial Public Class frmPass_new
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub NavBtnRed_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnRed.ElementClick
+    Private Sub NavBtnRed_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnRed.ElementClick, VNConsultar.ElementClick
         If UserInfo.redes Then
             If UserInfo.Tema = "Metropolis" Then
                 Me.Pb2.Top = 6
@@ -336,7 +336,7 @@ Partial Public Class frmPass_new
         End If
     End Sub
 
-    Private Sub NavBtnSegmentacion_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnSegmentacion.ElementClick
+    Private Sub NavBtnSegmentacion_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnSegmentacion.ElementClick, SegConsultar.ElementClick
         If UserInfo.Tema = "Metropolis" Then
             Me.Pb2.Top = 6
         ElseIf UserInfo.Tema = "VS2010" Then

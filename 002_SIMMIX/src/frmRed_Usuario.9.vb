@@ -234,8 +234,4 @@ Partial Public Class frmRed_Usuario
 
     End Sub
 
-    Private Shared Function TextoSql(ByVal valor As Object) As String
-        Return Replace(CStr(valor), "'", "''")
-    End Function
-
 End Class

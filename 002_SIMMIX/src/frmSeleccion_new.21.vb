@@ -575,7 +575,7 @@ Partial Public Class frmSeleccion_new
         End If
 
         'Rellenar campos en el formulario de resumen.
-        With My.Forms.frmGridResumenConcesiones
+        With frmGridResumenConcesiones
             ' desde is built as yyyyMMdd text, with a zero added to one-digit months and days. For
             ' example, 2023, 3, 1 gives "20230301".
             .desde = fInicio.Year

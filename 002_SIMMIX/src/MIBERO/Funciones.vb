@@ -4,14 +4,11 @@ Imports System.Math
 Imports System.Deployment.Application
 Imports PELRAVEL_Base
 
-Namespace Global.MIBERO
+Namespace Global.SIMMIX
 Partial Module Funciones
 
 #Region "Variables"
-    Public sqlcubo As String                        'Guarda la sentencia que se le pasa al cubo de venta
-    Public SelectG, SelectM, SelectT, GroupG, GroupM, FromG, WhereG As String
-    Private strInicioActual, strFinActual As String
-
+    ' sqlcubo, SelectG/M/T, GroupG/M, FromG, WhereG, strInicioActual/FinActual: the fields of Funciones.vb.
 #End Region
 #Region "Funciones"
     'Dado un String vacio (sqlcubo) Lo rellena con la sencencia de sql que sera la que se mande al cubo.

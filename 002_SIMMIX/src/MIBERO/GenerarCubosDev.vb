@@ -5,7 +5,7 @@ Imports DevExpress.XtraCharts
 Imports DevExpress.Data.PivotGrid
 Imports MIBERO.Declaraciones
 
-Namespace Global.MIBERO
+Namespace Global.SIMMIX
 Partial Public Module GenerarCubosDev
 
 
@@ -130,7 +130,7 @@ Partial Public Module GenerarCubosDev
                             ' of a column total of 200 shows 15,00%.
                             .SummaryDisplayType = PivotSummaryDisplayType.PercentOfColumnGrandTotal
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgmesOp)
                         ' Only the "% / total" and "% aa / tot." variants count here. Any two of
                         ' them reach 2, whether or not one is current and one is comparison.
@@ -310,7 +310,7 @@ Partial Public Module GenerarCubosDev
                             .Caption = "Rank"
                             .AreaIndex = area
                         End With
-                        AddHandler Pgrid.CustomCellValue, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellValue
+                        AddHandler Pgrid.CustomCellValue, AddressOf frmInformesDev.PGrid_CustomCellValue
                         .Fields.Add(pgmesOp)
                     End If
 
@@ -348,7 +348,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .Visible = True
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp)
                     End If
                     If aux1 = "T.Pob" Then
@@ -387,7 +387,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .Visible = True
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp)
                     End If
 
@@ -423,7 +423,7 @@ Partial Public Module GenerarCubosDev
                             .Visible = True
 
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp2)
                     End If
                     If aux1 = "T.Pob.2" Then
@@ -455,7 +455,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .Visible = True
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp3)
                     End If
 
@@ -490,7 +490,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .Visible = True
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp4)
                     End If
                     If aux1 = "T.Pob.4" Then
@@ -522,7 +522,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .Visible = True
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp5)
                     End If
 
@@ -595,7 +595,7 @@ Partial Public Module GenerarCubosDev
                             .AreaIndex = area
                             .SummaryType = PivotSummaryType.Custom
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
                         .Fields.Add(pgEOp)
                         ' Set only by Ind.Precio and by the Dif. Cuotas column in this method. It
                         ' stays True for the rest of the build.
@@ -1295,7 +1295,7 @@ Partial Public Module GenerarCubosDev
                             .SummaryType = PivotSummaryType.Custom
                         End With
                         'SEG?N FUNCI?N
-                        AddHandler Pgrid.CustomSummary, AddressOf My.Forms.frmInformesDev.Pgrid_CustomSummaryEvent
+                        AddHandler Pgrid.CustomSummary, AddressOf frmInformesDev.Pgrid_CustomSummaryEvent
                         .Fields.Add(pgEOp)
                         SetStyleIDAE(pgEOp)
 
@@ -1328,7 +1328,7 @@ Partial Public Module GenerarCubosDev
                             .SummaryType = PivotSummaryType.Custom
                         End With
                         'SEG?N FUNCI?N
-                        AddHandler Pgrid.CustomSummary, AddressOf My.Forms.frmInformesDev.Pgrid_CustomSummaryEvent
+                        AddHandler Pgrid.CustomSummary, AddressOf frmInformesDev.Pgrid_CustomSummaryEvent
                         .Fields.Add(pgEOp)
                     End If
 
@@ -1445,8 +1445,8 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Decimal
                             .SummaryType = PivotSummaryType.Custom
                         End With
-                        AddHandler Pgrid.CustomCellDisplayText, AddressOf My.Forms.frmInformesDev.PGrid_CustomCellDisplayText
-                        AddHandler Pgrid.CustomDrawCell, AddressOf My.Forms.frmInformesDev.Pgrid_CustomDrawCell
+                        AddHandler Pgrid.CustomCellDisplayText, AddressOf frmInformesDev.PGrid_CustomCellDisplayText
+                        AddHandler Pgrid.CustomDrawCell, AddressOf frmInformesDev.Pgrid_CustomDrawCell
                         .Fields.Add(pggr1)
                         isCubeTotalRow = True
                         ' Back to 0, so a further two share entries add another difference column.

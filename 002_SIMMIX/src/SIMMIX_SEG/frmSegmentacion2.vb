@@ -16,7 +16,7 @@ Public Class frmSegmentacion2
     Dim MyGridView As Object = New DevExpress.XtraGrid.Views.Grid.GridView
     Dim todasMarcadas As Boolean = False
     Dim mostrarMezclados As Boolean = False
-    Private Class _Filtros
+    Friend Class _Filtros
         Public Mercado As String
         Public Tipo As String
         Public SubTipo As String

@@ -61,7 +61,7 @@ Partial Public Class frmSegmentacionNew
     ''' </summary>
     Private MyDataSet As DataSet
     Private Continuar As Boolean
-    Private MyFiltros As _Filtros
+    Private MyFiltros As New frmSegmentacion2._Filtros
     ''' <summary>
     ''' Declared As Object, so every member access on these two fields is late-bound. Member names
     ''' and argument types are resolved only at run time, so a misspelled member throws when reached
