@@ -105,8 +105,10 @@ namespace DevExpress.XtraBars.Docking2010.Views
     public enum DockingViewStyle { Classic, Light, ClassicDW }
 
     /// <summary>A document of a view: a control shown as one page.</summary>
-    public class BaseDocument : Component
+    public class BaseDocument : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public BaseDocument() { }
         public BaseDocument(IContainer container) { container?.Add(this); }
         string caption = "";
@@ -184,8 +186,10 @@ namespace DevExpress.XtraBars.Docking2010.Views.Tabbed
         public Document(IContainer container) : base(container) { }
     }
 
-    public class DocumentGroup : Component
+    public class DocumentGroup : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public DocumentGroup() { }
         public DocumentGroup(IContainer container) { container?.Add(this); }
         public DocumentCollection Items { get; } = new DocumentCollection();

@@ -54,8 +54,10 @@ namespace DevExpress.XtraBars.Navigation
     }
 
     /// <summary>A button, category, item or sub-item of a tile navigation pane.</summary>
-    public class NavElement : Component
+    public class NavElement : Component, ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         internal readonly List<ToolStripItem> Shown = new List<ToolStripItem>();
         string caption = ""; bool enabled = true, visible = true; Image glyph;
         public NavElement() { ImageOptions = new NavElementImageOptions(this); }

@@ -9,22 +9,18 @@ using System.Windows.Forms;
 namespace DevExpress.XtraBars.Ribbon
 {
     /// <summary>A drop-down gallery attached to a bar button.</summary>
-    public class GalleryDropDown : PopupMenu, ISupportInitialize
+    public class GalleryDropDown : PopupMenu
     {
         public GalleryDropDown() { }
         public GalleryDropDown(IContainer container) : base(container) { }
-        public void BeginInit() { }
-        public void EndInit() { }
     }
 
     /// <summary>A round menu of bar items; shown here as a context menu at the given point.</summary>
-    public class RadialMenu : PopupMenu, ISupportInitialize
+    public class RadialMenu : PopupMenu
     {
         public RadialMenu() { }
         public RadialMenu(IContainer container) : base(container) { }
         public Image Glyph { get; set; }
-        public void BeginInit() { }
-        public void EndInit() { }
         public void Collapse(bool collapse, bool animate) { HidePopup(); }
     }
 }

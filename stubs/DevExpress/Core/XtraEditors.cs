@@ -753,9 +753,24 @@ namespace DevExpress.XtraEditors
         }
     }
 
+    /// <summary>One side of a split container control; fills its side of the split.</summary>
+    public class SplitGroupPanel : Panel, ISupportInitialize
+    {
+        public SplitGroupPanel() { Dock = DockStyle.Fill; }
+        public void BeginInit() { }
+        public void EndInit() { }
+    }
+
     /// <summary>A two-panel split container; Horizontal means the panels sit side by side.</summary>
     public class SplitContainerControl : SplitContainer
     {
+        public SplitContainerControl()
+        {
+            base.Panel1.Controls.Add(Panel1 = new SplitGroupPanel());
+            base.Panel2.Controls.Add(Panel2 = new SplitGroupPanel());
+        }
+        public new SplitGroupPanel Panel1 { get; private set; }
+        public new SplitGroupPanel Panel2 { get; private set; }
         SplitPanelVisibility visibility;
         public bool Horizontal { get { return Orientation == Orientation.Vertical; } set { Orientation = value ? Orientation.Vertical : Orientation.Horizontal; } }
         public int SplitterPosition { get { return SplitterDistance; } set { try { SplitterDistance = Math.Max(0, value); } catch (Exception) { } } }

@@ -25,8 +25,10 @@ namespace DevExpress.XtraLayout
     public enum TextAlignModeItem { UseParentOptions, AlignInGroups, AutoSize, CustomSize }
     public enum TextLocation { Default, Top, Left, Bottom, Right }
 
-    public abstract class BaseLayoutItem
+    public abstract class BaseLayoutItem : System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         string text = "";
         internal LayoutControlGroup Parent;
         public string Name { get; set; }
@@ -92,8 +94,10 @@ namespace DevExpress.XtraLayout
     public class OptionsCustomizationForm { public Rectangle DesignTimeCustomizationFormPositionAndSize { get; set; } }
 
     /// <summary>Places its items' controls in rows, in the order of their locations.</summary>
-    public class LayoutControl : Panel
+    public class LayoutControl : Panel, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         LayoutControlGroup root;
         public LayoutControl() { }
         public LayoutControlGroup Root { get { return root; } set { root = value; if (root != null) root.Owner = this; Arrange(); } }
