@@ -238,9 +238,7 @@ namespace DevExpress.Spreadsheet
         public Worksheet ActiveWorksheet { get { return book.Sheets.ActiveSheet as Worksheet; } set { book.Sheets.ActiveSheet = value; } }
         public Worksheet Add() { return Add(NewName()); }
         public Worksheet Add(string name) { var w = Wrap(book.Book.Worksheets.Add(name)); book.OnChanged(); return w; }
-        public Worksheet Insert(int index) { var w = Wrap(book.Book.Worksheets.Add(NewName(), index + 1)); book.OnChanged(); return w; }
         public void Remove(Worksheet sheet) { wrappers.Remove(sheet.Sheet); sheet.Sheet.Delete(); book.OnChanged(); }
-        public void RemoveAt(int index) { Remove(this[index]); }
         public bool Contains(string name) { return book.Book.Worksheets.Contains(name); }
         string NewName()
         {
@@ -422,7 +420,6 @@ namespace DevExpress.Spreadsheet
         internal RowCollection(Worksheet ws) { this.ws = ws; }
         public void Remove(int index) { ws.Sheet.Row(index + 1).Delete(); ws.Book.OnChanged(); }
         public void Remove(int index, int count) { ws.Sheet.Rows(index + 1, index + count).Delete(); ws.Book.OnChanged(); }
-        public void Insert(int index) { ws.Sheet.Row(index + 1).InsertRowsAbove(1); ws.Book.OnChanged(); }
     }
 
     public class ColumnCollection
@@ -438,7 +435,6 @@ namespace DevExpress.Spreadsheet
     {
         internal readonly object Value;
         internal CellValue(object value) { Value = value; }
-        public static CellValue FromObject(object value) { return new CellValue(value); }
         public static implicit operator CellValue(string v) { return new CellValue(v); }
         public static implicit operator CellValue(double v) { return new CellValue(v); }
         public static implicit operator CellValue(int v) { return new CellValue(v); }
@@ -449,11 +445,6 @@ namespace DevExpress.Spreadsheet
         public static implicit operator CellValue(bool v) { return new CellValue(v); }
         public bool IsEmpty { get { return Value == null || (Value is string s && s.Length == 0); } }
         public bool IsNumeric { get { return Export.TableExport.IsNumber(Value); } }
-        public bool IsText { get { return Value is string; } }
-        public double NumericValue { get { return IsNumeric ? Convert.ToDouble(Value) : 0; } }
-        public string TextValue { get { return Value as string; } }
-        public DateTime DateTimeValue { get { return Value is DateTime d ? d : default(DateTime); } }
-        public bool BooleanValue { get { return Value is bool b && b; } }
         public override string ToString() { return Convert.ToString(Value, CultureInfo.CurrentCulture) ?? ""; }
     }
 
@@ -462,7 +453,6 @@ namespace DevExpress.Spreadsheet
         readonly Func<IXLStyle> style; readonly Workbook book;
         internal SpreadsheetFont(Func<IXLStyle> style, Workbook book) { this.style = style; this.book = book; }
         public bool Bold { get { return style().Font.Bold; } set { style().Font.Bold = value; book?.OnChanged(); } }
-        public bool Italic { get { return style().Font.Italic; } set { style().Font.Italic = value; book?.OnChanged(); } }
         public double Size { get { return style().Font.FontSize; } set { style().Font.FontSize = value; book?.OnChanged(); } }
         public string Name { get { return style().Font.FontName; } set { style().Font.FontName = value; book?.OnChanged(); } }
         public Color Color { get { return style().Font.FontColor.Color; } set { style().Font.FontColor = XLColor.FromColor(value); book?.OnChanged(); } }
@@ -489,7 +479,6 @@ namespace DevExpress.Spreadsheet
                 style().Alignment.Horizontal = h;
             }
         }
-        public bool WrapText { get { return style().Alignment.WrapText; } set { style().Alignment.WrapText = value; } }
     }
 
     public class SpreadsheetFill
@@ -582,7 +571,6 @@ namespace DevExpress.Spreadsheet
             get { return ws.Sheet.Column(LeftColumnIndex + 1).Width; }
             set { for (int c = LeftColumnIndex; c <= RightColumnIndex; c++) ws.Sheet.Column(c + 1).Width = value / 2.0; ws.Book.OnChanged(); }
         }
-        public double RowHeight { get { return ws.Sheet.Row(TopRowIndex + 1).Height; } set { for (int r = TopRowIndex; r <= BottomRowIndex; r++) ws.Sheet.Row(r + 1).Height = value; } }
         Style style;
         public Style Style
         {
@@ -644,8 +632,6 @@ namespace DevExpress.Spreadsheet
         }
         public void CopyFrom(CellRange source) { CopyFrom(source, PasteSpecial.All); }
         public void Clear() { X.Clear(); ws.Book.OnChanged(); }
-        public void ClearContents() { X.Clear(XLClearOptions.Contents); ws.Book.OnChanged(); }
-        public string GetReferenceA1() { return X.RangeAddress.ToStringRelative(); }
 
         public IEnumerator<CellRange> GetEnumerator()
         {

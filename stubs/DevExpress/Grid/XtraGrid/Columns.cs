@@ -20,12 +20,8 @@ namespace DevExpress.XtraGrid.Columns
         public bool AllowEdit { get; set; } = true;
         public bool AllowSize { get; set; } = true;
         public bool AllowSort { get; set; } = true;
-        public bool AllowMove { get; set; } = true;
-        public bool AllowFocus { get; set; } = true;
         public bool ReadOnly { get; set; }
         public bool ShowCaption { get; set; } = true;
-        public bool FixedWidth { get; set; }
-        public DefaultBoolean AllowMerge { get; set; }
     }
 
     public class GridColumn : Component
@@ -39,7 +35,6 @@ namespace DevExpress.XtraGrid.Columns
         public string Name { get; set; }
         public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Changed(); } }
         public string Caption { get { return caption ?? fieldName; } set { caption = value; Changed(); } }
-        public string CustomizationCaption { get; set; }
         public string ToolTip { get; set; }
         public bool Visible
         {
@@ -83,9 +78,7 @@ namespace DevExpress.XtraGrid.Columns
             }
         }
         public int SortIndex { get; set; } = -1;
-        public int GroupIndex { get; set; } = -1;
         public object Tag { get; set; }
-        public int MinWidth { get; set; }
         public GridColumnSummaryItemCollection Summary { get; } = new GridColumnSummaryItemCollection();
 
         /// <summary>The column's first footer summary (added on first use).</summary>
@@ -116,7 +109,6 @@ namespace DevExpress.XtraGrid.Columns
         {
             return this.FirstOrDefault(c => string.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase));
         }
-        public GridColumn ColumnByName(string name) { return this.FirstOrDefault(c => c.Name == name); }
 
         public GridColumn AddField(string fieldName)
         {
@@ -124,8 +116,6 @@ namespace DevExpress.XtraGrid.Columns
             Add(c);
             return c;
         }
-        public GridColumn AddVisible(string fieldName) { var c = AddField(fieldName); c.Visible = true; return c; }
-        public GridColumn AddVisible(string fieldName, string caption) { var c = AddVisible(fieldName); c.Caption = caption; return c; }
         public void AddRange(GridColumn[] columns) { foreach (var c in columns) Add(c); }
 
         protected override void InsertItem(int index, GridColumn item)

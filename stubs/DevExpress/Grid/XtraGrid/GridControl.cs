@@ -82,12 +82,10 @@ namespace DevExpress.XtraGrid
         }
 
         /// <summary>The main view as the view that shows rows (the parts read it as a GridView).</summary>
-        public BaseView DefaultView { get { return mainView; } }
 
         public ViewCollection ViewCollection { get; } = new ViewCollection();
         public event KeyEventHandler ProcessGridKey;
         public ControlNavigator EmbeddedNavigator { get; } = new ControlNavigator();
-        public bool UseEmbeddedNavigator { get; set; }
 
         public void BeginInit() { updating++; }
         public void EndInit() { if (updating > 0) updating--; RefreshDataSource(); }
@@ -126,7 +124,6 @@ namespace DevExpress.XtraGrid
             base.Refresh();
         }
 
-        public void ForceInitialize() { RefreshDataSource(); }
 
         // Exports write the rows and values the main view shows.
         public void ExportToXlsx(string filePath) { Export.TableExport.Xlsx(ShownTable(), filePath, MainTitle()); }

@@ -45,7 +45,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public RowStyleEventArgs(int rowHandle, AppearanceObject appearance) { RowHandle = rowHandle; Appearance = appearance; }
         public int RowHandle { get; }
         public AppearanceObject Appearance { get; }
-        public bool HighPriority { get; set; }
     }
 
     public class GridViewAppearances
@@ -53,14 +52,8 @@ namespace DevExpress.XtraGrid.Views.Grid
         public AppearanceObject Row { get; } = new AppearanceObject();
         public AppearanceObject HeaderPanel { get; } = new AppearanceObject();
         public AppearanceObject ViewCaption { get; } = new AppearanceObject();
-        public AppearanceObject FocusedRow { get; } = new AppearanceObject();
-        public AppearanceObject FocusedCell { get; } = new AppearanceObject();
-        public AppearanceObject SelectedRow { get; } = new AppearanceObject();
         public AppearanceObject EvenRow { get; } = new AppearanceObject();
         public AppearanceObject OddRow { get; } = new AppearanceObject();
-        public AppearanceObject FooterPanel { get; } = new AppearanceObject();
-        public AppearanceObject GroupRow { get; } = new AppearanceObject();
-        public AppearanceObject BandPanel { get; } = new AppearanceObject();
     }
 
     public class GridOptionsView : ColumnViewOptionsView { }
@@ -91,12 +84,9 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GridViewAppearances Appearance { get; } = new GridViewAppearances();
         public DrawFocusRectStyle FocusRectStyle { get; set; }
         public ScrollVisibility HorzScrollVisibility { get; set; }
-        public ScrollVisibility VertScrollVisibility { get; set; }
         public int DetailHeight { get; set; }
         public int ColumnPanelRowHeight { get; set; }
         public int RowSeparatorHeight { get; set; }
-        public int RowHeight { get; set; }
-        public int IndicatorWidth { get; set; }
         public string PreviewFieldName { get; set; }
         public bool ShowPrintArea { get; set; }
         public bool ShowRowHeaders { get; set; }
@@ -116,7 +106,6 @@ namespace DevExpress.XtraGrid.Views.Grid
         public GridHitInfo CalcHitInfo(int x, int y)
         {
             var h = NewHitInfo();
-            h.HitPoint = new Point(x, y);
             var t = GridControl?.Table;
             if (t == null) return h;
             var ht = t.HitTest(x, y);
@@ -219,13 +208,6 @@ namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         public GridHitTest HitTest { get; internal set; }
         public int RowHandle { get; internal set; } = ColumnView.InvalidRowHandle;
         public GridColumn Column { get; internal set; }
-        public Point HitPoint { get; internal set; }
-        public bool InRow { get { return HitTest == GridHitTest.RowCell || HitTest == GridHitTest.RowIndicator; } }
-        public bool InRowCell { get { return HitTest == GridHitTest.RowCell; } }
-        public bool InColumn { get { return HitTest == GridHitTest.Column; } }
-        public bool InColumnPanel { get { return HitTest == GridHitTest.Column; } }
-        public bool InDataRow { get { return InRow && RowHandle >= 0; } }
-        public bool IsValid { get { return HitTest != GridHitTest.None; } }
     }
 }
 
@@ -240,10 +222,7 @@ namespace DevExpress.Data
         public CustomSummaryProcess SummaryProcess { get; set; }
         public object FieldValue { get; set; }
         public object TotalValue { get; set; }
-        public bool TotalValueReady { get; set; }
         public int RowHandle { get; set; }
-        public bool IsTotalSummary { get { return true; } }
-        public bool IsGroupSummary { get { return false; } }
     }
 }
 
@@ -258,7 +237,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         internal GridBandCollection(BandedGridView view, GridBand parent) { this.view = view; this.parent = parent; }
         internal BandedGridView View { get { return view ?? parent?.View; } }
         public void AddRange(GridBand[] bands) { foreach (var b in bands) Add(b); }
-        public GridBand AddBand(string caption) { var b = new GridBand { Caption = caption }; Add(b); return b; }
         protected override void InsertItem(int index, GridBand item) { item.ParentBand = parent; item.Owner = this; base.InsertItem(index, item); View?.ColumnsChanged(); }
         protected override void ClearItems() { base.ClearItems(); View?.ColumnsChanged(); }
     }
@@ -292,7 +270,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public bool Visible { get; set; } = true;
         public int VisibleIndex { get; set; }
         public int Width { get; set; }
-        public int RowCount { get; set; } = 1;
         public FixedStyle Fixed { get; set; }
         public object Tag { get; set; }
         public AppearanceObject AppearanceHeader { get; } = new AppearanceObject();
@@ -314,8 +291,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
     public class BandedGridColumn : GridColumn
     {
         public int RowIndex { get; set; }
-        public int RowCount { get; set; } = 1;
-        public int ColVIndex { get; set; }
         public GridBand OwnerBand { get; internal set; }
     }
 
@@ -327,8 +302,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         internal override bool HeaderSorts { get { return false; } }
         /// <summary>The header line shows the bands (and the column captions where column headers are shown).</summary>
         internal override bool ShowHeaders { get { return OptionsView.ShowBands || OptionsView.ShowColumnHeaders; } }
-        public int BandPanelRowHeight { get; set; }
-        public int MinBandPanelRowCount { get; set; }
 
         internal IEnumerable<GridBand> LeafBands(IEnumerable<GridBand> bands)
         {
@@ -390,7 +363,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid.ViewInfo
         public GridBand Band { get; internal set; }
         /// <summary>Band headers are drawn in the column header line here, so a header hit is a band-panel hit.</summary>
         public bool InBandPanel { get { return Band != null; } }
-        public bool InBand { get { return Band != null; } }
     }
 }
 
@@ -408,8 +380,6 @@ namespace DevExpress.XtraGrid.Views.Tile
     {
         public AppearanceObject Normal { get; } = new AppearanceObject();
         public AppearanceObject Hovered { get; } = new AppearanceObject();
-        public AppearanceObject Pressed { get; } = new AppearanceObject();
-        public AppearanceObject Selected { get; } = new AppearanceObject();
     }
 
     /// <summary>An element of the tile template: shows the value of its column.</summary>

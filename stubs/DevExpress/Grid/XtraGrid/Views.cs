@@ -38,8 +38,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public object Value { get; }
         public string DisplayText { get; set; }
         public int ListSourceRowIndex { get; }
-        public int GroupRowHandle { get { return 0; } }
-        public bool IsForGroupRow { get { return false; } }
     }
 
     public class CellValueChangedEventArgs : EventArgs
@@ -95,8 +93,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public DefaultBoolean AllowDeleteRows { get; set; } = DefaultBoolean.Default;
         public EditorShowMode EditorShowMode { get; set; }
         public bool AutoPopulateColumns { get; set; } = true;
-        public bool AutoSelectAllInEditor { get; set; } = true;
-        public bool AllowIncrementalSearch { get; set; }
         public DevExpress.XtraGrid.Views.Grid.GridEditingMode EditingMode { get; set; }
     }
 
@@ -110,7 +106,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool EnableAppearanceEvenRow { get; set; }
         public bool EnableAppearanceOddRow { get; set; }
         public bool ShowViewCaption { get; set; }
-        public bool ShowAutoFilterRow { get; set; }
         public DefaultBoolean ShowHorizontalLines { get; set; } = DefaultBoolean.Default;
         public DefaultBoolean ShowVerticalLines { get; set; } = DefaultBoolean.Default;
         public bool AllowCellMerge { get; set; }
@@ -143,11 +138,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool AllowGroup { get; set; } = true;
         public bool AllowRowSizing { get; set; }
         public bool AllowSort { get; set; } = true;
-        public bool AllowColumnMoving { get; set; } = true;
-        public bool AllowColumnResizing { get; set; } = true;
-        public bool AllowQuickHideColumns { get; set; } = true;
-        public bool AllowBandMoving { get; set; } = true;
-        public bool AllowBandResizing { get; set; } = true;
     }
 
     public class ColumnViewOptionsFilter
@@ -178,7 +168,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void BeginUpdate() { }
         public virtual void EndUpdate() { }
         public void Invalidate() { GridControl?.Invalidate(); }
-        public bool IsFocusedView { get { return GridControl != null && GridControl.ContainsFocus; } }
 
         public event EventHandler Click;
         public event EventHandler DoubleClick;
@@ -198,13 +187,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public void ExportToXlsx(string filePath, DevExpress.XtraPrinting.XlsxExportOptions options) { GridControl?.ExportToXlsx(filePath); }
         public void ExportToXls(string filePath) { GridControl?.ExportToXls(filePath); }
         public void ExportToXls(string filePath, DevExpress.XtraPrinting.XlsExportOptions options) { GridControl?.ExportToXls(filePath); }
-        public void ExportToCsv(string filePath) { GridControl?.ExportToCsv(filePath); }
-        public void ExportToPdf(string filePath) { GridControl?.ExportToPdf(filePath); }
-        public void ExportToHtml(string filePath) { GridControl?.ExportToHtml(filePath); }
-        public void ExportToText(string filePath) { GridControl?.ExportToText(filePath); }
-        public void ShowPrintPreview() { GridControl?.ShowPrintPreview(); }
-        public void ShowRibbonPrintPreview() { GridControl?.ShowRibbonPrintPreview(); }
-        public void Print() { GridControl?.Print(); }
     }
 
     /// <summary>A view with columns bound to the grid's data source.</summary>
@@ -262,23 +244,16 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         public int RowCount { get { return list == null ? 0 : list.Count; } }
-        public int DataRowCount { get { return RowCount; } }
         public int SelectedRowsCount { get { return GetSelectedRows().Length; } }
 
         public bool IsValidRowHandle(int rowHandle) { return rowHandle >= 0 && rowHandle < RowCount; }
-        public bool IsDataRow(int rowHandle) { return IsValidRowHandle(rowHandle); }
 
         public object GetRow(int rowHandle) { return IsValidRowHandle(rowHandle) ? list[rowHandle] : null; }
         public DataRow GetDataRow(int rowHandle) { return (GetRow(rowHandle) as DataRowView)?.Row; }
-        public DataRow GetFocusedDataRow() { return GetDataRow(FocusedRowHandle); }
         public object GetFocusedRow() { return GetRow(FocusedRowHandle); }
-        public int GetDataSourceRowIndex(int rowHandle) { return rowHandle; }
-        public int GetRowHandle(int dataSourceIndex) { return dataSourceIndex; }
 
         public object GetRowCellValue(int rowHandle, string fieldName) { return ValueOf(GetRow(rowHandle), fieldName); }
         public object GetRowCellValue(int rowHandle, GridColumn column) { return column == null ? null : GetRowCellValue(rowHandle, column.FieldName); }
-        public object GetFocusedRowCellValue(string fieldName) { return GetRowCellValue(FocusedRowHandle, fieldName); }
-        public object GetFocusedRowCellValue(GridColumn column) { return GetRowCellValue(FocusedRowHandle, column); }
 
         public void SetRowCellValue(int rowHandle, string fieldName, object value)
         {
@@ -474,15 +449,10 @@ namespace DevExpress.XtraGrid.Views.Base
             var t = GridControl?.Table;
             if (t != null && rowHandle >= 0 && rowHandle < t.Rows.Count) t.Rows[rowHandle].Selected = false;
         }
-        public void SelectAll() { for (int i = 0; i < RowCount; i++) SelectRow(i); }
         public void ClearSelection() { selected.Clear(); GridControl?.Table.ClearSelection(); }
-        public bool IsRowSelected(int rowHandle) { return GetSelectedRows().Contains(rowHandle); }
 
         // ---- editing and refresh ----
         public bool PostEditor() { GridControl?.Table.EndEdit(); return true; }
-        public void CloseEditor() { GridControl?.Table.EndEdit(); }
-        public void ShowEditor() { GridControl?.Table.BeginEdit(true); }
-        public void HideEditor() { GridControl?.Table.CancelEdit(); }
         public bool UpdateCurrentRow()
         {
             GridControl?.Table.EndEdit();
@@ -496,13 +466,9 @@ namespace DevExpress.XtraGrid.Views.Base
             else if (IsValidRowHandle(rowHandle) && !list.IsFixedSize) list.RemoveAt(rowHandle);
             Reshow();
         }
-        public void DeleteSelectedRows() { foreach (var h in GetSelectedRows().Reverse()) DeleteRow(h); }
         public void RefreshData() { GridControl?.RefreshDataSource(); }
-        public void RefreshRow(int rowHandle) { if (GridControl != null && rowHandle >= 0 && rowHandle < GridControl.Table.Rows.Count) GridControl.Table.InvalidateRow(rowHandle); }
         public override void BeginUpdate() { updates++; }
         public override void EndUpdate() { if (updates > 0) updates--; Reshow(); }
-        public void BeginDataUpdate() { BeginUpdate(); }
-        public void EndDataUpdate() { EndUpdate(); }
         public void BeginSort() { BeginUpdate(); }
         public void EndSort() { EndUpdate(); }
         public void ClearSorting()
@@ -513,11 +479,6 @@ namespace DevExpress.XtraGrid.Views.Base
             if (list is DataView dv) dv.Sort = "";
             Reshow();
         }
-        public void ClearColumnsFilter() { ActiveFilterString = ""; }
-        public void MoveFirst() { FocusedRowHandle = 0; }
-        public void MoveLast() { FocusedRowHandle = RowCount - 1; }
-        public void MoveNext() { if (FocusedRowHandle < RowCount - 1) FocusedRowHandle = FocusedRowHandle + 1; }
-        public void MovePrev() { if (FocusedRowHandle > 0) FocusedRowHandle = FocusedRowHandle - 1; }
 
         // ---- showing ----
         internal void Reshow()

@@ -35,12 +35,8 @@ namespace DevExpress.XtraPivotGrid
         public bool ShowColumnGrandTotalHeader { get; set; } = true;
         public PivotRowTotalsLocation RowTotalsLocation { get { return rowLoc; } set { rowLoc = value; Changed?.Invoke(); } }
         public PivotTotalsLocation ColumnTotalsLocation { get { return colLoc; } set { colLoc = value; Changed?.Invoke(); } }
-        public bool ShowColumnHeaders { get; set; } = true;
-        public bool ShowDataHeaders { get; set; } = true;
-        public bool ShowFilterHeaders { get; set; } = true;
-        public bool ShowRowHeaders { get; set; } = true;
-        public bool ShowFilterSeparatorBar { get; set; } = true;
         public bool ShowGroupPanel { get; set; }
+        public bool ShowFilterHeaders { get; set; } = true;
         public void ShowAllTotals() { rowTotals = colTotals = rowGrand = colGrand = true; Changed?.Invoke(); }
         public void HideAllTotals() { rowTotals = colTotals = rowGrand = colGrand = false; Changed?.Invoke(); }
     }
@@ -50,8 +46,6 @@ namespace DevExpress.XtraPivotGrid
         internal Action Changed;
         PivotDataArea area;
         public PivotDataArea Area { get { return area; } set { area = value; Changed?.Invoke(); } }
-        public int AreaIndex { get; set; } = -1;
-        public string Caption { get; set; }
     }
 
     public class PivotGridOptionsData
@@ -62,7 +56,6 @@ namespace DevExpress.XtraPivotGrid
         public bool AllowCrossGroupVariation { get; set; } = true;
         public bool AutoExpandGroups { get; set; } = true;
         public bool FilterByVisibleFieldsOnly { get; set; }
-        public bool CaseSensitive { get; set; }
     }
 
     public class PivotGridOptionsBehavior
@@ -73,7 +66,6 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridScrolling HorizontalScrolling { get; set; }
         public PivotSortBySummaryOrder SortBySummaryDefaultOrder { get; set; }
         public bool UseAsyncMode { get; set; }
-        public bool CopyToClipboardWithFieldValues { get; set; }
     }
 
     [Flags] public enum PivotGridBestFitMode { Default = 0, None = 1, FieldValue = 2, FieldHeader = 4, Cell = 8 }
@@ -81,12 +73,8 @@ namespace DevExpress.XtraPivotGrid
     public class PivotGridOptionsCustomization
     {
         public bool AllowCustomizationForm { get; set; } = true;
-        public bool AllowDrag { get; set; } = true;
-        public bool AllowFilter { get; set; } = true;
-        public bool AllowSort { get; set; } = true;
         public bool AllowGroup { get; set; }
         public bool AllowPrefilter { get; set; } = true;
-        public bool AllowExpand { get; set; } = true;
         public AllowHideFieldsType AllowHideFields { get; set; }
         public Customization.CustomizationFormStyle CustomizationFormStyle { get; set; }
     }
@@ -106,10 +94,8 @@ namespace DevExpress.XtraPivotGrid
         public DefaultBoolean PrintColumnHeaders { get; set; }
         public DefaultBoolean PrintDataHeaders { get; set; }
         public DefaultBoolean PrintFilterHeaders { get; set; }
-        public DefaultBoolean PrintRowHeaders { get; set; }
         public bool PrintHeadersOnEveryPage { get; set; }
         public bool PrintUnusedFilterFields { get; set; }
-        public bool UsePrintAppearance { get; set; }
         public VerticalContentSplittingMode VerticalContentSplitting { get; set; }
     }
 
@@ -131,32 +117,16 @@ namespace DevExpress.XtraPivotGrid
     public class PivotGridOptionsFilterPopup
     {
         public bool ShowOnlyAvailableItems { get; set; }
-        public ExcelFilterNumericValuesTabFilterType ExcelFilterNumericValuesTabFilterType { get; set; }
     }
 
     public class PivotGridOptionsHint
     {
         public bool ShowHeaderHints { get; set; } = true;
-        public bool ShowCellHints { get; set; } = true;
-        public bool ShowValueHints { get; set; } = true;
-    }
-
-    public class PivotGridOptionsSelection
-    {
-        public bool MultiSelect { get; set; } = true;
-        public bool CellSelection { get; set; } = true;
     }
 
     public class PivotGridAppearances
     {
         public AppearanceObject Cell { get; } = new AppearanceObject();
-        public AppearanceObject TotalCell { get; } = new AppearanceObject();
-        public AppearanceObject GrandTotalCell { get; } = new AppearanceObject();
-        public AppearanceObject FieldValue { get; } = new AppearanceObject();
-        public AppearanceObject FieldHeader { get; } = new AppearanceObject();
-        public AppearanceObject HeaderArea { get; } = new AppearanceObject();
-        public AppearanceObject FocusedCell { get; } = new AppearanceObject();
-        public AppearanceObject SelectedCell { get; } = new AppearanceObject();
     }
 
     /// <summary>The shown cells: counts and each cell's information.</summary>
@@ -171,12 +141,6 @@ namespace DevExpress.XtraPivotGrid
             grid.EnsureBuilt();
             return new PivotCellEventArgs(grid, grid.Engine.CellAt(columnIndex, rowIndex));
         }
-        public Point FocusedCell
-        {
-            get { var c = grid.Table.CurrentCell; return c == null ? Point.Empty : new Point(Math.Max(0, c.ColumnIndex - grid.RowHeaderColumns), c.RowIndex); }
-            set { }
-        }
-        public PivotCellEventArgs GetFocusedCellInfo() { var p = FocusedCell; return GetCellInfo(p.X, p.Y); }
         public Rectangle Selection
         {
             get
@@ -221,7 +185,6 @@ namespace DevExpress.XtraPivotGrid
             };
             Table.CellFormatting += OnCellFormatting;
             Table.CellDoubleClick += (s, e) => { var c = CellOf(e.ColumnIndex, e.RowIndex); if (c != null) CellDoubleClick?.Invoke(this, new PivotCellEventArgs(this, c)); };
-            Table.CellClick += (s, e) => { var c = CellOf(e.ColumnIndex, e.RowIndex); if (c != null) CellClick?.Invoke(this, new PivotCellEventArgs(this, c)); };
             Table.MouseUp += (s, e) => OnMouseUp(e);
             Table.MouseDown += (s, e) => OnMouseDown(e);
             Table.DataError += (s, e) => { e.ThrowException = false; };
@@ -241,15 +204,12 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridOptionsChartDataSource OptionsChartDataSource { get; } = new PivotGridOptionsChartDataSource();
         public PivotGridOptionsFilterPopup OptionsFilterPopup { get; } = new PivotGridOptionsFilterPopup();
         public PivotGridOptionsHint OptionsHint { get; } = new PivotGridOptionsHint();
-        public PivotGridOptionsSelection OptionsSelection { get; } = new PivotGridOptionsSelection();
         public PivotGridAppearances Appearance { get; } = new PivotGridAppearances();
-        public PivotGridAppearances AppearancePrint { get; } = new PivotGridAppearances();
         public PivotGridFormatConditionCollection FormatConditions { get; } = new PivotGridFormatConditionCollection();
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public object MenuManager { get; set; }
         public object HeaderImages { get; set; }
-        public string Prefilter { get; set; }
 
         public object DataSource
         {
@@ -264,7 +224,6 @@ namespace DevExpress.XtraPivotGrid
         public string DataMember { get { return dataMember; } set { dataMember = value ?? ""; FieldsChanged(); } }
 
         public event PivotCellEventHandler CellDoubleClick;
-        public event PivotCellEventHandler CellClick;
         public event PivotCellDisplayTextEventHandler CustomCellDisplayText;
         public event PivotCellValueEventHandler CustomCellValue;
         public event PivotCustomDrawCellEventHandler CustomDrawCell;
@@ -321,23 +280,15 @@ namespace DevExpress.XtraPivotGrid
         public void BestFit(PivotGridField field) { BestFit(); }
         public void BestFitColumnArea() { BestFit(); }
         public void BestFitRowArea() { BestFit(); }
-        public void BestFitDataHeaders(bool considerRowArea) { BestFit(); }
         public void ExpandAll() { }
         public void CollapseAll() { }
-        public void ExpandAllRows() { }
-        public void CollapseAllRows() { }
-        public void ExpandAllColumns() { }
-        public void CollapseAllColumns() { }
-        public void ShowCustomization() { }
         public void DestroyCustomization() { }
-        public void ForceInitialize() { EnsureBuilt(); }
 
         public List<PivotGridField> GetFieldsByArea(PivotArea area)
         {
             return Fields.Where(f => f.Area == area && f.Visible).OrderBy(f => f.AreaIndex).ToList();
         }
 
-        public PivotGridField GetFieldAt(Point pt) { return null; }
 
         // ---- values ----
         /// <summary>The value shown in a cell (after CustomCellValue).</summary>
@@ -573,9 +524,7 @@ namespace DevExpress.XtraPivotGrid
         public void ExportToRtf(string filePath) { File.WriteAllText(filePath, Export.TableExport.Rtf(ShownTable())); }
         public void ExportToPdf(string filePath) { Export.TableExport.Pdf(ShownTable(), filePath); }
 
-        public void ShowPrintPreview() { Preview().ShowPreview(); }
         public void ShowRibbonPrintPreview() { Preview().ShowRibbonPreview(); }
-        public void Print() { Preview().Print(); }
         DevExpress.XtraPrinting.PrintableComponentLink Preview()
         {
             return new DevExpress.XtraPrinting.PrintableComponentLink(new DevExpress.XtraPrinting.PrintingSystem()) { Component = this };
@@ -584,10 +533,7 @@ namespace DevExpress.XtraPivotGrid
         /// <summary>Saves the fields and the source rows, so that a PivotFileDataSource reopens the same pivot.</summary>
         public void SavePivotGridToFile(string path) { SavePivotGridToFile(path, true); }
         public void SavePivotGridToFile(string path, bool compress) { PivotFileDataSource.Save(this, SourceTable(), path); }
-        public void SavePivotGridToStream(Stream stream) { PivotFileDataSource.Save(this, SourceTable(), stream); }
 
-        public void SaveLayoutToXml(string path) { PivotFileDataSource.Save(this, null, path); }
-        public void RestoreLayoutFromXml(string path) { new PivotFileDataSource(path).ApplyFields(this); }
         public void SaveCollapsedStateToStream(Stream stream) { }
         public void LoadCollapsedStateFromStream(Stream stream) { }
     }

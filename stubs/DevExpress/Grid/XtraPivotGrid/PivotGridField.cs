@@ -36,15 +36,6 @@ namespace DevExpress.XtraPivotGrid
     public class PivotGridFieldOptions
     {
         public bool ShowUnboundExpressionMenu { get; set; }
-        public bool AllowEdit { get; set; } = true;
-        public bool AllowDrag { get; set; } = true;
-        public bool AllowFilter { get; set; } = true;
-        public bool AllowSort { get; set; } = true;
-        public bool ShowGrandTotal { get; set; } = true;
-        public bool ShowTotals { get; set; } = true;
-        public bool AllowExpand { get; set; } = true;
-        public bool ShowInCustomizationForm { get; set; } = true;
-        public bool ReadOnly { get; set; }
     }
 
     public class PivotGridFieldAppearances
@@ -53,9 +44,6 @@ namespace DevExpress.XtraPivotGrid
         public AppearanceObject CellTotal { get; } = new AppearanceObject();
         public AppearanceObject CellGrandTotal { get; } = new AppearanceObject();
         public AppearanceObject Value { get; } = new AppearanceObject();
-        public AppearanceObject ValueTotal { get; } = new AppearanceObject();
-        public AppearanceObject ValueGrandTotal { get; } = new AppearanceObject();
-        public AppearanceObject Header { get; } = new AppearanceObject();
     }
 
     public class PivotGridFieldOptionsFilter
@@ -88,9 +76,6 @@ namespace DevExpress.XtraPivotGrid
         public bool Contains(object value) { return Values.Any(v => Equals(v, value) || (v != null && value != null && v.ToString() == value.ToString())); }
         public int Count { get { return Values.Count; } }
         public bool HasFilter { get { return Values.Count > 0 || FilterType == PivotFilterType.Included; } }
-        public object[] ValuesIncluded { get { return FilterType == PivotFilterType.Included ? Values.ToArray() : new object[0]; } set { Values.Clear(); Values.AddRange(value); FilterType = PivotFilterType.Included; Field?.Changed(); } }
-        public object[] ValuesExcluded { get { return FilterType == PivotFilterType.Excluded ? Values.ToArray() : new object[0]; } set { Values.Clear(); Values.AddRange(value); FilterType = PivotFilterType.Excluded; Field?.Changed(); } }
-        public void SetValues(object[] values, PivotFilterType type, bool showBlanks) { Values.Clear(); Values.AddRange(values); FilterType = type; Field?.Changed(); }
         internal bool Passes(object value)
         {
             if (!HasFilter) return true;
@@ -110,7 +95,6 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridField(string fieldName, PivotArea area) : this() { this.fieldName = fieldName ?? ""; this.area = area; }
 
         internal PivotGridControl Owner { get; set; }
-        public PivotGridControl PivotGrid { get { return Owner; } }
         public string Name { get; set; }
         public string FieldName { get { return fieldName; } set { fieldName = value ?? ""; Changed(); } }
         public string Caption { get { return caption ?? ""; } set { caption = value; Changed(); } }
@@ -150,7 +134,6 @@ namespace DevExpress.XtraPivotGrid
         public PivotSummaryDisplayType SummaryDisplayType { get { return displayType; } set { displayType = value; Changed(); } }
         PivotGroupInterval groupInterval;
         public PivotGroupInterval GroupInterval { get { return groupInterval; } set { groupInterval = value; Changed(); } }
-        public int GroupIntervalNumericRange { get; set; } = 10;
         PivotSortOrder sortOrder;
         public PivotSortOrder SortOrder { get { return sortOrder; } set { sortOrder = value; Changed(); } }
         public PivotGridFieldSortBySummaryInfo SortBySummaryInfo { get; } = new PivotGridFieldSortBySummaryInfo();
@@ -168,8 +151,6 @@ namespace DevExpress.XtraPivotGrid
         public string ExpressionFieldName { get { return !string.IsNullOrEmpty(Name) ? Name : FieldName; } }
         public FormatInfo CellFormat { get; } = new FormatInfo();
         public FormatInfo ValueFormat { get; } = new FormatInfo();
-        public FormatInfo TotalCellFormat { get; } = new FormatInfo();
-        public FormatInfo GrandTotalCellFormat { get; } = new FormatInfo();
         public PivotGridFieldAppearances Appearance { get; } = new PivotGridFieldAppearances();
         public PivotGridFieldOptions Options { get; } = new PivotGridFieldOptions();
         public PivotGridFieldOptionsView OptionsView { get; } = new PivotGridFieldOptionsView();
@@ -182,19 +163,14 @@ namespace DevExpress.XtraPivotGrid
         /// <summary>None keeps the values in the order the rows give them; the other modes sort them.</summary>
         public PivotSortMode SortMode { get { return sortMode; } set { sortMode = value; Changed(); } }
         public string HeaderDisplayText { get { return ToString(); } }
-        public int MinWidth { get; set; }
         public object Tag { get; set; }
-        public string DisplayFolder { get; set; }
         public int Index { get { return Owner == null ? -1 : Owner.Fields.IndexOf(this); } }
-        public bool IsDataField { get { return Area == PivotArea.DataArea; } }
 
         /// <summary>The distinct values of this field in the rows shown, in the order they are shown.</summary>
         public List<object> GetVisibleValues() { return Owner == null ? new List<object>() : Owner.VisibleValuesOf(this); }
-        public object[] GetUniqueValues() { return GetVisibleValues().ToArray(); }
         public void BestFit() { }
         public void ExpandAll() { }
         public void CollapseAll() { }
-        public void SetAreaPosition(PivotArea area, int areaIndex) { this.area = area; AreaIndex = areaIndex; }
 
         internal void Changed() { Owner?.FieldsChanged(); }
 
@@ -215,7 +191,6 @@ namespace DevExpress.XtraPivotGrid
                     ?? this.FirstOrDefault(f => string.Equals(f.Name, fieldName, StringComparison.OrdinalIgnoreCase));
             }
         }
-        public PivotGridField GetFieldByName(string name) { return this.FirstOrDefault(f => f.Name == name); }
         public PivotGridField Add(string fieldName, PivotArea area) { var f = new PivotGridField(fieldName, area); Add(f); return f; }
         public void AddRange(PivotGridField[] fields) { foreach (var f in fields) Add(f); }
 
@@ -315,22 +290,17 @@ namespace DevExpress.XtraPivotGrid
         public virtual object Value { get { return Grid.Engine.ShownValue(CellInfo); } }
         public object SummaryValue { get { return Value; } }
         public PivotSummaryType SummaryType { get { return DataField?.SummaryType ?? PivotSummaryType.Sum; } }
-        public bool Focused { get { return false; } }
-        public bool Selected { get { return false; } }
 
         public PivotGridField[] GetColumnFields() { return Grid.Engine.ColumnFields.ToArray(); }
         public PivotGridField[] GetRowFields() { return Grid.Engine.RowFields.ToArray(); }
         /// <summary>The value of a row or column field at this cell (Nothing on a total of that field).</summary>
         public object GetFieldValue(PivotGridField field) { return Grid.Engine.FieldValueAt(CellInfo, field); }
         public object GetFieldValue(PivotGridField field, int cellIndex) { return GetFieldValue(field); }
-        public bool IsOthersFieldValue(PivotGridField field) { return false; }
-        public bool IsFieldValueExpanded(PivotGridField field) { return true; }
         /// <summary>The summary of another data field at this cell.</summary>
         public object GetCellValue(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, CellInfo.Column, dataField); }
         public object GetCellValue(object[] columnValues, object[] rowValues, PivotGridField dataField) { return Grid.GetCellValue(columnValues, rowValues, dataField); }
         public object GetColumnGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, CellInfo.Column, dataField); }
         public object GetRowGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, Grid.Engine.ColumnRoot, dataField); }
-        public object GetGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, Grid.Engine.ColumnRoot, dataField); }
         /// <summary>The source rows behind this cell.</summary>
         public PivotDrillDownDataSource CreateDrillDownDataSource() { return Grid.Engine.DrillDown(CellInfo.Row, CellInfo.Column); }
     }
@@ -363,8 +333,6 @@ namespace DevExpress.XtraPivotGrid
         public string DisplayText { get; }
         public AppearanceObject Appearance { get; }
         public bool Handled { get; set; }
-        public Graphics Graphics { get { return null; } }
-        public Rectangle Bounds { get { return Rectangle.Empty; } }
     }
 
     public class CustomEditValueEventArgs : PivotCellEventArgsBase
@@ -402,8 +370,6 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridField DataField { get; }
         public PivotGridField ColumnField { get { return column.LastField; } }
         public PivotGridField RowField { get { return row.LastField; } }
-        public object ColumnFieldValue { get { return column.Level > 0 ? column.Values[column.Level - 1] : null; } }
-        public object RowFieldValue { get { return row.Level > 0 ? row.Values[row.Level - 1] : null; } }
         public string FieldName { get { return DataField?.FieldName; } }
         public PivotSummaryValue SummaryValue { get; }
         public object CustomValue { get; set; }
@@ -424,8 +390,6 @@ namespace DevExpress.XtraPivotGrid
         }
         public int RowCount { get { return rows.Count; } }
         public PivotDrillDownDataRow this[int index] { get { return new PivotDrillDownDataRow(this, rows[index], index); } }
-        public object GetValue(int rowIndex, string fieldName) { return rows[rowIndex][fieldName]; }
-        public object GetValue(int rowIndex, PivotGridField field) { return rows[rowIndex][field.FieldName]; }
 
         // List of the copied rows, for a grid's DataSource.
         public int Count { get { return view.Count; } }
@@ -453,7 +417,6 @@ namespace DevExpress.XtraPivotGrid
         internal PivotDrillDownDataRow(PivotDrillDownDataSource source, DataRow row, int index) { DataSource = source; this.row = row; Index = index; }
         public PivotDrillDownDataSource DataSource { get; }
         public int Index { get; }
-        public int ListSourceRowIndex { get { return row.Table.Rows.IndexOf(row); } }
         public object this[string fieldName] { get { return row[fieldName]; } }
         public object this[int index] { get { return row[index]; } }
         public object this[PivotGridField field] { get { return row[field.FieldName]; } }
