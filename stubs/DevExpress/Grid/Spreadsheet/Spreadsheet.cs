@@ -24,8 +24,6 @@ namespace DevExpress.Utils
     {
         void BeginUpdate();
         void EndUpdate();
-        void CancelUpdate();
-        bool IsUpdateLocked { get; }
     }
 }
 
@@ -95,8 +93,6 @@ namespace DevExpress.Spreadsheet
 
         public void BeginUpdate() { updates++; }
         public void EndUpdate() { if (updates > 0) updates--; OnChanged(); }
-        public void CancelUpdate() { EndUpdate(); }
-        public bool IsUpdateLocked { get { return updates > 0; } }
 
         public bool LoadDocument(string fileName)
         {

@@ -19,7 +19,6 @@ namespace DevExpress.XtraGrid.Columns
     {
         public bool AllowEdit { get; set; } = true;
         public bool AllowSize { get; set; } = true;
-        public bool AllowSort { get; set; } = true;
         public bool ReadOnly { get; set; }
         public bool ShowCaption { get; set; } = true;
     }
@@ -53,8 +52,7 @@ namespace DevExpress.XtraGrid.Columns
             set { visibleIndex = value; visible = value >= 0; Changed(); }
         }
         public int Width { get { return width; } set { width = value; Changed(); } }
-        public int AbsoluteIndex { get { return View == null ? -1 : View.Columns.IndexOf(this); } }
-        public int ColumnHandle { get { return AbsoluteIndex; } }
+        public int ColumnHandle { get { return View == null ? -1 : View.Columns.IndexOf(this); } }
         public FixedStyle Fixed { get; set; }
         public FormatInfo DisplayFormat { get; } = new FormatInfo();
         public AppearanceObject AppearanceCell { get; } = new AppearanceObject();

@@ -135,7 +135,6 @@ namespace DevExpress.XtraGrid
         public void ExportToHtml(string filePath) { Export.TableExport.Html(ShownTable(), filePath, MainTitle()); }
         public void ExportToPdf(string filePath) { Export.TableExport.Pdf(ShownTable(), filePath, MainTitle()); }
 
-        public void ShowPrintPreview() { Preview().ShowPreview(); }
         public void ShowRibbonPrintPreview() { Preview().ShowRibbonPreview(); }
         public void Print() { Preview().Print(); }
 

@@ -276,17 +276,9 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public GridBandCollection Children { get; }
         public GridBandColumnCollection Columns { get; }
         public bool HasChildren { get { return Children.Count > 0; } }
-        public OptionsBand OptionsBand { get; } = new OptionsBand();
         public override string ToString() { return Caption; }
     }
 
-    public class OptionsBand
-    {
-        public bool AllowMove { get; set; } = true;
-        public bool AllowSize { get; set; } = true;
-        public bool ShowCaption { get; set; } = true;
-        public bool FixedWidth { get; set; }
-    }
 
     public class BandedGridColumn : GridColumn
     {
@@ -300,8 +292,6 @@ namespace DevExpress.XtraGrid.Views.BandedGrid
         public BandedGridView(GridControl grid) : this() { GridControl = grid; }
         public GridBandCollection Bands { get; }
         internal override bool HeaderSorts { get { return false; } }
-        /// <summary>The header line shows the bands (and the column captions where column headers are shown).</summary>
-        internal override bool ShowHeaders { get { return OptionsView.ShowBands || OptionsView.ShowColumnHeaders; } }
 
         internal IEnumerable<GridBand> LeafBands(IEnumerable<GridBand> bands)
         {

@@ -92,7 +92,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public DefaultBoolean AllowAddRows { get; set; } = DefaultBoolean.Default;
         public DefaultBoolean AllowDeleteRows { get; set; } = DefaultBoolean.Default;
         public EditorShowMode EditorShowMode { get; set; }
-        public bool AutoPopulateColumns { get; set; } = true;
         public DevExpress.XtraGrid.Views.Grid.GridEditingMode EditingMode { get; set; }
     }
 
@@ -116,7 +115,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public ShowFilterPanelMode ShowFilterPanelMode { get; set; }
         public DevExpress.XtraGrid.Views.Grid.GroupFooterShowMode GroupFooterShowMode { get; set; }
         public GridAnimationType AnimationType { get; set; }
-        public bool ShowBands { get; set; } = true;
     }
 
     public class ColumnViewOptionsSelection
@@ -137,7 +135,6 @@ namespace DevExpress.XtraGrid.Views.Base
         public bool AllowFilter { get; set; } = true;
         public bool AllowGroup { get; set; } = true;
         public bool AllowRowSizing { get; set; }
-        public bool AllowSort { get; set; } = true;
     }
 
     public class ColumnViewOptionsFilter
@@ -174,14 +171,12 @@ namespace DevExpress.XtraGrid.Views.Base
         public event MouseEventHandler MouseDown;
         public event MouseEventHandler MouseUp;
         public event MouseEventHandler MouseMove;
-        public event KeyEventHandler KeyDown;
 
         internal void RaiseClick(EventArgs e) { Click?.Invoke(this, e); }
         internal void RaiseDoubleClick(EventArgs e) { DoubleClick?.Invoke(this, e); }
         internal void RaiseMouseDown(MouseEventArgs e) { MouseDown?.Invoke(this, e); }
         internal void RaiseMouseUp(MouseEventArgs e) { MouseUp?.Invoke(this, e); }
         internal void RaiseMouseMove(MouseEventArgs e) { MouseMove?.Invoke(this, e); }
-        internal void RaiseKeyDown(KeyEventArgs e) { KeyDown?.Invoke(this, e); }
 
         public void ExportToXlsx(string filePath) { GridControl?.ExportToXlsx(filePath); }
         public void ExportToXlsx(string filePath, DevExpress.XtraPrinting.XlsxExportOptions options) { GridControl?.ExportToXlsx(filePath); }
@@ -238,7 +233,7 @@ namespace DevExpress.XtraGrid.Views.Base
             list = source;
             unbound.Clear();
             selected.Clear();
-            if (OptionsBehavior.AutoPopulateColumns && Columns.Count == 0 && source != null) PopulateFrom(source, false);
+            if (Columns.Count == 0 && source != null) PopulateFrom(source, false);
             focused = RowCount > 0 ? 0 : InvalidRowHandle;
             Reshow();
         }
@@ -250,7 +245,6 @@ namespace DevExpress.XtraGrid.Views.Base
 
         public object GetRow(int rowHandle) { return IsValidRowHandle(rowHandle) ? list[rowHandle] : null; }
         public DataRow GetDataRow(int rowHandle) { return (GetRow(rowHandle) as DataRowView)?.Row; }
-        public object GetFocusedRow() { return GetRow(FocusedRowHandle); }
 
         public object GetRowCellValue(int rowHandle, string fieldName) { return ValueOf(GetRow(rowHandle), fieldName); }
         public object GetRowCellValue(int rowHandle, GridColumn column) { return column == null ? null : GetRowCellValue(rowHandle, column.FieldName); }
@@ -453,12 +447,6 @@ namespace DevExpress.XtraGrid.Views.Base
 
         // ---- editing and refresh ----
         public bool PostEditor() { GridControl?.Table.EndEdit(); return true; }
-        public bool UpdateCurrentRow()
-        {
-            GridControl?.Table.EndEdit();
-            RowUpdated?.Invoke(this, new RowObjectEventArgs(FocusedRowHandle, GetFocusedRow()));
-            return true;
-        }
         public void CancelUpdateCurrentRow() { GridControl?.Table.CancelEdit(); }
         public void DeleteRow(int rowHandle)
         {
@@ -504,7 +492,7 @@ namespace DevExpress.XtraGrid.Views.Base
                     dc.DataPropertyName = HasField(c.FieldName) ? c.FieldName : "";
                     dc.ReadOnly = !OptionsBehavior.Editable || OptionsBehavior.ReadOnly || !c.OptionsColumn.AllowEdit || c.OptionsColumn.ReadOnly;
                     dc.Frozen = c.Fixed == FixedStyle.Left;
-                    dc.SortMode = HeaderSorts && OptionsCustomization.AllowSort && c.OptionsColumn.AllowSort ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.Programmatic;
+                    dc.SortMode = HeaderSorts ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.Programmatic;
                     var a = c.AppearanceCell.TextOptions.HAlignment;
                     if (a == HorzAlignment.Center) dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
                     else if (a == HorzAlignment.Far) dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
@@ -671,7 +659,6 @@ namespace DevExpress.XtraGrid.Views.Base
             t.MouseDown += (s, e) => { if (GridControl?.MainView == this) RaiseMouseDown(e); };
             t.MouseUp += (s, e) => { if (GridControl?.MainView == this) RaiseMouseUp(e); };
             t.MouseMove += (s, e) => { if (GridControl?.MainView == this) RaiseMouseMove(e); };
-            t.KeyDown += (s, e) => { if (GridControl?.MainView == this) RaiseKeyDown(e); };
         }
 
         internal virtual void OnCellClick(int rowHandle, GridColumn column, int clicks) { }

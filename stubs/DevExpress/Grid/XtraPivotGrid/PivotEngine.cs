@@ -301,7 +301,7 @@ namespace DevExpress.XtraPivotGrid
             }
             if (f.SummaryType == PivotSummaryType.Custom)
             {
-                var e = new PivotGridCustomSummaryEventArgs(this, row, column, f, new PivotSummaryValue(count, sum, min, max)) { CustomValue = useSummaries ? result : null };
+                var e = new PivotGridCustomSummaryEventArgs(this, row, column, f) { CustomValue = useSummaries ? result : null };
                 grid.RaiseCustomSummary(e);
                 result = e.CustomValue;
             }

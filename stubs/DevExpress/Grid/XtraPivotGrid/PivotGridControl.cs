@@ -503,7 +503,6 @@ namespace DevExpress.XtraPivotGrid
         static string ValueText(PivotGridField f, object v)
         {
             if (v == null) return "";
-            if (!string.IsNullOrEmpty(f.ValueFormat.FormatString)) return DevExpress.XtraGrid.Views.Base.ColumnView.FormatValue(f.ValueFormat.FormatString, v);
             return Convert.ToString(v, CultureInfo.CurrentCulture);
         }
 

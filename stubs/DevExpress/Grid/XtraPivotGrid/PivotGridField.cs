@@ -75,7 +75,7 @@ namespace DevExpress.XtraPivotGrid
         public void Remove(object value) { Values.Remove(value); Field?.Changed(); }
         public bool Contains(object value) { return Values.Any(v => Equals(v, value) || (v != null && value != null && v.ToString() == value.ToString())); }
         public int Count { get { return Values.Count; } }
-        public bool HasFilter { get { return Values.Count > 0 || FilterType == PivotFilterType.Included; } }
+        internal bool HasFilter { get { return Values.Count > 0 || FilterType == PivotFilterType.Included; } }
         internal bool Passes(object value)
         {
             if (!HasFilter) return true;
@@ -150,7 +150,6 @@ namespace DevExpress.XtraPivotGrid
         /// <summary>The name an unbound expression uses for this field: [name].</summary>
         public string ExpressionFieldName { get { return !string.IsNullOrEmpty(Name) ? Name : FieldName; } }
         public FormatInfo CellFormat { get; } = new FormatInfo();
-        public FormatInfo ValueFormat { get; } = new FormatInfo();
         public PivotGridFieldAppearances Appearance { get; } = new PivotGridFieldAppearances();
         public PivotGridFieldOptions Options { get; } = new PivotGridFieldOptions();
         public PivotGridFieldOptionsView OptionsView { get; } = new PivotGridFieldOptionsView();
@@ -281,14 +280,12 @@ namespace DevExpress.XtraPivotGrid
         internal PivotCellEventArgsBase(PivotGridControl grid, PivotEngine.Cell cell) { Grid = grid; CellInfo = cell; }
 
         public PivotGridField DataField { get { return CellInfo.DataField; } }
-        public PivotGridField ColumnField { get { return CellInfo.Column.LastField; } }
         public PivotGridField RowField { get { return CellInfo.Row.LastField; } }
         public int ColumnIndex { get { return CellInfo.ColumnIndex; } }
         public int RowIndex { get { return CellInfo.RowIndex; } }
         public PivotGridValueType ColumnValueType { get { return CellInfo.Column.ValueType; } }
         public PivotGridValueType RowValueType { get { return CellInfo.Row.ValueType; } }
         public virtual object Value { get { return Grid.Engine.ShownValue(CellInfo); } }
-        public object SummaryValue { get { return Value; } }
         public PivotSummaryType SummaryType { get { return DataField?.SummaryType ?? PivotSummaryType.Sum; } }
 
         public PivotGridField[] GetColumnFields() { return Grid.Engine.ColumnFields.ToArray(); }
@@ -348,30 +345,18 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridField Field { get; }
     }
 
-    /// <summary>A data field's summary before it is customized: count, sum, min, max, average of the rows.</summary>
-    public class PivotSummaryValue
-    {
-        internal PivotSummaryValue(int count, decimal sum, object min, object max) { Count = count; Summary = sum; Min = min; Max = max; }
-        public int Count { get; }
-        public decimal Summary { get; }
-        public object Min { get; }
-        public object Max { get; }
-        public object Average { get { return Count == 0 ? (object)null : Summary / Count; } }
-    }
 
     public class PivotGridCustomSummaryEventArgs : EventArgs
     {
         readonly PivotEngine engine;
         readonly PivotEngine.Header row, column;
-        internal PivotGridCustomSummaryEventArgs(PivotEngine engine, PivotEngine.Header row, PivotEngine.Header column, PivotGridField dataField, PivotSummaryValue summary)
+        internal PivotGridCustomSummaryEventArgs(PivotEngine engine, PivotEngine.Header row, PivotEngine.Header column, PivotGridField dataField)
         {
-            this.engine = engine; this.row = row; this.column = column; DataField = dataField; SummaryValue = summary;
+            this.engine = engine; this.row = row; this.column = column; DataField = dataField;
         }
         public PivotGridField DataField { get; }
-        public PivotGridField ColumnField { get { return column.LastField; } }
         public PivotGridField RowField { get { return row.LastField; } }
         public string FieldName { get { return DataField?.FieldName; } }
-        public PivotSummaryValue SummaryValue { get; }
         public object CustomValue { get; set; }
         public PivotDrillDownDataSource CreateDrillDownDataSource() { return engine.DrillDown(row, column); }
     }
