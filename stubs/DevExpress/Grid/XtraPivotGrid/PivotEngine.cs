@@ -48,6 +48,7 @@ namespace DevExpress.XtraPivotGrid
         readonly Dictionary<long, List<int>> cellRows = new Dictionary<long, List<int>>();
         readonly Dictionary<string, object> summaries = new Dictionary<string, object>();
         readonly HashSet<string> computing = new HashSet<string>();
+        readonly HashSet<int> made = new HashSet<int>();
         int ids;
 
         public PivotEngine(PivotGridControl grid) { this.grid = grid; }
@@ -58,7 +59,7 @@ namespace DevExpress.XtraPivotGrid
         public void Build(DataTable table)
         {
             Table = table;
-            summaries.Clear(); cellRows.Clear(); ids = 0;
+            summaries.Clear(); cellRows.Clear(); made.Clear(); ids = 0;
             var fields = grid.Fields.Where(f => f.Visible).ToList();
             RowFields = fields.Where(f => f.Area == PivotArea.RowArea && Has(f)).OrderBy(f => f.AreaIndex).ToList();
             ColumnFields = fields.Where(f => f.Area == PivotArea.ColumnArea && Has(f)).OrderBy(f => f.AreaIndex).ToList();
@@ -182,7 +183,21 @@ namespace DevExpress.XtraPivotGrid
                 sorted = desc ? h.Children.OrderByDescending(c => c.Values[h.Level], cmp) : h.Children.OrderBy(c => c.Values[h.Level], cmp);
             }
             var list = sorted.ToList();
-            if (f.TopValueCount > 0 && list.Count > f.TopValueCount) list = list.Take(f.TopValueCount).ToList();
+            if (f.TopValueCount > 0 && list.Count > f.TopValueCount)
+            {
+                var rest = list.Skip(f.TopValueCount).ToList();
+                list = list.Take(f.TopValueCount).ToList();
+                if (f.TopValueShowOthers)
+                {
+                    // the values past the top ones, as one "Others" value
+                    var vals = (object[])h.Values.Clone();
+                    vals[h.Level] = "Others";
+                    var others = new Header { Values = vals, Level = h.Level + 1, ValueType = PivotGridValueType.Value, Parent = h, Fields = fields, Id = ids++ };
+                    made.Add(others.Id);
+                    others.Rows = rest.SelectMany(c => c.Rows).OrderBy(i => i).ToList();
+                    list.Add(others);
+                }
+            }
             h.Children = list;
             foreach (var c in list) SortTree(c, fields);
         }
@@ -209,7 +224,7 @@ namespace DevExpress.XtraPivotGrid
             {
                 foreach (var c in h.Children)
                 {
-                    if (c.Level == fields.Count) { list.Add(c); continue; }
+                    if (c.Level == fields.Count || c.Children.Count == 0) { list.Add(c); continue; }
                     var f = fields[c.Level - 1];
                     bool show = totals && f.TotalsVisibility != PivotTotalsVisibility.None && (c.Children.Count > 1 || o.ShowTotalsForSingleValues);
                     var total = new Header { Values = c.Values, Level = c.Level, ValueType = PivotGridValueType.Total, Parent = c.Parent, Fields = fields, Id = c.Id, Rows = c.Rows, Children = c.Children };
@@ -241,9 +256,16 @@ namespace DevExpress.XtraPivotGrid
             return c;
         }
 
+        /// <summary>The source rows of a (row, column) pair; a pair of a group made after grouping ("Others") is worked out from the two.</summary>
         public List<int> RowsOf(Header row, Header column)
         {
-            return cellRows.TryGetValue(Key(row, column), out var l) ? l : new List<int>();
+            long key = Key(row, column);
+            if (cellRows.TryGetValue(key, out var l)) return l;
+            if (!made.Contains(row.Id) && !made.Contains(column.Id)) return new List<int>();
+            var cols = new HashSet<int>(column.Rows);
+            l = row.Rows.Where(cols.Contains).ToList();
+            cellRows[key] = l;
+            return l;
         }
 
         public PivotDrillDownDataSource DrillDown(Header row, Header column)
