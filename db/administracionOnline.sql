@@ -250,7 +250,8 @@ CREATE TABLE dbo.[estadoBD] (
 
 CREATE TABLE dbo.[GEOTIPO_CP] (
     [geot] nvarchar(255) NULL,
-    [pob] int NULL
+    [pob] int NULL,
+    [codpos] int NULL
 );
 
 CREATE TABLE dbo.[GIS_usrPaletas] (
@@ -770,6 +771,7 @@ CREATE TABLE dbo.[usr_liderProvincialMarcas] (
 );
 
 CREATE TABLE dbo.[DiasLaborables] (
+    [IDPROV] int NULL,
     [PROVINCIA] nvarchar(100) NULL,
     [FECHA] datetime NULL,
     [AÑO] int NULL,

@@ -179,7 +179,8 @@ CREATE TABLE dbo.[Redes_Mantenimiento] (
     [ULTIMA_MOD] datetime NULL,
     [ID_USER] nvarchar(255) NULL,
     [NOMBRE_RED] nvarchar(255) NULL,
-    [FECHA_DESCARGA] datetime NULL
+    [FECHA_DESCARGA] datetime NULL,
+    [NOMBRE_EMPRESA] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[region1] (
@@ -194,14 +195,16 @@ CREATE TABLE dbo.[SEG] (
     [ID_SEG] int NULL
 );
 
+-- a new segmentation's ID_SEG is read back with @@IDENTITY (002 frmSegmentacionNew)
 CREATE TABLE dbo.[Segmentaciones] (
-    [ID_SEG] int NULL,
+    [ID_SEG] int IDENTITY(1,1) NOT NULL,
     [NOMBRE] nvarchar(255) NULL,
     [CREATE_USER] nvarchar(255) NULL,
     [CREATE_DATE] datetime NULL,
     [LAST_MOD] datetime NULL,
     [EMPRESA] nvarchar(255) NULL,
-    [CARPETA] nvarchar(255) NULL
+    [CARPETA] nvarchar(255) NULL,
+    [VISIBLE] bit NULL
 );
 
 CREATE TABLE dbo.[Segmentaciones_Mantenimiento] (
@@ -258,12 +261,22 @@ CREATE TABLE dbo.[SUBSEG_SEGMENTACIONES] (
     [NOMBRE] nvarchar(255) NULL
 );
 
+-- concessions and sales points still to be placed on the map (012 frmPtes2, frmMapaConcesion)
 CREATE TABLE dbo.[concesiones_Ptes_7] (
-    [IDUNICO] nvarchar(255) NULL
+    [IDUNICO] nvarchar(255) NULL,
+    [EMPRESA] nvarchar(100) NULL,
+    [IDARMA] int NULL,
+    [IDZONA] int NULL,
+    [IDCONCESION] int NULL
 );
 
 CREATE TABLE dbo.[puntosventa_Ptes_7] (
-    [IDUNICO] nvarchar(255) NULL
+    [IDUNICO] nvarchar(255) NULL,
+    [EMPRESA] nvarchar(100) NULL,
+    [IDARMA] int NULL,
+    [IDZONA] int NULL,
+    [IDCONCESION] int NULL,
+    [IDPV] int NULL
 );
 
 -- the official segmentation of a company: 001 SegmentacionDAO reads SEG_ID as the second column of SELECT *

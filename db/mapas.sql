@@ -12,7 +12,8 @@ CREATE TABLE dbo.[MatrizDistancias_7] (
     [Localidad_O] nvarchar(255) NULL,
     [CodPostal_O] nvarchar(255) NULL,
     [Localidad_D] nvarchar(255) NULL,
-    [CodPostal_D] nvarchar(255) NULL
+    [CodPostal_D] nvarchar(255) NULL,
+    [Tiempo_S] float NULL
 );
 
 CREATE TABLE dbo.[Provincias_all] (
