@@ -480,13 +480,16 @@ namespace DevExpress.XtraGrid.Views.Base
                 ApplySort();
                 t.DataSource = null;
                 t.Columns.Clear();
-                foreach (var c in OrderedColumns())
+                var shownColumns = OrderedColumns().ToList();
+                foreach (var c in shownColumns)
                 {
                     bool isBool = FieldType(c.FieldName) == typeof(bool);
                     DataGridViewColumn dc = isBool ? (DataGridViewColumn)new DataGridViewCheckBoxColumn() : new DataGridViewTextBoxColumn();
                     dc.Name = c.Name ?? c.FieldName;
                     dc.HeaderText = HeaderOf(c);
                     dc.Width = Math.Max(c.Width, 20);
+                    // widths share the table when columns fit it (the table allows a fill weight total of 65535)
+                    dc.FillWeight = Math.Max(1f, Math.Min(c.Width, 60000f / Math.Max(1, shownColumns.Count)));
                     dc.Tag = c;
                     dc.ToolTipText = c.ToolTip;
                     dc.DataPropertyName = HasField(c.FieldName) ? c.FieldName : "";

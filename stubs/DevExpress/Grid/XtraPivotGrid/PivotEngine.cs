@@ -95,8 +95,9 @@ namespace DevExpress.XtraPivotGrid
 
             SortTree(RowRoot, RowFields);
             SortTree(ColumnRoot, ColumnFields);
-            RowHeaders = Flatten(RowRoot, RowFields, true);
-            ColumnHeaders = Flatten(ColumnRoot, ColumnFields, false);
+            // a pivot of no rows shows no cells
+            RowHeaders = Source.Count == 0 ? new List<Header>() : Flatten(RowRoot, RowFields, true);
+            ColumnHeaders = Source.Count == 0 ? new List<Header>() : Flatten(ColumnRoot, ColumnFields, false);
         }
 
         bool Has(PivotGridField f) { return Table != null && Table.Columns.Contains(f.FieldName); }
