@@ -251,6 +251,15 @@ Partial Public Class frmSeleccion_new
 
         MenuPrincipal.AddItem(btn)
 
+        ' Import and export of the saved queries to a file (BarManager1_ItemClick, GrpImpExpConsultas).
+        For Each accion As String In {"Importar", "Exportar"}
+            Dim btnImpExp As New BarButtonItem()
+            btnImpExp.Tag = accion
+            btnImpExp.Caption = accion & " consultas ..."
+            btnImpExp.Name = accion
+            MenuPrincipal.AddItem(btnImpExp)
+        Next
+
         For i = 0 To oDS.Tables("Table").Rows.Count - 1
 
             ' A new folder submenu is opened only when CARPETA changes, which relies on the folder

@@ -22,7 +22,7 @@ Partial Public Class frmSegmentacionNew
     ''' Order matters: the model-rename rules are rebuilt first, and the segmentation load sets
     ''' UserInfo.idSeg before the markets query uses it.
     ''' </summary>
-    Private Sub frmSegmentacionNew_Load(sender As Object, e As EventArgs)
+    Private Sub frmSegmentacionNew_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ComprobarModelosUsuario()
         CheckForIllegalCrossThreadCalls = False
         OcultarControlesPorProducto()
