@@ -224,6 +224,26 @@ sealed class Translator
                     string fn = "json_each(tsql_xmlnodes(" + col + ", " + Expr(xf.Parameters[0]) + ")) AS " + Q(xf.Alias.Value);
                     return TableRef(uj.FirstTableReference) + (uj.UnqualifiedJoinType == UnqualifiedJoinType.CrossApply ? " CROSS JOIN " + fn : " LEFT JOIN " + fn + " ON 1");
                 }
+                if (uj.SecondTableReference is QueryDerivedTable ap && ap.Alias != null && ap.Columns.Count == 0 && ap.QueryExpression is QuerySpecification aq
+                    && aq.TopRowFilter is { Percent: false, WithTies: false, Expression: IntegerLiteral { Value: "1" } } && aq.GroupByClause == null && aq.HavingClause == null
+                    && aq.UniqueRowFilter != UniqueRowFilter.Distinct && aq.FromClause?.TableReferences.Count == 1 && aq.FromClause.TableReferences[0] is NamedTableReference at)
+                {
+                    // APPLY (SELECT TOP 1 ... FROM t WHERE <refers to the outer row> ORDER BY ...) a: a join on the rowid of that one row
+                    string first = TableRef(uj.FirstTableReference);
+                    string talias = Q(at.Alias?.Value ?? at.SchemaObject.BaseIdentifier.Value);
+                    string tref = TableRef(at);
+                    var cols = new List<string> { talias + ".rowid AS \"__rid\"" };
+                    foreach (var el in aq.SelectElements)
+                    {
+                        if (el is not SelectScalarExpression se) throw Unsupported(el, "APPLY select list");
+                        string n = se.ColumnName?.Value ?? (se.Expression as ColumnReferenceExpression)?.MultiPartIdentifier?.Identifiers.Last().Value ?? throw Unsupported(el, "APPLY column without a name");
+                        cols.Add(Expr(se.Expression) + " AS " + Q(n));
+                    }
+                    string pick = "(SELECT " + talias + ".rowid FROM " + tref + (aq.WhereClause != null ? " WHERE " + Bool(aq.WhereClause.SearchCondition) : "")
+                                  + (aq.OrderByClause != null ? " " + OrderBy(aq.OrderByClause) : "") + " LIMIT 1)";
+                    string join = uj.UnqualifiedJoinType == UnqualifiedJoinType.CrossApply ? " INNER JOIN " : " LEFT JOIN ";
+                    return first + join + "(SELECT " + string.Join(", ", cols) + " FROM " + tref + ") AS " + Q(ap.Alias.Value) + " ON " + Q(ap.Alias.Value) + ".\"__rid\" = " + pick;
+                }
                 throw Unsupported(uj, "CROSS/OUTER APPLY");
             case QueryDerivedTable qd:
             {
