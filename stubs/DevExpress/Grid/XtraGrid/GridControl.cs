@@ -52,10 +52,38 @@ namespace DevExpress.XtraGrid
             Caption = new Label { Dock = DockStyle.Top, Visible = false, TextAlign = ContentAlignment.MiddleCenter, Height = 22 };
             Footer = new Label { Dock = DockStyle.Bottom, Visible = false, Height = 20, TextAlign = ContentAlignment.MiddleLeft };
             Table.KeyDown += (s, e) => ProcessGridKey?.Invoke(this, e);
+            // the grid's own mouse and drag events: what happens on the table happens on the grid
+            Table.Click += (s, e) => OnClick(e);
+            Table.DoubleClick += (s, e) => OnDoubleClick(e);
+            Table.MouseDown += (s, e) => OnMouseDown(ToGrid(e));
+            Table.MouseUp += (s, e) => OnMouseUp(ToGrid(e));
+            Table.DragEnter += (s, e) => OnDragEnter(e);
+            Table.DragOver += (s, e) => OnDragOver(e);
+            Table.DragDrop += (s, e) => OnDragDrop(e);
             Controls.Add(Table);
             Controls.Add(Caption);
             Controls.Add(Footer);
             Size = new Size(400, 200);
+        }
+
+        /// <summary>Mouse positions are given in the grid's coordinates (the table sits under the caption line, if shown).</summary>
+        internal MouseEventArgs ToGrid(MouseEventArgs e)
+        {
+            if (!IsHandleCreated || !Table.IsHandleCreated) return e;
+            var p = PointToClient(Table.PointToScreen(e.Location));
+            return new MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta);
+        }
+
+        internal Point ToTable(Point p)
+        {
+            if (!IsHandleCreated || !Table.IsHandleCreated) return p;
+            return Table.PointToClient(PointToScreen(p));
+        }
+
+        public override bool AllowDrop
+        {
+            get { return base.AllowDrop; }
+            set { base.AllowDrop = value; Table.AllowDrop = value; }
         }
 
         public object DataSource

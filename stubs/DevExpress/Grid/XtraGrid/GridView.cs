@@ -108,7 +108,8 @@ namespace DevExpress.XtraGrid.Views.Grid
             var h = NewHitInfo();
             var t = GridControl?.Table;
             if (t == null) return h;
-            var ht = t.HitTest(x, y);
+            var tp = GridControl.ToTable(new Point(x, y));
+            var ht = t.HitTest(tp.X, tp.Y);
             if (ht.ColumnIndex >= 0) h.Column = t.Columns[ht.ColumnIndex].Tag as GridColumn;
             if (ht.Type == DataGridViewHitTestType.ColumnHeader) h.HitTest = GridHitTest.Column;
             else if (ht.Type == DataGridViewHitTestType.Cell) { h.HitTest = GridHitTest.RowCell; h.RowHandle = ht.RowIndex; }
@@ -420,7 +421,8 @@ namespace DevExpress.XtraGrid.Views.Tile
             var h = new TileViewHitInfo();
             var t = GridControl?.Table;
             if (t == null) return h;
-            var ht = t.HitTest(pt.X, pt.Y);
+            var tp = GridControl.ToTable(pt);
+            var ht = t.HitTest(tp.X, tp.Y);
             if (ht.Type == DataGridViewHitTestType.Cell && ht.RowIndex >= 0 && ht.RowIndex < RowCount)
             {
                 h.RowHandle = ht.RowIndex;

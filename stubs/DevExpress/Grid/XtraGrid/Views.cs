@@ -657,11 +657,11 @@ namespace DevExpress.XtraGrid.Views.Base
             t.DataError += (s, e) => { e.ThrowException = false; };
             // a check-box selection starts empty (the table would select its first row)
             t.DataBindingComplete += (s, e) => { if (GridControl?.MainView == this && OptionsSelection.MultiSelect && OptionsSelection.MultiSelectMode == GridMultiSelectMode.CheckBoxRowSelect) t.ClearSelection(); };
-            t.Click += (s, e) => { if (GridControl?.MainView == this) RaiseClick(e as MouseEventArgs ?? new MouseEventArgs(Control.MouseButtons, 1, t.PointToClient(Control.MousePosition).X, t.PointToClient(Control.MousePosition).Y, 0)); };
+            t.Click += (s, e) => { if (GridControl?.MainView == this) RaiseClick(GridControl.ToGrid(e as MouseEventArgs ?? new MouseEventArgs(Control.MouseButtons, 1, t.PointToClient(Control.MousePosition).X, t.PointToClient(Control.MousePosition).Y, 0))); };
             t.DoubleClick += (s, e) => { if (GridControl?.MainView == this) RaiseDoubleClick(e); };
-            t.MouseDown += (s, e) => { if (GridControl?.MainView == this) RaiseMouseDown(e); };
-            t.MouseUp += (s, e) => { if (GridControl?.MainView == this) RaiseMouseUp(e); };
-            t.MouseMove += (s, e) => { if (GridControl?.MainView == this) RaiseMouseMove(e); };
+            t.MouseDown += (s, e) => { if (GridControl?.MainView == this) RaiseMouseDown(GridControl.ToGrid(e)); };
+            t.MouseUp += (s, e) => { if (GridControl?.MainView == this) RaiseMouseUp(GridControl.ToGrid(e)); };
+            t.MouseMove += (s, e) => { if (GridControl?.MainView == this) RaiseMouseMove(GridControl.ToGrid(e)); };
         }
 
         internal virtual void OnCellClick(int rowHandle, GridColumn column, int clicks) { }
