@@ -1,0 +1,69 @@
+Imports System.Reflection
+
+' The screens share 002's global state (UserInfo, default form instances): one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>The rows each test inserts, written straight to the SQL Server stand-in (bash run.sh services).</summary>
+Friend Class Datos
+    Inherits PELRAVEL_Base.SqlBase
+
+    Friend Shared ReadOnly Sql As New Datos()
+
+    Friend Sub Run(sql As String, ParamArray valores() As Object)
+        executeNonQuery(sql, Nombres(valores), valores)
+    End Sub
+
+    Friend Function Tabla(sql As String, ParamArray valores() As Object) As DataTable
+        Return getDataTable(sql, Nombres(valores), valores)
+    End Function
+
+    Private Shared Function Nombres(valores() As Object) As String()
+        Return Enumerable.Range(0, valores.Length).Select(Function(i) "p" & i).ToArray()
+    End Function
+
+    ''' <summary>A name no other run has used, so each test's rows stay apart.</summary>
+    Friend Shared Function Unico(prefijo As String) As String
+        Return prefijo & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+End Class
+
+''' <summary>
+''' The message boxes a screen shows while an action runs: each is read (caption and text) and closed, as the user would.
+''' </summary>
+Friend Module Dialogos
+
+    Friend Function Durante(accion As Action) As List(Of String)
+        Dim vistos As New List(Of String)
+        Dim previos As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim reloj As New Timer With {.Interval = 50}
+        AddHandler reloj.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Modal AndAlso Not previos.Contains(f) AndAlso f.GetType().Name = "MessageBoxForm" Then
+                        vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
+                        f.Close()
+                    End If
+                Next
+            End Sub
+        reloj.Start()
+        Try
+            accion()
+        Finally
+            reloj.Stop()
+            reloj.Dispose()
+        End Try
+        Return vistos
+    End Function
+
+    Private Function TextosDe(f As Form) As IEnumerable(Of String)
+        Return f.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+            Where(Function(c) c.FieldType Is GetType(String)).
+            Select(Function(c) CStr(c.GetValue(f))).Where(Function(t) Not String.IsNullOrEmpty(t))
+    End Function
+
+    ''' <summary>A click on a tile or nav button of the DevExpress stand-in, as the pane raises it.</summary>
+    Friend Sub Pulsar(elemento As DevExpress.XtraBars.Navigation.NavElement)
+        elemento.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(elemento, Nothing)
+    End Sub
+
+End Module
