@@ -6,6 +6,7 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Data;
 using System.Drawing;
+using System.Globalization;
 using System.Windows.Forms;
 using DevExpress.LookAndFeel;
 using DevExpress.XtraEditors.Repository;
@@ -158,7 +159,7 @@ namespace DevExpress.XtraGrid
         public void ExportToXlsx(string filePath, DevExpress.XtraPrinting.XlsxExportOptions options) { ExportToXlsx(filePath); }
         public void ExportToXls(string filePath) { Export.TableExport.Xlsx(ShownTable(), filePath, MainTitle()); }
         public void ExportToXls(string filePath, DevExpress.XtraPrinting.XlsExportOptions options) { ExportToXls(filePath); }
-        public void ExportToCsv(string filePath) { Export.TableExport.Text(ShownTable(), filePath, ";"); }
+        public void ExportToCsv(string filePath) { Export.TableExport.Text(ShownTable(), filePath, CultureInfo.CurrentCulture.TextInfo.ListSeparator); }
         public void ExportToText(string filePath) { Export.TableExport.Text(ShownTable(), filePath, "\t"); }
         public void ExportToHtml(string filePath) { Export.TableExport.Html(ShownTable(), filePath, MainTitle()); }
         public void ExportToPdf(string filePath) { Export.TableExport.Pdf(ShownTable(), filePath, MainTitle()); }

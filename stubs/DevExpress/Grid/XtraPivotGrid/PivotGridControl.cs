@@ -516,7 +516,7 @@ namespace DevExpress.XtraPivotGrid
         public void ExportToXlsx(Stream stream) { Export.TableExport.Xlsx(ShownTable(), stream); }
         public void ExportToXls(string filePath) { ExportToXlsx(filePath); }
         public void ExportToXls(string filePath, DevExpress.XtraPrinting.XlsExportOptions options) { var t = ShownTable(); if (!string.IsNullOrEmpty(options?.SheetName)) t.TableName = options.SheetName; Export.TableExport.Xlsx(t, filePath); }
-        public void ExportToCsv(string filePath) { Export.TableExport.Text(ShownTable(), filePath, ";"); }
+        public void ExportToCsv(string filePath) { Export.TableExport.Text(ShownTable(), filePath, CultureInfo.CurrentCulture.TextInfo.ListSeparator); }
         public void ExportToText(string filePath) { Export.TableExport.Text(ShownTable(), filePath, "\t"); }
         public void ExportToHtml(string filePath) { Export.TableExport.Html(ShownTable(), filePath); }
         public void ExportToMht(string filePath) { Export.TableExport.Html(ShownTable(), filePath); }
