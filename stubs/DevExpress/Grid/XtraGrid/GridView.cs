@@ -1,4 +1,4 @@
-// Stands in for DevExpress (DevExpress.XtraGrid.Views.Grid, .BandedGrid, .Tile, .Layout and hit info): the grid
+// Stands in for DevExpress (DevExpress.XtraGrid.Views.Grid, .BandedGrid, .Tile and hit info): the grid
 // views; rows and values come from ColumnView, this adds their options, appearances, click/style events and bands.
 using System;
 using System.Collections.Generic;

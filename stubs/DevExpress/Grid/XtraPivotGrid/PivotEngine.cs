@@ -521,10 +521,8 @@ namespace DevExpress.XtraPivotGrid
             if (Eat("Iif"))
             {
                 Eat("(");
-                var args = new List<Func<object>>();
-                // evaluate lazily: condition, then the chosen branch
                 var cond = Or(); Eat(",");
-                int start = p; var a = SafeBranch(); Eat(",");
+                var a = SafeBranch(); Eat(",");
                 var b = SafeBranch(); Eat(")");
                 return Truth(cond) ? a.Item1 : b.Item1;
             }
