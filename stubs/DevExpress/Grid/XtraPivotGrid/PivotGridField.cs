@@ -296,8 +296,10 @@ namespace DevExpress.XtraPivotGrid
         /// <summary>The summary of another data field at this cell.</summary>
         public object GetCellValue(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, CellInfo.Column, dataField); }
         public object GetCellValue(object[] columnValues, object[] rowValues, PivotGridField dataField) { return Grid.GetCellValue(columnValues, rowValues, dataField); }
-        public object GetColumnGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, CellInfo.Column, dataField); }
-        public object GetRowGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, Grid.Engine.ColumnRoot, dataField); }
+        /// <summary>The column grand total (the grand total column) of this cell's row.</summary>
+        public object GetColumnGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(CellInfo.Row, Grid.Engine.ColumnRoot, dataField); }
+        /// <summary>The row grand total (the grand total row) of this cell's column.</summary>
+        public object GetRowGrandTotal(PivotGridField dataField) { return Grid.Engine.Summary(Grid.Engine.RowRoot, CellInfo.Column, dataField); }
         /// <summary>The source rows behind this cell.</summary>
         public PivotDrillDownDataSource CreateDrillDownDataSource() { return Grid.Engine.DrillDown(CellInfo.Row, CellInfo.Column); }
     }
