@@ -28,7 +28,8 @@ Friend Class Datos
 End Class
 
 ''' <summary>
-''' The message boxes a screen shows while an action runs: each is read (caption and text) and closed, as the user would.
+''' The message boxes and dialogs a screen shows while an action runs: each is read (a message box's caption and text, a
+''' dialog's form) and closed, as the user would.
 ''' </summary>
 Friend Module Dialogos
 
@@ -39,8 +40,12 @@ Friend Module Dialogos
         AddHandler reloj.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.Modal AndAlso Not previos.Contains(f) AndAlso f.GetType().Name = "MessageBoxForm" Then
-                        vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
+                    If f.Modal AndAlso Not previos.Contains(f) Then
+                        If f.GetType().Name = "MessageBoxForm" Then
+                            vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
+                        Else
+                            vistos.Add(f.GetType().Name)
+                        End If
                         f.Close()
                     End If
                 Next
