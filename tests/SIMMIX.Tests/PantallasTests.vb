@@ -65,3 +65,79 @@ Friend Module Sesion
             .redes = True, .AdminRed = True, .AdminSeg = True, .AccesoDesRed = True, .idSeg = "1", .idRed = "0"}
     End Function
 End Module
+
+''' <summary>
+''' The password change of frmCambiarContraseña (opened from frmInforUsuario): the user's rules, then one batch that moves
+''' every row keyed by the old password to the new one.
+''' </summary>
+Public Class ContraseñaTests
+
+    Private ReadOnly usuario As String = Datos.Unico("C")
+
+    Public Sub New()
+        UserInfo = Sesion.Nueva(usuario, "Antigua.2020")
+    End Sub
+
+    Private Function Cambiar(actual As String, nueva As String, repetida As String) As List(Of String)
+        Dim frm As New frmCambiarContraseña()
+        Dim mensajes = Dialogos.Durante(
+            Sub()
+                frm.Show()
+                frm.TxtPassActual.Text = actual
+                frm.txtPassNew.Text = nueva
+                frm.TxtPassNewRepeat.Text = repetida
+                frm.btnGrabarContraseña.PerformClick()
+            End Sub)
+        frm.Dispose()
+        Return mensajes
+    End Function
+
+    <Fact>
+    Public Sub Grabar_ContraseñaSegura_LaCambiaEnElUsuarioYEnSusRedesYSegmentaciones()
+        Dim viejo As String = "galvalia-galvalia_2012-" & usuario & "-ANTIGUA.2020"
+        Dim nuevo As String = "galvalia-galvalia_2012-" & usuario & "-NUEVA.2024"
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_Usuarios (ID_USER, ID_RED) VALUES (@p0, 7)", viejo)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones_Usuarios (ID_USER, ID_SEG, USED) VALUES (@p0, 3, 1)", viejo)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES ('PRUEBAS', @p0, 1, 'Norte')", viejo)
+
+        Dim mensajes = Cambiar("Antigua.2020", "Nueva.2024", "Nueva.2024")
+
+        Assert.Empty(mensajes)
+        Assert.Equal("Nueva.2024", UserInfo.PassUser)
+        Assert.Equal(nuevo, UserInfo.IdUnico)
+        Assert.Equal("Nueva.2024", Datos.Sql.Tabla("SELECT PassUser FROM administracionOnline.dbo.NewPermisos WHERE IdUser = @p0", usuario).Rows(0)(0))
+        Dim historial = Datos.Sql.Tabla("SELECT PassUser, Pass FROM administracionOnline.dbo.usrPasswords WHERE IdUser = @p0", usuario)
+        Assert.Equal("Antigua.2020", historial.Rows(0)("PassUser"))
+        Assert.Equal("Nueva.2024", historial.Rows(0)("Pass"))
+        For Each tabla As String In {"Redes_Usuarios", "Segmentaciones_Usuarios"}
+            Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo." & tabla & " WHERE ID_USER = @p0", nuevo).Rows.Count)
+            Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo." & tabla & " WHERE ID_USER = @p0", viejo).Rows.Count)
+        Next
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Arma_7 WHERE IDUNICO = @p0", nuevo).Rows.Count)
+    End Sub
+
+    <Theory>
+    <InlineData("Mala.2020", "Nueva.2024", "Nueva.2024", "La contraseña actual no es válida")>
+    <InlineData("Antigua.2020", "corta1.", "corta1.", "8 o más caracteres")>
+    <InlineData("Antigua.2020", "SinSimbolo2024", "SinSimbolo2024", "no cumple con los requisitos")>
+    <InlineData("Antigua.2020", "Nueva.2024", "Otra.2024", "no coinciden")>
+    Public Sub Grabar_ContraseñaRechazada_NoCambiaNada(actual As String, nueva As String, repetida As String, motivo As String)
+        Dim mensajes = Cambiar(actual, nueva, repetida)
+
+        Assert.Contains(mensajes, Function(m) m.Contains(motivo))
+        Assert.Equal("Antigua.2020", UserInfo.PassUser)
+        Assert.Equal("Antigua.2020", Datos.Sql.Tabla("SELECT PassUser FROM administracionOnline.dbo.NewPermisos WHERE IdUser = @p0", usuario).Rows(0)(0))
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.usrPasswords WHERE IdUser = @p0", usuario).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Grabar_UnaDeLasCincoUltimas_LaRechaza()
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrPasswords VALUES (@p0, 'Vieja.2019', 'Nueva.2024', getdate())", usuario)
+
+        Dim mensajes = Cambiar("Antigua.2020", "Nueva.2024", "Nueva.2024")
+
+        Assert.Contains(mensajes, Function(m) m.Contains("5 últimas"))
+        Assert.Equal("Antigua.2020", Datos.Sql.Tabla("SELECT PassUser FROM administracionOnline.dbo.NewPermisos WHERE IdUser = @p0", usuario).Rows(0)(0))
+    End Sub
+
+End Class
