@@ -188,7 +188,12 @@ namespace DevExpress.XtraBars.Navigation
             GripStyle = ToolStripGripStyle.Hidden;
             DefaultCategory = new TileNavCategory { Pane = this };
             Buttons.Changed += (s, e) => { if (!initializing) Rebuild(); };
-            Appearance.Changed += (s, e) => { if (Appearance.Options.UseBackColor) BackColor = Appearance.BackColor; if (Appearance.Options.UseFont) Font = Appearance.Font; };
+            Appearance.Changed += (s, e) =>
+            {
+                if (Appearance.Options.UseBackColor) { BackColor = Appearance.BackColor; if (!Appearance.Options.UseForeColor) ForeColor = BackColor.GetBrightness() < 0.4f ? Color.White : SystemColors.ControlText; }
+                if (Appearance.Options.UseForeColor) ForeColor = Appearance.ForeColor;
+                if (Appearance.Options.UseFont) Font = Appearance.Font;
+            };
         }
         public NavButtonCollection Buttons { get; } = new NavButtonCollection();
         public TileNavCategoryCollection Categories { get; } = new TileNavCategoryCollection();

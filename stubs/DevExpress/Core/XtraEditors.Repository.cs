@@ -191,7 +191,8 @@ namespace DevExpress.XtraEditors.Repository
         public MaskProperties Mask { get; } = new MaskProperties();
         int maxLength;
         public int MaxLength { get { return maxLength; } set { maxLength = value; OnChanged(); } }
-        public string NullValuePrompt { get; set; }
+        string prompt;
+        public string NullValuePrompt { get { return prompt; } set { prompt = value; OnChanged(); } }
         char passwordChar;
         public char PasswordChar { get { return passwordChar; } set { passwordChar = value; OnChanged(); } }
         bool systemPassword;

@@ -263,7 +263,30 @@ namespace DevExpress.XtraEditors
             PasswordChar = properties.PasswordChar;
             UseSystemPasswordChar = properties.UseSystemPasswordChar;
             base.BorderStyle = properties.BorderStyle == BorderStyles.NoBorder ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.Fixed3D;
+            ShowPrompt();
         }
+        Label prompt;
+        /// <summary>NullValuePrompt shows in grey over the editor while it is empty and not focused.</summary>
+        void ShowPrompt()
+        {
+            if (string.IsNullOrEmpty(properties.NullValuePrompt)) { if (prompt != null) prompt.Visible = false; return; }
+            if (prompt == null)
+            {
+                prompt = new Label { ForeColor = SystemColors.GrayText, Cursor = Cursors.IBeam, AutoSize = false, TextAlign = ContentAlignment.MiddleLeft };
+                prompt.Click += (s, e) => Focus();
+            }
+            if (Parent != null && prompt.Parent != Parent) { Parent.Controls.Add(prompt); }
+            prompt.Text = properties.NullValuePrompt; prompt.Font = Font; prompt.BackColor = BackColor;
+            prompt.Bounds = new Rectangle(Left + 2, Top, Math.Max(0, Width - 2), Math.Max(Height, Font.Height + 2));
+            prompt.Visible = Visible && TextLength == 0 && !Focused;
+            if (prompt.Visible) prompt.BringToFront();
+        }
+        protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); ShowPrompt(); }
+        protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); ShowPrompt(); }
+        protected override void OnParentChanged(EventArgs e) { base.OnParentChanged(e); if (prompt != null) ShowPrompt(); }
+        protected override void OnLocationChanged(EventArgs e) { base.OnLocationChanged(e); if (prompt != null) ShowPrompt(); }
+        protected override void OnSizeChanged(EventArgs e) { base.OnSizeChanged(e); if (prompt != null) ShowPrompt(); }
+        protected override void OnVisibleChanged(EventArgs e) { base.OnVisibleChanged(e); if (prompt != null) ShowPrompt(); }
         public object EditValue
         {
             get { return editValue; }
@@ -279,6 +302,7 @@ namespace DevExpress.XtraEditors
         {
             base.OnTextChanged(e);
             if (!setting && !Look.Same(editValue, Text)) { editValue = Text; OnEditValueChanged(); }
+            if (prompt != null) ShowPrompt();
         }
         protected virtual void OnEditValueChanged()
         {
