@@ -66,9 +66,10 @@ Friend Module Dialogos
             Select(Function(c) CStr(c.GetValue(f))).Where(Function(t) Not String.IsNullOrEmpty(t))
     End Function
 
-    ''' <summary>A click on a tile or nav button of the DevExpress stand-in, as the pane raises it.</summary>
-    Friend Sub Pulsar(elemento As DevExpress.XtraBars.Navigation.NavElement)
-        elemento.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(elemento, Nothing)
+    ''' <summary>A click on a tile, nav button or bar item of the DevExpress stand-in, as its pane or bar raises it.</summary>
+    Friend Sub Pulsar(elemento As Object)
+        Dim raise As MethodInfo = elemento.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+        raise.Invoke(elemento, If(raise.GetParameters().Length = 0, Nothing, New Object() {Nothing}))
     End Sub
 
 End Module

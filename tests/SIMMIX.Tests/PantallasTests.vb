@@ -141,3 +141,4 @@ Public Class ContraseñaTests
     End Sub
 
 End Class
+

@@ -1,0 +1,52 @@
+''' <summary>
+''' Saved queries (frmConsultas, from frmSeleccion_new's query menu): the selection is stored in usrconsultasOnline_7 under a
+''' folder and a name, and loading it gives the selection back.
+''' </summary>
+Public Class ConsultasTests
+    Implements IDisposable
+
+    Private ReadOnly seleccion As frmSeleccion_new = Global.SIMMIX.My.MyProject.Forms.frmSeleccion_new
+
+    Public Sub New()
+        UserInfo = Sesion.Nueva(Datos.Unico("Q"), "Clave.2024")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        seleccion.Dispose()
+    End Sub
+
+    Private Shared Sub Elegir(lista As DevExpress.XtraEditors.ListBoxControl, valor As String)
+        lista.Items.Add(valor)
+        lista.SelectedItem = valor
+    End Sub
+
+    <Fact>
+    Public Sub Grabar_YCargar_DevuelveLaSeleccionGuardada()
+        Elegir(seleccion.Dev_LstAñoDesde, "2023")
+        Elegir(seleccion.Dev_LstMesDesde, "01")
+        Elegir(seleccion.Dev_LstAñoHasta, "2024")
+        Elegir(seleccion.Dev_LstMesHasta, "06")
+
+        Dim frm As New frmConsultas()
+        Dim mensajes = Dialogos.Durante(
+            Sub()
+                frm.Show()
+                frm.Dev_txtCarpeta.Text = "Mensuales"
+                frm.Dev_btnAddCarpeta.PerformClick()
+                frm.Dev_LstCarpetas.SelectedItem = "Mensuales"
+                frm.Dev_txtConsulta.Text = "Primer semestre"
+                frm.Dev_btnAddConsulta.PerformClick()
+            End Sub)
+
+        Dim filas = Datos.Sql.Tabla("SELECT ANODESDE, MESHASTA FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales' AND NOMBRE = 'Primer semestre'", UserInfo.IdUser)
+        Assert.True(filas.Rows.Count = 1, String.Join(" | ", mensajes))
+        Assert.Equal("2023", filas.Rows(0)("ANODESDE"))
+
+        Dialogos.Durante(Sub() frm.CargarConsulta("Mensuales", "Primer semestre"))
+
+        Assert.Equal("2023", UserInfo.Consulta.ANODESDE)
+        Assert.Equal("06", UserInfo.Consulta.MESHASTA)
+        frm.Dispose()
+    End Sub
+
+End Class
