@@ -100,6 +100,7 @@ namespace DevExpress.XtraBars.Navigation
             if (t is ToolStripMenuItem m) m.Checked = ShownChecked; else if (t is ToolStripButton b) b.Checked = ShownChecked;
             t.DisplayStyle = glyph != null && caption.Length > 0 ? ToolStripItemDisplayStyle.ImageAndText : glyph != null ? ToolStripItemDisplayStyle.Image : ToolStripItemDisplayStyle.Text;
             t.TextImageRelation = TextImageRelation.ImageBeforeText;
+            t.AutoToolTip = false; t.ToolTipText = SuperTip?.ToString();
             if (Alignment == NavButtonAlignment.Right) t.Alignment = ToolStripItemAlignment.Right;
             Shown.Add(t);
         }

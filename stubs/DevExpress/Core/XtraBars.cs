@@ -167,7 +167,7 @@ namespace DevExpress.XtraBars
             var ps = link.PaintStyle != BarItemPaintStyle.Standard ? link.PaintStyle : PaintStyle;
             t.DisplayStyle = t.Image == null || ps == BarItemPaintStyle.Caption ? ToolStripItemDisplayStyle.Text : ps == BarItemPaintStyle.CaptionGlyph || string.IsNullOrEmpty(t.Text) ? ToolStripItemDisplayStyle.ImageAndText : ToolStripItemDisplayStyle.Image;
             if (t.DisplayStyle == ToolStripItemDisplayStyle.Image && string.IsNullOrEmpty(t.Text) == false && t.Image == null) t.DisplayStyle = ToolStripItemDisplayStyle.Text;
-            t.ToolTipText = SuperTip?.ToString() ?? Hint;
+            t.AutoToolTip = false; t.ToolTipText = SuperTip?.ToString() ?? Hint;
             if (Alignment == BarItemLinkAlignment.Right || Alignment == BarItemLinkAlignment.Far) t.Alignment = ToolStripItemAlignment.Right;
             if (ItemAppearance.Normal.Options.UseFont) t.Font = ItemAppearance.Normal.Font;
             if (ItemAppearance.Normal.Options.UseForeColor) t.ForeColor = ItemAppearance.Normal.ForeColor;
