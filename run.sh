@@ -1,29 +1,36 @@
 #!/usr/bin/env bash
 # The product's commands:
-#   bash run.sh test      builds every project and runs every test
-#   bash run.sh start     starts the SQL Server stand-in, the WebApi host and the launcher (SIMMIX plug-in)
-#   bash run.sh services  starts only the SQL Server stand-in and the WebApi host (what the tests need)
+#   bash run.sh test      starts the services if they are not running, builds every project and runs every test
+#   bash run.sh start     starts the services, then the launcher with the SIMMIX plug-in
+#                         (bash run.sh start <plug-in DLL> "<plug-in name>" starts another plug-in)
+#   bash run.sh services  starts the SQL Server stand-in (port 14330) and the WebApi host (port 5080)
 set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLOGO=1
+escucha() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 services() {
-  if [ -f stubs/SqlServer/SqlServer.csproj ]; then
+  if ! escucha 14330; then
     dotnet build -v q stubs/SqlServer/SqlServer.csproj >/dev/null || return 1
     (dotnet stubs/SqlServer/bin/Debug/SqlServer.dll 14330 db >/tmp/sqlserver.log 2>&1 &)
-  else echo "SQL Server stand-in: not built yet"; fi
-  if [ -f WebApi/Program.vb ] && grep -q HttpListener WebApi/*.vb 2>/dev/null; then
+  fi
+  if ! escucha 5080; then
     dotnet build -v q WebApi/WebApi.vbproj >/dev/null || return 1
     (mono WebApi/bin/Debug/WebApi.exe >/tmp/webapi.log 2>&1 &)
-  else echo "WebApi host: not built yet"; fi
-  sleep 3
+  fi
+  for i in $(seq 1 30); do escucha 14330 && escucha 5080 && return 0; sleep 1; done
+  echo "services did not start: see /tmp/sqlserver.log and /tmp/webapi.log"; return 1
 }
 case "${1:-}" in
-  test) dotnet build SIMMIX.sln -v q && dotnet test SIMMIX.sln --no-build ;;
+  test)
+    services || exit 1
+    dotnet build SIMMIX.sln -v q || exit 1
+    dotnet test SIMMIX.sln --no-build -m:1 ;;
   services) services ;;
   start)
     shift
     services || exit 1
     dotnet build SIMMIX.sln -v q >/dev/null || exit 1
+    mkdir -p "d:/Temp"
     if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1600x1000x24" mono 010_APPLauncher/src/bin/Debug/APP_Launcher.exe "$@"
     else exec mono 010_APPLauncher/src/bin/Debug/APP_Launcher.exe "$@"; fi ;;
   *) echo "usage: bash run.sh test|start|services"; exit 2 ;;
