@@ -30,11 +30,17 @@ namespace DevExpress.XtraGrid.Views.Grid
     public delegate void RowStyleEventHandler(object sender, RowStyleEventArgs e);
     public delegate void CustomSummaryEventHandler(object sender, DevExpress.Data.CustomSummaryEventArgs e);
 
-    public class RowCellClickEventArgs : MouseEventArgs
+    public class RowClickEventArgs : MouseEventArgs
+    {
+        public RowClickEventArgs(MouseButtons button, int clicks, int x, int y, int rowHandle)
+            : base(button, clicks, x, y, 0) { RowHandle = rowHandle; }
+        public int RowHandle { get; }
+    }
+
+    public class RowCellClickEventArgs : RowClickEventArgs
     {
         public RowCellClickEventArgs(MouseButtons button, int clicks, int x, int y, int rowHandle, GridColumn column, object cellValue)
-            : base(button, clicks, x, y, 0) { RowHandle = rowHandle; Column = column; CellValue = cellValue; }
-        public int RowHandle { get; }
+            : base(button, clicks, x, y, rowHandle) { Column = column; CellValue = cellValue; }
         public GridColumn Column { get; }
         public object CellValue { get; }
         public bool Handled { get; set; }
