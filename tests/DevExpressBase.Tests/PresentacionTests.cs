@@ -21,15 +21,21 @@ namespace DevExpressBase.Tests
             alerta.Close();
         }
 
-        // The radial menu is a base control: its buttons are made by derived controls.
+        // The radial menu is a base control: its buttons are made by derived controls. Here each button is
+        // also put on a bar, whose tool strip item is what gets clicked.
         private class MenuDePrueba : UC_RadialMenu
         {
-            public BarItem Boton(string tag) { crearBoton("ic_add_black_36dp.png", tag); return barManager1.Items.Cast<BarItem>().Last(); }
-            public BarItem SubMenu() { return crearSubBoton("ic_add_box_black_36dp.png", "Más"); }
+            public ToolStripItem Boton(string tag)
+            {
+                crearBoton("ic_add_black_36dp.png", tag);
+                new Bar(barManager1, tag).AddItem(barManager1.Items.Cast<BarItem>().Last());
+                barManager1.ForceInitialize();
+                return Controls.OfType<BarDockControl>().SelectMany(d => d.Controls.OfType<ToolStrip>()).SelectMany(t => t.Items.Cast<ToolStripItem>()).Last();
+            }
         }
 
         [Fact]
-        public void ClickOnAButtonReachesItemClickButAClickOnASubMenuDoesNot()
+        public void ClickOnAButtonReachesItemClickUnlessItOpensASubMenu()
         {
             using (var menu = new MenuDePrueba())
             {
@@ -37,7 +43,7 @@ namespace DevExpressBase.Tests
                 menu.itemClick += (s, e) => recibidos.Add(e.Item.Tag);
 
                 menu.Boton("Exportar").PerformClick();
-                menu.SubMenu().PerformClick();
+                menu.Boton("SubItem").PerformClick();
 
                 Assert.Equal(new object[] { "Exportar" }, recibidos);
             }
