@@ -29,11 +29,11 @@ End Class
 
 ''' <summary>
 ''' The message boxes and dialogs a screen shows while an action runs: each is read (a message box's caption and text, a
-''' dialog's form) and closed, as the user would.
+''' dialog's form, which responder may fill in) and closed, as the user would.
 ''' </summary>
 Friend Module Dialogos
 
-    Friend Function Durante(accion As Action) As List(Of String)
+    Friend Function Durante(accion As Action, Optional responder As Action(Of Form) = Nothing) As List(Of String)
         Dim vistos As New List(Of String)
         Dim previos As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim reloj As New Timer With {.Interval = 50}
@@ -45,8 +45,10 @@ Friend Module Dialogos
                             vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
                         Else
                             vistos.Add(f.GetType().Name)
+                            ' A dialog the test fills in, as the user would, before it closes.
+                            If responder IsNot Nothing Then responder(f)
                         End If
-                        f.Close()
+                        If Not f.IsDisposed Then f.Close()
                     End If
                 Next
             End Sub
@@ -67,9 +69,9 @@ Friend Module Dialogos
     End Function
 
     ''' <summary>A click on a tile, nav button or bar item of the DevExpress stand-in, as its pane or bar raises it.</summary>
-    Friend Sub Pulsar(elemento As Object)
+    Friend Sub Pulsar(elemento As Object, Optional enlace As DevExpress.XtraBars.BarItemLink = Nothing)
         Dim raise As MethodInfo = elemento.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-        raise.Invoke(elemento, If(raise.GetParameters().Length = 0, Nothing, New Object() {Nothing}))
+        raise.Invoke(elemento, If(raise.GetParameters().Length = 0, Nothing, New Object() {enlace}))
     End Sub
 
 End Module

@@ -1,0 +1,90 @@
+Imports SIMMIX.SIMMIX_SEG
+
+''' <summary>
+''' Segmentation maintenance (frmSegmentacionNew, the SegMantenimiento tile): the user's working copy (SEG, SUBSEG, SEG_ID)
+''' is published as a new segmentation or over an existing one from the Publicar menu.
+''' </summary>
+Public Class SegmentacionTests
+    Implements IDisposable
+
+    Private ReadOnly frm As frmSegmentacionNew
+    Private ReadOnly origen As Integer
+
+    Public Sub New()
+        UserInfo = Sesion.Nueva(Datos.Unico("G"), "Clave.2024")
+        origen = NuevaSegmentacion(Datos.Unico("Origen"))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones_Mantenimiento (FECHA_DESCARGA, ULTIMA_MOD, ID_SEG, ID_USER) VALUES (getdate(), NULL, @p0, @p1)", origen, UserInfo.IdUnico)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG (N, SEG, NOMBRE, IDUNICO, ID_SEG) VALUES (1, 'A', 'Compactos', @p0, @p1)", UserInfo.IdUnico, origen)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SUBSEG (SEG, SUBSEG, ID_SEG, IDUNICO, N, NOMBRE) VALUES ('A', 'A1', @p1, @p0, 1, 'Compactos 3p')", UserInfo.IdUnico, origen)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID (MERCADO, PRICARID, SEG, SUBSEG, ID_SEG, IDUNICO) VALUES ('TURISMOS', 'P1', 'A', 'A1', @p1, @p0)", UserInfo.IdUnico, origen)
+        frm = Global.SIMMIX.My.MyProject.Forms.frmSegmentacionNew
+        Dialogos.Durante(Sub() frm.Show())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        frm.Hide()
+        frm.Dispose()
+    End Sub
+
+    Private Shared Function NuevaSegmentacion(nombre As String) As Integer
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones (NOMBRE, CREATE_USER, CREATE_DATE, EMPRESA, CARPETA, VISIBLE) VALUES (@p0, 'PRUEBAS', getdate(), 'PRUEBAS', 'Pruebas', 0)", nombre)
+        Return CInt(Datos.Sql.Tabla("SELECT ID_SEG FROM galvalia_2012.dbo.Segmentaciones WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+    End Function
+
+    Private Shared Function Segmentos(idSeg As Integer) As String()
+        Return Datos.Sql.Tabla("SELECT NOMBRE FROM galvalia_2012.dbo.Seg_Segmentaciones WHERE ID_SEG = @p0", idSeg).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+    End Function
+
+    ''' <summary>A click on an item of the Publicar menu, under the submenu with the given tag when there is one.</summary>
+    Private Function Publicar(tag As Object, Optional submenu As String = Nothing, Optional responder As Action(Of Form) = Nothing) As List(Of String)
+        Dim menu As New DevExpress.XtraBars.PopupMenu With {.Manager = frm.BarManager1}
+        Dim item As New DevExpress.XtraBars.BarButtonItem With {.Name = "Up_Segmentacion", .Tag = tag}
+        Dim enlace As DevExpress.XtraBars.BarItemLink
+        If submenu Is Nothing Then
+            enlace = menu.AddItem(item)
+        Else
+            Dim sub1 As New DevExpress.XtraBars.BarSubItem With {.Name = "Up_Redes", .Tag = submenu}
+            menu.AddItem(sub1)
+            enlace = sub1.AddItem(item)
+            ' DevExpress gives the items of a popup's submenus the popup's manager; the stand-in leaves it to them.
+            item.Manager = frm.BarManager1
+        End If
+        Return Dialogos.Durante(Sub() Dialogos.Pulsar(item, enlace), responder)
+    End Function
+
+    <Fact>
+    Public Sub CrearNueva_PublicaLaCopiaDeTrabajoComoUnaSegmentacionNueva()
+        Dim nombre As String = Datos.Unico("Nueva")
+
+        Publicar("crear", responder:=
+            Sub(f)
+                Dim guardar = CType(f, frmGuardarSegmentacion)
+                guardar.txtNombreRed.Text = nombre
+                guardar.chkCarpetaNueva.Checked = True
+                guardar.txtCarpeta.Text = "Pruebas"
+                guardar.btnAceptar.PerformClick()
+            End Sub)
+
+        Dim nueva = Datos.Sql.Tabla("SELECT ID_SEG, CARPETA FROM galvalia_2012.dbo.Segmentaciones WHERE NOMBRE = @p0", nombre)
+        Assert.Equal(1, nueva.Rows.Count)
+        Dim id As Integer = CInt(nueva.Rows(0)("ID_SEG"))
+        Assert.Equal("Pruebas", nueva.Rows(0)("CARPETA"))
+        Assert.Equal({"Compactos"}, Segmentos(id))
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Seg_Id_Segmentaciones WHERE ID_SEG = @p0 AND PRICARID = 'P1' AND SUBSEG = 'A1'", id).Rows.Count)
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Segmentaciones_Usuarios WHERE ID_SEG = @p0 AND ID_USER = @p1", id, UserInfo.IdUnico).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AsignarAExistente_SustituyeSusSegmentosPorLosDeLaCopia()
+        Dim existente As Integer = NuevaSegmentacion(Datos.Unico("Existente"))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Seg_Segmentaciones (N, SEG, NOMBRE, ID_SEG) VALUES ('1', 'Z', 'Antiguo', @p0)", existente)
+
+        Dim mensajes = Publicar(existente, submenu:="mod")
+
+        Assert.DoesNotContain(mensajes, Function(m) m.Contains("Error"))
+        Assert.Equal({"Compactos"}, Segmentos(existente))
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Seg_Id_Segmentaciones WHERE ID_SEG = @p0 AND PRICARID = 'P1'", existente).Rows.Count)
+        Assert.Equal(existente, CInt(Datos.Sql.Tabla("SELECT ID_SEG FROM galvalia_2012.dbo.Segmentaciones_Mantenimiento WHERE ID_USER = @p0", UserInfo.IdUnico).Rows(0)(0)))
+    End Sub
+
+End Class
