@@ -43,7 +43,7 @@ namespace DevExpress.XtraBars.Docking
         public int SavedIndex { get; set; }
         public DockingStyle SavedDock { get; set; }
         public bool SavedMdiDocument { get; set; }
-        public bool DockedAsTabbedDocument { get; set; }
+        public bool DockedAsTabbedDocument { get { return !caption.Visible; } set { caption.Visible = !value; } }
         public DockManager DockManager { get; internal set; }
         public ControlContainer ControlContainer { get { return Controls.OfType<ControlContainer>().FirstOrDefault(); } }
         public DockVisibility Visibility
@@ -62,7 +62,22 @@ namespace DevExpress.XtraBars.Docking
             host.Controls.SetChildIndex(this, host.Controls.GetChildIndex(panel));
         }
         public void DockTo(DockingStyle dock) { Dock = dock; }
-        protected override void OnControlAdded(ControlEventArgs e) { base.OnControlAdded(e); if (e.Control is ControlContainer c) { c.Dock = DockStyle.Fill; c.BringToFront(); } }
+        protected override void OnControlAdded(ControlEventArgs e)
+        {
+            base.OnControlAdded(e);
+            if (e.Control is ControlContainer c) { c.Dock = DockStyle.Fill; c.BringToFront(); }
+            if (e.Control is DockPanel) { caption.Visible = false; UpdateFromChildren(); }
+        }
+        // A panel that holds other panels shows while one of them does.
+        bool requested = true;
+        protected override void SetVisibleCore(bool value)
+        {
+            requested = value;
+            var children = Controls.OfType<DockPanel>().ToList();
+            base.SetVisibleCore(value && (children.Count == 0 || children.Any(p => p.requested)));
+            (Parent as DockPanel)?.UpdateFromChildren();
+        }
+        void UpdateFromChildren() { SetVisibleCore(requested); }
     }
 
     public class DockPanelCollection : Collection<DockPanel>
