@@ -75,9 +75,11 @@ namespace DevExpress.XtraSplashScreen
             instance.form = f;
             if (parentForm != null && parentForm.Visible)
             {
+                var centre = new Point(parentForm.Left + (parentForm.Width - f.Width) / 2, parentForm.Top + (parentForm.Height - f.Height) / 2);
                 f.StartPosition = FormStartPosition.Manual;
-                f.Location = new Point(parentForm.Left + (parentForm.Width - f.Width) / 2, parentForm.Top + (parentForm.Height - f.Height) / 2);
+                f.Location = centre;
                 f.Show(parentForm);
+                f.Location = centre;
             }
             else { f.StartPosition = FormStartPosition.CenterScreen; f.Show(); }
             Application.DoEvents();
