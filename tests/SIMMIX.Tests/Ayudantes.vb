@@ -29,20 +29,22 @@ End Class
 
 ''' <summary>
 ''' The message boxes and dialogs a screen shows while an action runs: each is read (a message box's caption and text, a
-''' dialog's form, which responder may fill in) and closed, as the user would.
+''' dialog's form, which responder may fill in) and answered (respuesta, where the box offers it) or closed, as the user would.
 ''' </summary>
 Friend Module Dialogos
 
-    Friend Function Durante(accion As Action, Optional responder As Action(Of Form) = Nothing) As List(Of String)
+    Friend Function Durante(accion As Action, Optional responder As Action(Of Form) = Nothing, Optional respuesta As DialogResult = DialogResult.None) As List(Of String)
         Dim vistos As New List(Of String)
         Dim previos As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim reloj As New Timer With {.Interval = 50}
         AddHandler reloj.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.Modal AndAlso Not previos.Contains(f) Then
+                    If f.Modal AndAlso f.Visible AndAlso previos.Add(f) Then
                         If f.GetType().Name = "MessageBoxForm" Then
                             vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
+                            Dim boton As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = respuesta)
+                            If respuesta <> DialogResult.None AndAlso boton IsNot Nothing Then boton.PerformClick()
                         Else
                             vistos.Add(f.GetType().Name)
                             ' A dialog the test fills in, as the user would, before it closes.
