@@ -188,10 +188,19 @@ namespace DevExpress.XtraBars
         public BarButtonItem(BarManager manager, string caption) { Manager = manager; Caption = caption; manager?.Items.Add(this); }
         public BarButtonItem(BarManager manager, string caption, int imageIndex) : this(manager, caption) { ImageIndex = imageIndex; }
         public BarButtonStyle ButtonStyle { get; set; }
-        public bool Down { get; set; }
-        public int GroupIndex { get; set; }
         public PopupMenu DropDownControl { get; set; }
         public bool ActAsDropDown { get; set; }
+        /// <summary>With a drop-down menu the button is a split button (or a plain drop-down when it acts as one).</summary>
+        internal override ToolStripItem Create(BarItemLink link, bool inMenu)
+        {
+            if (DropDownControl == null || inMenu) return base.Create(link, inMenu);
+            ToolStripDropDownItem t = ActAsDropDown ? (ToolStripDropDownItem)new ToolStripDropDownButton() : new ToolStripSplitButton();
+            Setup(t, link);
+            if (t is ToolStripSplitButton split) split.ButtonClick += (s, e) => RaiseClick(link);
+            t.DropDownOpening += (s, e) => { t.DropDownItems.Clear(); BarManager.Fill(t.DropDownItems, DropDownControl.ItemLinks); };
+            t.DropDownItems.Add(new ToolStripMenuItem(""));
+            return t;
+        }
     }
 
     public class BarCheckItem : BarItem
@@ -210,7 +219,6 @@ namespace DevExpress.XtraBars
                 CheckedChanged?.Invoke(this, new ItemClickEventArgs(this, null));
             }
         }
-        public int GroupIndex { get; set; }
         public event ItemClickEventHandler CheckedChanged;
         internal override ToolStripItem Create(BarItemLink link, bool inMenu)
         {
@@ -218,12 +226,7 @@ namespace DevExpress.XtraBars
             if (inMenu) { var m = new ToolStripMenuItem { Checked = isChecked }; t = m; }
             else { var b = new ToolStripButton { Checked = isChecked }; t = b; }
             Setup(t, link);
-            t.Click += (s, e) =>
-            {
-                if (GroupIndex > 0 && Manager != null) { if (!Checked) { foreach (var o in Manager.Items.OfType<BarCheckItem>()) if (o != this && o.GroupIndex == GroupIndex) o.Checked = false; Checked = true; } }
-                else Checked = !Checked;
-                RaiseClick(link);
-            };
+            t.Click += (s, e) => { Checked = !Checked; RaiseClick(link); };
             return t;
         }
     }

@@ -173,7 +173,6 @@ namespace DevExpress.XtraEditors
             set { imageLocation = value; ImageAlign = Look.Image(value); TextImageRelation = value == ImageLocation.MiddleLeft ? TextImageRelation.ImageBeforeText : value == ImageLocation.TopCenter ? TextImageRelation.ImageAboveText : TextImageRelation.Overlay; }
         }
         public bool AllowGlyphSkinning { get; set; }
-        public bool AllowFocus { get; set; } = true;
         public string ToolTip { get; set; }
         public string ToolTipTitle { get; set; }
         public ToolTipIconType ToolTipIconType { get; set; }
@@ -181,24 +180,7 @@ namespace DevExpress.XtraEditors
         public object PaintStyle { get; set; }
     }
 
-    public class CheckButton : SimpleButton
-    {
-        bool isChecked;
-        public CheckButton() { }
-        public bool Checked { get { return isChecked; } set { if (isChecked == value) return; isChecked = value; FlatStyle = value ? FlatStyle.Flat : FlatStyle.Standard; CheckedChanged?.Invoke(this, EventArgs.Empty); } }
-        public int GroupIndex { get; set; }
-        public event EventHandler CheckedChanged;
-        protected override void OnClick(EventArgs e)
-        {
-            if (GroupIndex > 0 && Parent != null)
-            {
-                if (!Checked) foreach (Control c in Parent.Controls) if (c is CheckButton b && b != this && b.GroupIndex == GroupIndex) b.Checked = false;
-                Checked = true;
-            }
-            else Checked = !Checked;
-            base.OnClick(e);
-        }
-    }
+    public class CheckButton : SimpleButton { }
 
     public class PanelControl : Panel, ISupportInitialize
     {
@@ -694,7 +676,6 @@ namespace DevExpress.XtraEditors
         public int ItemCount { get { return Items.Count; } }
         public object GetItem(int index) { return Items[index]; }
         public void UnSelectAll() { ClearSelected(); }
-        public void SelectAll() { for (int i = 0; i < Items.Count; i++) SetSelected(i, true); }
         public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
         public object StyleController { get; set; }
