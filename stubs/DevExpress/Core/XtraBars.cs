@@ -73,7 +73,7 @@ namespace DevExpress.XtraBars
         protected override void RemoveItem(int index) { base.RemoveItem(index); Changed?.Invoke(this, EventArgs.Empty); }
         protected override void ClearItems() { base.ClearItems(); Changed?.Invoke(this, EventArgs.Empty); }
         public BarItemLink Add(BarItem item) { return Add(item, false); }
-        public BarItemLink Add(BarItem item, bool beginGroup) { var l = new BarItemLink(item, Owner, beginGroup); Add(l); return l; }
+        public BarItemLink Add(BarItem item, bool beginGroup) { var l = new BarItemLink(item, Owner, beginGroup); if (item.Holder == null) item.Holder = Owner; Add(l); return l; }
         public BarItemLink Insert(int index, BarItem item) { var l = new BarItemLink(item, Owner, false); Insert(index, l); return l; }
         public void Remove(BarItem item) { foreach (var l in this.Where(x => x.Item == item).ToList()) Remove(l); }
     }
@@ -145,10 +145,23 @@ namespace DevExpress.XtraBars
         {
             var e = new ItemClickEventArgs(this, link);
             ItemClick?.Invoke(this, e);
-            var m = Manager ?? (link?.Owner as PopupMenu)?.Manager ?? (link?.Owner as Bar)?.Manager;
-            m?.RaiseItemClick(e);
+            FindManager(link?.Owner)?.RaiseItemClick(e);
         }
-        internal void RaiseDoubleClick(BarItemLink link) { ItemDoubleClick?.Invoke(this, new ItemClickEventArgs(this, link)); Manager?.RaiseItemDoubleClick(new ItemClickEventArgs(this, link)); }
+        internal void RaiseDoubleClick(BarItemLink link) { ItemDoubleClick?.Invoke(this, new ItemClickEventArgs(this, link)); FindManager(link?.Owner)?.RaiseItemDoubleClick(new ItemClickEventArgs(this, link)); }
+        /// <summary>The bar, menu or item this item was first placed in (for items made in code, which have no manager of their own).</summary>
+        internal object Holder;
+        /// <summary>The manager of the item, else of the menu, bar or item that holds it.</summary>
+        internal BarManager FindManager(object owner)
+        {
+            if (Manager != null) return Manager;
+            for (int depth = 0; owner != null && depth < 16; depth++)
+            {
+                if (owner is PopupMenu p) return p.Manager;
+                if (owner is Bar b) return b.Manager;
+                if (owner is BarItem i) { if (i.Manager != null) return i.Manager; owner = i.Holder; } else break;
+            }
+            return null;
+        }
 
         internal virtual ToolStripItem Create(BarItemLink link, bool inMenu)
         {
