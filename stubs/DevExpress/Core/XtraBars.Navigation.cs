@@ -217,7 +217,12 @@ namespace DevExpress.XtraBars.Navigation
         {
             Items.Clear();
             foreach (var b in Buttons) { b.Pane = this; Items.Add(b.Create(false)); }
-            foreach (var c in Categories) if (!Buttons.Contains(c)) { c.Pane = this; Items.Add(c.Create(false)); }
+            // Categories that are not buttons open from the pane's main button, the default category.
+            var more = Categories.Where(c => !Buttons.Contains(c)).ToList();
+            if (more.Count == 0) return;
+            var main = new ToolStripDropDownButton(string.IsNullOrEmpty(DefaultCategory.Caption) ? "\u2261" : DefaultCategory.Caption) { AutoToolTip = false };
+            foreach (var c in more) { c.Pane = this; main.DropDownItems.Add(c.Create(true)); }
+            Items.Insert(0, main);
         }
     }
 
