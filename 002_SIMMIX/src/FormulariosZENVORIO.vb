@@ -76,3 +76,21 @@ Public Module Export
     End Sub
 
 End Module
+
+''' <summary>
+''' Los datos de la red y la segmentación activas: los lee el App_Informacion de 012, sobre el usuario de SIMMIX (012 guarda
+''' el suyo en su Declaraciones.UserInfo), de modo que RedName y SegmName quedan en el UserInfo de 002.
+''' </summary>
+Public Module App_Informacion
+
+    Public Sub ActualizarDatosRed()
+        ZENVORIO.Declaraciones.UserInfo = UserInfo
+        ZENVORIO.App_Informacion.ActualizarDatosRed()
+    End Sub
+
+    Public Sub ActualizarDatosSegmentación()
+        ZENVORIO.Declaraciones.UserInfo = UserInfo
+        ZENVORIO.App_Informacion.ActualizarDatosSegmentación()
+    End Sub
+
+End Module

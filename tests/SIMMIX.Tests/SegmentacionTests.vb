@@ -17,6 +17,8 @@ Public Class SegmentacionTests
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG (N, SEG, NOMBRE, IDUNICO, ID_SEG) VALUES (1, 'A', 'Compactos', @p0, @p1)", UserInfo.IdUnico, origen)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SUBSEG (SEG, SUBSEG, ID_SEG, IDUNICO, N, NOMBRE) VALUES ('A', 'A1', @p1, @p0, 1, 'Compactos 3p')", UserInfo.IdUnico, origen)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID (MERCADO, PRICARID, SEG, SUBSEG, ID_SEG, IDUNICO) VALUES ('TURISMOS', 'P1', 'A', 'A1', @p1, @p0)", UserInfo.IdUnico, origen)
+        ' A fresh default instance, so that its Load reads this user's working copy.
+        Global.SIMMIX.My.MyProject.Forms.frmSegmentacionNew = Nothing
         frm = Global.SIMMIX.My.MyProject.Forms.frmSegmentacionNew
         Dialogos.Durante(Sub() frm.Show())
     End Sub
@@ -85,6 +87,27 @@ Public Class SegmentacionTests
         Assert.Equal({"Compactos"}, Segmentos(existente))
         Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Seg_Id_Segmentaciones WHERE ID_SEG = @p0 AND PRICARID = 'P1'", existente).Rows.Count)
         Assert.Equal(existente, CInt(Datos.Sql.Tabla("SELECT ID_SEG FROM galvalia_2012.dbo.Segmentaciones_Mantenimiento WHERE ID_USER = @p0", UserInfo.IdUnico).Rows(0)(0)))
+    End Sub
+
+End Class
+
+''' <summary>The segmentation consulted (frmSegmentacion2): on closing, the active segmentation's name is read back for the user.</summary>
+Public Class ConsultaSegmentacionTests
+
+    <Fact>
+    Public Sub Cerrar_DejaEnElUsuarioElNombreDeSuSegmentacion()
+        UserInfo = Sesion.Nueva(Datos.Unico("V"), "Clave.2024")
+        Dim nombre As String = Datos.Unico("Activa")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones (NOMBRE, CREATE_USER, CREATE_DATE, EMPRESA, CARPETA, VISIBLE) VALUES (@p0, 'PRUEBAS', getdate(), 'PRUEBAS', 'Pruebas', 0)", nombre)
+        UserInfo.idSeg = Datos.Sql.Tabla("SELECT ID_SEG FROM galvalia_2012.dbo.Segmentaciones WHERE NOMBRE = @p0", nombre).Rows(0)(0).ToString()
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (ID_SEG, PRICARID, MERCADO, SEG, SUBSEG) VALUES (@p0, 'P1', 'TURISMOS', 'A', 'A1')", CInt(UserInfo.idSeg))
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrMercadosOnline (Mercado, IdUser, passuser, Product, BbDd, posmercado) VALUES ('TURISMOS', @p0, @p1, 'galvalia', 'galvalia_2012', '1')", UserInfo.IdUser, UserInfo.PassUser)
+        Dim frm As New frmSegmentacion2()
+        Dialogos.Durante(Sub() frm.Show())
+
+        Dialogos.Durante(Sub() frm.Close())
+
+        Assert.Equal(nombre, UserInfo.SegmName)
     End Sub
 
 End Class
