@@ -1,0 +1,17 @@
+''' <summary>The user state every test starts from: the plug-in start with 012's development object.</summary>
+Friend Module Inicio
+
+    Private iniciado As Boolean
+
+    Friend Sub Usuario()
+        If iniciado Then Return
+        Call New InicioDll().usaDll(New ObjetoDeInicioParaDesarrollo().getObjDesarrollo())
+        iniciado = True
+    End Sub
+
+    ''' <summary>The control of that name on a form, as the user reaches it.</summary>
+    Friend Function Control(Of T As Control)(f As Control, nombre As String) As T
+        Return CType(f.Controls.Find(nombre, True).Single(), T)
+    End Function
+
+End Module
