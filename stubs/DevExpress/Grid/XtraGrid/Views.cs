@@ -495,6 +495,8 @@ namespace DevExpress.XtraGrid.Views.Base
                     dc.DataPropertyName = HasField(c.FieldName) ? c.FieldName : "";
                     dc.ReadOnly = !OptionsBehavior.Editable || OptionsBehavior.ReadOnly || !c.OptionsColumn.AllowEdit || c.OptionsColumn.ReadOnly;
                     dc.Frozen = c.Fixed == FixedStyle.Left;
+                    // a fixed column keeps its width (Mono's table refuses Fill while a frozen column fills)
+                    if (dc.Frozen) dc.AutoSizeMode = DataGridViewAutoSizeColumnMode.None;
                     dc.SortMode = HeaderSorts ? DataGridViewColumnSortMode.Automatic : DataGridViewColumnSortMode.Programmatic;
                     var a = c.AppearanceCell.TextOptions.HAlignment;
                     if (a == HorzAlignment.Center) dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter;
