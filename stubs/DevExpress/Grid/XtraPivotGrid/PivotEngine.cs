@@ -341,6 +341,10 @@ namespace DevExpress.XtraPivotGrid
         {
             var f = c.DataField;
             object v = Summary(c.Row, c.Column, f);
+            var rows = Running(c.Row, RowRoot);
+            var cols = Running(c.Column, ColumnRoot);
+            if (v != null && (rows.Count > 1 || cols.Count > 1))
+                v = rows.SelectMany(r => cols.Select(k => Summary(r, k, f))).Where(x => x != null).Aggregate(0m, (a, x) => a + ToDecimal(x));
             if (f == null || f.SummaryDisplayType == PivotSummaryDisplayType.Default || v == null) return v;
             switch (f.SummaryDisplayType)
             {
@@ -361,6 +365,20 @@ namespace DevExpress.XtraPivotGrid
                     }
             }
             return v;
+        }
+
+        /// <summary>The headers a running total of this header adds up: itself and the values of its field shown before it,
+        /// within its group, or throughout the grid when OptionsData.AllowCrossGroupVariation is on.</summary>
+        List<Header> Running(Header h, Header root)
+        {
+            var f = h.LastField;
+            if (f == null || !f.RunningTotal || h.Parent == null) return new List<Header> { h };
+            var level = new List<Header>();
+            Action<Header> walk = null;
+            walk = x => { foreach (var k in x.Children) { if (k.Level == h.Level) level.Add(k); else walk(k); } };
+            walk(grid.OptionsData.AllowCrossGroupVariation ? root : h.Parent);
+            int i = level.FindIndex(x => x.Id == h.Id);
+            return i < 0 ? new List<Header> { h } : level.Take(i + 1).ToList();
         }
 
         static object Ratio(object v, object total)

@@ -139,9 +139,12 @@ namespace DevExpress.XtraPivotGrid
         public PivotGridFieldSortBySummaryInfo SortBySummaryInfo { get; } = new PivotGridFieldSortBySummaryInfo();
         int top;
         public int TopValueCount { get { return top; } set { top = value; Changed(); } }
-        public bool TopValueShowOthers { get; set; }
-        public PivotTotalsVisibility TotalsVisibility { get; set; }
-        public bool RunningTotal { get; set; }
+        bool others, running;
+        public bool TopValueShowOthers { get { return others; } set { others = value; Changed(); } }
+        PivotTotalsVisibility totalsVisibility;
+        public PivotTotalsVisibility TotalsVisibility { get { return totalsVisibility; } set { totalsVisibility = value; Changed(); } }
+        /// <summary>A row or column field's cells add up the cells of the values before them (see AllowCrossGroupVariation).</summary>
+        public bool RunningTotal { get { return running; } set { running = value; Changed(); } }
         UnboundColumnType unboundType;
         public UnboundColumnType UnboundType { get { return unboundType; } set { unboundType = value; Changed(); } }
         string expr;
