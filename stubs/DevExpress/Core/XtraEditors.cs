@@ -52,6 +52,9 @@ namespace DevExpress.XtraEditors
                 default: return ContentAlignment.MiddleCenter;
             }
         }
+        static readonly ToolTip tips = new ToolTip();
+        /// <summary>Shows a control's ToolTip, or else its SuperTip's text, when the mouse rests on it.</summary>
+        public static void Tip(Control c, string text, SuperToolTip super) { tips.SetToolTip(c, !string.IsNullOrEmpty(text) ? text : super?.ToString()); }
         public static bool Same(object a, object b)
         {
             if (a == null || a is DBNull) return b == null || b is DBNull;
@@ -140,8 +143,9 @@ namespace DevExpress.XtraEditors
         public LabelLineOrientation LineOrientation { get; set; }
         public LineLocation LineLocation { get; set; }
         public ImageAlignToText ImageAlignToText { get; set; }
-        public SuperToolTip SuperTip { get; set; }
-        public string ToolTip { get; set; }
+        public SuperToolTip SuperTip { get { return superTip; } set { superTip = value; Look.Tip(this, toolTip, superTip); } }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
     }
 
     public class SimpleButtonImageOptions
@@ -178,10 +182,11 @@ namespace DevExpress.XtraEditors
             set { imageLocation = value; ImageAlign = Look.Image(value); TextImageRelation = value == ImageLocation.MiddleLeft ? TextImageRelation.ImageBeforeText : value == ImageLocation.TopCenter ? TextImageRelation.ImageAboveText : TextImageRelation.Overlay; }
         }
         public bool AllowGlyphSkinning { get; set; }
-        public string ToolTip { get; set; }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
         public string ToolTipTitle { get; set; }
         public ToolTipIconType ToolTipIconType { get; set; }
-        public SuperToolTip SuperTip { get; set; }
+        public SuperToolTip SuperTip { get { return superTip; } set { superTip = value; Look.Tip(this, toolTip, superTip); } }
         public object PaintStyle { get; set; }
     }
 
@@ -299,8 +304,9 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public string ToolTip { get; set; }
-        public SuperToolTip SuperTip { get; set; }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
+        public SuperToolTip SuperTip { get { return superTip; } set { superTip = value; Look.Tip(this, toolTip, superTip); } }
         public bool AutoSizeInLayoutControl { get; set; }
         public new BorderStyles BorderStyle { get { return properties.BorderStyle; } set { properties.BorderStyle = value; } }
     }
@@ -360,8 +366,9 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public string ToolTip { get; set; }
-        public SuperToolTip SuperTip { get; set; }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
+        public SuperToolTip SuperTip { get { return superTip; } set { superTip = value; Look.Tip(this, toolTip, superTip); } }
     }
 
     /// <summary>Row shown by a lookup editor: its display text and the row it stands for.</summary>
@@ -444,8 +451,9 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public string ToolTip { get; set; }
-        public SuperToolTip SuperTip { get; set; }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
+        public SuperToolTip SuperTip { get { return superTip; } set { superTip = value; Look.Tip(this, toolTip, superTip); } }
     }
 
     public class ToggleSwitch : CheckBox
@@ -527,7 +535,8 @@ namespace DevExpress.XtraEditors
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
-        public string ToolTip { get; set; }
+        string toolTip; SuperToolTip superTip;
+        public string ToolTip { get { return toolTip; } set { toolTip = value; Look.Tip(this, toolTip, superTip); } }
         public bool AutoSizeInLayoutControl { get; set; }
     }
 
