@@ -201,7 +201,6 @@ Partial Public Class frmMapaSeleccion
     ''' </summary>
     Private Sub frmMapaSeleccion_FormClosed() Handles Me.Disposed
         _MapaManager.QuitarMapas(MapCtrl)
-        Me.Dispose()
     End Sub
 
     ''' <summary>
