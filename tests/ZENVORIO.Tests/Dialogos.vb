@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Answers the message boxes a screen shows while a test drives it (the user's OK), keeping their
+''' Answers the message boxes a screen shows while a test drives it (the user's OK or Yes), keeping their
 ''' texts: a Windows Forms timer on the test's thread, which the boxes' modal loops keep running.
 ''' </summary>
 Friend Class Dialogos
@@ -17,7 +17,9 @@ Friend Class Dialogos
     Private Sub reloj_Tick(sender As Object, e As EventArgs) Handles reloj.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
             Textos.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-            f.Close()
+            ' The first button is OK or Yes (Mono's box answers through its buttons' clicks).
+            Dim si As Button = f.Controls.OfType(Of Button)().OrderBy(Function(b) b.Left).FirstOrDefault()
+            If si IsNot Nothing Then si.PerformClick() Else f.Close()
         Next
     End Sub
 

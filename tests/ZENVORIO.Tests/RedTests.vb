@@ -8,21 +8,31 @@ Public Class RedTests
         tile.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tile, Nothing)
     End Sub
 
-    <Fact>
-    Public Sub InsertarZona_BajoElAreaManagerElegido_LaGuardaEnLaCopiaDeTrabajo()
+    ''' <summary>A network downloaded for maintenance, with one area manager, one region and one province.</summary>
+    Private Shared Function RedEnMantenimiento() As Integer
         Inicio.Usuario()
         Dim idArma As Integer = New Random().Next(100, 999)
-        Dim nombreZona As String = Datos.Unico("Zona")
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_Mantenimiento (ID_USER, NOMBRE_RED, NOMBRE_EMPRESA, FECHA_DESCARGA) VALUES (@p0, 'Red', @p1, GETDATE())", UserInfo.IdUnico, UserInfo.Red)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, 'AM de prueba')", UserInfo.Red, UserInfo.IdUnico, idArma)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, 'Región')", UserInfo.Red, UserInfo.IdUnico)
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrProvinciasOnline (idprov, provincia, IdUser, passUser, Bbdd, Product) VALUES ('8', 'Barcelona', @p0, @p1, @p2, @p3)", UserInfo.IdUser, UserInfo.PassUser, UserInfo.DataBase, UserInfo.Product)
+        Return idArma
+    End Function
+
+    Private Shared Sub ElegirAreaManager(f As SIMMIX_RED.frmRed5, idArma As Integer)
+        Dim am As Integer = f.Dev_lstMantAM.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = idArma & " | AM de prueba")
+        Assert.True(am >= 0)
+        f.Dev_lstMantAM.SetSelected(am, True)
+    End Sub
+
+    <Fact>
+    Public Sub InsertarZona_BajoElAreaManagerElegido_LaGuardaEnLaCopiaDeTrabajo()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
-            Dim am As Integer = f.Dev_lstMantAM.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = idArma & " | AM de prueba")
-            Assert.True(am >= 0)
-            f.Dev_lstMantAM.SetSelected(am, True)
+            ElegirAreaManager(f, idArma)
             Pulsar(f.zonasInsertar2)
             Assert.Equal(idArma.ToString(), f.txtMantZonaAM.Text)
             f.txtMantZonaN.Text = "7"
@@ -35,6 +45,33 @@ Public Class RedTests
         Assert.Equal(1, zona.Rows.Count)
         Assert.Equal(7, CInt(zona.Rows(0)("IDZONA")))
         Assert.Equal(UserInfo.Red, CStr(zona.Rows(0)("EMPRESA")))
+    End Sub
+
+    <Fact>
+    Public Sub BorrarZona_SuTerritorioPasaALaZona99()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 1, 8, 'Municipio', @p2, 1, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            ElegirAreaManager(f, idArma)
+            f.Dev_lstMantAM.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Dev_lstMantAM, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Dim zona As Integer = f.Dev_lstMantZonas.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith(" | " & nombreZona))
+            Assert.True(zona >= 0)
+            f.Dev_lstMantZonas.SetSelected(zona, True)
+            Pulsar(f.zonasBorrar2)
+            Assert.Contains(dialogos.Textos, Function(t) t.Contains("'99 - Sin Terr. Asignado'"))
+        End Using
+
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Zona_7 WHERE IDUNICO = @p0 AND NOMBRE = @p1", UserInfo.IdUnico, nombreZona).Rows.Count)
+        Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION FROM galvalia_2012.dbo.Red_7 WHERE IDUNICO = @p0 AND CPOST = @p1", UserInfo.IdUnico, cp)
+        Assert.Equal(1, territorio.Rows.Count)
+        Assert.Equal(99, CInt(territorio.Rows(0)("IDARMA")))
+        Assert.Equal(99, CInt(territorio.Rows(0)("IDZONA")))
+        Assert.Equal(999, CInt(territorio.Rows(0)("IDCONCESION")))
     End Sub
 
 End Class
