@@ -180,8 +180,11 @@ namespace DevExpress.XtraEditors.Repository
         {
             return DisplayFormat.GetDisplayText(editValue);
         }
-        public void BeginInit() { }
-        public void EndInit() { }
+        int initDepth;
+        /// <summary>Between the designer's BeginInit and EndInit: the editor raises no change events for the values it is given.</summary>
+        internal bool Loading { get { return initDepth > 0; } }
+        public void BeginInit() { initDepth++; }
+        public void EndInit() { if (initDepth > 0) initDepth--; }
         public void BeginUpdate() { }
         public void EndUpdate() { OnChanged(); }
     }

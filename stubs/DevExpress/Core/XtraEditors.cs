@@ -301,6 +301,7 @@ namespace DevExpress.XtraEditors
         }
         protected virtual void OnEditValueChanged()
         {
+            if (properties.Loading) return;
             EditValueChanged?.Invoke(this, EventArgs.Empty);
             properties.RaiseEditValueChanged(this);
         }
@@ -446,9 +447,11 @@ namespace DevExpress.XtraEditors
                 else Checked = value is bool b ? b : Convert.ToBoolean(value);
             }
         }
+        protected override void OnCheckedChanged(EventArgs e) { if (!Properties.Loading) base.OnCheckedChanged(e); }
         protected override void OnCheckStateChanged(EventArgs e)
         {
             base.OnCheckStateChanged(e);
+            if (Properties.Loading) return;
             EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); Properties.RaiseCheckStateChanged(this);
         }
         public event EventHandler EditValueChanged;
@@ -616,7 +619,7 @@ namespace DevExpress.XtraEditors
             DecimalPlaces = Properties.IsFloatValue ? 2 : 0;
         }
         public object EditValue { get { return Value; } set { Value = value == null || value is DBNull ? 0 : Math.Max(Minimum, Math.Min(Maximum, Convert.ToDecimal(value))); } }
-        protected override void OnValueChanged(EventArgs e) { base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); }
+        protected override void OnValueChanged(EventArgs e) { if (Properties.Loading) return; base.OnValueChanged(e); EditValueChanged?.Invoke(this, EventArgs.Empty); Properties.RaiseEditValueChanged(this); }
         public event EventHandler EditValueChanged;
         public object MenuManager { get; set; }
         public object StyleController { get; set; }
