@@ -29,7 +29,7 @@ End Class
 
 ''' <summary>
 ''' The message boxes and dialogs a screen shows while an action runs: each is read (a message box's caption and text, a
-''' dialog's form, which responder may fill in) and answered (respuesta, where the box offers it) or closed, as the user would.
+''' dialog's form, which responder fills in and closes) and answered (respuesta, where the box offers it) or closed, as the user would.
 ''' </summary>
 Friend Module Dialogos
 
@@ -47,8 +47,11 @@ Friend Module Dialogos
                             If respuesta <> DialogResult.None AndAlso boton IsNot Nothing Then boton.PerformClick()
                         Else
                             vistos.Add(f.GetType().Name)
-                            ' A dialog the test fills in, as the user would, before it closes.
-                            If responder IsNot Nothing Then responder(f)
+                            ' A dialog the test fills in and closes, as the user would.
+                            If responder IsNot Nothing Then
+                                responder(f)
+                                Continue For
+                            End If
                         End If
                         If Not f.IsDisposed Then f.Close()
                     End If

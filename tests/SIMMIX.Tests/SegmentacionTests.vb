@@ -111,3 +111,38 @@ Public Class ConsultaSegmentacionTests
     End Sub
 
 End Class
+
+''' <summary>Deleting segmentations (frmSegmentacionNew's Borrar opens frmSegBorrar): the ticked ones go, with their users.</summary>
+Public Class BorrarSegmentacionTests
+
+    <Fact>
+    Public Sub Borrar_LasSegmentacionesMarcadas_LasEliminaConSusUsuarios()
+        UserInfo = Sesion.Nueva(Datos.Unico("B"), "Clave.2024")
+        UserInfo.Segm = "PRUEBAS"
+        Dim nombre As String = Datos.Unico("Borrable")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones (NOMBRE, CREATE_USER, CREATE_DATE, EMPRESA, CARPETA, VISIBLE) VALUES (@p0, 'PRUEBAS', getdate(), 'PRUEBAS', 'Pruebas', 0)", nombre)
+        Dim id As Integer = CInt(Datos.Sql.Tabla("SELECT ID_SEG FROM galvalia_2012.dbo.Segmentaciones WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Segmentaciones_Usuarios (USED, ID_USER, ID_SEG) VALUES (0, @p0, @p1)", UserInfo.IdUnico, id)
+        Dim frm As frmSegmentacionNew = Global.SIMMIX.My.MyProject.Forms.frmSegmentacionNew
+        Dialogos.Durante(Sub() frm.Show())
+
+        Dim mensajes = Dialogos.Durante(Sub() Dialogos.Pulsar(frm.navBorrar),
+            Sub(f)
+                Dim borrar = CType(f, frmSegBorrar)
+                Dim filas = CType(borrar.grdRedes.DataSource, DataTable)
+                filas.Select("[Id. Seg.] = '" & id & "'")(0)("Check") = True
+                ' The click runs once the dialog is idle, so its confirmation box is answered like any other.
+                borrar.BeginInvoke(Sub()
+                                       Dialogos.Pulsar(borrar.BarBtnBorrar)
+                                       borrar.Close()
+                                   End Sub)
+            End Sub, DialogResult.Yes)
+
+        Assert.Contains("frmSegBorrar", mensajes)
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Segmentaciones WHERE ID_SEG = @p0", id).Rows.Count)
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Segmentaciones_Usuarios WHERE ID_SEG = @p0", id).Rows.Count)
+        frm.Hide()
+        frm.Dispose()
+    End Sub
+
+End Class
