@@ -16,18 +16,12 @@ Public Module FormulariosZENVORIO
     End Function
 
     ''' <summary>
-    ''' El visor de informes de 012 (frmInformesDev): mientras 012 no lo compila, se crea por su nombre si su ensamblado lo trae
-    ''' y se llama en tiempo de ejecución.
+    ''' El visor de informes de 012. Sus controles (XtraTab, ChartDev, BtnExcel...) son Friend en 012: se llega a ellos en
+    ''' tiempo de ejecución mientras 012 no los deja ver a SIMMIX.
     ''' </summary>
     Public ReadOnly Property frmInformesDev As Object
         Get
-            Dim frm As Form = Nothing
-            If Not instancias.TryGetValue(GetType(FormulariosZENVORIO), frm) OrElse frm.IsDisposed Then
-                Dim tipo As Type = GetType(ZENVORIO.frmProxy).Assembly.GetType("ZENVORIO.frmInformesDev", True)
-                frm = DirectCast(Activator.CreateInstance(tipo), Form)
-                instancias(GetType(FormulariosZENVORIO)) = frm
-            End If
-            Return frm
+            Return Instancia(Of ZENVORIO.frmInformesDev)()
         End Get
     End Property
 
@@ -54,26 +48,6 @@ Public Module FormulariosZENVORIO
             Return Instancia(Of ZENVORIO.frmMarcasFavoritas)()
         End Get
     End Property
-
-End Module
-
-''' <summary>
-''' El módulo Export de 012 que 002 llama (Export.PerformStep, Export.Espera, Export.ExportCube): el de SIMMIX_MAP lleva los
-''' dos primeros; ExportCube está en el Export raíz de 012, que se llama por su nombre mientras 012 no lo compila.
-''' </summary>
-Public Module Export
-
-    Public Sub PerformStep(ByVal MyText As String)
-        ZENVORIO.SIMMIX_MAP.Export.PerformStep(MyText)
-    End Sub
-
-    Public Sub Espera(ByVal Segundos As Single)
-        ZENVORIO.SIMMIX_MAP.Export.Espera(Segundos)
-    End Sub
-
-    Public Sub ExportCube(ByVal Grid As DevExpress.XtraPivotGrid.PivotGridControl, ByVal FileName As String)
-        GetType(ZENVORIO.frmProxy).Assembly.GetType("ZENVORIO.Export", True).GetMethod("ExportCube").Invoke(Nothing, New Object() {Grid, FileName})
-    End Sub
 
 End Module
 
