@@ -1,0 +1,44 @@
+''' <summary>The cube viewer (frmInformesDev): a cube saved to a file and opened back, and its xlsx export.</summary>
+Public Class CuboTests
+
+    <Fact>
+    Public Sub Guardar_YAbrir_DevuelveElMismoCubo()
+        Inicio.Usuario()
+        Dim a As String = Datos.Unico("A"), b As String = Datos.Unico("B")
+        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubo") & ".pelravelCube")
+        Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta, ruta), f As New frmInformesDev()
+            f.Show()
+            Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
+            Dim antes As Integer = f.XtraTab.TabPages.Count
+            Cubo.Pulsar(f, "BtnCubeGuardar_Click")
+            Assert.True(IO.File.Exists(ruta))
+
+            Cubo.Pulsar(f, "BtnCubeAbrir_Click")
+
+            Assert.Equal(antes + 1, f.XtraTab.TabPages.Count)
+            Dim abierto = CType(f.XtraTab.SelectedTabPage.Controls(0), DevExpress.XtraPivotGrid.PivotGridControl)
+            Assert.Equal(7, CInt(Cubo.Unidades(abierto, a)))
+            Assert.Equal(5, CInt(Cubo.Unidades(abierto, b)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportarXlsx_EscribeCadaFilaDelCubo()
+        Inicio.Usuario()
+        Dim a As String = Datos.Unico("A"), b As String = Datos.Unico("B")
+        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubo") & ".xlsx")
+        Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta), f As New frmInformesDev()
+            f.Show()
+            Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
+            Cubo.Pulsar(f, "BtnExportXlsx_ItemClick")
+        End Using
+
+        Using libro As New ClosedXML.Excel.XLWorkbook(ruta)
+            Dim celdas = libro.Worksheets.First().CellsUsed().ToList()
+            Dim fila = Function(v As String) celdas.Single(Function(c) c.GetString() = v).Address.RowNumber
+            Assert.Equal("7", celdas.Single(Function(c) c.Address.RowNumber = fila(a) AndAlso c.GetString() <> a).GetString())
+            Assert.Equal("5", celdas.Single(Function(c) c.Address.RowNumber = fila(b) AndAlso c.GetString() <> b).GetString())
+        End Using
+    End Sub
+
+End Class
