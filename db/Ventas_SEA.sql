@@ -21,7 +21,11 @@ CREATE TABLE dbo.[Asignacion_Ventas] (
     [CONCES_TERRIT] nvarchar(255) NULL,
     [ID_ZONA_VENTA] nvarchar(50) NULL,
     [ID_CONCES_VENTA_COMP] nvarchar(50) NULL,
-    [CONCES_VENTA] nvarchar(255) NULL
+    [CONCES_VENTA] nvarchar(255) NULL,
+    -- the invasions' sales cubes (012 PopulateRecordsetVentas: Pump In / Pump Out) read these too
+    [region_territ] nvarchar(255) NULL, [conc_territ] nvarchar(255) NULL, [pricarid] nvarchar(255) NULL, [bastidor] nvarchar(50) NULL,
+    [region_venta] nvarchar(255) NULL, [zona_venta] nvarchar(255) NULL, [conc_venta] nvarchar(255) NULL, [propio] int NULL,
+    [id_prov_venta] int NULL, [prov_venta] nvarchar(255) NULL, [nmuni_venta] nvarchar(255) NULL, [mmesa] int NULL
 );
 
 -- the network simulation's working tables (012 frmSeleccionRedSimulacion), by user

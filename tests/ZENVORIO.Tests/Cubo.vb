@@ -69,6 +69,12 @@ Friend Module Cubo
         Return p.GetCellValue(New Object() {}, New Object() {vendedor}, dato)
     End Function
 
+    ''' <summary>The form's default instance (My.Forms), the one the program opens and its other forms read.</summary>
+    Friend Function Predeterminado(Of T As Form)() As T
+        Dim formularios As Object = GetType(frmInvasiones).Assembly.GetType("ZENVORIO.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Nothing)
+        Return CType(formularios.GetType().GetProperty(GetType(T).Name).GetValue(formularios), T)
+    End Function
+
     ''' <summary>Runs a private handler of the viewer, as its menu item does.</summary>
     Friend Sub Pulsar(f As frmInformesDev, manejador As String)
         GetType(frmInformesDev).GetMethod(manejador, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(f, {Nothing, Nothing})

@@ -1,0 +1,61 @@
+''' <summary>Invasions (frmInvasiones): the Pump In cube, generated from the sales and shown in frmInformesDev's pivot.</summary>
+Public Class InvasionesTests
+
+    <Fact>
+    Public Sub PumpIn_SumaLasVentasDeCadaVendedorEnElTerritorioDentroYFuera()
+        Inicio.Usuario()
+        Dim zona As String = Datos.Unico("Z"), terr As String = Datos.Unico("T"), otro As String = Datos.Unico("O")
+        Dim coche As String = Datos.Unico("P")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
+        ' The sales' province among the user's provinces (once: the cube joins them), which it filters on when they are listed.
+        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        End If
+        Dim venta = Sub(dia As Integer, vende As String, propio As Integer, unidades As Integer)
+                        Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, CP_VENTA, canal, region_territ, ZONA_TERRIT, conc_territ, pricarid, bastidor, " &
+                                      "region_venta, zona_venta, conc_venta, propio, id_prov_venta, prov_venta, nmuni_venta) " &
+                                      "VALUES (@p0, @p0, @p1, 0, 8001, 'Canal', 'R', @p2, @p3, @p4, @p5, 'R', @p2, @p6, @p7, 8, 'Barcelona', 'Muni')",
+                                      New Date(2011, 3, dia), unidades, zona, "1|" & terr, coche, Datos.Unico("B"), "2|" & vende, propio)
+                    End Sub
+        venta(3, terr, 1, 4)      ' the territory's own dealer sells inside it
+        venta(5, otro, 0, 2)      ' another dealer sells in it, twice
+        venta(9, otro, 0, 3)
+        Dim idRed As String = UserInfo.idRed
+        UserInfo.idRed = "0"      ' a user without a network: the selection screen names none
+        ' The program's culture (frmPassCoberturas sets it on the thread of its screens): its dates are read day first.
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+
+        Try
+            Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
+                f.Show()
+                ' The user's clicks on 2011 and March in each of the four time lists (a year's click refills its months).
+                For Each lista In {"Dev_LstAñoDesde", "Dev_LstMesDesde", "Dev_LstAñoHasta", "Dev_LstMesHasta"}
+                    Dim l = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, lista)
+                    For i As Integer = 0 To l.ItemCount - 1
+                        l.SetSelected(i, CStr(l.GetItem(i)) = "2011" OrElse CStr(l.GetItem(i)) = "Marzo")
+                    Next
+                    GetType(frmInvasiones).GetMethod(lista & "_MouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {l, Nothing})
+                Next
+                ' The user's click on the Pump In tile.
+                Dim pumpIn As Object = GetType(frmInvasiones).GetProperty("GenerarPumpIn", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f)
+                GetType(DevExpress.XtraBars.Navigation.NavElement).GetMethod("RaiseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pumpIn, Nothing)
+            End Using
+
+            Dim visor As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) TypeOf x Is frmInformesDev)
+            Dim cubo = GenerarCubosDev.Pgrid
+            Assert.Same(visor, cubo.FindForm())
+            Dim mmes = cubo.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().Single(Function(c) c.Caption = "Vtas.")
+            Assert.Equal(4L, CLng(cubo.GetCellValue({"Dentro"}, {zona, terr, terr}, mmes)))
+            Assert.Equal(5L, CLng(cubo.GetCellValue({"Fuera"}, {zona, terr, otro}, mmes)))
+            Assert.Null(cubo.GetCellValue({"Dentro"}, {zona, terr, otro}, mmes))
+            Assert.Equal(9L, CLng(cubo.GetCellValue({}, {zona, terr}, mmes)))
+            visor.Close()
+        Finally
+            UserInfo.idRed = idRed
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
+End Class
