@@ -4,7 +4,7 @@ Public Class InvasionesTests
     <Fact>
     Public Sub PumpIn_SumaLasVentasDeCadaVendedorEnElTerritorioDentroYFuera()
         Inicio.Usuario()
-        Dim zona As String = Datos.Unico("Z"), terr As String = Datos.Unico("T"), otro As String = Datos.Unico("O")
+        Dim zona As String = Datos.Unico("Z"), terr As String = Datos.Unico("T"), otro As String = Datos.Unico("O"), antiguo As String = Datos.Unico("A")
         Dim coche As String = Datos.Unico("P")
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
@@ -12,15 +12,16 @@ Public Class InvasionesTests
         If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
             Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
         End If
-        Dim venta = Sub(dia As Integer, vende As String, propio As Integer, unidades As Integer)
+        Dim venta = Sub(dia As Integer, vende As String, propio As Integer, unidades As Integer, añoAnterior As Integer)
                         Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, CP_VENTA, canal, region_territ, ZONA_TERRIT, conc_territ, pricarid, bastidor, " &
                                       "region_venta, zona_venta, conc_venta, propio, id_prov_venta, prov_venta, nmuni_venta) " &
-                                      "VALUES (@p0, @p0, @p1, 0, 8001, 'Canal', 'R', @p2, @p3, @p4, @p5, 'R', @p2, @p6, @p7, 8, 'Barcelona', 'Muni')",
-                                      New Date(2011, 3, dia), unidades, zona, "1|" & terr, coche, Datos.Unico("B"), "2|" & vende, propio)
+                                      "VALUES (@p0, @p0, @p1, @p8, 8001, 'Canal', 'R', @p2, @p3, @p4, @p5, 'R', @p2, @p6, @p7, 8, 'Barcelona', 'Muni')",
+                                      New Date(2011, 3, dia), unidades, zona, "1|" & terr, coche, Datos.Unico("B"), "2|" & vende, propio, añoAnterior)
                     End Sub
-        venta(3, terr, 1, 4)      ' the territory's own dealer sells inside it
-        venta(5, otro, 0, 2)      ' another dealer sells in it, twice
-        venta(9, otro, 0, 3)
+        venta(3, terr, 1, 4, 0)      ' the territory's own dealer sells inside it
+        venta(5, otro, 0, 2, 0)      ' another dealer sells in it, twice
+        venta(9, otro, 0, 3, 0)
+        venta(9, antiguo, 0, 0, 6)   ' a dealer with last year's sales only: the cube keeps the positive months alone
         Dim idRed As String = UserInfo.idRed
         UserInfo.idRed = "0"      ' a user without a network: the selection screen names none
         ' The program's culture (frmPassCoberturas sets it on the thread of its screens): its dates are read day first.
@@ -50,6 +51,7 @@ Public Class InvasionesTests
             Assert.Equal(4L, CLng(cubo.GetCellValue({"Dentro"}, {zona, terr, terr}, mmes)))
             Assert.Equal(5L, CLng(cubo.GetCellValue({"Fuera"}, {zona, terr, otro}, mmes)))
             Assert.Null(cubo.GetCellValue({"Dentro"}, {zona, terr, otro}, mmes))
+            Assert.Null(cubo.GetCellValue({}, {zona, terr, antiguo}, mmes))
             Assert.Equal(9L, CLng(cubo.GetCellValue({}, {zona, terr}, mmes)))
             visor.Close()
         Finally
