@@ -31,17 +31,7 @@ Public Class InvasionesTests
         Try
             Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
                 f.Show()
-                ' The user's clicks on 2011 and March in each of the four time lists (a year's click refills its months).
-                For Each lista In {"Dev_LstAñoDesde", "Dev_LstMesDesde", "Dev_LstAñoHasta", "Dev_LstMesHasta"}
-                    Dim l = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, lista)
-                    For i As Integer = 0 To l.ItemCount - 1
-                        l.SetSelected(i, CStr(l.GetItem(i)) = "2011" OrElse CStr(l.GetItem(i)) = "Marzo")
-                    Next
-                    GetType(frmInvasiones).GetMethod(lista & "_MouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {l, Nothing})
-                Next
-                ' The user's click on the Pump In tile.
-                Dim pumpIn As Object = GetType(frmInvasiones).GetProperty("GenerarPumpIn", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f)
-                GetType(DevExpress.XtraBars.Navigation.NavElement).GetMethod("RaiseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pumpIn, Nothing)
+                PumpIn(f, "2011", "Marzo", "2011", "Marzo")
             End Using
 
             Dim visor As Form = Application.OpenForms.Cast(Of Form)().Single(Function(x) TypeOf x Is frmInformesDev)
@@ -58,6 +48,54 @@ Public Class InvasionesTests
             UserInfo.idRed = idRed
             Threading.Thread.CurrentThread.CurrentCulture = cultura
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub PumpIn_SinCubo_SiLasFechasSeCruzanOLasFilasPasanDelMaximo()
+        Inicio.Usuario()
+        Dim coche As String = Datos.Unico("P")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
+        For dia As Integer = 1 To 2
+            Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, conc_territ, pricarid, conc_venta, propio, id_prov_venta) VALUES (@p0, @p0, 1, 0, '1|T', @p1, '2|V', 1, 8)", New Date(2012, 4, dia), coche)
+        Next
+        Dim idRed As String = UserInfo.idRed, maximo As Integer = UserInfo.MaxReg
+        UserInfo.idRed = "0"
+        UserInfo.MaxReg = 1
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+
+        Try
+            Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
+                f.Show()
+                PumpIn(f, "2012", "Mayo", "2012", "Abril")
+                Assert.Contains("Compruebe que la fecha final es mayor o igual que la fecha inicial", dialogos.Textos)
+                PumpIn(f, "2012", "Abril", "2012", "Abril")
+                Assert.Contains(dialogos.Textos, Function(t) t.StartsWith("La consulta realizada tiene ") AndAlso t.EndsWith(" registros y el número máximo son 1."))
+            End Using
+        Finally
+            ' Past the maximum the viewer still opens (InformePumpIn stops only on 0 rows), with the cube generated before.
+            For Each visor As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x Is frmInformesDev).ToList()
+                visor.Close()
+            Next
+            UserInfo.idRed = idRed
+            UserInfo.MaxReg = maximo
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
+    ''' <summary>The user's clicks on a year and a month in each of the four time lists (a year's click refills its months), then on the Pump In tile.</summary>
+    Private Shared Sub PumpIn(f As frmInvasiones, añoDesde As String, mesDesde As String, añoHasta As String, mesHasta As String)
+        For Each lista In {New With {.n = "Dev_LstAñoDesde", .v = añoDesde}, New With {.n = "Dev_LstMesDesde", .v = mesDesde},
+                           New With {.n = "Dev_LstAñoHasta", .v = añoHasta}, New With {.n = "Dev_LstMesHasta", .v = mesHasta}}
+            Dim l = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, lista.n)
+            For i As Integer = 0 To l.ItemCount - 1
+                l.SetSelected(i, CStr(l.GetItem(i)) = lista.v)
+            Next
+            GetType(frmInvasiones).GetMethod(lista.n & "_MouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {l, Nothing})
+        Next
+        Dim pumpIn As Object = GetType(frmInvasiones).GetProperty("GenerarPumpIn", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f)
+        GetType(DevExpress.XtraBars.Navigation.NavElement).GetMethod("RaiseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pumpIn, Nothing)
     End Sub
 
 End Class
