@@ -51,7 +51,7 @@ Public Class InvasionesTests
     End Sub
 
     <Fact>
-    Public Sub PumpIn_SinCubo_SiLasFechasSeCruzanOLasFilasPasanDelMaximo()
+    Public Sub PumpIn_Avisa_SiLasFechasSeCruzanOLasFilasPasanDelMaximo()
         Inicio.Usuario()
         Dim coche As String = Datos.Unico("P")
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
