@@ -8,10 +8,7 @@ Public Class InvasionesTests
         Dim coche As String = Datos.Unico("P")
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
-        ' The sales' province among the user's provinces (once: the cube joins them), which it filters on when they are listed.
-        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
-        End If
+        Provincia()
         Dim venta = Sub(dia As Integer, vende As String, propio As Integer, unidades As Integer, añoAnterior As Integer)
                         Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, CP_VENTA, canal, region_territ, ZONA_TERRIT, conc_territ, pricarid, bastidor, " &
                                       "region_venta, zona_venta, conc_venta, propio, id_prov_venta, prov_venta, nmuni_venta) " &
@@ -56,6 +53,7 @@ Public Class InvasionesTests
         Dim coche As String = Datos.Unico("P")
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
+        Provincia()
         For dia As Integer = 1 To 2
             Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, conc_territ, pricarid, conc_venta, propio, id_prov_venta) VALUES (@p0, @p0, 1, 0, '1|T', @p1, '2|V', 1, 8)", New Date(2012, 4, dia), coche)
         Next
@@ -96,6 +94,13 @@ Public Class InvasionesTests
         Next
         Dim pumpIn As Object = GetType(frmInvasiones).GetProperty("GenerarPumpIn", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f)
         GetType(DevExpress.XtraBars.Navigation.NavElement).GetMethod("RaiseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(pumpIn, Nothing)
+    End Sub
+
+    ''' <summary>The sales' province (8) among the user's provinces, which the cube filters on when they are listed; once, as the cube joins them.</summary>
+    Private Shared Sub Provincia()
+        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        End If
     End Sub
 
 End Class
