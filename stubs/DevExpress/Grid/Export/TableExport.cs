@@ -19,6 +19,12 @@ namespace DevExpress.Export
 
         public static void Xlsx(DataTable table, string path, string title = null)
         {
+            // ClosedXML saves under xlsx names only: an .xls file gets the same workbook through a stream.
+            if (string.Equals(Path.GetExtension(path), ".xls", StringComparison.OrdinalIgnoreCase))
+            {
+                using (var fs = File.Create(path)) Xlsx(table, fs, title);
+                return;
+            }
             using (var wb = new XLWorkbook())
             {
                 Fill(wb.Worksheets.Add(SheetName(table.TableName)), table, title);
