@@ -1,51 +1,36 @@
 ''' <summary>
 ''' Los formularios de 012 (ZENVORIO) que 002 nombra por su instancia predeterminada (frmProxy.Show(), frmGridPoblacion.sqlPob...):
-''' My.Forms solo las da para los formularios del propio proyecto. Como él, cada una se crea al usarla y otra vez tras cerrarla.
+''' My.Forms solo las da para los formularios del propio proyecto, así que se toman las de 012, las mismas que usa su propio código.
 ''' </summary>
 Public Module FormulariosZENVORIO
 
-    Private ReadOnly instancias As New Dictionary(Of Type, Form)
-
-    Private Function Instancia(Of T As {Form, New})() As T
-        Dim frm As Form = Nothing
-        If Not instancias.TryGetValue(GetType(T), frm) OrElse frm.IsDisposed Then
-            frm = New T
-            instancias(GetType(T)) = frm
-        End If
-        Return DirectCast(frm, T)
-    End Function
-
-    ''' <summary>
-    ''' El visor de informes de 012. Sus controles (XtraTab, ChartDev, BtnExcel...) son Friend en 012: se llega a ellos en
-    ''' tiempo de ejecución mientras 012 no los deja ver a SIMMIX.
-    ''' </summary>
-    Public ReadOnly Property frmInformesDev As Object
+    Public ReadOnly Property frmInformesDev As ZENVORIO.frmInformesDev
         Get
-            Return Instancia(Of ZENVORIO.frmInformesDev)()
+            Return ZENVORIO.My.MyProject.Forms.frmInformesDev
         End Get
     End Property
 
     Public ReadOnly Property frmProxy As ZENVORIO.frmProxy
         Get
-            Return Instancia(Of ZENVORIO.frmProxy)()
+            Return ZENVORIO.My.MyProject.Forms.frmProxy
         End Get
     End Property
 
     Public ReadOnly Property frmGridPoblacion As ZENVORIO.frmGridPoblacion
         Get
-            Return Instancia(Of ZENVORIO.frmGridPoblacion)()
+            Return ZENVORIO.My.MyProject.Forms.frmGridPoblacion
         End Get
     End Property
 
     Public ReadOnly Property frmGridResumenConcesiones As ZENVORIO.frmGridResumenConcesiones
         Get
-            Return Instancia(Of ZENVORIO.frmGridResumenConcesiones)()
+            Return ZENVORIO.My.MyProject.Forms.frmGridResumenConcesiones
         End Get
     End Property
 
     Public ReadOnly Property frmMarcasFavoritas As ZENVORIO.frmMarcasFavoritas
         Get
-            Return Instancia(Of ZENVORIO.frmMarcasFavoritas)()
+            Return ZENVORIO.My.MyProject.Forms.frmMarcasFavoritas
         End Get
     End Property
 

@@ -29,6 +29,10 @@ Partial Public Class frmInformesDev
     Private JustChk As Boolean
     Private ArchivoTab() As String
     ''' <summary>
+    ''' Format of the registrations measures (with or without decimals), as SIMMIX's Top N / totals screen sets it.
+    ''' </summary>
+    Public formatMedidaMat As String
+    ''' <summary>
     ''' Campos de porcentaje existentes en el pivot
     ''' </summary>
     Private FlPorcentaje As New List(Of PivotGridField)
