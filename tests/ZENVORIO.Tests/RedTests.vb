@@ -74,4 +74,44 @@ Public Class RedTests
         Assert.Equal(999, CInt(territorio.Rows(0)("IDCONCESION")))
     End Sub
 
+    <Fact>
+    Public Sub PublicarRed_CrearNueva_GuardaLaCopiaDeTrabajoComoRed()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreRed As String = Datos.Unico("Red")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE, CARPETA, VISIBLE) VALUES (@p0, @p1, 'Carpeta', 1)", UserInfo.Red, Datos.Unico("Otra"))
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrTipoSubempresas (tipo, PRODUCT, Empresa) VALUES ('VN', @p0, @p1), ('VO', @p0, @p1)", UserInfo.Product, UserInfo.Red)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 1, 8, 'Municipio', @p2, 1, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
+
+        ' The dialog frmGuardarRed, answered as the user does: a name, a new folder, the first network type.
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim g = Application.OpenForms.OfType(Of SIMMIX_RED.frmGuardarRed)().FirstOrDefault()
+                                       If g Is Nothing OrElse Not g.Visible OrElse g.lstSubEmpresa.ItemCount = 0 Then Return
+                                       respuesta.Stop()
+                                       g.txtNombreRed.Text = nombreRed
+                                       g.chkCarpetaNueva.Checked = True
+                                       g.txtCarpeta.Text = "Carpeta"
+                                       g.lstSubEmpresa.SetSelected(0, True)
+                                       g.btnAceptar.PerformClick()
+                                   End Sub
+        ' frmGuardarRed hands its answers to the program's own frmRed5 (the default instance), as the menu tile opens it.
+        Dim f As SIMMIX_RED.frmRed5 = ZENVORIO.My.MyProject.Forms.frmRed5
+        Using dialogos As New Dialogos()
+            f.Show()
+            respuesta.Start()
+            Pulsar(f.navPublicar)
+            Menus.Pulsar("Crear nueva")
+            respuesta.Dispose()
+            f.Close()
+        End Using
+
+        Dim red = Datos.Sql.Tabla("SELECT ID_RED, CARPETA, SUBEMPRESA FROM galvalia_2012.dbo.Redes_7 WHERE EMPRESA = @p0 AND NOMBRE = @p1", UserInfo.Red, nombreRed)
+        Assert.Equal(1, red.Rows.Count)
+        Assert.Equal("Carpeta", CStr(red.Rows(0)("CARPETA")))
+        Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA FROM galvalia_2012.dbo.Red_Redes_7 WHERE ID_RED = @p0 AND CPOST = @p1", red.Rows(0)("ID_RED"), cp)
+        Assert.Equal(1, territorio.Rows.Count)
+        Assert.Equal(idArma, CInt(territorio.Rows(0)("IDARMA")))
+    End Sub
+
 End Class
