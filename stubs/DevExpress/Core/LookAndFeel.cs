@@ -37,7 +37,15 @@ namespace DevExpress.Skins
     public class SkinManager
     {
         public static SkinManager Default { get; } = new SkinManager();
-        public SkinContainerCollection Skins { get; } = new SkinContainerCollection();
+        /// <summary>The skins registered: those the program names (its options screen's themes and its designers').</summary>
+        public SkinContainerCollection Skins { get; } = new SkinContainerCollection
+        {
+            new Skin { SkinName = "DevExpress Style" }, new Skin { SkinName = "DevExpress Dark Style" },
+            new Skin { SkinName = "Office 2010 Light Gray" }, new Skin { SkinName = "Office 2013" },
+            new Skin { SkinName = "Visual Studio 2013 Blue" }, new Skin { SkinName = "Visual Studio 2013 Dark" },
+            new Skin { SkinName = "Foggy" }, new Skin { SkinName = "Sharp Plus" }, new Skin { SkinName = "Whiteprint" },
+            new Skin { SkinName = "Metropolis" }, new Skin { SkinName = "Blueprint" }, new Skin { SkinName = "Seven Classic" }
+        };
         public static void EnableFormSkins() { }
     }
 }
