@@ -696,6 +696,17 @@ namespace DevExpress.XtraEditors
         public int ItemCount { get { return Items.Count; } }
         public object GetItem(int index) { return Items[index]; }
         public void UnSelectAll() { ClearSelected(); }
+        bool deselecting;
+        /// <summary>Leaves nothing selected: a bound list's current row, moved by the deselecting, is not selected again.</summary>
+        public new void ClearSelected() { deselecting = true; try { base.ClearSelected(); } finally { deselecting = false; } }
+        protected override bool AllowSelection { get { return !deselecting && base.AllowSelection; } }
+        /// <summary>An index outside the list is ignored; deselecting an item selects no other.</summary>
+        public new void SetSelected(int index, bool value)
+        {
+            if (index < 0 || index >= Items.Count) return;
+            deselecting = !value;
+            try { base.SetSelected(index, value); } finally { deselecting = false; }
+        }
         public SortOrder SortOrder { get { return Sorted ? SortOrder.Ascending : SortOrder.None; } set { Sorted = value != SortOrder.None; } }
         public HotTrackSelectMode HotTrackSelectMode { get; set; }
         public object StyleController { get; set; }
@@ -752,7 +763,16 @@ namespace DevExpress.XtraEditors
         internal ObjectCollection BaseItems { get { return base.Items; } }
         public new CheckedListBoxItemCollection Items { get; private set; }
         public void ForceInitialize() { CreateControl(); }
-        internal void SyncCheck(CheckedListBoxItem item) { int i = base.Items.IndexOf(item); if (i >= 0 && GetItemCheckState(i) != item.CheckState) SetItemCheckState(i, item.CheckState); }
+        /// <summary>The box shows a state outside CheckState as unchecked; the item keeps the value it was given.</summary>
+        internal void SyncCheck(CheckedListBoxItem item)
+        {
+            int i = base.Items.IndexOf(item);
+            var given = item.CheckState;
+            var state = Enum.IsDefined(typeof(CheckState), given) ? given : CheckState.Unchecked;
+            if (i < 0 || GetItemCheckState(i) == state) return;
+            SetItemCheckState(i, state);
+            item.SetState(given);
+        }
         public AppearanceObject Appearance { get; } = new AppearanceObject();
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public int ItemCount { get { return base.Items.Count; } }
