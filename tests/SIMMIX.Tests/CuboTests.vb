@@ -1,0 +1,72 @@
+Imports DevExpress.XtraPivotGrid
+
+''' <summary>
+''' A report cube of frmSeleccion_new: the user's dimensions and measures (usrGrpdimsmedsOnline), Marca in rows and
+''' Matricul. as the measure, one period, then the generate button; frmInformesDev shows the pivot of the rows read.
+''' </summary>
+Public Class CuboTests
+
+    <Fact>
+    Public Sub Generar_MarcaPorMatriculaciones_MuestraLasSumasDelPeriodo()
+        Dim usuario As String = Datos.Unico("K")
+        UserInfo = Sesion.Nueva(usuario, "Clave.2024")
+        ' The data period, theme and date of the latest data, as the login leaves them for a daily contract.
+        With UserInfo
+            .AñoDesde = 2003 : .MesDesde = 1 : .AñoHasta = 2003 : .MesHasta = 6 : .MaxReg = 100000 : .Tema = "DevExpress Style"
+        End With
+        With dateUser
+            .DateDataUser = "2003-06-30" : .DateDataUserFormat = New Date(2003, 6, 30) : .DateDataUserFormat2 = "20030630" : .DescriptionDateDataUser = "2003-06-30"
+        End With
+        ' One group of dimensions holding Marca and one of measures holding Matricul. (panels 0 and 5 of InicioCubo).
+        For Each d In {({"0", "Marca", "1"}), ({"5", "Matricul.", "101"})}
+            Dim id As String = Datos.Unico("I"), grupo As String = Datos.Unico("G")
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.gruposdims (Grupo, DoM, IdGrp) VALUES (@p0, @p1, @p0)", grupo, d(0))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.dimsmeds (dom, iddimmed, DimMed, producto, VERSION) VALUES (@p0, @p1, @p2, 'galvalia', '')", CInt(d(0)), id, d(1))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrGrpdimsmedsOnline (dom, iddimmed, IdGrp, product, iduser, passuser, bbdd, posgrp, grpexpand, itemdom, itemindex, itemiconindex, itemttag, itemposgrp) VALUES (@p0, @p1, @p2, 'galvalia', @p3, 'Clave.2024', 'galvalia_2012', '1', '1', @p4, @p5, 0, '', 1)", d(0), id, grupo, usuario, CInt(d(0)), CInt(d(2)))
+        Next
+        ' Two versions of two brands in the user's segmentation (idSeg 1), registered in and before the period.
+        Dim marcaA As String = Datos.Unico("MA"), marcaB As String = Datos.Unico("MB")
+        Dim versionA As String = Datos.Unico("V"), versionB As String = Datos.Unico("V")
+        For Each v In {({versionA, marcaA}), ({versionB, marcaB})}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", v(0), v(1))
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", v(0))
+        Next
+        For Each fila In {({versionA, "2003-01-15", 3.0}), ({versionA, "2003-02-15", 4.0}), ({versionB, "2003-03-15", 5.0}), ({versionA, "2002-12-15", 100.0})}
+            ' The whole monthly series (matrix_sm) and its last year (matrix_asm): the builder reads one or the other by the period.
+            For Each tabla In {"matrix_sm", "matrix_asm"}
+                Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, idprov, nmuni, cpost) VALUES (@p0, @p1, @p2, 28, 'MADRID', 28001)", fila(0), CDate(fila(1)), fila(2))
+            Next
+        Next
+        Funciones.cargarFechaFinAñoMovil()
+
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
+                    frm.IC.MoverMedida("Matricul.")
+                    frm.Dev_LstAñoDesde.SelectedItem = 2003
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    frm.Dev_LstMesDesde.SelectedIndex = 0
+                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Dialogos.Pulsar(frm.barBtnGenerarDev)
+                End Sub)
+
+            Dim pivot As PivotGridControl = GenerarCubosDev.Pgrid
+            Assert.True(frmInformesDev Is pivot.FindForm(), String.Join(" | ", mensajes))
+            Dim dato = pivot.Fields.Cast(Of PivotGridField)().Single(Function(c) c.Area = PivotArea.DataArea)
+            ' January to March: the December row stays out.
+            Assert.Equal(7.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {marcaA}, dato)))
+            Assert.Equal(5.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {marcaB}, dato)))
+            Assert.Equal(12.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {}, dato)))
+        Finally
+            frm.Dispose()
+            frmInformesDev.Hide()
+            For Each tabla In {"matrix_sm", "matrix_asm"}
+                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID IN (@p0, @p1)", versionA, versionB)
+            Next
+        End Try
+    End Sub
+
+End Class
