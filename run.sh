@@ -24,7 +24,19 @@ case "${1:-}" in
   test)
     services || exit 1
     dotnet build SIMMIX.sln -v q || exit 1
-    dotnet test SIMMIX.sln --no-build -m:1 ;;
+    estado=0
+    for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
+      dotnet test "$proyecto" --no-build > /tmp/prueba.log 2>&1; rc=$?
+      # Under Mono a test host can end abruptly while a screen's background work runs (012 ends the program from its
+      # unhandled-exception handler): a project whose host crashed, and only that, is run once more.
+      if [ $rc -ne 0 ] && grep -q "Test host process crashed" /tmp/prueba.log; then
+        echo "The test host of $proyecto crashed: running it once more"
+        dotnet test "$proyecto" --no-build > /tmp/prueba.log 2>&1; rc=$?
+      fi
+      cat /tmp/prueba.log
+      [ $rc -eq 0 ] || estado=1
+    done
+    exit $estado ;;
   services) services ;;
   start)
     shift
