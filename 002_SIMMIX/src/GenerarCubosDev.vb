@@ -5,7 +5,15 @@ Partial Public Module GenerarCubosDev
     ''' Single grid shared by the whole module. SetStyleIDAE and SetStyle add their conditions to
     ''' this grid, while SetStylePorc adds to the grid it is given.
     ''' </summary>
-    Public Pgrid As New DevExpress.XtraPivotGrid.PivotGridControl
+    ''' It is the grid of 012's GenerarCubosDev, the one that 012's frmInformesDev shows and works on.
+    Public Property Pgrid As DevExpress.XtraPivotGrid.PivotGridControl
+        Get
+            Return ZENVORIO.GenerarCubosDev.Pgrid
+        End Get
+        Set(value As DevExpress.XtraPivotGrid.PivotGridControl)
+            ZENVORIO.GenerarCubosDev.Pgrid = value
+        End Set
+    End Property
 #Region "FORMAT CONDITION"
 #Region "FC_IDAE"
     ''' <summary>

@@ -390,7 +390,7 @@ NadaMas:
                     FiltrosConsulta2.Add(dateUser.DateDataUser)
                 End If
 
-                frmInformesDev.cargarInformationInCube()
+                frmInformesDev.cargarInformationInCube(Me)
 
                 With UserInfo
                     .LastQuery = Now()

@@ -57,7 +57,10 @@ Partial Public Class frmInformesDev
     End Function
 
     'INFORMATION_CUBE
-    Public Sub cargarInformationInCube()
+    Public Sub cargarInformationInCube(Optional seleccion As Form = Nothing)
+        ' The period is read from the form that built the cube: frmInvasiones here, or the form that 002 hands in
+        ' (its frmSeleccion_new holds lists of the same names).
+        Dim lista = Function(nombre As String) CType(If(seleccion, frmInvasiones).Controls.Find(nombre, True)(0), DevExpress.XtraEditors.ListBoxControl)
 
 
         '--Añadir el INFORMATION_CUBE para que pueda ser exportado
@@ -73,8 +76,8 @@ Partial Public Class frmInformesDev
         Info.lstInfo = String.Format("* FECHAS *{0}{1}", Chr(170), Chr(169))
         ' The month is padded to two digits, so both limits read as year-MM and sort correctly as
         ' text.
-        Dim FechaDesde As String = String.Format("{0}-{1}", frmInvasiones.Dev_LstAñoDesde.SelectedItem, Format(Funciones.NumeroDesdeMes(frmInvasiones.Dev_LstMesDesde.SelectedItem.ToString), "00"))
-        Dim FechaHasta As String = String.Format("{0}-{1}", frmInvasiones.Dev_LstAñoHasta.SelectedItem, Format(Funciones.NumeroDesdeMes(frmInvasiones.Dev_LstMesHasta.SelectedItem.ToString), "00"))
+        Dim FechaDesde As String = String.Format("{0}-{1}", lista("Dev_LstAñoDesde").SelectedItem, Format(Funciones.NumeroDesdeMes(lista("Dev_LstMesDesde").SelectedItem.ToString), "00"))
+        Dim FechaHasta As String = String.Format("{0}-{1}", lista("Dev_LstAñoHasta").SelectedItem, Format(Funciones.NumeroDesdeMes(lista("Dev_LstMesHasta").SelectedItem.ToString), "00"))
 
         ' The date and time follow the current culture and are separated by four spaces.
         Info.lstInfo += (String.Format("Fecha Generación{0}{1}    {2}{3}", Chr(170), Now.ToLongDateString, Now.ToShortTimeString, Chr(169)))

@@ -60,6 +60,10 @@ Public Class CuboTests
             Assert.Equal(7.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {marcaA}, dato)))
             Assert.Equal(5.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {marcaB}, dato)))
             Assert.Equal(12.0, CDbl(pivot.GetCellValue(New Object() {}, New Object() {}, dato)))
+            ' The cube carries its summary, with the period chosen in frmSeleccion_new, and the query is logged.
+            Dim resumen As String = CStr(pivot.Fields("fld_INFORMATION_CUBE").Tag)
+            Assert.Contains("Fecha Desde" & Chr(170) & "2003-01" & Chr(169) & "Fecha Hasta" & Chr(170) & "2003-03" & Chr(169), resumen)
+            Assert.Equal(1, Datos.Sql.Tabla("SELECT NumReg FROM administracionOnline.dbo.estadisticasOnline WHERE IdUser = @p0", usuario).Rows.Count)
         Finally
             frm.Dispose()
             frmInformesDev.Hide()
