@@ -16,3 +16,8 @@ CREATE TABLE dbo.[REDES] (
     [LATITUD] float NULL,
     [LONGITUD] float NULL
 );
+
+-- each brand's dealers and agents by province (012 frmSeleccionRedSimulacion: MS/NS "con Agentes")
+CREATE TABLE dbo.[REDES_AGENTES] (
+    [MARCA] nvarchar(255) NULL, [Producto] nvarchar(255) NULL, [IDProvincia] int NULL, [Concesiones_Num] int NULL, [Agentes_Num] int NULL
+);
