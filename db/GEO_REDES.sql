@@ -14,7 +14,10 @@ CREATE TABLE dbo.[REDES] (
     [CP] nvarchar(5) NULL,
     [DIRECCION] nvarchar(255) NULL,
     [LATITUD] float NULL,
-    [LONGITUD] float NULL
+    [LONGITUD] float NULL,
+    [VN] nvarchar(255) NULL,
+    [VO] nvarchar(255) NULL,
+    [PV] nvarchar(255) NULL
 );
 
 -- each brand's dealers and agents by province (012 frmSeleccionRedSimulacion: MS/NS "con Agentes")

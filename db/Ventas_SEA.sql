@@ -40,7 +40,7 @@ CREATE TABLE dbo.[CP_Ventas_potencial] (
 );
 
 CREATE TABLE dbo.[CP_Ventas_potencial_cuotas] (
-    [ID_USUARIO] nvarchar(255) NULL, [tiempo] int NULL, [nmuni] nvarchar(255) NULL, [CODPOS] int NULL, [VtasPropias] float NULL,
+    [ID_USUARIO] nvarchar(255) NULL, [tiempo_min] int NULL, [nmuni] nvarchar(255) NULL, [CODPOS] int NULL, [VtasPropias] float NULL,
     [PotTotales] float NULL
 );
 
@@ -81,7 +81,7 @@ CREATE TABLE dbo.[PV_Ventas_potencial] (
 
 CREATE TABLE dbo.[PV_Ventas_potencial_cuotas] (
     [ID_USUARIO] nvarchar(255) NULL, [Seleccion] nvarchar(50) NULL, [tiempo_min] int NULL, [idzona] int NULL, [idconcesion] int NULL,
-    [idpv] int NULL, [cp] nvarchar(10) NULL, [nmuni] nvarchar(255) NULL, [CODPOS] int NULL, [VtasPropias] float NULL, [PotTotales] float NULL
+    [idpv] int NULL, [CP_CONCE] nvarchar(10) NULL, [nmuni] nvarchar(255) NULL, [CODPOS] int NULL, [VtasPropias] float NULL, [PotTotales] float NULL
 );
 
 CREATE TABLE dbo.[TasasGeotipos] (
@@ -92,3 +92,33 @@ CREATE TABLE dbo.[TasasGeotipos] (
 CREATE TABLE dbo.[Ventas_Por_Clase_PV] (
     [ID_USUARIO] nvarchar(255) NULL, [seleccion] nvarchar(50) NULL, [Distancia] int NULL, [Eficiencia] float NULL, [clase] int NULL
 );
+GO
+
+-- the user's own point of sale (puntosventa_Redes_dr_tmp) nearest to a postal code by driving time (RUTAS_CP from the
+-- point of sale's postal code to it, in minutes): its postal code, and that time; NULL when no route reaches it
+-- (012 frmSeleccionRedSimulacion, the network's efficiency by travel time)
+CREATE FUNCTION dbo.Cppuntoventamascercano (@IdUsuario nvarchar(255), @cp int)
+RETURNS nvarchar(10)
+AS
+BEGIN
+    RETURN (SELECT TOP 1 pv.CP
+            FROM   dbo.puntosventa_Redes_dr_tmp pv, administracionOnline.dbo.RUTAS_CP r
+            WHERE  pv.ID_USUARIO = @IdUsuario
+                   AND RIGHT('00000' + CONVERT(VARCHAR(5), r.CP_START), 5) = RIGHT('00000' + CONVERT(VARCHAR(5), pv.CP), 5)
+                   AND r.CP_END = @cp
+            ORDER  BY r.TIEMPO)
+END
+GO
+
+CREATE FUNCTION dbo.Tiempopuntoventamascercano (@IdUsuario nvarchar(255), @cp int)
+RETURNS float
+AS
+BEGIN
+    RETURN (SELECT TOP 1 r.TIEMPO
+            FROM   dbo.puntosventa_Redes_dr_tmp pv, administracionOnline.dbo.RUTAS_CP r
+            WHERE  pv.ID_USUARIO = @IdUsuario
+                   AND RIGHT('00000' + CONVERT(VARCHAR(5), r.CP_START), 5) = RIGHT('00000' + CONVERT(VARCHAR(5), pv.CP), 5)
+                   AND r.CP_END = @cp
+            ORDER  BY r.TIEMPO)
+END
+GO

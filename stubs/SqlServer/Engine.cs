@@ -1,6 +1,8 @@
 // Stand-in for SQL Server: the server's databases. All of them live in one SQLite file (fresh each start), each
-// table named "<database>.<table>"; the schema scripts db/<database>.sql are run at start.
+// table named "<database>.<table>"; the schema scripts db/<database>.sql are run at start. A script's scalar functions
+// (CREATE FUNCTION ... RETURN (<expression>)) are kept and inlined where a query calls them (Translator).
 using Microsoft.Data.Sqlite;
+using Microsoft.SqlServer.TransactSql.ScriptDom;
 
 namespace SqlServerStandIn;
 
@@ -27,8 +29,36 @@ sealed class Engine
             using var session = new Session(this);
             session.Login(name);
             var w = new TokenWriter();
-            session.ExecuteBatch(File.ReadAllText(s), null, w, false, name);
+            session.ExecuteBatch(TakeFunctions(File.ReadAllText(s), name), null, w, false, name);
         }
+    }
+
+    // a database's scalar function: its parameters (name without @, T-SQL type), return type and the returned expression
+    public sealed record ScalarFunction(string Database, List<(string Name, string Type)> Parameters, string ReturnType, ScalarExpression Body);
+    readonly Dictionary<string, ScalarFunction> _functions = new(StringComparer.OrdinalIgnoreCase);
+
+    public ScalarFunction Function(string database, string name) => _functions.GetValueOrDefault(database + "." + name);
+
+    // keeps the script's CREATE FUNCTION of scalar functions whose body is one RETURN; the rest of the script is run
+    string TakeFunctions(string sql, string database)
+    {
+        var script = (TSqlScript)new TSql160Parser(true).Parse(new StringReader(sql), out var errors);
+        if (errors.Count > 0) return sql;
+        var text = sql.ToCharArray();
+        foreach (var cf in script.Batches.SelectMany(b => b.Statements).OfType<CreateFunctionStatement>())
+        {
+            var body = cf.StatementList?.Statements.ToList() ?? new List<TSqlStatement>();
+            if (body.Count == 1 && body[0] is BeginEndBlockStatement be) body = be.StatementList.Statements.ToList();
+            if (cf.ReturnType is not ScalarFunctionReturnType rt || body.Count != 1 || body[0] is not ReturnStatement { Expression: not null } ret)
+            {
+                Console.Error.WriteLine($"{database}.sql line {cf.StartLine}: function {cf.Name.BaseIdentifier.Value} left out (the stand-in inlines scalar functions of one RETURN only)");
+                continue;
+            }
+            var pars = cf.Parameters.Select(p => (p.VariableName.Value.TrimStart('@'), Translator.TypeName(p.DataType))).ToList();
+            _functions[database + "." + cf.Name.BaseIdentifier.Value] = new ScalarFunction(database.ToLowerInvariant(), pars, Translator.TypeName(rt.DataType), ret.Expression);
+            for (int i = cf.StartOffset; i < cf.StartOffset + cf.FragmentLength; i++) if (text[i] != '\n') text[i] = ' ';
+        }
+        return new string(text);
     }
 
     public SqliteConnection Open()

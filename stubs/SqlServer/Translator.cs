@@ -48,7 +48,11 @@ sealed class Translator
     static string Lit(string s) => "'" + s.Replace("'", "''") + "'";
 
     // ---------- names ----------
-    public string DatabaseOf(SchemaObjectName n) => n.DatabaseIdentifier?.Value ?? _s.CurrentDatabase;
+    public string DatabaseOf(SchemaObjectName n) => n.DatabaseIdentifier?.Value ?? _functionDatabase ?? _s.CurrentDatabase;
+
+    // inside an inlined scalar function: its database (for names it leaves unqualified) and its parameters' values
+    string _functionDatabase;
+    Dictionary<string, (string Sql, string Type)> _parameters;
 
     public static bool IsTemp(SchemaObjectName n) => n.BaseIdentifier.Value.StartsWith("#");
 
@@ -334,7 +338,10 @@ sealed class Translator
     }
 
     bool IsTextVariable(ScalarExpression e) =>
-        e is VariableReference v && _s.VariableType(v.Name) is string t && (t.Contains("char") || t.Contains("text"));
+        e is VariableReference v && VariableType(v.Name) is string t && (t.Contains("char") || t.Contains("text"));
+
+    string VariableType(string name) =>
+        _parameters != null && _parameters.TryGetValue(name.TrimStart('@'), out var p) ? p.Type : _s.VariableType(name);
 
     bool IsDateExpr(ScalarExpression e)
     {
@@ -359,6 +366,7 @@ sealed class Translator
             case VariableReference vr:
             {
                 string n = vr.Name.TrimStart('@').ToLowerInvariant();
+                if (_parameters != null && _parameters.TryGetValue(n, out var arg)) return arg.Sql;
                 if (!_s.HasVariable(n)) throw new SqlError(137, $"Must declare the scalar variable \"{vr.Name}\".");
                 UsedVariables.Add(n);
                 return VarParam(n);
@@ -526,9 +534,34 @@ sealed class Translator
         throw new SqlError(195, $"'{fc.FunctionName.Value}' is not a recognized built-in function name.");
     }
 
-    // a database's own scalar function (db.dbo.f(...)): the ones the program calls are registered as udf_*
+    // a scalar function that a schema script defines (db.dbo.f or dbo.f), with as many arguments as it has parameters
+    Engine.ScalarFunction Defined(FunctionCall fc, MultiPartIdentifierCallTarget target)
+    {
+        var ids = target.MultiPartIdentifier.Identifiers;
+        if (!ids.Last().Value.Equals("dbo", StringComparison.OrdinalIgnoreCase)) return null;
+        string db = _s.Engine.ResolveDatabaseOrNull(ids.Count >= 2 ? ids[ids.Count - 2].Value : _functionDatabase ?? _s.CurrentDatabase);
+        var f = db == null ? null : _s.Engine.Function(db, fc.FunctionName.Value);
+        return f != null && f.Parameters.Count == fc.Parameters.Count ? f : null;
+    }
+
+    // a database's own scalar function (db.dbo.f(...)): one a schema script defines is inlined, its returned expression
+    // read over one row of its arguments (given in the caller's scope, converted to the parameters' types); the others
+    // the program calls are registered as udf_*
     string UserFunction(FunctionCall fc, MultiPartIdentifierCallTarget target)
     {
+        if (Defined(fc, target) is Engine.ScalarFunction f)
+        {
+            string args = "\"__args" + (_noname++) + "\"";
+            var values = fc.Parameters.Select((p, i) => "tsql_convert(" + Lit(f.Parameters[i].Type) + ", " + Expr(p) + ", 0) AS " + Q("p" + i)).ToList();
+            var (db, pars) = (_functionDatabase, _parameters);
+            _functionDatabase = f.Database;
+            _parameters = f.Parameters.Select((p, i) => (p.Name, (args + "." + Q("p" + i), p.Type))).ToDictionary(x => x.Item1, x => x.Item2, StringComparer.OrdinalIgnoreCase);
+            try
+            {
+                return "(SELECT tsql_convert(" + Lit(f.ReturnType) + ", " + Expr(f.Body) + ", 0) FROM (SELECT " + string.Join(", ", values) + ") AS " + args + ")";
+            }
+            finally { (_functionDatabase, _parameters) = (db, pars); }
+        }
         string name = fc.FunctionName.Value.ToLowerInvariant();
         if (name == "padleft" && fc.Parameters.Count == 3) return "udf_padleft(" + string.Join(", ", fc.Parameters.Select(Expr)) + ")";
         throw new SqlError(4121, $"Cannot find either column \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}\" or the user-defined function or aggregate \"{string.Join(".", target.MultiPartIdentifier.Identifiers.Select(i => i.Value))}.{fc.FunctionName.Value}\", or the name is ambiguous.");
@@ -586,9 +619,10 @@ sealed class Translator
                 return _derivedTypes.TryGetValue(key, out var dt) ? dt : _s.Engine.ColumnType(ids.Last().Value);
             }
             case IntegerLiteral: return "int";
-            case VariableReference vr: return _s.VariableType(vr.Name);
+            case VariableReference vr: return VariableType(vr.Name);
             case ParameterlessCall pc when pc.ParameterlessCallType == ParameterlessCallType.CurrentTimestamp: return "datetime";
             case SearchedCaseExpression sc: return sc.WhenClauses.Select(w => TypeHint(w.ThenExpression)).FirstOrDefault(h => h != null && h != "varchar(8000)") ?? TypeHint(sc.ElseExpression);
+            case FunctionCall fc when fc.CallTarget is MultiPartIdentifierCallTarget t && Defined(fc, t) is Engine.ScalarFunction f: return f.ReturnType;
             case FunctionCall fc:
                 switch (fc.FunctionName.Value.ToLowerInvariant())
                 {
