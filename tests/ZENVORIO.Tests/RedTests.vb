@@ -25,6 +25,22 @@ Public Class RedTests
         f.Dev_lstMantAM.SetSelected(am, True)
     End Sub
 
+    ''' <summary>The row ending in that name clicked in a list of the tree (its MouseUp fills the level below).</summary>
+    Private Shared Sub Clic(lista As DevExpress.XtraEditors.ListBoxControl, nombre As String)
+        Dim fila As Integer = lista.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith(nombre))
+        Assert.True(fila >= 0)
+        lista.SetSelected(fila, True)
+        lista.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+    End Sub
+
+    ''' <summary>A zone 5 of the area manager with dealership 12 (and its point of sale 12) holding one postal code.</summary>
+    Private Shared Sub ZonaConConcesion(idArma As Integer, nombreZona As String, nombreConcesion As String, cp As Integer)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, NOMBRE, DIRECCION, MUNICIPIO, CP, PROVINCIA, TLFNO, CODCONCESION, OPEN_POINT, LONGITUD, LATITUD) VALUES (@p0, @p1, @p2, 5, 12, @p3, 'Calle Mayor 1', 'Municipio', @p4, 'Barcelona', '930000000', 'C12', 0, 2.1, 41.4)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreConcesion, cp.ToString())
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE, CP, PROVINCIA, CODPV) VALUES (@p0, @p1, @p2, 5, 12, 12, @p3, @p4, 'Barcelona', 'C12')", UserInfo.Red, UserInfo.IdUnico, idArma, nombreConcesion, cp.ToString())
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 12, 8, 'Municipio', @p2, 12, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
+    End Sub
+
     <Fact>
     Public Sub InsertarZona_BajoElAreaManagerElegido_LaGuardaEnLaCopiaDeTrabajo()
         Dim idArma As Integer = RedEnMantenimiento()
@@ -112,6 +128,158 @@ Public Class RedTests
         Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA FROM galvalia_2012.dbo.Red_Redes_7 WHERE ID_RED = @p0 AND CPOST = @p1", red.Rows(0)("ID_RED"), cp)
         Assert.Equal(1, territorio.Rows.Count)
         Assert.Equal(idArma, CInt(territorio.Rows(0)("IDARMA")))
+    End Sub
+
+    <Fact>
+    Public Sub EditarZona_CambiaSuNumeroYNombre()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim nuevoNombre As String = Datos.Unico("Zona")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+            Clic(f.Dev_lstMantZonas, nombreZona)
+            Pulsar(f.zonasEditar2)
+            Assert.Equal("5", f.txtMantZonaN.Text)
+            Assert.Equal(nombreZona, f.txtMantZonaNombre.Text)
+            f.txtMantZonaN.Text = "6"
+            f.txtMantZonaNombre.Text = nuevoNombre
+            f.btnMantZonaAceptar.PerformClick()
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim zonas = Datos.Sql.Tabla("SELECT IDZONA, NOMBRE FROM galvalia_2012.dbo.Zona_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma)
+        Assert.Equal(1, zonas.Rows.Count)
+        Assert.Equal(6, CInt(zonas.Rows(0)("IDZONA")))
+        Assert.Equal(nuevoNombre, CStr(zonas.Rows(0)("NOMBRE")))
+    End Sub
+
+    <Fact>
+    Public Sub InsertarConcesion_GuardarSinMapa_LaGuardaConSuPuntoDeVentaYSuCampoAdicional()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        Dim municipio As String = Datos.Unico("Municipio")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('8', @p0, @p1, 'Barcelona')", municipio, cp)
+        ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield).
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDefConcesionesEmpresa_7 (EMPRESA, NUM_CAMPO, NUM_SUBCAMPO, DEF_CAMPO, DEF_SUBCAMPO, tipo) VALUES (@p0, 1, 0, 'Gerente', '', 'TEXT')", UserInfo.Red)
+
+        Try
+            Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+                f.Show()
+                Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+                Clic(f.Dev_lstMantZonas, nombreZona)
+                Pulsar(f.concInsertar2)
+                Assert.Equal("5", f.txtMantConcesZona.Text)
+                f.txtMantConcesN.Text = "12"
+                f.txtMantConcesNombre.Text = nombreConcesion
+                f.txtMantConcesCod.Text = "C12"
+                f.txtMantConcesDireccion.Text = "Calle Mayor 1"
+                f.cmbMantConcesProvincia.EditValue = "Barcelona"
+                f.cmbMantConcesLocalidad.EditValue = municipio
+                f.cmbMantConcesCP.EditValue = cp
+                f.txtMantConcesTelefono.Text = "930000000"
+                Inicio.Control(Of DevExpress.XtraEditors.TextEdit)(f.GC_Concesiones, "txt00010000").Text = "Ana"
+                f.btnMantConcesGuardarSinMapa.PerformClick()
+                Assert.Empty(dialogos.Textos)
+            End Using
+        Finally
+            Datos.Sql.Run("DELETE FROM administracionOnline.dbo.usrDefConcesionesEmpresa_7 WHERE EMPRESA = @p0 AND DEF_CAMPO = 'Gerente'", UserInfo.Red)
+        End Try
+
+        Dim concesion = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION, CODCONCESION, MUNICIPIO, CP, TLFNO FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND NOMBRE = @p1", UserInfo.IdUnico, nombreConcesion)
+        Assert.Equal(1, concesion.Rows.Count)
+        Assert.Equal(idArma, CInt(concesion.Rows(0)("IDARMA")))
+        Assert.Equal(5, CInt(concesion.Rows(0)("IDZONA")))
+        Assert.Equal(12, CInt(concesion.Rows(0)("IDCONCESION")))
+        Assert.Equal("C12", CStr(concesion.Rows(0)("CODCONCESION")))
+        Assert.Equal(municipio, CStr(concesion.Rows(0)("MUNICIPIO")))
+        Assert.Equal(cp.ToString(), CStr(concesion.Rows(0)("CP")))
+        Assert.Equal("930000000", CStr(concesion.Rows(0)("TLFNO")))
+        Dim puntoVenta = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION, IDPV, CODPV FROM galvalia_2012.dbo.PuntosVenta_7 WHERE IDUNICO = @p0 AND NOMBRE = @p1", UserInfo.IdUnico, nombreConcesion)
+        Assert.Equal(1, puntoVenta.Rows.Count)
+        Assert.Equal(idArma, CInt(puntoVenta.Rows(0)("IDARMA")))
+        Assert.Equal(12, CInt(puntoVenta.Rows(0)("IDPV")))
+        Assert.Equal("C12", CStr(puntoVenta.Rows(0)("CODPV")))
+        Dim adicional = Datos.Sql.Tabla("SELECT VALOR FROM galvalia_2012.dbo.ConcesionAdicionales_7 WHERE IDUNICO = @p0 AND IDARMA = @p1 AND IDZONA = 5 AND IDCONCESION = 12 AND NUM_CAMPO = 1", UserInfo.IdUnico, idArma)
+        Assert.Equal(1, adicional.Rows.Count)
+        Assert.Equal("Ana", CStr(adicional.Rows(0)("VALOR")))
+    End Sub
+
+    <Fact>
+    Public Sub EditarConcesion_Aceptar_GuardaSusDatosYLaPosicionDelMapa()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        Dim nuevoNombre As String = Datos.Unico("Concesion")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, LATITUD, LONGITUD, PROVINCIA) VALUES ('8', 'Municipio', @p0, 41.5, 2.25, 'Barcelona')", cp)
+
+        ' The map dialog frmMapaConcesion that Aceptar opens, answered as the user does: "Actualizar posición".
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim m = Application.OpenForms.OfType(Of SIMMIX_RED.frmMapaConcesion)().FirstOrDefault()
+                                       If m Is Nothing OrElse Not m.Visible OrElse m.txtlat.Text = "" Then Return
+                                       respuesta.Stop()
+                                       m.btnActPos.PerformClick()
+                                   End Sub
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+            Clic(f.Dev_lstMantZonas, nombreZona)
+            Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+            Pulsar(f.concEditar2)
+            Assert.Equal("C12", f.txtMantConcesCod.Text)
+            Assert.Equal(cp.ToString(), f.cmbMantConcesCP.Text)
+            f.txtMantConcesNombre.Text = nuevoNombre
+            f.txtMantConcesTelefono.Text = "931111111"
+            respuesta.Start()
+            f.btnMantConcesAceptar.PerformClick()
+            respuesta.Dispose()
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim concesion = Datos.Sql.Tabla("SELECT IDCONCESION, NOMBRE, TLFNO, LATITUD, LONGITUD FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma)
+        Assert.Equal(1, concesion.Rows.Count)
+        Assert.Equal(12, CInt(concesion.Rows(0)("IDCONCESION")))
+        Assert.Equal(nuevoNombre, CStr(concesion.Rows(0)("NOMBRE")))
+        Assert.Equal("931111111", CStr(concesion.Rows(0)("TLFNO")))
+        Assert.Equal(41.4, CDbl(concesion.Rows(0)("LATITUD")))
+        Assert.Equal(2.1, CDbl(concesion.Rows(0)("LONGITUD")))
+    End Sub
+
+    <Fact>
+    Public Sub BorrarConcesion_SuTerritorioPasaALaConcesion999()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+            Clic(f.Dev_lstMantZonas, nombreZona)
+            Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+            Pulsar(f.concBorrar2)
+            Assert.Contains(dialogos.Textos, Function(t) t.Contains("'999 - Sin Terr. Asignado'"))
+        End Using
+
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND NOMBRE = @p1", UserInfo.IdUnico, nombreConcesion).Rows.Count)
+        Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION, IDPV, SPLIT FROM galvalia_2012.dbo.Red_7 WHERE IDUNICO = @p0 AND CPOST = @p1", UserInfo.IdUnico, cp)
+        Assert.Equal(1, territorio.Rows.Count)
+        Assert.Equal(99, CInt(territorio.Rows(0)("IDARMA")))
+        Assert.Equal(99, CInt(territorio.Rows(0)("IDZONA")))
+        Assert.Equal(999, CInt(territorio.Rows(0)("IDCONCESION")))
+        Assert.Equal(9999, CInt(territorio.Rows(0)("IDPV")))
+        Assert.Equal(100, CInt(territorio.Rows(0)("SPLIT")))
     End Sub
 
 End Class
