@@ -11,11 +11,11 @@ escucha() { (exec 3<>"/dev/tcp/127.0.0.1/$1") 2>/dev/null; }
 services() {
   if ! escucha 14330; then
     dotnet build -v q stubs/SqlServer/SqlServer.csproj >/dev/null || return 1
-    (dotnet stubs/SqlServer/bin/Debug/SqlServer.dll 14330 db >/tmp/sqlserver.log 2>&1 &)
+    (setsid dotnet stubs/SqlServer/bin/Debug/SqlServer.dll 14330 db >>/tmp/sqlserver.log 2>&1 </dev/null &)
   fi
   if ! escucha 5080; then
     dotnet build -v q WebApi/WebApi.vbproj >/dev/null || return 1
-    (mono WebApi/bin/Debug/WebApi.exe >/tmp/webapi.log 2>&1 &)
+    (setsid mono WebApi/bin/Debug/WebApi.exe >>/tmp/webapi.log 2>&1 </dev/null &)
   fi
   for i in $(seq 1 30); do escucha 14330 && escucha 5080 && return 0; sleep 1; done
   echo "services did not start: see /tmp/sqlserver.log and /tmp/webapi.log"; return 1
@@ -24,16 +24,16 @@ case "${1:-}" in
   test)
     services || exit 1
     dotnet build SIMMIX.sln -v q || exit 1
-    estado=0
+    estado=0; registro=$(mktemp)
     for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
-      dotnet test "$proyecto" --no-build > /tmp/prueba.log 2>&1; rc=$?
+      dotnet test "$proyecto" --no-build > "$registro" 2>&1; rc=$?
       # Under Mono a test host can end abruptly while a screen's background work runs (012 ends the program from its
       # unhandled-exception handler): a project whose host crashed, and only that, is run once more.
-      if [ $rc -ne 0 ] && grep -q "Test host process crashed" /tmp/prueba.log; then
+      if [ $rc -ne 0 ] && grep -q "Test host process crashed" "$registro"; then
         echo "The test host of $proyecto crashed: running it once more"
-        dotnet test "$proyecto" --no-build > /tmp/prueba.log 2>&1; rc=$?
+        dotnet test "$proyecto" --no-build > "$registro" 2>&1; rc=$?
       fi
-      cat /tmp/prueba.log
+      cat "$registro"
       [ $rc -eq 0 ] || estado=1
     done
     exit $estado ;;

@@ -5,7 +5,7 @@ Public Class CuboTests
     Public Sub Guardar_YAbrir_DevuelveElMismoCubo()
         Inicio.Usuario()
         Dim a As String = Datos.Unico("A"), b As String = Datos.Unico("B")
-        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubo") & ".pelravelCube")
+        Dim ruta As String = IO.Path.Combine(Carpeta(), Datos.Unico("cubo") & ".pelravelCube")
         Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta, ruta), f As New frmInformesDev()
             f.Show()
             Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
@@ -26,7 +26,7 @@ Public Class CuboTests
     Public Sub ExportarXlsx_EscribeCadaFilaDelCubo()
         Inicio.Usuario()
         Dim a As String = Datos.Unico("A"), b As String = Datos.Unico("B")
-        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubo") & ".xlsx")
+        Dim ruta As String = IO.Path.Combine(Carpeta(), Datos.Unico("cubo") & ".xlsx")
         Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta), f As New frmInformesDev()
             f.Show()
             Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
@@ -40,5 +40,13 @@ Public Class CuboTests
             Assert.Equal("5", celdas.Single(Function(c) c.Address.RowNumber = fila(b) AndAlso c.GetString() <> b).GetString())
         End Using
     End Sub
+
+    ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
+    Private Shared Function Carpeta() As String
+        Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
+        UserInfo.rutaExportacionesInformes = ruta
+        SaveSetting("Simmix", "USUARIO", "DirInformes", ruta)
+        Return ruta
+    End Function
 
 End Class
