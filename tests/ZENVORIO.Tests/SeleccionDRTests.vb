@@ -80,6 +80,13 @@ Public Class SeleccionDRTests
                 Assert.Equal(20.0, CDbl(provincia("44").Attributes("Valor").Value))
                 Assert.Equal(ColorTranslator.FromHtml("#00A000").ToArgb(), provincia("44").Fill.ToArgb())
                 Assert.Equal(Color.Transparent, provincia("28").Fill)
+
+                ' The user narrows the selection to Soria and applies again: the map data are built anew, Teruel left unfilled.
+                Elegir(uc.Dev_LstProvincia, uc.Dev_LstProvincia.Items.Cast(Of Object)().Single(Function(i) i.ToString().EndsWith("Soria")))
+                Pulsar(uc.DetalleProvincias)
+                capa = CType(f.MapCtrl.Layers.Item(NombreCapa.Provincias), VectorItemsLayer)
+                Assert.Equal(Color.Transparent, provincia("44").Fill)
+                Assert.Equal(ColorTranslator.FromHtml("#C00000").ToArgb(), provincia("42").Fill.ToArgb())
             End Using
         Finally
             UserInfo.idRed = redUsuario
@@ -100,6 +107,7 @@ Public Class SeleccionDRTests
     ''' <summary>The user clicks the item in the list.</summary>
     Private Shared Sub Elegir(lista As DevExpress.XtraEditors.ListBoxControl, valor As Object)
         lista.SetSelected(lista.Items.IndexOf(valor), True)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
     End Sub
 
     Private Shared Sub Pulsar(elemento As Object)
