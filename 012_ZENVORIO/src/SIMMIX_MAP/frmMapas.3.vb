@@ -132,7 +132,7 @@ Partial Public Class frmMapas
 
         'Asignar datos seleccionados a la Capa
         Select Case capaDatosActiva
-            Case "Ptos.de Venta"
+            Case NombreCapa.PuntosDeVenta
                 mapaManager.AsignarTramosMapaPuntosDeVenta(MapCtrl, NombreCapa.PuntosDeVenta, uc_colores.getTramos)
 
             Case "Regiones"
