@@ -320,7 +320,10 @@ CREATE TABLE dbo.[territorio] (
     [CPOST] int NULL,
     [LONGITUD] float NULL,
     [LATITUD] float NULL,
-    [IDPROV] nvarchar(255) NULL
+    [IDPROV] nvarchar(255) NULL,
+    [NMUNI] nvarchar(255) NULL,
+    [PROVINCIA] nvarchar(255) NULL,
+    [POB] int NULL
 );
 
 CREATE TABLE dbo.[territorio_7] (

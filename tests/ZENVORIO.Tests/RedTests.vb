@@ -164,7 +164,7 @@ Public Class RedTests
         Dim municipio As String = Datos.Unico("Municipio")
         Dim cp As Integer = New Random().Next(10000, 52999)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('8', @p0, @p1, 'Barcelona')", municipio, cp)
         ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield).
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDefConcesionesEmpresa_7 (EMPRESA, NUM_CAMPO, NUM_SUBCAMPO, DEF_CAMPO, DEF_SUBCAMPO, tipo) VALUES (@p0, 1, 0, 'Gerente', '', 'TEXT')", UserInfo.Red)
@@ -219,7 +219,7 @@ Public Class RedTests
         Dim nuevoNombre As String = Datos.Unico("Concesion")
         Dim cp As Integer = New Random().Next(10000, 52999)
         ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, LATITUD, LONGITUD, PROVINCIA) VALUES ('8', 'Municipio', @p0, 41.5, 2.25, 'Barcelona')", cp)
 
         ' The map dialog frmMapaConcesion that Aceptar opens, answered as the user does: "Actualizar posición".
