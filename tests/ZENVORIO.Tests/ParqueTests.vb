@@ -56,6 +56,8 @@ Public Class ParqueTests
                 Assert.Equal(2.0, valores("28"))
                 Assert.Equal(1.0, valores("08"))
                 Assert.Equal(2, valores.Count)
+                ' Closed as the user does: the range editor is left to load the next map's palettes and data.
+                f.Close()
             End Using
         Finally
             UserInfo.idRed = idRed

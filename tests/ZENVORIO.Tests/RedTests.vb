@@ -11,7 +11,8 @@ Public Class RedTests
     ''' <summary>A network downloaded for maintenance, with one area manager, one region and one province.</summary>
     Private Shared Function RedEnMantenimiento() As Integer
         Inicio.Usuario()
-        Dim idArma As Integer = New Random().Next(100, 999)
+        ' An area manager number no earlier run of the working copy holds.
+        Dim idArma As Integer = CInt(Datos.Sql.Tabla("SELECT ISNULL(MAX(IDARMA), 99) + 1 FROM galvalia_2012.dbo.Arma_7 WHERE IDUNICO = @p0", UserInfo.IdUnico).Rows(0)(0))
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_Mantenimiento (ID_USER, NOMBRE_RED, NOMBRE_EMPRESA, FECHA_DESCARGA) VALUES (@p0, 'Red', @p1, GETDATE())", UserInfo.IdUnico, UserInfo.Red)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, 'AM de prueba')", UserInfo.Red, UserInfo.IdUnico, idArma)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, 'Región')", UserInfo.Red, UserInfo.IdUnico)

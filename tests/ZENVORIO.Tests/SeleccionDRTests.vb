@@ -87,6 +87,8 @@ Public Class SeleccionDRTests
                 capa = CType(f.MapCtrl.Layers.Item(NombreCapa.Provincias), VectorItemsLayer)
                 Assert.Equal(Color.Transparent, provincia("44").Fill)
                 Assert.Equal(ColorTranslator.FromHtml("#C00000").ToArgb(), provincia("42").Fill.ToArgb())
+                ' Closed as the user does: the range editor is left to load the next map's palettes and data.
+                f.Close()
             End Using
         Finally
             UserInfo.idRed = redUsuario
