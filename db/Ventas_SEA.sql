@@ -35,8 +35,12 @@ CREATE TABLE dbo.[Cobertura] (
 );
 
 CREATE TABLE dbo.[CP_Ventas_potencial] (
-    [ID_USUARIO] nvarchar(255) NULL, [tiempo] int NULL, [nmuni] nvarchar(255) NULL, [CODPOS] int NULL, [VtasPropias] float NULL,
-    [PotTotales] float NULL
+    [ID_USUARIO] nvarchar(255) NULL, [tiempo_min] int NULL, [CODPOS] int NULL, [VtasPropias] float NULL, [PotTotales] float NULL
+);
+
+-- the reference market's purchase rate by geotype, that calcularTasasTerrAnalisis compares with the selection's
+CREATE TABLE dbo.[TasaCompraNacional] (
+    [descripcion_nivel3] nvarchar(255) NULL, [ventas] float NULL, [poblacion] float NULL, [tasacompra] float NULL
 );
 
 CREATE TABLE dbo.[CP_Ventas_potencial_cuotas] (
