@@ -7,21 +7,10 @@ Partial Public Class frmSegmentacionNew
     Inherits DevExpress.XtraEditors.XtraForm
 
     Private Sub chkMostrarTodas_CheckedChanged(sender As Object, e As EventArgs) Handles chkMostrarTodas.CheckedChanged
-        Cursor.Current = Cursors.WaitCursor
-
         ' Sin TOP 100 mientras esté marcada, también en las recargas desde las listas.
         todasMarcadas = chkMostrarTodas.Checked
-
-        Select Case Me.Dev_DockTab.SelectedTabPage.Name
-            Case "Dev_TabCliente"
-                CargarGrid(todasMarcadas)
-            Case "Dev_TabSegmentacion"
-                Dim sFiltroFinal As String = ""
-                ComprobarFiltros(sFiltroFinal)
-                CargarGridAsignacion(sFiltroFinal, todasMarcadas)
-        End Select
-
-        Cursor.Current = Cursors.Default
+        ' La pestaña visible se recarga como al cambiar chkUnirFilas.
+        chkUnirFilas_CheckedChanged(sender, e)
     End Sub
 
     Private Sub navBorrar_ElementClick(sender As Object, e As NavElementEventArgs) Handles navBorrar.ElementClick
