@@ -9,6 +9,13 @@ Friend Module Inicio
         iniciado = True
     End Sub
 
+    ''' <summary>Barcelona (8) among the default provinces, added once.</summary>
+    Friend Sub Provincia()
+        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        End If
+    End Sub
+
     ''' <summary>The control of that name on a form, as the user reaches it.</summary>
     Friend Function Control(Of T As Control)(f As Control, nombre As String) As T
         Return CType(f.Controls.Find(nombre, True).Single(), T)

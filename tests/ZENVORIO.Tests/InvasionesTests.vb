@@ -97,10 +97,4 @@ Public Class InvasionesTests
     End Sub
 
     ''' <summary>The sales' province (8) among the user's provinces, which the cube filters on when they are listed; once, as the cube joins them.</summary>
-    Private Shared Sub Provincia()
-        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
-        End If
-    End Sub
-
 End Class

@@ -20,12 +20,6 @@ Public Class RedTests
         Return idArma
     End Function
 
-    Private Shared Sub ElegirAreaManager(f As SIMMIX_RED.frmRed5, idArma As Integer)
-        Dim am As Integer = f.Dev_lstMantAM.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = idArma & " | AM de prueba")
-        Assert.True(am >= 0)
-        f.Dev_lstMantAM.SetSelected(am, True)
-    End Sub
-
     ''' <summary>The row ending in that name clicked in a list of the tree (its MouseUp fills the level below).</summary>
     Private Shared Sub Clic(lista As DevExpress.XtraEditors.ListBoxControl, nombre As String)
         Dim fila As Integer = lista.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith(nombre))
@@ -34,9 +28,14 @@ Public Class RedTests
         lista.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
     End Sub
 
+    ''' <summary>A zone 5 of the area manager.</summary>
+    Private Shared Sub Zona(idArma As Integer, nombreZona As String)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+    End Sub
+
     ''' <summary>A zone 5 of the area manager with dealership 12 (and its point of sale 12) holding one postal code.</summary>
     Private Shared Sub ZonaConConcesion(idArma As Integer, nombreZona As String, nombreConcesion As String, cp As Integer)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Zona(idArma, nombreZona)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, NOMBRE, DIRECCION, MUNICIPIO, CP, PROVINCIA, TLFNO, CODCONCESION, OPEN_POINT, LONGITUD, LATITUD) VALUES (@p0, @p1, @p2, 5, 12, @p3, 'Calle Mayor 1', 'Municipio', @p4, 'Barcelona', '930000000', 'C12', 0, 2.1, 41.4)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreConcesion, cp.ToString())
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE, CP, PROVINCIA, CODPV) VALUES (@p0, @p1, @p2, 5, 12, 12, @p3, @p4, 'Barcelona', 'C12')", UserInfo.Red, UserInfo.IdUnico, idArma, nombreConcesion, cp.ToString())
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 12, 8, 'Municipio', @p2, 12, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
@@ -49,7 +48,7 @@ Public Class RedTests
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
-            ElegirAreaManager(f, idArma)
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
             Pulsar(f.zonasInsertar2)
             Assert.Equal(idArma.ToString(), f.txtMantZonaAM.Text)
             f.txtMantZonaN.Text = "7"
@@ -69,16 +68,13 @@ Public Class RedTests
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")
         Dim cp As Integer = New Random().Next(10000, 52999)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Zona(idArma, nombreZona)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 1, 8, 'Municipio', @p2, 1, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
-            ElegirAreaManager(f, idArma)
-            f.Dev_lstMantAM.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Dev_lstMantAM, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-            Dim zona As Integer = f.Dev_lstMantZonas.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith(" | " & nombreZona))
-            Assert.True(zona >= 0)
-            f.Dev_lstMantZonas.SetSelected(zona, True)
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+            Clic(f.Dev_lstMantZonas, " | " & nombreZona)
             Pulsar(f.zonasBorrar2)
             Assert.Contains(dialogos.Textos, Function(t) t.Contains("'99 - Sin Terr. Asignado'"))
         End Using
@@ -136,7 +132,7 @@ Public Class RedTests
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")
         Dim nuevoNombre As String = Datos.Unico("Zona")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
+        Zona(idArma, nombreZona)
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
@@ -164,8 +160,8 @@ Public Class RedTests
         Dim nombreConcesion As String = Datos.Unico("Concesion")
         Dim municipio As String = Datos.Unico("Municipio")
         Dim cp As Integer = New Random().Next(10000, 52999)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
-        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        Zona(idArma, nombreZona)
+        Provincia()
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('8', @p0, @p1, 'Barcelona')", municipio, cp)
         ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield).
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDefConcesionesEmpresa_7 (EMPRESA, NUM_CAMPO, NUM_SUBCAMPO, DEF_CAMPO, DEF_SUBCAMPO, tipo) VALUES (@p0, 1, 0, 'Gerente', '', 'TEXT')", UserInfo.Red)
@@ -220,7 +216,7 @@ Public Class RedTests
         Dim nuevoNombre As String = Datos.Unico("Concesion")
         Dim cp As Integer = New Random().Next(10000, 52999)
         ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
-        If Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 8").Rows.Count = 0 Then Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (8, 'Barcelona')")
+        Provincia()
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, LATITUD, LONGITUD, PROVINCIA) VALUES ('8', 'Municipio', @p0, 41.5, 2.25, 'Barcelona')", cp)
 
         ' The map dialog frmMapaConcesion that Aceptar opens, answered as the user does: "Actualizar posición".
