@@ -25,14 +25,18 @@ case "${1:-}" in
     services || exit 1
     dotnet build SIMMIX.sln -v q || exit 1
     estado=0; registro=$(mktemp)
+    # A test host left hung (no test ends for 2 minutes) is stopped and reported as crashed.
+    vigilancia="--blame-hang --blame-hang-timeout 2m --blame-hang-dump-type none"
     for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
-      dotnet test "$proyecto" --no-build > "$registro" 2>&1; rc=$?
+      dotnet test "$proyecto" --no-build $vigilancia > "$registro" 2>&1; rc=$?
       # Under Mono a test host can end abruptly while a screen's background work runs (012 ends the program from its
-      # unhandled-exception handler): a project whose host crashed, and only that, is run once more.
-      if [ $rc -ne 0 ] && grep -q "Test host process crashed" "$registro"; then
-        echo "The test host of $proyecto crashed: running it once more"
-        dotnet test "$proyecto" --no-build > "$registro" 2>&1; rc=$?
-      fi
+      # unhandled-exception handler), or hang when 012's map screens paint their progress window from a second thread
+      # (startProgressChart): a project whose host crashed, and only that, is run again, twice at most.
+      for vez in 1 2; do
+        [ $rc -ne 0 ] && grep -q "Test host process crashed" "$registro" || break
+        echo "The test host of $proyecto crashed: running it again"
+        dotnet test "$proyecto" --no-build $vigilancia > "$registro" 2>&1; rc=$?
+      done
       cat "$registro"
       [ $rc -eq 0 ] || estado=1
     done
