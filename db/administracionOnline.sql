@@ -284,8 +284,11 @@ CREATE TABLE dbo.[marcasFotosOnlineNEW_HD] (
     [product] nvarchar(255) NULL
 );
 
+-- 012 frmSeleccionRedSimulacion: a brand's default regions and channels
 CREATE TABLE dbo.[OPCIONES_DESARROLLO_RED] (
-    [empresa] nvarchar(255) NULL
+    [empresa] nvarchar(255) NULL,
+    [REGION_DEF] nvarchar(max) NULL,
+    [MERCADO_DEPURADO_DEF] nvarchar(max) NULL
 );
 
 CREATE TABLE dbo.[procesos] (

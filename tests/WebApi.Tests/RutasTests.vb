@@ -66,6 +66,24 @@ Public Class RutasTests
     End Sub
 
     <Fact>
+    Public Sub DosRuedas_RedesDeLaEmpresaYPushPinsDeSusPuntosDeVenta()
+        Dim empresa As String = Unico("E")
+        Run("INSERT INTO [2wm_2012].dbo.Redes_7 (EMPRESA, NOMBRE, VISIBLE, ES_OFICIAL) VALUES (@p0, 'Red 2WM', 1, 0)", empresa)
+        Dim redes As DataTable = http.GetDataTable("2WM/galvaliaDesarrolloRed/getRedesPorEmpresa", New With {.Str = empresa}, True, Nothing)
+        Dim idRed As Integer = CInt(redes.Rows(0)("ID_RED"))
+        For Each p As Object() In {New Object() {1, "PV Madrid", "Madrid"}, New Object() {2, "PV Lugo", "Lugo"}}
+            Run("INSERT INTO [2wm_2012].dbo.PuntosVenta_Redes_7 (ID_RED, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE, PROVINCIA, LONGITUD, LATITUD) " &
+                "VALUES (@p0, 1, 1, 1, @p1, @p2, @p3, -3.7, 40.4)", idRed, p(0), p(1), p(2))
+        Next
+
+        Dim dt As DataTable = http.GetDataTable("2WM/2wmDesarrolloRed/getPushPinPuntosVentaProvincias",
+                                                New ArrayList From {"2wm_2012", idRed, "Madrid','Soria"}, True, Nothing)
+
+        Assert.Equal({"Red 2WM"}, Nombres(redes))
+        Assert.Equal({"PV Madrid"}, Nombres(dt))
+    End Sub
+
+    <Fact>
     Public Sub WM_CambioDeRed_ConLaInformacionDelUsuarioEnJson()
         Dim empresa As String = Unico("E")
         Dim idRed As String = NuevaRed("galvalia_2012", empresa, "Nueva")
