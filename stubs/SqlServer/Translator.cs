@@ -334,8 +334,19 @@ sealed class Translator
         else if (a is StringLiteral sa && IsDateExpr(b) && Values.TryParseDate(sa.Value, 0, out var d2)) l = Lit(Values.DateToText(d2));
         else if (IsTextVariable(b) && IsDateExpr(a)) r = "tsql_convert('datetime', " + r + ", 0)";
         else if (IsTextVariable(a) && IsDateExpr(b)) l = "tsql_convert('datetime', " + l + ", 0)";
+        // text against a number is converted to the number (T-SQL's type precedence), also where SQLite gives no affinity
+        else if (b is StringLiteral sb3 && IsNumberExpr(a) && decimal.TryParse(sb3.Value.Trim(), NumberStyles.Number, CultureInfo.InvariantCulture, out var n1)) r = n1.ToString(CultureInfo.InvariantCulture);
+        else if (a is StringLiteral sa3 && IsNumberExpr(b) && decimal.TryParse(sa3.Value.Trim(), NumberStyles.Number, CultureInfo.InvariantCulture, out var n2)) l = n2.ToString(CultureInfo.InvariantCulture);
+        else if (b is IntegerLiteral or NumericLiteral && IsTextExpr(a)) l = "tsql_tryconvert('float', " + l + ", 0)";
+        else if (a is IntegerLiteral or NumericLiteral && IsTextExpr(b)) r = "tsql_tryconvert('float', " + r + ", 0)";
         return (l, r);
     }
+
+    bool IsNumberExpr(ScalarExpression e) =>
+        TypeHint(e) is string h && Values.SplitType(h).Item1 is "int" or "bigint" or "smallint" or "tinyint" or "decimal" or "numeric" or "float" or "real" or "money";
+
+    bool IsTextExpr(ScalarExpression e) =>
+        e is ColumnReferenceExpression && TypeHint(e) is string h && Values.SplitType(h).Item1 is "nvarchar" or "varchar" or "nchar" or "char";
 
     bool IsTextVariable(ScalarExpression e) =>
         e is VariableReference v && VariableType(v.Name) is string t && (t.Contains("char") || t.Contains("text"));
@@ -428,7 +439,7 @@ sealed class Translator
             case SimpleCaseExpression sc2:
             {
                 var sb = new StringBuilder("(CASE " + Expr(sc2.InputExpression) + " COLLATE TSQL");
-                foreach (var w in sc2.WhenClauses) sb.Append(" WHEN " + Expr(w.WhenExpression) + " THEN " + Expr(w.ThenExpression));
+                foreach (var w in sc2.WhenClauses) sb.Append(" WHEN " + Comparable(sc2.InputExpression, w.WhenExpression).Item2 + " THEN " + Expr(w.ThenExpression));
                 if (sc2.ElseExpression != null) sb.Append(" ELSE " + Expr(sc2.ElseExpression));
                 return sb.Append(" END)").ToString();
             }
