@@ -1,4 +1,4 @@
-''' <summary>Coverage: frmCobSeleccion's "Calcular red" rebuilds Cobertura_Marcas_PV for the chosen network.</summary>
+''' <summary>Coverage: frmCobSeleccion's "Calcular red" rebuilds Cobertura_Marcas_PV for the chosen network; its map colours each postal code.</summary>
 Public Class CoberturaTests
 
     <Fact>
@@ -37,6 +37,39 @@ Public Class CoberturaTests
         Assert.All(filas, Sub(r) Assert.Equal(cp.ToString("00000"), CStr(r("CP_START"))))
         Assert.All(filas, Sub(r) Assert.Equal("Conc", CStr(r("CONCESION"))))
         Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.Carga_Cobertura_Marcas_Pv WHERE id_red = @p0 AND NOMBRE = @p1", idRed, nombre).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub MostrarMapa_ColoreaCadaCodigoPostalPorSuBandaDeMinutos()
+        Inicio.Usuario()
+        Dim nombre As String = Datos.Unico("Red")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.nombreRed, nombre)
+        Dim idRed As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Carga_Cobertura_Marcas_Pv (MARCA, id_red, NOMBRE, FECHA_CARGA) VALUES (@p0, @p1, @p2, @p3)", Datos.Unico("M"), idRed, nombre, Now)
+        ' Barcelona's first postal code is 10 minutes from a point of sale, Madrid's 40.
+        For Each ruta In {New With {.cp = "08001", .radio = 10}, New With {.cp = "28001", .radio = 40}}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Cobertura_Marcas_PV (ID_RED, CP_END, RADIO) VALUES (@p0, @p1, @p2)", idRed, ruta.cp, ruta.radio)
+        Next
+
+        Dim relleno As Dictionary(Of String, Color)
+        Using dialogos As New Dialogos(), f As New frmCobSeleccion()
+            f.Show()
+            Dim mia As Integer = Enumerable.Range(0, f.lstRedes.ItemCount).Single(Function(i) CInt(DirectCast(f.lstRedes.GetItem(i), DataRowView)("ID_RED")) = idRed)
+            f.lstRedes.SetSelected(mia, True)
+            For Each otra As Integer In f.lstRedes.SelectedIndices.Cast(Of Integer)().Where(Function(i) i <> mia).ToList()
+                f.lstRedes.SetSelected(otra, False)
+            Next
+            f.rgrpTipoInforme.SelectedIndex = 1
+            f.btnMostrar.PerformClick()
+            Dim mapa As frmMapaCoberturas = ZENVORIO.My.MyProject.Forms.frmMapaCoberturas
+            relleno = mapa.MapCtrl.Layers.OfType(Of DevExpress.XtraMap.VectorItemsLayer)().First().Data.Items.OfType(Of DevExpress.XtraMap.MapPath)().
+                ToDictionary(Function(p) CStr(p.Attributes("COD_POSTAL").Value), Function(p) p.Fill)
+            mapa.Close()
+        End Using
+
+        Assert.Equal(Color.FromArgb(200, 134, 165, 189), relleno("08001"))   ' the 6-10 minutes band
+        Assert.Equal(Color.FromArgb(200, 243, 179, 179), relleno("28001"))   ' 40 counts as 45: the 36-45 band
+        Assert.Equal(Color.Transparent, relleno("41001"))                   ' Sevilla: no route
     End Sub
 
 End Class
