@@ -319,7 +319,7 @@ Partial Public Class frmPass_new
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub NavBtnRed_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnRed.ElementClick, VNConsultar.ElementClick
+    Private Sub NavBtnRed_ElementClick(sender As System.Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles NavBtnRed.ElementClick, VNConsultar.ElementClick, PVConsultar.ElementClick
         If UserInfo.redes Then
             If UserInfo.Tema = "Metropolis" Then
                 Me.Pb2.Top = 6

@@ -85,7 +85,7 @@ Partial Public Class frmPass_new
     ''' Desarrollo de Red VN: el plug-in de 012 ("SIMMIX Desarrollo de Red VN"), comprobado e instalado por App_Launcher y lanzado
     ''' con el estado del usuario en cadenas JSON, los miembros que lee su InicioDll.
     ''' </summary>
-    Private Sub VNDesarrollo_ElementClick(sender As Object, e As NavElementEventArgs) Handles VNDesarrollo.ElementClick
+    Private Sub VNDesarrollo_ElementClick(sender As Object, e As NavElementEventArgs) Handles VNDesarrollo.ElementClick, PVDesarrollo.ElementClick
         Const aplicacion As String = "ZENVORIO"
         Cursor.Current = Cursors.WaitCursor
         Try
