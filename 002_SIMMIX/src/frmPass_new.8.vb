@@ -117,4 +117,23 @@ Partial Public Class frmPass_new
         Cursor.Current = Cursors.Default
     End Sub
 
+    Private Sub sbManualDash_Click(sender As Object, e As EventArgs) Handles sbManualDash.Click
+        AbrirEnNavegador(Configuracion.Valor("UrlManualDashboard"))
+    End Sub
+
+    Private Sub NavBtnLogo_ElementClick(sender As Object, e As NavElementEventArgs) Handles NavBtnLogo.ElementClick
+        AbrirEnNavegador(Configuracion.Valor("UrlWebPELRAVEL"))
+    End Sub
+
+    ''' <summary>
+    ''' Abre la dirección en el navegador del sistema.
+    ''' </summary>
+    Private Sub AbrirEnNavegador(url As String)
+        Try
+            Process.Start(url)
+        Catch ex As Exception
+            XtraMessageBox.Show("Error al abrir " & url & vbCrLf & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
 End Class
