@@ -64,13 +64,13 @@ Namespace PELRAVEL_Base
             Return csb.ConnectionString
         End Function
 
-        ''' <summary>Connection to the configured SQL Server with the configured user, on database bd.</summary>
+        ''' <summary>Connection to the configured SQL Server with the configured user, on database bd (or the one its BaseDatos.bd setting names).</summary>
         Public Function Conexion(Optional bd As String = "") As String
             Dim csb As New SqlConnectionStringBuilder()
             csb.DataSource = Valor("SqlServer")
             csb.UserID = Valor("SqlUser")
             csb.Password = Valor("SqlPassword")
-            csb.InitialCatalog = If(String.IsNullOrEmpty(bd), "master", bd)
+            csb.InitialCatalog = If(String.IsNullOrEmpty(bd), "master", Valor("BaseDatos." & bd, bd))
             Return csb.ConnectionString
         End Function
 
