@@ -85,7 +85,7 @@ Partial Public Class frmPass_new
     ''' Desarrollo de Red VN: el plug-in de 012 ("SIMMIX Desarrollo de Red VN"), comprobado e instalado por App_Launcher y lanzado
     ''' con el estado del usuario en cadenas JSON, los miembros que lee su InicioDll.
     ''' </summary>
-    Private Sub VNDesarrollo_ElementClick(sender As Object, e As NavElementEventArgs) Handles VNDesarrollo.ElementClick
+    Private Sub VNDesarrollo_ElementClick(sender As Object, e As NavElementEventArgs) Handles VNDesarrollo.ElementClick, PVDesarrollo.ElementClick
         Const aplicacion As String = "ZENVORIO"
         Cursor.Current = Cursors.WaitCursor
         Try
@@ -115,6 +115,25 @@ Partial Public Class frmPass_new
             XtraMessageBox.Show("Error al abrir Desarrollo de Red VN" & vbCrLf & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub sbManualDash_Click(sender As Object, e As EventArgs) Handles sbManualDash.Click
+        AbrirEnNavegador(Configuracion.Valor("UrlManualDashboard"))
+    End Sub
+
+    Private Sub NavBtnLogo_ElementClick(sender As Object, e As NavElementEventArgs) Handles NavBtnLogo.ElementClick
+        AbrirEnNavegador(Configuracion.Valor("UrlWebPELRAVEL"))
+    End Sub
+
+    ''' <summary>
+    ''' Abre la dirección en el navegador del sistema.
+    ''' </summary>
+    Private Sub AbrirEnNavegador(url As String)
+        Try
+            Process.Start(url)
+        Catch ex As Exception
+            XtraMessageBox.Show("Error al abrir " & url & vbCrLf & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 End Class
