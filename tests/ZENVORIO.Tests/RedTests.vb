@@ -279,4 +279,46 @@ Public Class RedTests
         Assert.Equal(100, CInt(territorio.Rows(0)("SPLIT")))
     End Sub
 
+    <Fact>
+    Public Sub ConcesionPendiente_LocalizarYGuardar_GuardaSuPosicionYDejaDeEstarPendiente()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        ZonaConConcesion(idArma, Datos.Unico("Zona"), nombreConcesion, New Random().Next(10000, 52999))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.concesiones_Ptes_7 (IDUNICO, EMPRESA, IDARMA, IDZONA, IDCONCESION) VALUES (@p0, @p1, @p2, 5, 12)", UserInfo.IdUnico, UserInfo.Red, idArma)
+
+        ' The map dialog frmMapaConcesion that the double click opens, answered as the user does: a position typed, Localizar, Guardar.
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim m = Application.OpenForms.OfType(Of SIMMIX_RED.frmMapaConcesion)().FirstOrDefault()
+                                       If m Is Nothing OrElse Not m.Visible OrElse m.txtlat.Text = "" Then Return
+                                       respuesta.Stop()
+                                       m.txtlat.Text = "41.45"
+                                       m.txtlon.Text = "2.17"
+                                       m.btnPingLATLON.PerformClick()
+                                       m.btnActPos.PerformClick()
+                                   End Sub
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+                f.Show()
+                Pulsar(f.navMostrar)
+                Dim ptes As SIMMIX_RED.frmPtes2 = ZENVORIO.My.MyProject.Forms.frmPtes2
+                Dim fila As Integer = Enumerable.Range(0, ptes.gvConPtes.RowCount).Single(Function(i) CStr(ptes.gvConPtes.GetRowCellValue(i, "CONCESION")) = nombreConcesion)
+                ptes.gvConPtes.FocusedRowHandle = fila
+                respuesta.Start()
+                ptes.grdConPtes.GetType().GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ptes.grdConPtes, {EventArgs.Empty})
+                respuesta.Dispose()
+                ptes.Close()
+                Assert.Empty(dialogos.Textos)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+
+        Dim concesion = Datos.Sql.Tabla("SELECT LATITUD, LONGITUD FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma)
+        Assert.Equal({41.45, 2.17}, {CDbl(concesion.Rows(0)("LATITUD")), CDbl(concesion.Rows(0)("LONGITUD"))})
+        Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.concesiones_Ptes_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma).Rows.Count)
+    End Sub
+
 End Class

@@ -152,6 +152,7 @@ Public Class frmPtes2
                     With frmMapaConcesion
                         .tipo = "CONCESION"
                         .nomCon = drw("CONCESION").ToString
+                        .IdArma = drw("IDARMA").ToString
                         .IdZona = drw("IDZONA").ToString
                         .IdCon = drw("IDCONCESION").ToString
                         .dirCon = drw("DIRECCION").ToString
@@ -202,6 +203,7 @@ Public Class frmPtes2
                         .tipo = "PUNTOVENTA"
                         .nomCon = drw("CONCESION").ToString
                         .nomPv = drw("PUNTOVENTA").ToString
+                        .IdArma = drw("IDARMA").ToString
                         .IdZona = drw("IDZONA").ToString
                         .IdCon = drw("IDCONCESION").ToString
                         .IdPV = drw("IDPV").ToString
