@@ -354,3 +354,8 @@ CREATE TABLE dbo.matrix_asp (
 -- CodMarca names the sales database Ventas_<CodMarca>
 CREATE TABLE dbo.Ventas_Codificacion_Marcas (CodMarca nvarchar(50) NULL, NombreMarca nvarchar(255) NULL, Empresa nvarchar(100) NULL,
     GeoRedesMarca nvarchar(100) NULL);
+GO
+
+-- the default provinces, which 012's simulation result (UserC_GridEficienciaPVSimulacionCuota) reads in the user's
+-- database: the same rows as administracionOnline's table
+CREATE VIEW dbo.ProvinciasDefaultOnline AS SELECT * FROM administracionOnline.dbo.ProvinciasDefaultOnline;

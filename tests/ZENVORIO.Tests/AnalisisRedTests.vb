@@ -2,24 +2,31 @@ Imports DevExpress.XtraPivotGrid
 
 ''' <summary>
 ''' The network analysis by sales shares (frmSeleccionRedSimulacion, Generar): each brand's market and network share,
-''' and each postal code's travel time from the user's nearest point of sale in frmAnalisisRedCuota.
+''' and each postal code's travel time from the user's nearest point of sale in frmAnalisisRedCuota; the simulation
+''' (Simulación) and its result screen frmAnalisisRedSimulacionCuota.
 ''' </summary>
 Public Class AnalisisRedTests
+    Implements IDisposable
 
-    <Fact>
-    Public Sub Generar_EscribeMSNSPorMarcaYMideCadaCPDesdeElPuntoDeVentaMasCercano()
+    Private ReadOnly azar As New Random()
+    Private ReadOnly empresa As String, bd As String
+    Private ReadOnly nprov As String = Datos.Unico("Prov"), muni As String = Datos.Unico("Muni")
+    Private ReadOnly prov As Integer, cpA As Integer = azar.Next(60000, 89990), cpB As Integer = cpA + 1, cpC As Integer = cpA + 2
+    Private ReadOnly comp As String = Datos.Unico("COMP").ToUpper(), otra As String = Datos.Unico("OTRA").ToUpper()
+    Private ReadOnly mercado As String = Datos.Unico("Merc"), subcanal As String = Datos.Unico("Sub"), nombreRed As String = Datos.Unico("Red")
+    Private ReadOnly pvA As String = Datos.Unico("PV A "), pvB As String = Datos.Unico("PV B ")
+    Private red As Integer = 0, seg As Integer = 0, segPropia As Boolean = False, pricarids As New List(Of String)
+
+    ''' <summary>
+    ''' The user's network and a month's registrations in a province of the test's own (one of 9 to 27, which the
+    ''' simulation walks and no other test or earlier run holds): point of sale A serves postal codes A and C, B serves B.
+    ''' </summary>
+    Public Sub New()
         Inicio.Usuario()
-        Dim azar As New Random()
-        Dim empresa As String = UserInfo.Empresa, bd As String = UserInfo.DataBase
-        Dim prov As Integer = azar.Next(60, 100), nprov As String = Datos.Unico("Prov"), muni As String = Datos.Unico("Muni")
-        Dim cpA As Integer = azar.Next(60000, 89990), cpB As Integer = cpA + 1, cpC As Integer = cpA + 2
-        Dim comp As String = Datos.Unico("COMP").ToUpper(), otra As String = Datos.Unico("OTRA").ToUpper()
-        Dim mercado As String = Datos.Unico("Merc"), subcanal As String = Datos.Unico("Sub"), nombreRed As String = Datos.Unico("Red")
-        Dim pvA As String = Datos.Unico("PV A "), pvB As String = Datos.Unico("PV B ")
+        empresa = UserInfo.Empresa : bd = UserInfo.DataBase
+        prov = Enumerable.Range(9, 19).OrderBy(Function(p) azar.Next()).First(Function(p) Datos.Sql.Tabla("SELECT IdProv FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = @p0", p).Rows.Count = 0)
         ' The last closed month: the newest sale sets the analysis' dates.
         Dim mes As Date = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
-        Dim red As Integer = 0, seg As Integer = 0, segPropia As Boolean = False, pricarids As New List(Of String)
-        Dim eficiencia As DataTable, tramos As DataTable, distancias As DataTable = Nothing, textos As List(Of String)
         Try
             ' The company's segmentation (the first one it has, else one of this test's).
             segPropia = Datos.Sql.Tabla("SELECT SEG_ID FROM galvalia_2012.dbo.SegmentacionOficial_Empresa WHERE empresa = @p0", empresa).Rows.Count = 0
@@ -63,51 +70,75 @@ Public Class AnalisisRedTests
                 Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_s (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost, CANALES, SUBCANAL) VALUES (@p0, @p1, @p2, 0, @p3, @p4, @p5, 'Particulares', @p6)", p, mes, m.n, prov, muni, m.cp, subcanal)
             Next
             Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, CP_VENTA) VALUES (@p0, @p0, 1, @p1)", mes, cpA)
-
-            Using dialogos As New Dialogos(), analisis As New Timer With {.Interval = 300}
-                ' The analysis opens modally: once its travel-time grid is built it is read, and the user closes it.
-                Dim esperas As Integer = 0
-                AddHandler analisis.Tick, Sub()
-                                              Dim f = Application.OpenForms.OfType(Of frmAnalisisRedCuota)().FirstOrDefault()
-                                              If f Is Nothing Then Return
-                                              distancias = Todos(f).OfType(Of PivotGridControl)().Select(Function(p) TryCast(p.DataSource, DataTable)).FirstOrDefault(Function(t) t IsNot Nothing AndAlso t.Columns.Contains("PuntoVenta"))
-                                              esperas += 1
-                                              If distancias IsNot Nothing OrElse esperas > 200 Then f.Close()
-                                          End Sub
-                analisis.Start()
-                Dim sel As frmSeleccionRedSimulacion = ZENVORIO.My.MyProject.Forms.frmSeleccionRedSimulacion
-                sel.Show()
-                sel.cmbRedes.SelectedIndex = sel.cmbRedes.Properties.Items.IndexOf(nombreRed)
-                sel.metodoSwitch.IsOn = True
-                Todos(sel).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Tag Is sel.NavGenerar).PerformClick()
-                sel.Close()
-                textos = dialogos.Textos
-            End Using
-            eficiencia = Datos.Sql.Tabla("SELECT Seleccion, marca, MS, NS, eficiencia FROM Ventas_SEA.dbo.EficienciaRed WHERE ID_USUARIO = @p0", UserInfo.IdUser)
-            tramos = Datos.Sql.Tabla("SELECT CODPOS, CP_CONCE, tiempo FROM Ventas_SEA.dbo.DistanciaPV_Tramos WHERE ID_USUARIO = @p0", UserInfo.IdUser)
-        Finally
-            For Each borrar In {"DELETE FROM administracionOnline.dbo.usrOpcionesOnline WHERE IdUser = @p0 AND VALOR = @p1",
-                                "DELETE FROM administracionOnline.dbo.CANAL_SUBCANAL WHERE DESGSUBCANAL = @p2",
-                                "DELETE FROM administracionOnline.dbo.usrMarcasCompetenciaOnline WHERE MARCA = @p3",
-                                "DELETE FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE provincia = @p4",
-                                "DELETE FROM administracionOnline.dbo.usrProvinciasOnline WHERE provincia = @p4",
-                                "DELETE FROM GEO_REDES.dbo.REDES WHERE PROVINCIA = @p4",
-                                "DELETE FROM administracionOnline.dbo.territorio_7 WHERE NMUNI = @p5",
-                                "DELETE FROM galvalia_2012.dbo.matrix_s WHERE nmuni = @p5",
-                                "DELETE FROM administracionOnline.dbo.RUTAS_CP WHERE CP_START IN (@p6, @p6 + 1)",
-                                "DELETE FROM Ventas_SEA.dbo.Asignacion_Ventas WHERE CP_VENTA = @p6",
-                                "DELETE FROM galvalia_2012.dbo.Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.Region_Redes_7 WHERE ID_RED = @p7",
-                                "DELETE FROM galvalia_2012.dbo.Idr_idp_Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.Zona_Redes_7 WHERE ID_RED = @p7",
-                                "DELETE FROM galvalia_2012.dbo.Concesion_Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.PuntosVenta_Redes_7 WHERE ID_RED = @p7",
-                                "DELETE FROM galvalia_2012.dbo.Red_Redes_7 WHERE ID_RED = @p7"}
-                Datos.Sql.Run(borrar, UserInfo.IdUser, mercado, subcanal, comp, nprov, muni, cpA, red)
-            Next
-            If segPropia Then Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SegmentacionOficial_Empresa WHERE empresa = @p0 AND SEG_ID = @p1", empresa, seg)
-            For Each p As String In pricarids
-                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.DATOS WHERE PRICARID = @p0", p)
-                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SEG_ID_SEGMENTACIONES WHERE PRICARID = @p0", p)
-            Next
+        Catch
+            Dispose()
+            Throw
         End Try
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each borrar In {"DELETE FROM administracionOnline.dbo.usrOpcionesOnline WHERE IdUser = @p0 AND VALOR = @p1",
+                            "DELETE FROM administracionOnline.dbo.CANAL_SUBCANAL WHERE DESGSUBCANAL = @p2",
+                            "DELETE FROM administracionOnline.dbo.usrMarcasCompetenciaOnline WHERE MARCA = @p3",
+                            "DELETE FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE provincia = @p4",
+                            "DELETE FROM administracionOnline.dbo.usrProvinciasOnline WHERE provincia = @p4",
+                            "DELETE FROM GEO_REDES.dbo.REDES WHERE PROVINCIA = @p4",
+                            "DELETE FROM administracionOnline.dbo.territorio_7 WHERE NMUNI = @p5",
+                            "DELETE FROM galvalia_2012.dbo.matrix_s WHERE nmuni = @p5",
+                            "DELETE FROM administracionOnline.dbo.RUTAS_CP WHERE CP_START BETWEEN @p6 AND @p6 + 4",
+                            "DELETE FROM Ventas_SEA.dbo.Asignacion_Ventas WHERE CP_VENTA = @p6",
+                            "DELETE FROM galvalia_2012.dbo.Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.Region_Redes_7 WHERE ID_RED = @p7",
+                            "DELETE FROM galvalia_2012.dbo.Idr_idp_Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.Zona_Redes_7 WHERE ID_RED = @p7",
+                            "DELETE FROM galvalia_2012.dbo.Concesion_Redes_7 WHERE ID_RED = @p7", "DELETE FROM galvalia_2012.dbo.PuntosVenta_Redes_7 WHERE ID_RED = @p7",
+                            "DELETE FROM galvalia_2012.dbo.Red_Redes_7 WHERE ID_RED = @p7"}
+            Datos.Sql.Run(borrar, UserInfo.IdUser, mercado, subcanal, comp, nprov, muni, cpA, red)
+        Next
+        If segPropia Then Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SegmentacionOficial_Empresa WHERE empresa = @p0 AND SEG_ID = @p1", empresa, seg)
+        For Each p As String In pricarids
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.DATOS WHERE PRICARID = @p0", p)
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SEG_ID_SEGMENTACIONES WHERE PRICARID = @p0", p)
+        Next
+    End Sub
+
+    ''' <summary>The selection screen as the user sets it (elegir), then Generar: the result screen T, modal, is read (until leer answers True) and closed.</summary>
+    Private Function Generar(Of T As Form)(elegir As Action(Of frmSeleccionRedSimulacion), leer As Func(Of T, Boolean)) As List(Of String)
+        Using dialogos As New Dialogos(), resultado As New Timer With {.Interval = 300}
+            Dim esperas As Integer = 0
+            AddHandler resultado.Tick, Sub()
+                                           Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                           If f Is Nothing Then Return
+                                           esperas += 1
+                                           If leer(f) OrElse esperas > 200 Then f.Close()
+                                       End Sub
+            resultado.Start()
+            Dim sel As frmSeleccionRedSimulacion = ZENVORIO.My.MyProject.Forms.frmSeleccionRedSimulacion
+            sel.Show()
+            sel.cmbRedes.SelectedIndex = sel.cmbRedes.Properties.Items.IndexOf(nombreRed)
+            sel.metodoSwitch.IsOn = True
+            elegir(sel)
+            Pulsar(sel, sel.NavGenerar)
+            sel.Close()
+            Return dialogos.Textos
+        End Using
+    End Function
+
+    ''' <summary>A tile of the screen's menu (a tool strip item in the stand-in) clicked as the user does.</summary>
+    Private Shared Sub Pulsar(f As Form, tile As Object)
+        Todos(f).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Tag Is tile).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub Generar_EscribeMSNSPorMarcaYMideCadaCPDesdeElPuntoDeVentaMasCercano()
+        ' The analysis: once its travel-time grid is built it is read, and the user closes it.
+        Dim distancias As DataTable = Nothing
+        Dim textos As List(Of String) = Generar(Of frmAnalisisRedCuota)(Sub(sel)
+                                                                        End Sub,
+                                                                        Function(f)
+                                                                            distancias = Todos(f).OfType(Of PivotGridControl)().Select(Function(p) TryCast(p.DataSource, DataTable)).FirstOrDefault(Function(t) t IsNot Nothing AndAlso t.Columns.Contains("PuntoVenta"))
+                                                                            Return distancias IsNot Nothing
+                                                                        End Function)
+        Dim eficiencia As DataTable = Datos.Sql.Tabla("SELECT Seleccion, marca, MS, NS, eficiencia FROM Ventas_SEA.dbo.EficienciaRed WHERE ID_USUARIO = @p0", UserInfo.IdUser)
+        Dim tramos As DataTable = Datos.Sql.Tabla("SELECT CODPOS, CP_CONCE, tiempo FROM Ventas_SEA.dbo.DistanciaPV_Tramos WHERE ID_USUARIO = @p0", UserInfo.IdUser)
 
         ' No step of the analysis reported an error (the efficiency map's push-pin panel, which reads the points of
         ' sale's other features through the web API, is another screen's job).
@@ -126,6 +157,48 @@ Public Class AnalisisRedTests
         Assert.Equal({3.0, 20.0, 15.0}, {CDbl(fila(pvA, 5)("Mat")), CDbl(fila(pvA, 5)("Pot")), CDbl(fila(pvA, 5)("MS"))})
         Assert.Equal({3.0, 5.0, 60.0}, {CDbl(fila(pvB, 0)("Mat")), CDbl(fila(pvB, 0)("Pot")), CDbl(fila(pvB, 0)("MS"))})
     End Sub
+
+    <Fact>
+    Public Sub Simulacion_AbreSuResultadoConSeisPestañasYLosNuevosPuntosDeVenta()
+        ' Postal codes D and E, 40 to 50 minutes from the points of sale but 10 from each other: where a new one would go.
+        Dim cpD As Integer = cpA + 3, cpE As Integer = cpA + 4
+        For Each cp In {cpD, cpE}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_Redes_7 (ID_RED, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 1, 1, @p2, @p3, @p4, 1, 100, 1)", red, empresa, prov, muni, cp)
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA, POB) VALUES (@p0, @p1, @p2, @p3, 1000)", CStr(prov), muni, cp, nprov)
+        Next
+        For Each ruta As Integer() In {({cpD, cpD, 0}), ({cpE, cpE, 0}), ({cpD, cpE, 10}), ({cpE, cpD, 10}), ({cpA, cpD, 40}), ({cpB, cpD, 45}), ({cpA, cpE, 50}), ({cpB, cpE, 50}),
+                                       ({cpD, cpA, 40}), ({cpD, cpB, 45}), ({cpE, cpA, 50}), ({cpE, cpB, 50})}
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.RUTAS_CP (CP_START, CP_END, TIEMPO) VALUES (@p0, @p1, @p2)", ruta(0), ruta(1), ruta(2))
+        Next
+        For Each m In {New With {.cp = cpD, .marca = "SEAT", .n = 1}, New With {.cp = cpD, .marca = otra, .n = 40}, New With {.cp = cpE, .marca = otra, .n = 30}}
+            Dim p As String = Datos.Unico("P")
+            pricarids.Add(p)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", p, m.marca)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO) VALUES (@p0, @p1, @p2)", p, seg, mercado)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_s (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost, CANALES, SUBCANAL) VALUES (@p0, @p1, @p2, 0, @p3, @p4, @p5, 'Particulares', @p6)", p, New Date(Today.Year, Today.Month, 1).AddMonths(-1), m.n, prov, muni, m.cp, subcanal)
+        Next
+
+        ' The simulation after an analysis (which gives it the brand's market share), of the same network, 30 minutes:
+        ' its result screen, once open, is read and closed by the user.
+        Generar(Of frmAnalisisRedCuota)(Sub(sel)
+                                        End Sub, Function(f) True)
+        Dim pestañas As List(Of String) = Nothing, nuevos As DataTable = Nothing
+        Dim textos As List(Of String) = Generar(Of frmAnalisisRedSimulacionCuota)(Sub(sel)
+                                                                                  Pulsar(sel, sel.NavSimulacion)
+                                                                                  sel.cmbRedesSim.SelectedIndex = sel.cmbRedesSim.Properties.Items.IndexOf(nombreRed)
+                                                                                  sel.txtDistancia.Text = "30"
+                                                                              End Sub,
+                                                                              Function(f)
+                                                                                  pestañas = f.TabbedView.Documents.Select(Function(d) d.Caption).ToList()
+                                                                                  nuevos = Todos(f).OfType(Of UserC_GridEficienciaPVSimulacionCuota)().Select(Function(u) TryCast(u.grdEficienciaPVSimulacion.DataSource, DataTable)).FirstOrDefault()
+                                                                                  Return pestañas.Count = 6 AndAlso nuevos IsNot Nothing
+                                                                              End Function)
+
+        Assert.Empty(textos.Where(Function(t) t <> "Error al rellenar otras características"))
+        Assert.Equal({"Eficiencia PV", "Grid Coberturas Total Mercado", "Mapa", "Análisis", "Gr.Eficiencia PV", "Impresión"}, pestañas)
+        Assert.Equal({CStr(cpD), CStr(cpE)}, nuevos.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Código Postal"))).OrderBy(Function(c) c))
+    End Sub
+
 
     Private Shared Iterator Function Todos(c As Control) As IEnumerable(Of Control)
         For Each h As Control In c.Controls
