@@ -213,6 +213,9 @@ sealed class Session : IDisposable
             case DeleteStatement del: RunDelete(del.DeleteSpecification, del.WithCtesAndXmlNamespaces, tr); break;
             case MergeStatement me: RunMerge(me.MergeSpecification, tr); break;
             case CreateTableStatement ct: RunCreateTable(ct, tr); break;
+            case CreateViewStatement cv:
+                NonQuery("CREATE VIEW " + tr.Table(cv.SchemaObjectName) + " AS " + tr.Select(cv.SelectStatement.QueryExpression, cv.SelectStatement.WithCtesAndXmlNamespaces, new List<string>(), new List<string>()), tr);
+                break;
             case DropTableStatement dt:
                 foreach (var o in dt.Objects)
                 {
