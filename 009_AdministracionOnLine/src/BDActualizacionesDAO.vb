@@ -92,10 +92,10 @@ Friend Class BDActualizacionesDAO
         Try
             Dim ds As DataSet = getDataSet(SELECT_DIADATOS_PRODUCTO.Replace("@withnolock", noLockString), {"Product"}, {producto})
 
-            If (Not (ds Is Nothing AndAlso ds.Tables.Count() > 0 AndAlso ds.Tables(0).Rows.Count() > 0)) Then
+            If (ds IsNot Nothing AndAlso ds.Tables.Count() > 0 AndAlso ds.Tables(0).Rows.Count() > 0) Then
                 Try
                     f = New Date?(System.DateTime.Now)
-                    Date.TryParseExact(ds.Tables(0).Rows(0)("fecha"), "yyyy-MM-dd", CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.None, f)
+                    f = CDate(ds.Tables(0).Rows(0)("fecha"))
                 Catch ex As Exception
                     Return f.Value
                 End Try

@@ -1,4 +1,4 @@
-''' <summary>AdministracionOnLine/Usuarios and EstadoBD routes: login check, radius colours, database being updated.</summary>
+''' <summary>AdministracionOnLine/Usuarios and EstadoBD routes: login check, radius colours, database being updated, date of the data.</summary>
 Public Class UsuarioTests
 
     <Fact>
@@ -39,6 +39,17 @@ Public Class UsuarioTests
         Assert.False(estado.estaActualizandoProductoPrev(producto))
         Assert.False(estado.estaActualizandoProducto(Datos.Unico("sinfila")))
 
+    End Sub
+
+    <Fact>
+    Public Sub GetMaxFecha_UltimaFechaHastaDelProducto()
+        Dim producto As String = Datos.Unico("prod")
+        For Each hasta As String In {"2024-03-31", "2024-02-29"}
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.BDactualizaciones (Hora_Actualizacion, fecha_HASTA, Product, BbDd) VALUES (GETDATE(), @p0, @p1, 'galvalia_2012')", hasta, producto)
+        Next
+
+        Dim actualizaciones As BDActualizacionesManager = BDActualizacionesManager.Instance
+        Assert.Equal(New Date(2024, 3, 31), actualizaciones.getMaxFecha(producto))
     End Sub
 
 End Class
