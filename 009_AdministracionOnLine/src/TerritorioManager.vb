@@ -105,7 +105,7 @@ Public Class TerritorioManager
     Public Function getDriveTimeDistanciaFromMuniCp(ByVal muni1 As String, ByVal cp1 As String,
                                                     ByVal muni2 As String, ByVal cp2 As String) As DataTable
 
-        Return territorioDAO.getDistanciaLinealFromGeoLocation(muni1, cp1, muni2, cp2)
+        Return territorioDAO.getDriveTimeDistanciaFromMuniCp(muni1, cp1, muni2, cp2)
 
     End Function
     ''' <summary>

@@ -1,4 +1,4 @@
-''' <summary>getProvinciasDT and getInfoCP routes of TerritorioManager.</summary>
+''' <summary>getProvinciasDT and getInfoCP routes of TerritorioManager, and its drive time between two towns.</summary>
 Public Class TerritorioTests
 
     <Fact>
@@ -24,6 +24,17 @@ Public Class TerritorioTests
 
         Assert.Contains(muni, dt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NMUNI"))))
         Assert.Equal(0, territorio.getInfoCP("99999").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub GetDriveTimeDistanciaFromMuniCp_TiempoEntreLosDosPuntos()
+        Dim muni As String = Datos.Unico("m")
+        Datos.Sql.Run("INSERT INTO Mapas.dbo.MatrizDistancias_7 (Localidad_O, CodPostal_O, Localidad_D, CodPostal_D, Tiempo_S) VALUES (@p0, '42001', 'Soria', '42002', 900)", muni)
+
+        Dim territorio As TerritorioManager = TerritorioManager.Instance
+        Dim dt As DataTable = territorio.getDriveTimeDistanciaFromMuniCp(muni, "42001", "Soria", "42002")
+
+        Assert.Equal(900.0, CDbl(dt.Rows.Cast(Of DataRow)().Single()("Tiempo_S")))
     End Sub
 
 End Class
