@@ -124,7 +124,7 @@ namespace Instalador
 
                     i += 1;
                     // Guardar los datos en la BBDD
-                    l_entornoInstalacion.Add(new EntornoInstalacionModel() { producto = producto, pathServidor = @in.FullName, fichero = @in.Name, pathDestino = @in.DirectoryName.Replace(Path, ""), obligatorio = true, hashMD5 = Conversions.ToString(calculateHash ? GetMD5HashFromFile(@in.FullName) : null), version = FileVersionInfo.GetVersionInfo(@in.FullName).FileVersion });
+                    l_entornoInstalacion.Add(new EntornoInstalacionModel() { producto = producto, pathServidor = @in.FullName, fichero = @in.Name, pathDestino = @in.DirectoryName.Replace(Path, "").Replace('/', '\\'), obligatorio = true, hashMD5 = Conversions.ToString(calculateHash ? GetMD5HashFromFile(@in.FullName) : null), version = FileVersionInfo.GetVersionInfo(@in.FullName).FileVersion });
                 }
 
                 if (saveToBBDD)

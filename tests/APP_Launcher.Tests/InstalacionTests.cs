@@ -100,6 +100,18 @@ namespace APP_Launcher.Tests
         }
 
         [Fact]
+        public void ComprobarAplicacionInstallsTheModulesOfASubfolderAsThePublisherListsThem()
+        {
+            Directory.CreateDirectory(Path.Combine(servidor, "lib"));
+            File.Copy(typeof(FicherosManager).Assembly.Location, Path.Combine(servidor, "lib", "Extra.dll"));
+            FicherosManager.Instance.DirectorioToDdBb(servidor, producto);
+
+            Assert.Equal("True", Comprobar());
+
+            Assert.True(File.Exists(Path.Combine(destino, "lib", "Extra.dll")));
+        }
+
+        [Fact]
         public void ComprobarAplicacionInstallsNothingWhenAFileDoesNotMatchItsMD5()
         {
             FicheroEnServidor("Modulo.dll", "contenido del modulo");
