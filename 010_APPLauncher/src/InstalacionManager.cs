@@ -358,7 +358,7 @@ namespace APP_Launcher
                 {
                     client.Proxy = Declaraciones.proxy.IwebProxy; // Asigna la propiedad Proxy local de la aplicación.
 
-                    using (client.OpenRead("http://www.update-server.example"))
+                    using (client.OpenRead(Configuracion.Valor("ServidorActualizaciones", "http://www.update-server.example")))
                         return true;
                 }
             }

@@ -1,8 +1,5 @@
 using System;
 using System.IO;
-using System.Net;
-using System.Net.Sockets;
-using System.Text;
 using System.Threading.Tasks;
 using System.Windows.Forms;
 using Instalador;
@@ -28,7 +25,6 @@ namespace APP_Launcher.Tests
         private static readonly Sql sql = new Sql();
         private readonly string producto = "P" + Guid.NewGuid().ToString("N").Substring(0, 8);
         private readonly string servidor, destino;
-        private readonly TcpListener internet = new TcpListener(IPAddress.Loopback, 0);
 
         public InstalacionTests()
         {
@@ -36,32 +32,10 @@ namespace APP_Launcher.Tests
             destino = Path.Combine(Path.GetTempPath(), producto);
             Directory.CreateDirectory(servidor);
             sql.Run("INSERT INTO [Instalador].[dbo].[VERSIONES] (APP, VERSION, VERSION_MINIMA) VALUES (@app, '1.2.0', '1.0.0')", new[] { "app" }, new object[] { producto });
-
-            // The connectivity check opens the update server's address through the user's proxy: here a
-            // local proxy that answers every request.
-            internet.Start();
-            Task.Run(() =>
-            {
-                try
-                {
-                    while (true)
-                        using (var c = internet.AcceptTcpClient())
-                        using (var s = c.GetStream())
-                        {
-                            s.Read(new byte[8192], 0, 8192);
-                            byte[] r = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK\r\nContent-Length: 2\r\nConnection: close\r\n\r\nok");
-                            s.Write(r, 0, r.Length);
-                        }
-                }
-                catch (Exception) { }
-            });
-            PELRAVEL_Base.Declaraciones.proxy.IwebProxy = new WebProxy("http://127.0.0.1:" + ((IPEndPoint)internet.LocalEndpoint).Port + "/");
         }
 
         public void Dispose()
         {
-            PELRAVEL_Base.Declaraciones.proxy.IwebProxy = null;
-            internet.Stop();
             foreach (var d in new[] { servidor, destino })
                 if (Directory.Exists(d)) Directory.Delete(d, true);
         }
