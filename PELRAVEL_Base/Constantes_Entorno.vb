@@ -7,8 +7,6 @@ Namespace PELRAVEL_Base
 
         ''' <summary>The default database connection.</summary>
         Public Shared o_conexion As SqlConnectionStringBuilder
-        ''' <summary>Analysis Services server of the cubes.</summary>
-        Public Shared servidorCubosOlap As String
 
         Private Shared _urlOldWebApi As String
 
@@ -32,7 +30,6 @@ Namespace PELRAVEL_Base
         ''' <summary>Reads the environment before any web or database call.</summary>
         Public Shared Sub inicializar()
             o_conexion = New SqlConnectionStringBuilder(Configuracion.Conexion())
-            servidorCubosOlap = Configuracion.Valor("ServidorCubosOlap")
             _urlOldWebApi = Configuracion.Valor("UrlOldWebApi")
             _instance = New Constantes_Entorno()
         End Sub

@@ -21,14 +21,6 @@ Namespace PELRAVEL_Base
             Return Leer(fecha).AddYears(-1).ToString(FORMATO)
         End Function
 
-        Public Shared Function anioDeFecha(ByVal fecha As String) As String
-            Return Leer(fecha).ToString("yyyy")
-        End Function
-
-        Public Shared Function mesDeFecha(ByVal fecha As String) As String
-            Return Leer(fecha).ToString("MM")
-        End Function
-
         ''' <summary>Spanish name of the month of a date written by Date.ToString ("Marzo").</summary>
         Public Shared Function nombreMes(ByVal fecha As String) As String
             Dim nombre As String = CultureInfo.GetCultureInfo("es-ES").DateTimeFormat.GetMonthName(CDate(fecha).Month)

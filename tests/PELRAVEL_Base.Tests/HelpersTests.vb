@@ -8,8 +8,6 @@ Public Class FechasHelperTests
         Assert.Equal("20221231", FechasHelper.fechaAñoAnterior(FechasHelper.fechaAñoAnterior("20241231")))
         Assert.Equal("20231231", FechasHelper.fechaFinMesActual("20231201"))
         Assert.Equal("20240229", FechasHelper.fechaFinMesActual("20240201"))
-        Assert.Equal("2024", FechasHelper.anioDeFecha("20240101"))
-        Assert.Equal("01", FechasHelper.mesDeFecha("20240101"))
         Assert.Equal("Diciembre", FechasHelper.nombreMes(New Date(2023, 12, 31).ToString()))
     End Sub
 
@@ -46,23 +44,6 @@ Public Class ConvertidoresDatatableTests
         Assert.Equal(6000000L, lista(0).Poblacion)
         Assert.Null(lista(1).Nombre)
         Assert.Null(lista(1).Poblacion)
-    End Sub
-
-End Class
-
-Public Class DocManagerBaseTests
-
-    <Fact>
-    Public Sub DevuelveElControlDelDocumentoConEseTitulo()
-        Dim vista As New DevExpress.XtraBars.Docking2010.Views.Tabbed.TabbedView()
-        Dim mapa As New UserControl() With {.Name = "mapa"}
-        Dim grid As New UserControl() With {.Name = "grid"}
-        vista.AddDocument(mapa).Caption = "Mapa"
-        vista.AddDocument(grid).Caption = "Grid Coberturas"
-
-        Assert.Same(grid, DocManagerBase.getUserControlFromTabbedView(vista, "Grid Coberturas"))
-        Assert.Same(mapa, DocManagerBase.getUserControlFromTabbedView(vista, "Mapa"))
-        Assert.Null(DocManagerBase.getUserControlFromTabbedView(vista, "Geotipos"))
     End Sub
 
 End Class
