@@ -77,6 +77,20 @@ Public Class SegmentacionTests
     End Sub
 
     <Fact>
+    Public Sub InsertarSegmento_LoGrabaEnLaCopiaDeTrabajo()
+        Dim mensajes = Dialogos.Durante(
+            Sub()
+                Dialogos.Pulsar(frm.segInsertar)
+                frm.Dev_TxtN.Text = "2"
+                frm.Dev_TxtNombre.Text = "Berlinas"
+                frm.Dev_BtnUpdate.PerformClick()
+            End Sub)
+
+        Assert.Empty(mensajes)
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.SEG WHERE IDUNICO = @p0 AND NOMBRE = 'Berlinas' AND N = 2", UserInfo.IdUnico).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub AsignarAExistente_SustituyeSusSegmentosPorLosDeLaCopia()
         Dim existente As Integer = NuevaSegmentacion(Datos.Unico("Existente"))
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Seg_Segmentaciones (N, SEG, NOMBRE, ID_SEG) VALUES ('1', 'Z', 'Antiguo', @p0)", existente)

@@ -67,7 +67,7 @@ Partial Public Class frmSegmentacionNew
     ''' and argument types are resolved only at run time, so a misspelled member throws when reached
     ''' instead of failing the build. The file must compile with Option Strict Off.
     ''' </summary>
-    Private MyGrid As Object
+    Private MyGrid As Object = New DevExpress.XtraGrid.GridControl
     Private MyGridView As Object
 
     Private todasMarcadas As Boolean
