@@ -18,6 +18,8 @@ Public Module FormulariosZENVORIO
 
     Public ReadOnly Property frmGridPoblacion As ZENVORIO.frmGridPoblacion
         Get
+            ' Its grid reads the report on 012's user, which is SIMMIX's.
+            ZENVORIO.Declaraciones.UserInfo = UserInfo
             Return ZENVORIO.My.MyProject.Forms.frmGridPoblacion
         End Get
     End Property

@@ -21,7 +21,7 @@ Public Class frmGridPoblacion
     Private Sub CargarGrid()
         Try
             Dim ds As New DataSet
-            ds = WebDs.MyReaderEstatistics(sqlcubo, True, "YOUR_SERVICE_PASSWORD", "Pob", UserInfo.DataBase)
+            ds = WebDs.MyReaderEstatistics(sqlPob, True, "YOUR_SERVICE_PASSWORD", "Pob", UserInfo.DataBase)
             With Me.grvDatos
                 ' Clearing the columns lets the grid build them anew from the bound table's
                 ' schema.

@@ -74,3 +74,76 @@ Public Class CuboTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The population report of frmSeleccion_new (btnPob): a brand's registrations in the user's province against the
+''' province's population (territorio_7), per 10,000 inhabitants, in 012's frmGridPoblacion.
+''' </summary>
+Public Class PoblacionTests
+
+    <Fact>
+    Public Sub Poblacion_PorMarca_MuestraLaTasaPorDiezMilHabitantes()
+        Dim usuario As String = Datos.Unico("P")
+        UserInfo = Sesion.Nueva(usuario, "Clave.2024")
+        With UserInfo
+            .AñoDesde = 2003 : .MesDesde = 1 : .AñoHasta = 2003 : .MesHasta = 6 : .MaxReg = 100000 : .Tema = "DevExpress Style"
+            .tablaTerritorio = "administracionOnline.dbo.territorio_7" : .accesoCuboPoblacion = True
+        End With
+        With dateUser
+            .DateDataUser = "2003-06-30" : .DateDataUserFormat = New Date(2003, 6, 30) : .DateDataUserFormat2 = "20030630" : .DescriptionDateDataUser = "2003-06-30"
+        End With
+        For Each d In {({"0", "Marca", "1"}), ({"5", "Matricul.", "101"})}
+            Dim id As String = Datos.Unico("I"), grupo As String = Datos.Unico("G")
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.gruposdims (Grupo, DoM, IdGrp) VALUES (@p0, @p1, @p0)", grupo, d(0))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.dimsmeds (dom, iddimmed, DimMed, producto, VERSION) VALUES (@p0, @p1, @p2, 'galvalia', '')", CInt(d(0)), id, d(1))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrGrpdimsmedsOnline (dom, iddimmed, IdGrp, product, iduser, passuser, bbdd, posgrp, grpexpand, itemdom, itemindex, itemiconindex, itemttag, itemposgrp) VALUES (@p0, @p1, @p2, 'galvalia', @p3, 'Clave.2024', 'galvalia_2012', '1', '1', @p4, @p5, 0, '', 1)", d(0), id, grupo, usuario, CInt(d(0)), CInt(d(2)))
+        Next
+        ' Toledo (45) for this user, with 200,000 inhabitants, and 50 registrations of one brand there in February.
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrProvinciasOnline (idprov, provincia, IdUser, passUser, Bbdd, Product) VALUES ('45', 'TOLEDO', @p0, 'Clave.2024', 'galvalia_2012', 'galvalia')", usuario)
+        If Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 45").Rows.Count = 0 Then
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (45, 'TOLEDO')")
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA, POB) VALUES ('45', 'TOLEDO', 45001, 'TOLEDO', 200000)")
+        End If
+        Dim marca As String = Datos.Unico("MP"), version As String = Datos.Unico("V")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", version, marca)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", version)
+        ' The provincial series (matrix_asp) that the report reads, and the monthly one (matrix_sm) that dates the data.
+        For Each tabla In {"matrix_asp", "matrix_sm"}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, idprov, nmuni, cpost) VALUES (@p0, '2003-02-15', 50, 45, 'TOLEDO', 45001)", version)
+        Next
+        Funciones.cargarFechaFinAñoMovil()
+
+        Dim frm As New frmSeleccion_new()
+        Dim filas As DataTable = Nothing
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
+                    frm.IC.MoverMedida("Matricul.")
+                    frm.Dev_LstAñoDesde.SelectedItem = 2003
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    frm.Dev_LstMesDesde.SelectedIndex = 0
+                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Dialogos.Pulsar(frm.btnPob)
+                End Sub,
+                Sub(f)
+                    filas = CType(CType(f.Controls.Find("grdDatos", True)(0), DevExpress.XtraGrid.GridControl).DataSource, DataTable)
+                    f.Close()
+                End Sub)
+
+            Assert.True(mensajes.SequenceEqual({"frmGridPoblacion"}), String.Join(" | ", mensajes))
+            Assert.NotNull(filas)
+            Dim fila As DataRow = filas.Select("Marca = '" & marca & "'").Single()
+            Assert.Equal(50.0, CDbl(fila("Matricul.")))
+            Assert.Equal(200000.0, CDbl(fila("Pobl.")))
+            Assert.Equal(2.5, CDbl(fila("Tasa Pob.(x10000)")))
+        Finally
+            frm.Dispose()
+            For Each tabla In {"matrix_asp", "matrix_sm"}
+                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID = @p0", version)
+            Next
+        End Try
+    End Sub
+
+End Class
