@@ -26,6 +26,8 @@ Public Module FormulariosZENVORIO
 
     Public ReadOnly Property frmGridResumenConcesiones As ZENVORIO.frmGridResumenConcesiones
         Get
+            ' Its grid reads the sales of 012's user, which is SIMMIX's.
+            ZENVORIO.Declaraciones.UserInfo = UserInfo
             Return ZENVORIO.My.MyProject.Forms.frmGridResumenConcesiones
         End Get
     End Property

@@ -576,36 +576,10 @@ Partial Public Class frmSeleccion_new
 
         'Rellenar campos en el formulario de resumen.
         With frmGridResumenConcesiones
-            ' desde is built as yyyyMMdd text, with a zero added to one-digit months and days. For
-            ' example, 2023, 3, 1 gives "20230301".
-            .desde = fInicio.Year
-
-            If fInicio.Month.ToString.Length = 1 Then
-                .desde = .desde & "0" & fInicio.Month
-            Else
-                .desde = .desde & fInicio.Month
-            End If
-
-            If fInicio.Day.ToString.Length = 1 Then
-                .desde = .desde & "0" & fInicio.Day
-            Else
-                .desde = .desde & fInicio.Day
-            End If
-
-            ' hasta uses the same yyyyMMdd layout. For example, 29 February 2024 gives "20240229".
-            .hasta = fFin.Year
-
-            If fFin.Month.ToString.Length = 1 Then
-                .hasta = .hasta & "0" & fFin.Month
-            Else
-                .hasta = .hasta & fFin.Month
-            End If
-
-            If fFin.Day.ToString.Length = 1 Then
-                .hasta = .hasta & "0" & fFin.Day
-            Else
-                .hasta = .hasta & fFin.Day
-            End If
+            ' desde and hasta go as dd/mm/yyyy, as 012's frmInvasiones hands them: the form turns them into yyyymmdd.
+            ' For example, 1 March 2023 gives "01/03/2023".
+            .desde = Format(fInicio, "dd/MM/yyyy")
+            .hasta = Format(fFin, "dd/MM/yyyy")
 
             ' Shown modally on the default form instance. desde and hasta are overwritten on every
             ' call.
