@@ -604,14 +604,14 @@ CREATE TABLE dbo.[usrGrpdimsmedsOnline] (
 );
 
 CREATE TABLE dbo.[usrGruposmarcasOnline] (
-    [NOMBREGRUPO] nvarchar(255) NULL,
     [IDUSER] nvarchar(255) NULL,
     [PASSUSER] nvarchar(255) NULL,
     [PRODUCT] nvarchar(255) NULL,
     [BBDD] nvarchar(255) NULL,
+    [NOMBREGRUPO] nvarchar(255) NULL,
     [NOMBRESUBGRUPO] nvarchar(255) NULL,
-    [items] nvarchar(255) NULL,
-    [Sel] nvarchar(255) NULL
+    [Sel] nvarchar(255) NULL,
+    [items] nvarchar(255) NULL
 );
 
 CREATE TABLE dbo.[usrGruposmarcasOnlineGrupos] (
