@@ -350,6 +350,13 @@ CREATE TABLE dbo.matrix_asp (
     clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
     promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
 
+-- 002 Funciones.ConstruirMSelectB (daily increment report): the year before's registrations (MATRAA) by version, date,
+-- territory and channel, with the columns of the matrix tables that its dimensions and filters name
+CREATE TABLE dbo.Incremento_Calculado (
+    PRICARID nvarchar(255) NULL, fecha datetime NULL, MATRAA float NULL, IDPROV int NULL, nmuni nvarchar(255) NULL,
+    cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
+    clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL);
+
 -- the sales brand of a user (002 frmPass_new by NewPermisos.MarcasVentas, 012 InicioDll by the network's company):
 -- CodMarca names the sales database Ventas_<CodMarca>
 CREATE TABLE dbo.Ventas_Codificacion_Marcas (CodMarca nvarchar(50) NULL, NombreMarca nvarchar(255) NULL, Empresa nvarchar(100) NULL,

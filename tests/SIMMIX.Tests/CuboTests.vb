@@ -8,22 +8,7 @@ Public Class CuboTests
 
     <Fact>
     Public Sub Generar_MarcaPorMatriculaciones_MuestraLasSumasDelPeriodo()
-        Dim usuario As String = Datos.Unico("K")
-        UserInfo = Sesion.Nueva(usuario, "Clave.2024")
-        ' The data period, theme and date of the latest data, as the login leaves them for a daily contract.
-        With UserInfo
-            .AñoDesde = 2003 : .MesDesde = 1 : .AñoHasta = 2003 : .MesHasta = 6 : .MaxReg = 100000 : .Tema = "DevExpress Style"
-        End With
-        With dateUser
-            .DateDataUser = "2003-06-30" : .DateDataUserFormat = New Date(2003, 6, 30) : .DateDataUserFormat2 = "20030630" : .DescriptionDateDataUser = "2003-06-30"
-        End With
-        ' One group of dimensions holding Marca and one of measures holding Matricul. (panels 0 and 5 of InicioCubo).
-        For Each d In {({"0", "Marca", "1"}), ({"5", "Matricul.", "101"})}
-            Dim id As String = Datos.Unico("I"), grupo As String = Datos.Unico("G")
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.gruposdims (Grupo, DoM, IdGrp) VALUES (@p0, @p1, @p0)", grupo, d(0))
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.dimsmeds (dom, iddimmed, DimMed, producto, VERSION) VALUES (@p0, @p1, @p2, 'galvalia', '')", CInt(d(0)), id, d(1))
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrGrpdimsmedsOnline (dom, iddimmed, IdGrp, product, iduser, passuser, bbdd, posgrp, grpexpand, itemdom, itemindex, itemiconindex, itemttag, itemposgrp) VALUES (@p0, @p1, @p2, 'galvalia', @p3, 'Clave.2024', 'galvalia_2012', '1', '1', @p4, @p5, 0, '', 1)", d(0), id, grupo, usuario, CInt(d(0)), CInt(d(2)))
-        Next
+        Dim usuario As String = Informe.Usuario("K")
         ' Two versions of two brands in the user's segmentation (idSeg 1), registered in and before the period.
         Dim marcaA As String = Datos.Unico("MA"), marcaB As String = Datos.Unico("MB")
         Dim versionA As String = Datos.Unico("V"), versionB As String = Datos.Unico("V")
@@ -83,21 +68,8 @@ Public Class PoblacionTests
 
     <Fact>
     Public Sub Poblacion_PorMarca_MuestraLaTasaPorDiezMilHabitantes()
-        Dim usuario As String = Datos.Unico("P")
-        UserInfo = Sesion.Nueva(usuario, "Clave.2024")
-        With UserInfo
-            .AñoDesde = 2003 : .MesDesde = 1 : .AñoHasta = 2003 : .MesHasta = 6 : .MaxReg = 100000 : .Tema = "DevExpress Style"
-            .tablaTerritorio = "administracionOnline.dbo.territorio_7" : .accesoCuboPoblacion = True
-        End With
-        With dateUser
-            .DateDataUser = "2003-06-30" : .DateDataUserFormat = New Date(2003, 6, 30) : .DateDataUserFormat2 = "20030630" : .DescriptionDateDataUser = "2003-06-30"
-        End With
-        For Each d In {({"0", "Marca", "1"}), ({"5", "Matricul.", "101"})}
-            Dim id As String = Datos.Unico("I"), grupo As String = Datos.Unico("G")
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.gruposdims (Grupo, DoM, IdGrp) VALUES (@p0, @p1, @p0)", grupo, d(0))
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.dimsmeds (dom, iddimmed, DimMed, producto, VERSION) VALUES (@p0, @p1, @p2, 'galvalia', '')", CInt(d(0)), id, d(1))
-            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrGrpdimsmedsOnline (dom, iddimmed, IdGrp, product, iduser, passuser, bbdd, posgrp, grpexpand, itemdom, itemindex, itemiconindex, itemttag, itemposgrp) VALUES (@p0, @p1, @p2, 'galvalia', @p3, 'Clave.2024', 'galvalia_2012', '1', '1', @p4, @p5, 0, '', 1)", d(0), id, grupo, usuario, CInt(d(0)), CInt(d(2)))
-        Next
+        Dim usuario As String = Informe.Usuario("P")
+        UserInfo.tablaTerritorio = "administracionOnline.dbo.territorio_7" : UserInfo.accesoCuboPoblacion = True
         ' Toledo (45) for this user, with 200,000 inhabitants, and 50 registrations of one brand there in February.
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrProvinciasOnline (idprov, provincia, IdUser, passUser, Bbdd, Product) VALUES ('45', 'TOLEDO', @p0, 'Clave.2024', 'galvalia_2012', 'galvalia')", usuario)
         If Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 45").Rows.Count = 0 Then
@@ -147,3 +119,84 @@ Public Class PoblacionTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The daily increment report of frmSeleccion_new (BarBtnIncDiarioNorm): the month of the latest data against the year
+''' before's registrations up to the same day (Incremento_Calculado), in frmInformesDev.
+''' </summary>
+Public Class IncrementoTests
+
+    <Fact>
+    Public Sub IncrementoDiario_PorMarca_MuestraElAñoAnterior()
+        Informe.Usuario("D")
+        Dim marca As String = Datos.Unico("MI"), version As String = Datos.Unico("V")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", version, marca)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", version)
+        ' June 2003 so far: 12 registrations (matrix_a; matrix_asm and matrix_sm date the latest data), 10 the year before.
+        For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm"}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-10', 12, 8, 28, 'MADRID', 28001)", version)
+        Next
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Incremento_Calculado (PRICARID, fecha, MATRAA, IDPROV, nmuni, cpost) VALUES (@p0, '2002-06-10', 10, 28, 'MADRID', 28001)", version)
+        ' Madrid's working days of June 2003, by which the report weighs the month's days to come.
+        If Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.DiasLaborables WHERE IDPROV = 28 AND AÑO = 2003 AND MES = 6").Rows.Count = 0 Then
+            For dia As Integer = 1 To 30
+                Dim fecha As New Date(2003, 6, dia)
+                Datos.Sql.Run("INSERT INTO administracionOnline.dbo.DiasLaborables (IDPROV, PROVINCIA, FECHA, AÑO, MES, DIA, LABORABLE) VALUES (28, 'MADRID', @p0, 2003, 6, @p1, @p2)", fecha, dia, If(fecha.DayOfWeek = DayOfWeek.Saturday OrElse fecha.DayOfWeek = DayOfWeek.Sunday, 0, 1))
+            Next
+        End If
+        Funciones.cargarFechaFinAñoMovil()
+
+        ' The report opens in a tab of its own; a fresh frmInformesDev keeps other reports' tabs, and their grids, away.
+        frmInformesDev.Close()
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
+                    frm.IC.MoverMedida("Matricul.")
+                    frm.Dev_LstAñoDesde.SelectedItem = 2003
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    frm.Dev_LstMesDesde.SelectedIndex = 5
+                    frm.Dev_LstMesHasta.SelectedIndex = 5
+                    Dialogos.Pulsar(frm.BarBtnIncDiarioNorm)
+                End Sub)
+
+            Dim pivot As DevExpress.XtraPivotGrid.PivotGridControl = GenerarCubosDev.Pgrid
+            Dim valor = Function(campo As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {marca}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
+            Assert.True(frmInformesDev Is pivot.FindForm(), String.Join(" | ", mensajes))
+            Assert.Equal(12.0, valor("mmes"))
+            Assert.Equal(10.0, valor("matraa"))
+        Finally
+            frm.Dispose()
+            frmInformesDev.Close()
+            For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm", "Incremento_Calculado"}
+                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID = @p0", version)
+            Next
+        End Try
+    End Sub
+
+End Class
+
+''' <summary>The user of a report test, as the login leaves a daily contract, with Marca and Matricul. among their dimensions.</summary>
+Friend Module Informe
+    Friend Function Usuario(prefijo As String) As String
+        Dim id As String = Datos.Unico(prefijo)
+        UserInfo = Sesion.Nueva(id, "Clave.2024")
+        ' The data period, theme and date of the latest data, as the login leaves them for a daily contract.
+        With UserInfo
+            .AñoDesde = 2003 : .MesDesde = 1 : .AñoHasta = 2003 : .MesHasta = 6 : .MaxReg = 100000 : .Tema = "DevExpress Style"
+        End With
+        With dateUser
+            .DateDataUser = "2003-06-30" : .DateDataUserFormat = New Date(2003, 6, 30) : .DateDataUserFormat2 = "20030630" : .DescriptionDateDataUser = "2003-06-30"
+        End With
+        ' One group of dimensions holding Marca and one of measures holding Matricul. (panels 0 and 5 of InicioCubo).
+        For Each d In {({"0", "Marca", "1"}), ({"5", "Matricul.", "101"})}
+            Dim iddimmed As String = Datos.Unico("I"), grupo As String = Datos.Unico("G")
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.gruposdims (Grupo, DoM, IdGrp) VALUES (@p0, @p1, @p0)", grupo, d(0))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.dimsmeds (dom, iddimmed, DimMed, producto, VERSION) VALUES (@p0, @p1, @p2, 'galvalia', '')", CInt(d(0)), iddimmed, d(1))
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrGrpdimsmedsOnline (dom, iddimmed, IdGrp, product, iduser, passuser, bbdd, posgrp, grpexpand, itemdom, itemindex, itemiconindex, itemttag, itemposgrp) VALUES (@p0, @p1, @p2, 'galvalia', @p3, 'Clave.2024', 'galvalia_2012', '1', '1', @p4, @p5, 0, '', 1)", d(0), iddimmed, grupo, id, CInt(d(0)), CInt(d(2)))
+        Next
+        Return id
+    End Function
+End Module
