@@ -18,12 +18,16 @@ Public Module FormulariosZENVORIO
 
     Public ReadOnly Property frmGridPoblacion As ZENVORIO.frmGridPoblacion
         Get
+            ' Its grid reads the report on 012's user, which is SIMMIX's.
+            ZENVORIO.Declaraciones.UserInfo = UserInfo
             Return ZENVORIO.My.MyProject.Forms.frmGridPoblacion
         End Get
     End Property
 
     Public ReadOnly Property frmGridResumenConcesiones As ZENVORIO.frmGridResumenConcesiones
         Get
+            ' Its grid reads the sales of 012's user, which is SIMMIX's.
+            ZENVORIO.Declaraciones.UserInfo = UserInfo
             Return ZENVORIO.My.MyProject.Forms.frmGridResumenConcesiones
         End Get
     End Property
