@@ -435,9 +435,9 @@ sealed class Translator
             case IIfCall iif: return "(CASE WHEN " + Bool(iif.Predicate) + " THEN " + Expr(iif.ThenExpression) + " ELSE " + Expr(iif.ElseExpression) + " END)";
             case CoalesceExpression ce: return "coalesce(" + string.Join(", ", ce.Expressions.Select(Expr)) + ")";
             case NullIfExpression ni: return "nullif(" + Expr(ni.FirstExpression) + ", " + Expr(ni.SecondExpression) + ")";
-            case CastCall cc: return "tsql_convert(" + Lit(TypeName(cc.DataType)) + ", " + Expr(cc.Parameter) + ", 0)";
+            case CastCall cc: return "tsql_convert(" + Lit(TypeName(cc.DataType)) + ", " + Expr(cc.Parameter) + ", " + DefaultStyle(cc.DataType, cc.Parameter) + ")";
             case TryCastCall tc: return "tsql_tryconvert(" + Lit(TypeName(tc.DataType)) + ", " + Expr(tc.Parameter) + ", 0)";
-            case ConvertCall cv: return "tsql_convert(" + Lit(TypeName(cv.DataType)) + ", " + Expr(cv.Parameter) + ", " + (cv.Style == null ? "0" : Expr(cv.Style)) + ")";
+            case ConvertCall cv: return "tsql_convert(" + Lit(TypeName(cv.DataType)) + ", " + Expr(cv.Parameter) + ", " + (cv.Style == null ? DefaultStyle(cv.DataType, cv.Parameter) : Expr(cv.Style)) + ")";
             case TryConvertCall tcv: return "tsql_tryconvert(" + Lit(TypeName(tcv.DataType)) + ", " + Expr(tcv.Parameter) + ", " + (tcv.Style == null ? "0" : Expr(tcv.Style)) + ")";
             case LeftFunctionCall lf: return "tsql_left(" + string.Join(", ", lf.Parameters.Select(Expr)) + ")";
             case RightFunctionCall rf: return "tsql_right(" + string.Join(", ", rf.Parameters.Select(Expr)) + ")";
@@ -448,6 +448,9 @@ sealed class Translator
         }
         throw Unsupported(e);
     }
+
+    // a date (without its time) becomes text as yyyy-mm-dd where no style is given, as SQL Server writes it
+    string DefaultStyle(DataTypeReference to, ScalarExpression e) => TypeName(to).Contains("char") && TypeHint(e) == "date" ? "23" : "0";
 
     static bool IsNumericLiteral(ScalarExpression e) => e is IntegerLiteral or NumericLiteral or RealLiteral or MoneyLiteral
         || (e is ParenthesisExpression p && IsNumericLiteral(p.Expression)) || (e is UnaryExpression u && IsNumericLiteral(u.Expression));
