@@ -254,7 +254,7 @@ namespace DevExpress.XtraBars
         }
     }
 
-    /// <summary>An item that opens a sub-menu of links.</summary>
+    /// <summary>An item that opens a sub-menu of links; a click on it raises ItemClick too.</summary>
     public class BarLinkContainerItem : BarItem
     {
         public BarLinkContainerItem() { ItemLinks = new BarItemLinkCollection(this); LinksPersistInfo = new LinksInfo(ItemLinks); }
@@ -266,6 +266,7 @@ namespace DevExpress.XtraBars
         {
             ToolStripDropDownItem t = inMenu ? (ToolStripDropDownItem)new ToolStripMenuItem() : new ToolStripDropDownButton();
             Setup(t, link);
+            t.Click += (s, e) => RaiseClick(link);
             t.DropDownOpening += (s, e) =>
             {
                 t.DropDownItems.Clear();
