@@ -42,6 +42,33 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub SplitTerritorio_ClicEnLaProvincia_LlenaLaRejillaConSusPuntosDeVentaYLaColumnaCheck()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        ZonaConConcesion(idArma, Datos.Unico("Zona"), nombreConcesion, New Random().Next(10000, 52999))
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Pulsar(f.pvSplitTerr2)
+            Dim split As SIMMIX_RED.frmSplitTerr = Application.OpenForms.OfType(Of SIMMIX_RED.frmSplitTerr)().Single()
+            Try
+                Clic(split.Dev_lstProvincias, "Barcelona")
+                Assert.Empty(dialogos.Textos)
+                ' The columns of the table with Check, as the screen sets them: only Check ticks, the ids stay hidden.
+                Dim check = split.gvGrid.Columns("Check")
+                Assert.IsType(Of DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit)(check.ColumnEdit)
+                Assert.True(check.OptionsColumn.AllowEdit)
+                Assert.False(split.gvGrid.Columns("PUNTOVENTA").OptionsColumn.AllowEdit)
+                Assert.False(split.gvGrid.Columns("IDPV").Visible)
+                Dim filas = Enumerable.Range(0, split.gvGrid.RowCount).Select(Function(i) CStr(split.gvGrid.GetRowCellValue(i, "PUNTOVENTA"))).ToList()
+                Assert.Contains(nombreConcesion, filas)
+            Finally
+                split.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InsertarZona_BajoElAreaManagerElegido_LaGuardaEnLaCopiaDeTrabajo()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")

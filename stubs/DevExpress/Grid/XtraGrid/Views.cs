@@ -329,12 +329,13 @@ namespace DevExpress.XtraGrid.Views.Base
 
         // ---- columns ----
         public void PopulateColumns() { if (list != null) PopulateFrom(list, true); }
+        /// <summary>Columns for the records of a data source (DataTable, IListSource, IList); an object that is none of these
+        /// (the parts pass their GridControl after populating from a table) makes no columns and leaves the columns as they are.</summary>
         public void PopulateColumns(object dataSource)
         {
             IList l = dataSource is DataTable dt ? dt.DefaultView
                 : dataSource is DataSet ds && ds.Tables.Count > 0 ? ds.Tables[0].DefaultView
                 : dataSource is IListSource ls ? ls.GetList()
-                : dataSource is GridControl gc ? gc.ResolveList()
                 : dataSource as IList;
             if (l != null) PopulateFrom(l, true);
         }
