@@ -82,6 +82,51 @@ Public Class InvasionesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PumpIn_DosInformes_ElSegundoSeVeEnSuPropiaPestaña()
+        Inicio.Usuario()
+        Dim zona As String = Datos.Unico("Z"), terr As String = Datos.Unico("T"), coche As String = Datos.Unico("P")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, 'SEAT', 'Ibiza')", coche)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG) VALUES (@p0, 0)", coche)
+        Provincia()
+        ' The territory's own dealer sells 4 units in March 2014 and 3 in April.
+        For Each venta In {New With {.mes = 3, .unidades = 4}, New With {.mes = 4, .unidades = 3}}
+            Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.Asignacion_Ventas (fecha, fecha_venta, mmes, mmesa, CP_VENTA, canal, region_territ, ZONA_TERRIT, conc_territ, pricarid, bastidor, " &
+                          "region_venta, zona_venta, conc_venta, propio, id_prov_venta, prov_venta, nmuni_venta) " &
+                          "VALUES (@p0, @p0, @p1, 0, 8001, 'Canal', 'R', @p2, @p3, @p4, @p5, 'R', @p2, @p3, 1, 8, 'Barcelona', 'Muni')",
+                          New Date(2014, venta.mes, 10), venta.unidades, zona, "1|" & terr, coche, Datos.Unico("B"))
+        Next
+        Dim idRed As String = UserInfo.idRed
+        UserInfo.idRed = "0"
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+
+        Try
+            Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
+                f.Show()
+                PumpIn(f, "2014", "Marzo", "2014", "Marzo")
+                PumpIn(f, "2014", "Abril", "2014", "Abril")
+                Assert.Empty(dialogos.Textos)
+            End Using
+
+            ' The second report's tab is the selected one and holds the April cube; the first tab keeps March's.
+            Dim visor = Application.OpenForms.OfType(Of frmInformesDev)().Single()
+            Dim pestañas = visor.XtraTab.TabPages.ToList()
+            Dim total = Function(pestaña As DevExpress.XtraTab.XtraTabPage)
+                            Dim cubo = CType(pestaña.Controls(0), DevExpress.XtraPivotGrid.PivotGridControl)
+                            Return CLng(cubo.GetCellValue({}, {zona, terr}, cubo.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().Single(Function(c) c.Caption = "Vtas.")))
+                        End Function
+            Assert.Same(pestañas.Last(), visor.XtraTab.SelectedTabPage)
+            Assert.Same(GenerarCubosDev.Pgrid, pestañas.Last().Controls(0))
+            Assert.Equal(3L, total(pestañas.Last()))
+            Assert.Equal(4L, total(pestañas(pestañas.Count - 2)))
+            visor.Close()
+        Finally
+            UserInfo.idRed = idRed
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
     ''' <summary>The user's clicks on a year and a month in each of the four time lists (a year's click refills its months), then on the Pump In tile.</summary>
     Private Shared Sub PumpIn(f As frmInvasiones, añoDesde As String, mesDesde As String, añoHasta As String, mesHasta As String)
         For Each lista In {New With {.n = "Dev_LstAñoDesde", .v = añoDesde}, New With {.n = "Dev_LstMesDesde", .v = mesDesde},

@@ -72,6 +72,7 @@ namespace DevExpress.XtraTab
             var current = owner.BaseTabPages.Cast<TabPage>().ToList();
             if (current.SequenceEqual(shown)) return;
             var sel = owner.SelectedTab;
+            owner.Chosen = null;
             owner.SuspendLayout();
             foreach (var p in current) if (!shown.Contains(p)) owner.BaseTabPages.Remove(p);
             for (int i = 0; i < shown.Count; i++)
@@ -81,7 +82,9 @@ namespace DevExpress.XtraTab
                 if (at >= 0) owner.BaseTabPages.Remove(shown[i]);
                 owner.BaseTabPages.Insert(i, shown[i]);
             }
-            if (sel != null && owner.BaseTabPages.Contains(sel)) owner.SelectedTab = sel;
+            // the page selected before stays selected, unless the caller chose one meanwhile (ControlAdded's handlers do)
+            var keep = owner.Chosen ?? sel;
+            if (keep != null && owner.BaseTabPages.Contains(keep)) owner.SelectedTab = keep;
             owner.ResumeLayout();
         }
     }
@@ -95,7 +98,8 @@ namespace DevExpress.XtraTab
         public XtraTabControl() { TabPages = new XtraTabPageCollection(this); }
         internal TabPageCollection BaseTabPages { get { return base.TabPages; } }
         public new XtraTabPageCollection TabPages { get; private set; }
-        public XtraTabPage SelectedTabPage { get { return SelectedTab as XtraTabPage; } set { if (value != null && BaseTabPages.Contains(value)) SelectedTab = value; } }
+        internal XtraTabPage Chosen;
+        public XtraTabPage SelectedTabPage { get { return SelectedTab as XtraTabPage; } set { if (value != null && BaseTabPages.Contains(value)) SelectedTab = Chosen = value; } }
         public int SelectedTabPageIndex { get { return SelectedTabPage == null ? -1 : TabPages.IndexOf(SelectedTabPage); } set { if (value >= 0 && value < TabPages.Count) SelectedTabPage = TabPages[value]; } }
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
         public AppearanceObject Appearance { get; } = new AppearanceObject();
