@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>The map screens: frmMapaSeleccion assigning postal codes to the network's points of sale.</summary>
+''' <summary>The map screens: frmMapaSeleccion assigning postal codes to the network's points of sale, frmMapas' push-pin panel.</summary>
 Public Class MapasTests
 
     <Fact>
@@ -35,6 +35,22 @@ Public Class MapasTests
         Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION, IDPV, SPLIT FROM galvalia_2012.dbo.Red_7 WHERE IDUNICO = @p0 AND CPOST = @p1", UserInfo.IdUnico, cp)
         Assert.Equal(1, territorio.Rows.Count)
         Assert.Equal({idArma, idZona, 40, 7, 100}, territorio.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub PanelPushPin_SeAbreConSuAnchoYLasProvincias()
+        Inicio.Usuario()
+        Provincia()
+        Using dialogos As New Dialogos(), f As SIMMIX_MAP.frmMapas = ZENVORIO.Tests.Cubo.Predeterminado(Of SIMMIX_MAP.frmMapas)()
+            f.Show()
+            ' The push-pin tile of the map's menu opens the panel, which loads the provinces as it shows.
+            f.TileNavPin.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.TileNavPin, Nothing)
+            Application.DoEvents()
+            Dim provincias = f.UC_PushPin1.CheckProv
+            Assert.Equal(f.DockPushPin.OriginalSize.Width, f.DockPushPin.Width)
+            Assert.Contains("Barcelona", Enumerable.Range(0, provincias.ItemCount).Select(Function(i) provincias.GetItemText(provincias.GetItem(i))))
+            Assert.Equal(0, provincias.TopIndex)
+        End Using
     End Sub
 
 End Class

@@ -72,6 +72,9 @@ namespace DevExpress.XtraBars.Docking
         bool requested = true;
         protected override void SetVisibleCore(bool value)
         {
+            // A panel hidden in the designer is recorded at 0 x 0 with its size in OriginalSize: it shows at that size,
+            // so that its controls load laid out (a list box with no height scrolls past its items as it selects one).
+            if (value && Size.IsEmpty && !OriginalSize.IsEmpty) Size = OriginalSize;
             requested = value;
             var children = Controls.OfType<DockPanel>().ToList();
             base.SetVisibleCore(value && (children.Count == 0 || children.Any(p => p.requested)));
