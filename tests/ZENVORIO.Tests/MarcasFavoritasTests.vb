@@ -9,6 +9,8 @@ Public Class MarcasFavoritasTests
 
         Using dialogos As New Dialogos(), f As New frmMarcasFavoritas()
             f.Show()
+            ' The user's click on the brand alone (the list opens with the brands saved before selected).
+            f.lstMarcas.UnSelectAll()
             f.lstMarcas.SetSelected(f.lstMarcas.Items.IndexOf(marca), True)
             ' The click on "Guardar" in the form's main menu bar, as the bar hands it on.
             Dim guardar As ToolStripItem = f.barDockControlTop.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Guardar")
