@@ -43,7 +43,8 @@ Friend Module Dialogos
                     If f.Modal AndAlso f.Visible AndAlso previos.Add(f) Then
                         If f.GetType().Name = "MessageBoxForm" Then
                             vistos.Add(f.Text & ": " & String.Join(" ", TextosDe(f)))
-                            Dim boton As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = respuesta)
+                            ' The button that reads the answer, as the user picks it (Mono's box sets no DialogResult on Yes).
+                            Dim boton As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = respuesta.ToString())
                             If respuesta <> DialogResult.None AndAlso boton IsNot Nothing Then boton.PerformClick()
                         Else
                             vistos.Add(f.GetType().Name)

@@ -17,8 +17,8 @@ Friend Class Dialogos
     Private Sub reloj_Tick(sender As Object, e As EventArgs) Handles reloj.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
             Textos.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-            ' The first button is OK or Yes (Mono's box answers through its buttons' clicks).
-            Dim si As Button = f.Controls.OfType(Of Button)().OrderBy(Function(b) b.Left).FirstOrDefault()
+            ' The button that reads OK or Yes, as the user picks it (Mono's box answers through its buttons' clicks).
+            Dim si As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text = "Yes")
             If si IsNot Nothing Then si.PerformClick() Else f.Close()
         Next
     End Sub
