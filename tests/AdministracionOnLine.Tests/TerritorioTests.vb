@@ -17,7 +17,7 @@ Public Class TerritorioTests
     <Fact>
     Public Sub GetInfoCP_FilasDelCodigoPostal()
         Dim muni As String = Datos.Unico("m")
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA, POB) VALUES ('42', @p0, 42999, 'Soria', 120)", muni)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('42', @p0, 42999, 'Soria')", muni)
 
         Dim territorio As TerritorioManager = TerritorioManager.Instance
         Dim dt As DataTable = territorio.getInfoCP("42999")
