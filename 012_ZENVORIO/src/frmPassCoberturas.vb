@@ -174,6 +174,7 @@ Public Class frmPassCoberturas
 
         End Try
 
+        Timer1.Enabled = True
 
     End Sub
 
