@@ -241,6 +241,32 @@ Partial Public Class frmInformesDev
         End If
     End Sub
 
+    Private Sub BtnEmailExcel_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BtnEmailExcel.ItemClick
+        DevTab = XtraTab.SelectedTabPage
+        If DevTab.Text = "Help" Then Exit Sub
+        ' Saves the current grid to an .xlsx file and opens a mail draft with that file attached.
+        Dim sfd As SaveFileDialog = New SaveFileDialog With {
+            .DefaultExt = "xlsx",
+            .Filter = "XLSX files (*.xlsx)|*.xlsx",
+            .InitialDirectory = GetSetting("Simmix", "USUARIO", "DirInformes", My.Computer.FileSystem.SpecialDirectories.MyDocuments)
+        }
+        If sfd.ShowDialog() = DialogResult.OK Then
+            Dim rutaFichero As String = sfd.FileName
+            SaveSetting("Simmix", "USUARIO", "DirInformes", IO.Path.GetDirectoryName(sfd.FileName))
+            Cursor.Current = Cursors.WaitCursor
+            Try
+                Dim p As PivotGridControl = DevTab.Controls(0)
+                If p IsNot Nothing Then
+                    p.ExportToXlsx(rutaFichero)
+                    ComposeMail("Simmix", "", "", "", "Informe PELRAVEL visualizer", rutaFichero)
+                End If
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
+            End Try
+            Cursor.Current = Cursors.Default
+        End If
+    End Sub
+
     ''' <summary>
     ''' Builds a mailto URI and hands it to the shell's default mail handler. Each non-empty field
     ''' ends with "&amp;" so that "attach" can follow directly. Values are appended without URL

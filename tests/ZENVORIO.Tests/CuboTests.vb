@@ -41,6 +41,24 @@ Public Class CuboTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EnviarExcel_GuardaElCuboEnXlsx()
+        Inicio.Usuario()
+        Dim a As String = Datos.Unico("A")
+        Dim ruta As String = IO.Path.Combine(Carpeta(), Datos.Unico("cubo") & ".xlsx")
+        Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta), f As New frmInformesDev()
+            f.Show()
+            Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4)})
+            f.BtnEmailExcel.GetType().GetMethod("RaiseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.BtnEmailExcel, {Nothing})
+        End Using
+
+        Using libro As New ClosedXML.Excel.XLWorkbook(ruta)
+            Dim celdas = libro.Worksheets.First().CellsUsed().ToList()
+            Dim fila As Integer = celdas.Single(Function(c) c.GetString() = a).Address.RowNumber
+            Assert.Equal("7", celdas.Single(Function(c) c.Address.RowNumber = fila AndAlso c.GetString() <> a).GetString())
+        End Using
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
