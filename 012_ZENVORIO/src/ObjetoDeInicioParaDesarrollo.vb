@@ -96,7 +96,7 @@ Public Class ObjetoDeInicioParaDesarrollo
             .Segm = "PELRAVEL",
             .SegmName = "",
             .Tema = "Metropolis",
-            .TerritoryKey = "Municipio+CP",
+            .TerritoryKey = "Municipio + CP",
             .UsarCanalesMarca = "True",
             .VentasAñoDesde = 2011,
             .VentasAñoHasta = 2020,

@@ -253,6 +253,35 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub Asignar_UnCodigoPostalAOtroPuntoDeVenta_LePasaSuTerritorio()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim destino As String = Datos.Unico("PV")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        ' Zone ids are the network's own (the menu joins dealerships to their zone by id alone): one of this run only.
+        Dim idZona As Integer = New Random().Next(1000, 99999)
+        ZonaConConcesion(idArma, Datos.Unico("Zona"), Datos.Unico("Concesion"), cp)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST) VALUES ('8', 'Municipio', @p0)", cp)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, @p4, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, Datos.Unico("Zona"), idZona)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, @p1, @p2, @p4, 13, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, Datos.Unico("Concesion"), idZona)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, @p1, @p2, @p4, 13, 13, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, destino, idZona)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            f.Dev_DockTab.SelectedTabPage = f.Dev_Asignacion
+            Clic(f.Dev_lstAsigProvincias, "Barcelona")
+            Clic(f.Dev_lstAsigMunicipios, "Municipio")
+            Clic(f.Dev_lstAsigCPs, cp.ToString())
+            Pulsar(f.navAsignar)
+            Menus.Pulsar(destino)
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim territorio = Datos.Sql.Tabla("SELECT IDARMA, IDZONA, IDCONCESION, IDPV FROM galvalia_2012.dbo.Red_7 WHERE IDUNICO = @p0 AND CPOST = @p1", UserInfo.IdUnico, cp)
+        Assert.Equal(1, territorio.Rows.Count)
+        Assert.Equal({idArma, idZona, 13, 13}, territorio.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub BorrarConcesion_SuTerritorioPasaALaConcesion999()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")

@@ -145,7 +145,7 @@ Partial Public Class frmRed5
                     sqlCampanya = ""
                 End If
                 sqlCampanya &= "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' "
-                Dim ds = MyReader(sqlCampanya, False)
+                Dim ds = MyReader(sqlCampanya, False, , , UserInfo.DataBase)
                 Continuar = True
                 RellenarAreasManager()
                 RellenarRegiones()
