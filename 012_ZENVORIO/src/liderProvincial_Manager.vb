@@ -301,10 +301,9 @@ Public Class liderProvincial_Manager
             Dim iResp As Integer? = _HttpManager.GetInteger("AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/ComprobacionMarcasColores", oRQ, Nothing)
 
             If iResp IsNot Nothing Then
-                ' A non-zero reply converts to True, and Not gives False, so the legend is built.
-                ' A zero reply shows the warning instead. No reply also returns False and builds
-                ' the legend.
-                Return Not CType(iResp, Boolean?)
+                ' The reply counts the brands without a colour: any (True) shows the warning, none
+                ' (False) builds the legend. No reply also returns False and builds the legend.
+                Return CType(iResp, Boolean?)
             Else
                 Return False
             End If

@@ -37,4 +37,35 @@ Public Class MapasTests
         Assert.Equal({idArma, idZona, 40, 7, 100}, territorio.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
     End Sub
 
+    ''' <summary>A tile of the screen's menu clicked as the user does.</summary>
+    Private Shared Sub Pulsar(tile As DevExpress.XtraBars.Navigation.NavElement)
+        tile.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tile, Nothing)
+    End Sub
+
+    <Fact>
+    Public Sub LiderProvincial_ConColorEnCadaMarca_DibujaLaLeyenda()
+        Inicio.Usuario()
+        Dim marca As String = Datos.Unico("M")
+        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.usrDatosMapas WHERE IDUNICO = @p0", UserInfo.IdUnico)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDatosMapas (IDUNICO, MERCADO, SEG, SUBSEG, MARCA, NPROV, NMUNI, CPOST, MATRICUL) VALUES (@p0, 'Turismos', 'C', 'C1', @p1, 'Barcelona', 'Municipio', '08001', 10)", UserInfo.IdUnico, marca)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.MarcasColores (IdUser, Marca, Red, Green, Blue) VALUES (@p0, @p1, 200, 10, 20)", UserInfo.IdUser, marca)
+
+        ' The leader panel draws on the program's own frmMapas (the default instance), as the menu tile opens it.
+        Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
+        Using dialogos As New Dialogos()
+            f.Show()
+            Pulsar(f.btnLiderProvincial)
+            Dim lider As UC_LiderProvincial = f.UC_LiderProvincial1
+            Dim hasta As Date = Date.Now.AddSeconds(10)
+            While lider.radioMarcaPrincipal.Properties.Items.Count = 0 AndAlso Date.Now < hasta
+                Application.DoEvents()
+            End While
+            lider.radioMarcaPrincipal.SelectedIndex = 0
+            Pulsar(lider.btnProvincias)
+            Assert.DoesNotContain(dialogos.Textos, Function(t) t.StartsWith("Hay marcas"))
+            Assert.Equal(1, f.MapCtrl.Legends.Count)
+            f.Close()
+        End Using
+    End Sub
+
 End Class
