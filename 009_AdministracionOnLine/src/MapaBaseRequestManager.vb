@@ -85,6 +85,10 @@ Public Class MapaBaseRequestManager
 
     End Sub
 
+    ''' <summary>
+    ''' An empty list is no choice made: its condition keeps every row of the network (IS NOT NULL),
+    ''' as in the other lists below.
+    ''' </summary>
     Public Sub updateQueryStringByAM(ByRef queryString As String, ByVal idUnico As String, ByVal idRed As Integer?,
                               ByVal areasManager As List(Of String), ByVal SQL As String, ByVal SQLRedes As String)
 
@@ -96,7 +100,7 @@ Public Class MapaBaseRequestManager
 
             Else
 
-                queryString = queryString.Replace("@IN_ARMA", SqlBase.Crea_IN(areasManager))
+                queryString = queryString.Replace("@IN_ARMA", If(areasManager.Count = 0, "IS NOT NULL ", SqlBase.Crea_IN(areasManager)))
 
             End If
 
@@ -115,7 +119,7 @@ Public Class MapaBaseRequestManager
 
             Else
 
-                queryString = queryString.Replace("@IN_ZONA", SqlBase.Crea_IN(zonas))
+                queryString = queryString.Replace("@IN_ZONA", If(zonas.Count = 0, "IS NOT NULL ", SqlBase.Crea_IN(zonas)))
 
             End If
 
@@ -134,7 +138,7 @@ Public Class MapaBaseRequestManager
 
             Else
 
-                queryString = queryString.Replace("@IN_CONCESION", SqlBase.Crea_IN(concesiones))
+                queryString = queryString.Replace("@IN_CONCESION", If(concesiones.Count = 0, "IS NOT NULL ", SqlBase.Crea_IN(concesiones)))
 
             End If
 
@@ -153,7 +157,7 @@ Public Class MapaBaseRequestManager
 
             Else
 
-                queryString = queryString.Replace("@IN_PUNTODEVENTA", SqlBase.Crea_IN(puntosDeVenta))
+                queryString = queryString.Replace("@IN_PUNTODEVENTA", If(puntosDeVenta.Count = 0, "IS NOT NULL ", SqlBase.Crea_IN(puntosDeVenta)))
 
             End If
 
@@ -172,7 +176,7 @@ Public Class MapaBaseRequestManager
 
             Else
 
-                queryString = queryString.Replace("@IN_REGION", SqlBase.Crea_IN(regiones))
+                queryString = queryString.Replace("@IN_REGION", If(regiones.Count = 0, "IS NOT NULL ", SqlBase.Crea_IN(regiones)))
 
             End If
 

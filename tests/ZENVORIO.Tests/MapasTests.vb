@@ -68,4 +68,22 @@ Public Class MapasTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TerritorioZonas_SinElegirNinguna_MuestraLasZonasDeLaRed()
+        Inicio.Usuario()
+        Dim nombre As String = Datos.Unico("Zona")
+        Dim idZona As Integer = New Random().Next(1000, 99999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_Redes_7 (ID_RED, EMPRESA, IDZONA, NOMBRE, IDARMA) VALUES (@p0, @p1, @p2, @p3, 1)", CInt(UserInfo.idRed), UserInfo.Red, idZona, nombre)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Geom_Zona_Redes_7 (IdRed, IdArma, IdZona, geom) VALUES (@p0, 1, @p1, 'POLYGON ((2 41, 2.2 41, 2.2 41.2, 2 41.2, 2 41))')", CInt(UserInfo.idRed), idZona)
+
+        Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
+        Using dialogos As New Dialogos()
+            f.Show()
+            Pulsar(f.territorioZonas)
+            Dim capa = f.MapCtrl.Layers.OfType(Of DevExpress.XtraMap.VectorItemsLayer)().Single(Function(l) l.Name = NombreCapa.BZonas)
+            Assert.Contains(capa.Data.Items.Cast(Of DevExpress.XtraMap.MapItem)(), Function(i) CStr(i.Attributes("NOMBRE").Value) = nombre)
+            f.Close()
+        End Using
+    End Sub
+
 End Class
