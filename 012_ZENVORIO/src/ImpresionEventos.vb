@@ -76,8 +76,8 @@ Module ImpresionEventos
         Dim PageRectangle As RectangleF = TryCast(sender, Link).PrintingSystem.PageSettings.UsablePageRect
 
         ' PathTemp is shared state and is overwritten on every logo draw.
-        PathTemp = Application.StartupPath & "\PELRAVEL\SIMMIX\" & UserInfo.Product & "\"
-        PathTemp += "temp\"
+        ' Built with the system's separator: Image.FromFile below takes no backslash path under Mono.
+        PathTemp = IO.Path.Combine(Application.StartupPath, "PELRAVEL", "SIMMIX", UserInfo.Product, "temp") & IO.Path.DirectorySeparatorChar
         If Not My.Computer.FileSystem.DirectoryExists(PathTemp) Then
             My.Computer.FileSystem.CreateDirectory(PathTemp)
         End If

@@ -127,6 +127,26 @@ Public Class AnalisisRedTests
         Assert.Equal({3.0, 5.0, 60.0}, {CDbl(fila(pvB, 0)("Mat")), CDbl(fila(pvB, 0)("Pot")), CDbl(fila(pvB, 0)("MS"))})
     End Sub
 
+    <Fact>
+    Public Sub Impresion_Portada_DibujaElIconoDeLaMarca()
+        Inicio.Usuario()
+        ' The brand's icon on the server (DescargaIcono's path, under the ServerFiles folder).
+        Dim icono As String = IO.Path.Combine(PELRAVEL_Base.Configuracion.Ruta("ServerFiles"), "inetpub", "web", "SIMMIX", "Iconos", "ICONOS ORIGINALES", UserInfo.nombreMarca & ".png")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(icono))
+        Using b As New Bitmap(40, 20)
+            b.Save(icono, Imaging.ImageFormat.Png)
+        End Using
+        ' The cover's logo link, as the print menu (UserC_MenuImpresion, Generar) adds it to the document.
+        Dim documento As New DevExpress.XtraPrintingLinks.CompositeLink(New DevExpress.XtraPrinting.PrintingSystem())
+        Dim logos As New DevExpress.XtraPrinting.Link
+        AddHandler logos.CreateDetailArea, AddressOf ImpresionEventos.getLogo
+        documento.Links.Add(logos)
+
+        documento.CreateDocument()
+
+        Assert.True(IO.File.Exists(PathTemp & UserInfo.nombreMarca & ".png"))
+    End Sub
+
     Private Shared Iterator Function Todos(c As Control) As IEnumerable(Of Control)
         For Each h As Control In c.Controls
             Yield h
