@@ -26,7 +26,7 @@ Public Class CustomColorizer
                                Where value >= c.Item1 And value <= c.Item2
                                Select c.Item3).FirstOrDefault
 
-                If Not colorActual.IsKnownColor Then
+                If Not colorActual.IsEmpty Then
                     path.Fill = colorActual
                 End If
             End If

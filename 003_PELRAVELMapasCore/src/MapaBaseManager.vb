@@ -261,11 +261,9 @@ Public MustInherit Class MapaBaseManager
                             ' Bounds are inclusive and the first matching range wins. With ranges
                             ' 0–10 and 10–20, a measure of 10 takes the first colour.
                             color = tramosColores.Where(Function(c) dValorMeasure >= c.Item1 And dValorMeasure <= c.Item2).Select(Function(c) c.Item3).FirstOrDefault
-                            ' Only colours that are not KnownColor entries are applied. A range
-                            ' colour written as Color.Red is skipped, while Color.FromArgb(255, 0,
-                            ' 0) is painted. When no range matches, FirstOrDefault gives
-                            ' Color.Empty, which is not a known colour and is assigned.
-                            If Not color.IsKnownColor Then
+                            ' When no range matches, FirstOrDefault gives Color.Empty and the area
+                            ' is left unfilled; any range colour (Color.Red too) is applied.
+                            If Not color.IsEmpty Then
                                 path.Fill = color
                             End If
                         End If
@@ -293,9 +291,9 @@ Public MustInherit Class MapaBaseManager
                 If path IsNot Nothing Then
                     ' The ranges are compared against each area's Valor attribute, so it must
                     ' already be set, for example by the colouring overload above. The same
-                    ' KnownColor rule applies here.
+                    ' rule applies here: only an area without a matching range is left as it is.
                     color = tramosColores.Where(Function(c) item.Attributes("Valor").Value >= c.Item1 And item.Attributes("Valor").Value <= c.Item2).Select(Function(c) c.Item3).FirstOrDefault
-                    If Not color.IsKnownColor Then
+                    If Not color.IsEmpty Then
                         path.Fill = color
                     End If
                 End If

@@ -86,4 +86,43 @@ Public Class MapasTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Tramos_ElegirUnColorEstandar_PintaConElLasProvincias()
+        Inicio.Usuario()
+        ' The user's four palettes of nine colours, which the range editor reads.
+        Dim paleta As String = "#FFF5F5,#FFE0E0,#FFC0C0,#FFA0A0,#FF8080,#FF6060,#FF4040,#FF2020,#FF0000"
+        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.GIS_usrPaletas WHERE IdUser = @p0", UserInfo.IdUser)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.GIS_usrPaletas (IdUser, Password, Paleta_1, Paleta_2, Paleta_3, Paleta_Custom) VALUES (@p0, @p1, @p2, @p2, @p2, @p2)", UserInfo.IdUser, UserInfo.PassUser, paleta)
+        ' The range editor's dialog, answered as the user does: on its second opening the first range takes a
+        ' standard colour (the colour dialog's basic colours are named ones, such as Red), then it is closed.
+        Dim cambiar As Boolean = False
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Controls.OfType(Of ListaToTramos.UC_EdTramosMapa)().Any())
+                                       If d Is Nothing Then Return
+                                       If cambiar Then Inicio.Control(Of DevExpress.XtraEditors.ColorPickEdit)(d, "cp1").Color = Color.Red
+                                       d.Close()
+                                   End Sub
+        ' The fleet by province, as the park panel (UC_FiltrosParque) hands it to the map.
+        Dim parque As New DataTable()
+        parque.Columns.Add("IdProv", GetType(String))
+        parque.Columns.Add("Parque", GetType(Double))
+        parque.Rows.Add("08", 100)
+        parque.Rows.Add("28", 50)
+
+        Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
+        Using dialogos As New Dialogos()
+            f.Show()
+            respuesta.Start()
+            f.generarMapaParque(NombreCapa.Provincias, parque)
+            cambiar = True
+            Pulsar(f.NavTramos)
+            respuesta.Dispose()
+            Dim capa = CType(f.MapCtrl.Layers.Item(NombreCapa.Provincias), DevExpress.XtraMap.VectorItemsLayer)
+            Dim barcelona = capa.Data.Items.Cast(Of DevExpress.XtraMap.MapItem)().Single(Function(i) CStr(i.Attributes("CODPROV").Value) = "08")
+            Assert.Equal(Color.Red.ToArgb(), CType(barcelona, DevExpress.XtraMap.MapPath).Fill.ToArgb())
+            f.Close()
+        End Using
+    End Sub
+
 End Class
