@@ -37,6 +37,15 @@ Public Class MapasTests
         Assert.Equal({idArma, idZona, 40, 7, 100}, territorio.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
     End Sub
 
+    ''' <summary>frmMapas shown, its load (which awaits the network's name from the web API) let finish.</summary>
+    Private Shared Sub Abrir(f As SIMMIX_MAP.frmMapas, dialogos As Dialogos)
+        f.Show()
+        Dim hasta As Date = Date.Now.AddSeconds(5)
+        While f.btnRedActual.Caption = "RED: " AndAlso Not dialogos.Textos.Contains("Error al mostrar el mapa") AndAlso Date.Now < hasta
+            Application.DoEvents()
+        End While
+    End Sub
+
     ''' <summary>A tile of the screen's menu clicked as the user does.</summary>
     Private Shared Sub Pulsar(tile As DevExpress.XtraBars.Navigation.NavElement)
         tile.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tile, Nothing)
@@ -53,7 +62,7 @@ Public Class MapasTests
         ' The leader panel draws on the program's own frmMapas (the default instance), as the menu tile opens it.
         Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
         Using dialogos As New Dialogos()
-            f.Show()
+            Abrir(f, dialogos)
             Pulsar(f.btnLiderProvincial)
             Dim lider As UC_LiderProvincial = f.UC_LiderProvincial1
             Dim hasta As Date = Date.Now.AddSeconds(10)
@@ -78,7 +87,7 @@ Public Class MapasTests
 
         Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
         Using dialogos As New Dialogos()
-            f.Show()
+            Abrir(f, dialogos)
             Pulsar(f.territorioZonas)
             Dim capa = f.MapCtrl.Layers.OfType(Of DevExpress.XtraMap.VectorItemsLayer)().Single(Function(l) l.Name = NombreCapa.BZonas)
             Assert.Contains(capa.Data.Items.Cast(Of DevExpress.XtraMap.MapItem)(), Function(i) CStr(i.Attributes("NOMBRE").Value) = nombre)
@@ -112,7 +121,7 @@ Public Class MapasTests
 
         Dim f As SIMMIX_MAP.frmMapas = ZENVORIO.My.MyProject.Forms.frmMapas
         Using dialogos As New Dialogos()
-            f.Show()
+            Abrir(f, dialogos)
             respuesta.Start()
             f.generarMapaParque(NombreCapa.Provincias, parque)
             cambiar = True
