@@ -30,9 +30,10 @@ case "${1:-}" in
     for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
       dotnet test "$proyecto" --no-build $vigilancia > "$registro" 2>&1; rc=$?
       # Under Mono a test host can end abruptly while a screen's background work runs (012 ends the program from its
-      # unhandled-exception handler), or hang when 012's map screens paint their progress window from a second thread
-      # (startProgressChart): a project whose host crashed, and only that, is run again, twice at most.
-      for vez in 1 2; do
+      # unhandled-exception handler), or hang or crash (libgdiplus' "corrupted double-linked list") when 012's map screens
+      # paint their progress window from a second thread (startProgressChart): a project whose host crashed, and only
+      # that, is run again, four times at most.
+      for vez in 1 2 3 4; do
         [ $rc -ne 0 ] && grep -q "Test host process crashed" "$registro" || break
         echo "The test host of $proyecto crashed: running it again"
         dotnet test "$proyecto" --no-build $vigilancia > "$registro" 2>&1; rc=$?
