@@ -20,12 +20,12 @@ Public Class RedTests
         Return idArma
     End Function
 
-    ''' <summary>The row ending in that name clicked in a list of the tree (its MouseUp fills the level below).</summary>
-    Private Shared Sub Clic(lista As DevExpress.XtraEditors.ListBoxControl, nombre As String)
+    ''' <summary>The row ending in that name clicked in a list of the tree (its left MouseUp fills the level below, its right one opens the menu of moves).</summary>
+    Private Shared Sub Clic(lista As DevExpress.XtraEditors.ListBoxControl, nombre As String, Optional boton As MouseButtons = MouseButtons.Left)
         Dim fila As Integer = lista.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith(nombre))
         Assert.True(fila >= 0)
         lista.SetSelected(fila, True)
-        lista.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+        lista.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(boton, 1, 5, 5, 0)})
     End Sub
 
     ''' <summary>A zone 5 of the area manager.</summary>
@@ -375,6 +375,28 @@ Public Class RedTests
         Dim concesion = Datos.Sql.Tabla("SELECT LATITUD, LONGITUD FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma)
         Assert.Equal({41.45, 2.17}, {CDbl(concesion.Rows(0)("LATITUD")), CDbl(concesion.Rows(0)("LONGITUD"))})
         Assert.Equal(0, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.concesiones_Ptes_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AsignarZona_AOtroAreaManager_LaPasaAEl()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim otroAM As String = Datos.Unico("AM")
+        Zona(idArma, nombreZona)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma + 1, otroAM)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+            ' The right click on the zone opens the menu of the network's area managers.
+            Clic(f.Dev_lstMantZonas, nombreZona, MouseButtons.Right)
+            Menus.Pulsar(otroAM)
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim zonas = Datos.Sql.Tabla("SELECT IDARMA, IDZONA FROM galvalia_2012.dbo.Zona_7 WHERE IDUNICO = @p0 AND NOMBRE = @p1", UserInfo.IdUnico, nombreZona)
+        Assert.Equal(1, zonas.Rows.Count)
+        Assert.Equal({idArma + 1, 5}, zonas.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
     End Sub
 
 End Class

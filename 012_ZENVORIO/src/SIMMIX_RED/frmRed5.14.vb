@@ -188,13 +188,13 @@ Partial Public Class frmRed5
             Case "MenuAsigAreaManager"
                 ComprobarSeleccionAsignacionZonaConcesion()
                 Dim dFecha As Date = Now
-                Dim dAreasManager As DataSet = MyReader("SELECT * from zona_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & varMantZona, True)
+                Dim dAreasManager As DataSet = MyReader("SELECT * from zona_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & varMantZona, True, , , UserInfo.DataBase)
                 If dAreasManager.Tables("Table").Rows.Count > 0 Then
                     XtraMessageBox.Show("Ya hay una zona " & varMantZona & " en el area manager " & tmpIds.IdNivel1, "Simmix", MessageBoxButtons.OK)
                     Exit Sub
                 End If
                 Dim ds = MyReader("UPDATE zona_7 SET IDARMA=" & tmpIds.IdNivel1 & " WHERE IDARMA=" & varMantAM.Trim & " AND IDZONA=" & varMantZona.Trim & " AND EMPRESA='" & UserInfo.Red.Trim & "' AND IDUNICO='" & UserInfo.IdUnico.Trim & "' " _
-                                  & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False)
+                                  & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False, , , UserInfo.DataBase)
                 Continuar = True
                 RellenarAreasManager()
                 RellenarRegiones()
@@ -235,13 +235,13 @@ Partial Public Class frmRed5
             Case "MenuAsigZona"
                 ComprobarSeleccionAsignacionZonaConcesion()
                 Dim dFecha As Date = Now
-                Dim dZonas As DataSet = MyReader("SELECT * from concesion_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & tmpIds.IdNivel2 & " AND IDCONCESION='" & varMantConcesion & "'", True)
+                Dim dZonas As DataSet = MyReader("SELECT * from concesion_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & tmpIds.IdNivel2 & " AND IDCONCESION='" & varMantConcesion & "'", True, , , UserInfo.DataBase)
                 If dZonas.Tables("Table").Rows.Count > 0 Then
                     XtraMessageBox.Show("Ya hay una concesion " & varMantConcesion & " en la zona " & tmpIds.IdNivel2, "Simmix", MessageBoxButtons.OK)
                     Exit Sub
                 End If
                 Dim ds = MyReader("UPDATE concesion_7 SET IDARMA=" & tmpIds.IdNivel1 & ",IDZONA=" & tmpIds.IdNivel2 & " WHERE IDARMA=" & varMantAM.Trim & " AND IDZONA=" & varMantZona.Trim & " AND IDCONCESION=" & varMantConcesion.Trim & " AND EMPRESA='" & UserInfo.Red.Trim & "' AND IDUNICO='" & UserInfo.IdUnico.Trim & "' " _
-                         & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False)
+                         & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False, , , UserInfo.DataBase)
                 Continuar = True
                 RellenarAreasManager()
                 RellenarRegiones()
@@ -280,13 +280,13 @@ Partial Public Class frmRed5
             Case "MenuAsigConcesion"
                 ComprobarSeleccionAsignacionZonaConcesion()
                 Dim dFecha As Date = Now
-                Dim dPV As DataSet = MyReader("SELECT * from puntosventa_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'  AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & tmpIds.IdNivel2 & " AND IDCONCESION=" & tmpIds.IdNivel3 & " AND IDPV=" & varMantPV, True)
+                Dim dPV As DataSet = MyReader("SELECT * from puntosventa_7 WHERE EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'  AND IDARMA=" & tmpIds.IdNivel1 & " AND IDZONA=" & tmpIds.IdNivel2 & " AND IDCONCESION=" & tmpIds.IdNivel3 & " AND IDPV=" & varMantPV, True, , , UserInfo.DataBase)
                 If dPV.Tables("Table").Rows.Count > 0 Then
                     XtraMessageBox.Show("Ya hay un punto de venta " & varMantPV & " en la concesion " & tmpIds.IdNivel3 & " de la zona " & tmpIds.IdNivel2, "Simmix", MessageBoxButtons.OK)
                     Exit Sub
                 End If
                 Dim ds = MyReader("UPDATE puntosventa_7 SET IDARMA=" & tmpIds.IdNivel1 & ",IDZONA=" & tmpIds.IdNivel2 & ",IDCONCESION=" & tmpIds.IdNivel3 & " WHERE IDARMA=" & varMantAM.Trim & " AND IDZONA=" & varMantZona.Trim & " AND IDCONCESION=" & varMantConcesion.Trim & " AND IDPV=" & varMantPV.Trim & " AND EMPRESA='" & UserInfo.Red.Trim & "' AND IDUNICO='" & UserInfo.IdUnico.Trim & "' " _
-                          & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False)
+                          & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False, , , UserInfo.DataBase)
                 Continuar = True
                 RellenarZonas()
                 RellenarRegiones()
