@@ -8,7 +8,17 @@ Public Class CuboTests
         Dim ruta As String = IO.Path.Combine(Carpeta(), Datos.Unico("cubo") & ".pelravelCube")
         Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta, ruta), f As New frmInformesDev()
             f.Show()
-            Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
+            GenerarCubosDev.Pgrid = Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(b, 5)})
+            ' The cube's information (its period), written as a generated cube gets it.
+            Using seleccion As New Form()
+                For Each lista In {"Dev_LstAñoDesde", "Dev_LstMesDesde", "Dev_LstAñoHasta", "Dev_LstMesHasta"}
+                    Dim l As New DevExpress.XtraEditors.ListBoxControl With {.Name = lista}
+                    l.Items.Add(If(lista.Contains("Año"), "2011", "Marzo"))
+                    l.SelectedIndex = 0
+                    seleccion.Controls.Add(l)
+                Next
+                f.cargarInformationInCube(seleccion)
+            End Using
             Dim antes As Integer = f.XtraTab.TabPages.Count
             Cubo.Pulsar(f, "BtnCubeGuardar_Click")
             Assert.True(IO.File.Exists(ruta))
@@ -19,6 +29,20 @@ Public Class CuboTests
             Dim abierto = CType(f.XtraTab.SelectedTabPage.Controls(0), DevExpress.XtraPivotGrid.PivotGridControl)
             Assert.Equal(7, CInt(Cubo.Unidades(abierto, a)))
             Assert.Equal(5, CInt(Cubo.Unidades(abierto, b)))
+
+            ' Its Info item shows that information in frmFiltros.
+            Dim datos As New List(Of String)
+            Using reloj As New Timer With {.Interval = 200}
+                AddHandler reloj.Tick, Sub()
+                                           For Each filtros In Application.OpenForms.OfType(Of frmFiltros)().ToList()
+                                               datos.AddRange(CType(filtros.GridInfo.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("Dato")) & "=" & CStr(r("Valor"))))
+                                               filtros.Close()
+                                           Next
+                                       End Sub
+                reloj.Start()
+                Cubo.Pulsar(f, "btnPiePagina_ItemClick")
+            End Using
+            Assert.Contains("Fecha Desde=2011-03", datos)
         End Using
     End Sub
 

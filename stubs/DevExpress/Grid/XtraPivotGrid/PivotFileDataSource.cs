@@ -38,11 +38,11 @@ namespace DevExpress.XtraPivotGrid
         {
             var ds = new DataSet("PivotGrid");
             var f = ds.Tables.Add("PivotFields");
-            foreach (var c in new[] { "FieldName", "Name", "Caption", "Area", "AreaIndex", "Visible", "SummaryType", "SummaryDisplayType", "GroupInterval", "SortOrder", "UnboundType", "UnboundExpression", "FormatType", "FormatString", "TopValueCount" })
+            foreach (var c in new[] { "FieldName", "Name", "Caption", "Area", "AreaIndex", "Visible", "SummaryType", "SummaryDisplayType", "GroupInterval", "SortOrder", "UnboundType", "UnboundExpression", "FormatType", "FormatString", "TopValueCount", "Tag" })
                 f.Columns.Add(c, typeof(string));
             foreach (var x in grid.Fields)
                 f.Rows.Add(x.FieldName, x.Name, x.Caption, x.Area.ToString(), x.AreaIndex.ToString(), x.Visible.ToString(), x.SummaryType.ToString(), x.SummaryDisplayType.ToString(),
-                    x.GroupInterval.ToString(), x.SortOrder.ToString(), x.UnboundType.ToString(), x.UnboundExpression, x.CellFormat.FormatType.ToString(), x.CellFormat.FormatString, x.TopValueCount.ToString());
+                    x.GroupInterval.ToString(), x.SortOrder.ToString(), x.UnboundType.ToString(), x.UnboundExpression, x.CellFormat.FormatType.ToString(), x.CellFormat.FormatString, x.TopValueCount.ToString(), x.Tag?.ToString());
             var o = ds.Tables.Add("PivotOptions");
             o.Columns.Add("DataFieldArea"); o.Columns.Add("UnboundMode");
             o.Rows.Add(grid.OptionsDataField.Area.ToString(), grid.OptionsData.DataFieldUnboundExpressionMode.ToString());
@@ -74,6 +74,7 @@ namespace DevExpress.XtraPivotGrid
                     x.CellFormat.FormatType = Parse<FormatType>(r["FormatType"]);
                     x.CellFormat.FormatString = r["FormatString"] as string ?? "";
                     x.TopValueCount = int.TryParse(Convert.ToString(r["TopValueCount"]), out var tv) ? tv : 0;
+                    if (r.Table.Columns.Contains("Tag")) x.Tag = r["Tag"] as string;
                     grid.Fields.Add(x);
                 }
                 if (set.Tables.Contains("PivotOptions") && set.Tables["PivotOptions"].Rows.Count > 0)
