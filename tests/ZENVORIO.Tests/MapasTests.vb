@@ -138,6 +138,8 @@ Public Class MapasTests
     Public Sub PanelPushPin_SeAbreConSuAnchoYLasProvincias()
         Inicio.Usuario()
         Provincia()
+        Dim marca As String = Datos.Unico("M")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrmarcasCompetenciaOnline (MARCA, IdUser) VALUES (@p0, @p1)", marca, UserInfo.IdUser)
         Using dialogos As New Dialogos(), f As SIMMIX_MAP.frmMapas = ZENVORIO.Tests.Cubo.Predeterminado(Of SIMMIX_MAP.frmMapas)()
             Abrir(f, dialogos)
             ' The push-pin tile of the map's menu opens the panel, which loads the provinces as it shows.
@@ -147,6 +149,11 @@ Public Class MapasTests
             Assert.Equal(f.DockPushPin.OriginalSize.Width, f.DockPushPin.Width)
             Assert.Contains("Barcelona", Enumerable.Range(0, provincias.ItemCount).Select(Function(i) provincias.GetItemText(provincias.GetItem(i))))
             Assert.Equal(0, provincias.TopIndex)
+            ' The user's competitor brands, listed to be checked for Aplicar.
+            Dim marcas = f.UC_PushPin1.CheckMarcas
+            Dim fila As Integer = Enumerable.Range(0, marcas.ItemCount).Single(Function(x) marcas.GetItemText(marcas.GetItem(x)) = marca)
+            marcas.SetItemChecked(fila, True)
+            Assert.Equal({marca}, marcas.CheckedItems.Cast(Of DataRowView)().Select(Function(r) CStr(r("Marca"))))
         End Using
     End Sub
 

@@ -73,8 +73,11 @@ namespace DevExpress.XtraBars.Docking
         protected override void SetVisibleCore(bool value)
         {
             // A panel hidden in the designer is recorded at 0 x 0 with its size in OriginalSize: it shows at that size,
-            // so that its controls load laid out (a list box with no height scrolls past its items as it selects one).
+            // and as long as the side of the form it docks to, so that its controls load laid out (a list box with no
+            // height scrolls past its items as it selects one).
             if (value && Size.IsEmpty && !OriginalSize.IsEmpty) Size = OriginalSize;
+            if (value && Parent != null && (dock == DockingStyle.Left || dock == DockingStyle.Right)) Height = Parent.ClientSize.Height;
+            if (value && Parent != null && (dock == DockingStyle.Top || dock == DockingStyle.Bottom)) Width = Parent.ClientSize.Width;
             requested = value;
             var children = Controls.OfType<DockPanel>().ToList();
             base.SetVisibleCore(value && (children.Count == 0 || children.Any(p => p.requested)));
