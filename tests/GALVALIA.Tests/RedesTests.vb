@@ -67,14 +67,11 @@ Public Class RedesTests
 
     <Fact>
     Public Sub RedModificadaValvivia_UneLasSentenciasGuardadasConLasFechas()
-        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.Valvivia_sql_PRISMA")
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.Valvivia_sql_PRISMA (Orden, Sql_string) VALUES (2, 'select * into #tempF from #expRenting')")
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.Valvivia_sql_PRISMA (Orden, Sql_string) VALUES (1, 'select * into #expRenting from x where fecha between ''str*FECHADESDE*str'' and ''str*FECHAHASTA*str''')")
-
+        ' The statements db/ ships (administracionOnline.dbo.Valvivia_sql_PRISMA), the last one keeping the modified base as #tempF.
         Dim sql As String = redes.getRedModificada_Valvivia("InfTotalRedModificadaMenosRenting", "20230101", "20231231")
 
-        Assert.StartsWith("select * into #expRenting from x where fecha between '20230101' and '20231231'" & vbCrLf & "select * into #tempF from #expRenting" & vbCrLf, sql)
-        Assert.Contains("insert into #tempF", sql)
+        Assert.Contains("where fecha between '20230101' AND DATEADD (hh, 5,'20231231')", sql)
+        Assert.Matches("select \* into #tempF from #temp drop table #temp\r\n\s*insert into #tempF", sql)
         Assert.EndsWith("select * from #temp ", sql)
         Assert.DoesNotContain("insert into #tempF", redes.getRedModificada_Valvivia("InfTotalRedModificada", "20230101", "20231231"))
         Assert.Equal("'Matricul.'", redes.get_VarCubo_RedModificada_Valvivia("M"))
