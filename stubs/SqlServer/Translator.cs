@@ -305,6 +305,10 @@ sealed class Translator
             case InPredicate ip:
             {
                 string left = Expr(ip.Expression);
+                // against a list of numbers, text is read as a number (T-SQL's type precedence), also where the column's type
+                // is not known here: the text '08256' is in (08256, 28189)
+                if (ip.Subquery == null && !IsNumberExpr(ip.Expression) && ip.Values.All(v => v is IntegerLiteral or NumericLiteral))
+                    left = "tsql_tryconvert('float', " + left + ", 0)";
                 string right = ip.Subquery != null ? Query(ip.Subquery.QueryExpression, null, null)
                     : string.Join(", ", ip.Values.Select(v => Comparable(ip.Expression, v).Item2));
                 return "(" + left + " COLLATE TSQL" + (ip.NotDefined ? " NOT IN (" : " IN (") + right + "))";
