@@ -178,6 +178,78 @@ Public Class IncrementoTests
 
 End Class
 
+''' <summary>
+''' The modified-network reports of frmSeleccion_new (PopInformeRedModificada): the period's registrations in the official
+''' VALVIVIA network, by the statements of administracionOnline.dbo.Valvivia_sql_PRISMA (001 RedesDAO.getRedModificada_Valvivia);
+''' postcode 28189's registrations stay out of the total, the Renting ones or the others are added back.
+''' </summary>
+Public Class RedModificadaTests
+
+    <Fact>
+    Public Sub InformesTotales_SumanLoQueDejanFueraLosCodigosPostalesApartados()
+        Informe.Usuario("RM")
+        UserInfo.AcessoInformeRedModificada = True
+        If Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.ProvinciasDefaultOnline WHERE IdProv = 28").Rows.Count = 0 Then
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.ProvinciasDefaultOnline (IdProv, provincia) VALUES (28, 'MADRID')")
+        End If
+        ' The official VALVIVIA network: one dealer and point of sale holding Madrid's 28001 and 28189.
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE, VISIBLE, ES_OFICIAL) VALUES ('VALVIVIA', @p0, 1, 1)", Datos.Unico("Red"))
+        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT MAX(ID_RED) FROM galvalia_2012.dbo.Redes_7 WHERE EMPRESA = 'VALVIVIA'").Rows(0)(0))
+        Dim seg As Integer = New Random().Next(100000, 999999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SegmentacionOficial_Empresa (empresa, SEG_ID) VALUES ('VALVIVIA', @p0)", seg)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_Redes_7 (ID_RED, EMPRESA, IDARMA, NOMBRE) VALUES (@p0, 'VALVIVIA', 1, 'Centro')", red)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, NOMBRE) VALUES (@p0, 'VALVIVIA', 1, 1, 'Madrid')", red)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE, CODCONCESION) VALUES (@p0, 'VALVIVIA', 1, 1, 1, 'Concesion', '09999')", red)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE, CODPV) VALUES (@p0, 'VALVIVIA', 1, 1, 1, 1, 'Punto', '1')", red)
+        For Each cp In {({"Madrid", "28001"}), ({"Torremocha de Jarama", "28189"})}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, IDPROV, NMUNI, CPOST, SPLIT) VALUES (@p0, 'VALVIVIA', 1, 1, 1, 1, 28, @p1, @p2, 100)", red, cp(0), CInt(cp(1)))
+        Next
+        ' A BMW in the official segmentation, and a channel of this run, Renting or not by its detailed subchannel.
+        Dim version As String = Datos.Unico("V"), canal As String = Datos.Unico("C")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO, BODYTYPE, FUEL) VALUES (@p0, 'BMW', 'X1', 'SUV', 'Gasolina')", version)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, @p1, 'TURISMOS', 'D', 'D1')", version, seg)
+        For Each s In {({"E | Renting", "Renting", "S"}), ({"E | Empresas Detall", "Empresas Detall", "N"})}
+            Datos.Sql.Run("INSERT INTO administracionOnline.dbo.CANAL_SUBCANAL (canal, subcanal, DESGSUBCANAL, RENTING, product) VALUES (@p0, @p1, @p2, @p3, 'galvalia_2012')", canal, s(0), s(1), s(2))
+        Next
+        ' February 2003: one registration in 28001, two not Renting and four Renting in 28189.
+        For Each m In {({"28001", "Madrid", "Empresas Detall", "N", "1"}), ({"28189", "Torremocha de Jarama", "Empresas Detall", "N", "2"}), ({"28189", "Torremocha de Jarama", "Renting", "S", "4"})}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_s (PRICARID, fecha, mmes, idprov, nmuni, cpost, CANALES, SUBCANAL, TIPO_DATO) VALUES (@p0, '2003-02-15', @p1, 28, @p2, @p3, @p4, @p5, @p6)",
+                          version, CDbl(m(4)), m(1), CInt(m(0)), canal, m(2), m(3))
+        Next
+        Funciones.cargarFechaFinAñoMovil()
+
+        Dim frm As New frmSeleccion_new()
+        Dim totales As New List(Of Double)
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.Dev_LstAñoDesde.SelectedItem = 2003
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    frm.Dev_LstMesDesde.SelectedIndex = 0
+                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    For Each nombre In {"InfTotalRedModificada", "InfTotal-Renting", "InfTotal-NoRenting"}
+                        Dim enlace As DevExpress.XtraBars.BarItemLink = frm.PopInformeRedModificada.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().Single(Function(l) l.Item.Name = nombre)
+                        Dialogos.Pulsar(enlace.Item, enlace)
+                        Dim pivot As PivotGridControl = GenerarCubosDev.Pgrid
+                        If frmInformesDev Is pivot.FindForm() Then totales.Add(CDbl(pivot.GetCellValue(New Object() {}, New Object() {}, pivot.Fields.Cast(Of PivotGridField)().Single(Function(c) c.Area = PivotArea.DataArea))))
+                    Next
+                End Sub)
+
+            ' Informe Total: 28001 alone; - Renting: with 28189's not Renting; - NO Renting: with 28189's Renting.
+            Assert.True(totales.SequenceEqual({1.0, 3.0, 5.0}), String.Join(" | ", totales) & " | " & String.Join(" | ", mensajes))
+        Finally
+            frm.Dispose()
+            frmInformesDev.Hide()
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.matrix_s WHERE PRICARID = @p0", version)
+            Datos.Sql.Run("DELETE FROM administracionOnline.dbo.CANAL_SUBCANAL WHERE canal = @p0", canal)
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SegmentacionOficial_Empresa WHERE empresa = 'VALVIVIA' AND SEG_ID = @p0", seg)
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.Redes_7 WHERE ID_RED = @p0", red)
+        End Try
+    End Sub
+
+End Class
+
 ''' <summary>The user of a report test, as the login leaves a daily contract, with Marca and Matricul. among their dimensions.</summary>
 Friend Module Informe
     Friend Function Usuario(prefijo As String) As String
