@@ -190,7 +190,9 @@ Public Class RedTests
         Zona(idArma, nombreZona)
         Provincia()
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('8', @p0, @p1, 'Barcelona')", municipio, cp)
-        ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield).
+        ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield),
+        ' once (a test host that crashed in this test left its row).
+        Datos.Sql.Run("DELETE FROM administracionOnline.dbo.usrDefConcesionesEmpresa_7 WHERE EMPRESA = @p0 AND DEF_CAMPO = 'Gerente'", UserInfo.Red)
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrDefConcesionesEmpresa_7 (EMPRESA, NUM_CAMPO, NUM_SUBCAMPO, DEF_CAMPO, DEF_SUBCAMPO, tipo) VALUES (@p0, 1, 0, 'Gerente', '', 'TEXT')", UserInfo.Red)
 
         Try
