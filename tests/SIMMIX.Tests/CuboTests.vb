@@ -31,10 +31,7 @@ Public Class CuboTests
                     frm.Show()
                     frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
                     frm.IC.MoverMedida("Matricul.")
-                    frm.Dev_LstAñoDesde.SelectedItem = 2003
-                    frm.Dev_LstAñoHasta.SelectedItem = 2003
-                    frm.Dev_LstMesDesde.SelectedIndex = 0
-                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Informe.Periodo(frm, 2003, 0, 2)
                     Dialogos.Pulsar(frm.barBtnGenerarDev)
                 End Sub)
 
@@ -93,10 +90,7 @@ Public Class PoblacionTests
                     frm.Show()
                     frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
                     frm.IC.MoverMedida("Matricul.")
-                    frm.Dev_LstAñoDesde.SelectedItem = 2003
-                    frm.Dev_LstAñoHasta.SelectedItem = 2003
-                    frm.Dev_LstMesDesde.SelectedIndex = 0
-                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Informe.Periodo(frm, 2003, 0, 2)
                     Dialogos.Pulsar(frm.btnPob)
                 End Sub,
                 Sub(f)
@@ -155,10 +149,7 @@ Public Class IncrementoTests
                     frm.Show()
                     frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
                     frm.IC.MoverMedida("Matricul.")
-                    frm.Dev_LstAñoDesde.SelectedItem = 2003
-                    frm.Dev_LstAñoHasta.SelectedItem = 2003
-                    frm.Dev_LstMesDesde.SelectedIndex = 5
-                    frm.Dev_LstMesHasta.SelectedIndex = 5
+                    Informe.Periodo(frm, 2003, 5, 5)
                     Dialogos.Pulsar(frm.BarBtnIncDiarioNorm)
                 End Sub)
 
@@ -224,10 +215,7 @@ Public Class RedModificadaTests
             Dim mensajes = Dialogos.Durante(
                 Sub()
                     frm.Show()
-                    frm.Dev_LstAñoDesde.SelectedItem = 2003
-                    frm.Dev_LstAñoHasta.SelectedItem = 2003
-                    frm.Dev_LstMesDesde.SelectedIndex = 0
-                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Informe.Periodo(frm, 2003, 0, 2)
                     For Each nombre In {"InfTotalRedModificada", "InfTotal-Renting", "InfTotal-NoRenting"}
                         Dim enlace As DevExpress.XtraBars.BarItemLink = frm.PopInformeRedModificada.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().Single(Function(l) l.Item.Name = nombre)
                         Dialogos.Pulsar(enlace.Item, enlace)
@@ -271,4 +259,12 @@ Friend Module Informe
         Next
         Return id
     End Function
+
+    ''' <summary>The period the user picks in frmSeleccion_new's lists: one year, its months from the first to the last (from 0).</summary>
+    Friend Sub Periodo(frm As frmSeleccion_new, año As Integer, mesDesde As Integer, mesHasta As Integer)
+        frm.Dev_LstAñoDesde.SelectedItem = año
+        frm.Dev_LstAñoHasta.SelectedItem = año
+        frm.Dev_LstMesDesde.SelectedIndex = mesDesde
+        frm.Dev_LstMesHasta.SelectedIndex = mesHasta
+    End Sub
 End Module

@@ -22,10 +22,7 @@ Public Class ResumenConcesionesTests
             Dim mensajes = Dialogos.Durante(
                 Sub()
                     frm.Show()
-                    frm.Dev_LstAñoDesde.SelectedItem = 1990
-                    frm.Dev_LstAñoHasta.SelectedItem = 1990
-                    frm.Dev_LstMesDesde.SelectedIndex = 2
-                    frm.Dev_LstMesHasta.SelectedIndex = 2
+                    Informe.Periodo(frm, 1990, 2, 2)
                     Dim resumen As DevExpress.XtraBars.BarItemLink = frm.PopVentas.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink)().Single(Function(l) l.Item.Name = "Resumen")
                     Dialogos.Pulsar(resumen.Item, resumen)
                 End Sub,
