@@ -8,7 +8,7 @@ Public Class RedTests
         tile.GetType().GetMethod("RaiseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tile, Nothing)
     End Sub
 
-    ''' <summary>A network downloaded for maintenance, with one area manager, one region and one province.</summary>
+    ''' <summary>A network downloaded for maintenance, with one area manager, one region and one province (Barcelona, Inicio.Provincia).</summary>
     Private Shared Function RedEnMantenimiento() As Integer
         Inicio.Usuario()
         ' An area manager number no earlier run of the working copy holds.
@@ -16,7 +16,7 @@ Public Class RedTests
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_Mantenimiento (ID_USER, NOMBRE_RED, NOMBRE_EMPRESA, FECHA_DESCARGA) VALUES (@p0, 'Red', @p1, GETDATE())", UserInfo.IdUnico, UserInfo.Red)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, 'AM de prueba')", UserInfo.Red, UserInfo.IdUnico, idArma)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, 'Región')", UserInfo.Red, UserInfo.IdUnico)
-        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrProvinciasOnline (idprov, provincia, IdUser, passUser, Bbdd, Product) VALUES ('8', 'Barcelona', @p0, @p1, @p2, @p3)", UserInfo.IdUser, UserInfo.PassUser, UserInfo.DataBase, UserInfo.Product)
+        Provincia()
         Return idArma
     End Function
 
@@ -188,7 +188,6 @@ Public Class RedTests
         Dim municipio As String = Datos.Unico("Municipio")
         Dim cp As Integer = New Random().Next(10000, 52999)
         Zona(idArma, nombreZona)
-        Provincia()
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, PROVINCIA) VALUES ('8', @p0, @p1, 'Barcelona')", municipio, cp)
         ' One extra text field defined for the network's dealerships (the panel adds its box as txt + field + subfield),
         ' once (a test host that crashed in this test left its row).
@@ -245,7 +244,6 @@ Public Class RedTests
         Dim nuevoNombre As String = Datos.Unico("Concesion")
         Dim cp As Integer = New Random().Next(10000, 52999)
         ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
-        Provincia()
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, LATITUD, LONGITUD, PROVINCIA) VALUES ('8', 'Municipio', @p0, 41.5, 2.25, 'Barcelona')", cp)
 
         ' The map dialog frmMapaConcesion that Aceptar opens, answered as the user does: "Actualizar posición".
