@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
+using System.Text.RegularExpressions;
 
 namespace DalroVan
 {
@@ -71,17 +72,22 @@ namespace DalroVan
         {
             try
             {
-                sql = sql.Replace("@Edad", crearListaIn(_o.AñoParque));
-                sql = sql.Replace("@Modelo", crearListaIn(_o.Modelos));
-                sql = sql.Replace("@Fuel", crearListaIn(_o.Fuel));
-                sql = sql.Replace("@Canal", crearListaIn(_o.Canales));
-                // The display labels are mapped to the stored codes: No to N, Reubicado to R, Si
-                // to S. These are substring replacements, so any other value containing these
-                // words is rewritten too.
-                sql = sql.Replace("@Transferido", crearListaIn(_o.Transferido, t => t.Replace("No", "N").Replace("Reubicado", "R").Replace("Si", "S")));
-                // Gris maps to N and Propio maps to U, matching the COUSAD codes.
-                sql = sql.Replace("@GrisPropio", crearListaIn(_o.GrisPropio, t => t.Replace("Gris", "N").Replace("Propio", "U")));
-                sql = sql.Replace("@Provincia", crearListaIn(_o.Provincias));
+                var valores = new Dictionary<string, string>
+                {
+                    { "@Edad", crearListaIn(_o.AñoParque) },
+                    { "@Modelo", crearListaIn(_o.Modelos) },
+                    { "@Fuel", crearListaIn(_o.Fuel) },
+                    { "@Canal", crearListaIn(_o.Canales) },
+                    // The display labels are mapped to the stored codes: No to N, Reubicado to R, Si
+                    // to S. These are substring replacements, so any other value containing these
+                    // words is rewritten too.
+                    { "@Transferido", crearListaIn(_o.Transferido, t => t.Replace("No", "N").Replace("Reubicado", "R").Replace("Si", "S")) },
+                    // Gris maps to N and Propio maps to U, matching the COUSAD codes.
+                    { "@GrisPropio", crearListaIn(_o.GrisPropio, t => t.Replace("Gris", "N").Replace("Propio", "U")) },
+                    { "@Provincia", crearListaIn(_o.Provincias) }
+                };
+                // All tokens are replaced in one pass, so inserted text is never scanned again.
+                sql = Regex.Replace(sql, "@(Edad|Modelo|Fuel|Canal|Transferido|GrisPropio|Provincia)", m => valores[m.Value]);
 
                 return sql;
             }
