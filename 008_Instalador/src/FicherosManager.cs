@@ -113,8 +113,6 @@ namespace Instalador
                 // The count is taken before the loop so that the progress percentage has a fixed
                 // denominator.
                 int totalFicherosEnviados = fileList.ToList().Count;
-                if (saveToBBDD)
-                    d_ficheros.deleteTableFicheros(new EntornoInstalacionModel() { producto = producto });
                 var l_entornoInstalacion = new List<EntornoInstalacionModel>();
                 foreach (var @in in fileList)
                 {
@@ -128,7 +126,10 @@ namespace Instalador
                 }
 
                 if (saveToBBDD)
+                {
+                    d_ficheros.deleteTableFicheros(new EntornoInstalacionModel() { producto = producto });
                     d_ficheros.insertTableFicheros(l_entornoInstalacion);
+                }
                 return l_entornoInstalacion;
             }
             catch (Exception)
@@ -164,7 +165,7 @@ namespace Instalador
         {
             var md5 = MD5.Create();
             var Sb = new StringBuilder();
-            using (var stream = File.Open(fileName, FileMode.Open))
+            using (var stream = File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             {
                 foreach (byte b in md5.ComputeHash(stream))
                     Sb.Append(b.ToString("x2").ToLower());
