@@ -83,7 +83,7 @@ namespace APP_Launcher
                 string[] version1Strings = version1.Split('.');
                 string[] version2Strings = version2.Split('.');
 
-                for (int i = 0; i <= version1Strings.Length - 1; i++)
+                for (int i = 0; i <= Math.Min(version1Strings.Length, version2Strings.Length) - 1; i++)
                 {
                     if (int.Parse(version1Strings[i]) < int.Parse(version2Strings[i]))
                         return true;
