@@ -310,12 +310,15 @@ namespace APP_Launcher
         private bool hayNuevaVersion(EntornoInstalacionModel o_entornoInstalacion)
         {
             var entornoInstalacion = o_entornoInstalacion;
-            var path = string.Format("{0}\\", (object)entornoInstalacion.pathLocal);
+            var path = entornoInstalacion.pathLocalyPathDestino.Replace("TEMP\\", string.Empty);
             var fileName = string.Format("{0}{1}", (object)path, (object)entornoInstalacion.fichero);
 
             if (!File.Exists(fileName))
                 return true;
             var fileVersion = FileVersionInfo.GetVersionInfo(fileName).FileVersion;
+            Version versionLocal, versionServidor;
+            if (Version.TryParse(fileVersion, out versionLocal) && Version.TryParse(o_entornoInstalacion.version, out versionServidor))
+                return versionLocal < versionServidor;
             return Operators.CompareString(fileVersion, o_entornoInstalacion.version, false) < 0;
         }
 
