@@ -50,6 +50,7 @@ namespace APP_Launcher.Tests
             Assert.True(App_Launcher.comparaVersiones("1.9.0", "1.10.0"));
             Assert.False(App_Launcher.comparaVersiones("1.10.0", "1.9.0"));
             Assert.False(App_Launcher.comparaVersiones("2.0.0", "2.0.0"));
+            Assert.False(App_Launcher.comparaVersiones("2.0.0.0", "2.0.0"));
             Assert.False(App_Launcher.comparaVersiones("", "2.0.0"));
         }
     }

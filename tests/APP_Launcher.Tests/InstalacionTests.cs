@@ -77,12 +77,20 @@ namespace APP_Launcher.Tests
         public void ComprobarAplicacionInstallsTheModulesOfASubfolderAsThePublisherListsThem()
         {
             Directory.CreateDirectory(Path.Combine(servidor, "lib"));
-            File.Copy(typeof(FicherosManager).Assembly.Location, Path.Combine(servidor, "lib", "Extra.dll"));
-            FicherosManager.Instance.DirectorioToDdBb(servidor, producto);
+            string extra = Path.Combine(servidor, "lib", "Extra.dll");
+            File.Copy(typeof(FicherosManager).Assembly.Location, extra);
+            // The module is still open for reading elsewhere while the publisher lists the package.
+            using (File.Open(extra, FileMode.Open, FileAccess.Read, FileShare.Read))
+                FicherosManager.Instance.DirectorioToDdBb(servidor, producto);
 
             Assert.Equal("True", Comprobar());
 
             Assert.True(File.Exists(Path.Combine(destino, "lib", "Extra.dll")));
+
+            // The next run finds the installed module in its subfolder, up to date, and does not fetch it again
+            // (the server's copy no longer matches its listed MD5, so fetching it would fail the run).
+            File.WriteAllText(extra, "otro contenido");
+            Assert.Equal("True", Comprobar());
         }
 
         [Fact]
