@@ -183,7 +183,7 @@ namespace Instalador
             try
             {
                 // The caller owns the returned stream and must dispose it.
-                var fs = File.Open(o_entornoInstalacion.pathServidor, FileMode.Open, FileAccess.Read);
+                var fs = File.Open(o_entornoInstalacion.pathServidor, FileMode.Open, FileAccess.Read, FileShare.ReadWrite);
                 long nFileLen = fs.Length;
                 // The whole file is read into a buffer that is then discarded, and the position is
                 // reset to 0 so the caller reads from the start. The int cast limits this to files
