@@ -331,7 +331,7 @@ Partial Friend Module Funciones
                         If agrTerritorio = "cnombre" Then
                             Dim SearchStringz As String = ",znombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstZonas.SelectedItems.Count - 1
-                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringz &= " THEN zona.nombre "
                             Next
                             SearchStringz &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -346,7 +346,7 @@ Partial Friend Module Funciones
                         If agrTerritorio = "pnombre" Then
                             Dim SearchStringz As String = ",znombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstZonas.SelectedItems.Count - 1
-                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringz &= " THEN zona.nombre "
                             Next
                             SearchStringz &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -354,7 +354,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringc As String = ",cnombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstConcesiones.SelectedItems.Count - 1
-                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringc &= " THEN concesion.nombre "
                             Next
                             SearchStringc &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -370,7 +370,7 @@ Partial Friend Module Funciones
                         If agrTerritorio = "nprov" Then
                             Dim SearchStringz As String = ",znombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstZonas.SelectedItems.Count - 1
-                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringz &= " THEN zona.nombre "
                             Next
                             SearchStringz &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -378,7 +378,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringc As String = ",cnombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstConcesiones.SelectedItems.Count - 1
-                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringc &= " THEN concesion.nombre "
                             Next
                             SearchStringc &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -386,7 +386,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringp As String = ",pnombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstPtosVenta.SelectedItems.Count - 1
-                                SearchStringp &= "WHEN puntos.nombre='" & frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringp &= "WHEN puntos.nombre='" & frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringp &= " THEN puntos.nombre "
                             Next
                             SearchStringp &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -403,7 +403,7 @@ Partial Friend Module Funciones
                         If agrTerritorio = "nmuni" Then
                             Dim SearchStringz As String = ",znombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstZonas.SelectedItems.Count - 1
-                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringz &= "WHEN zona.nombre='" & frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringz &= " THEN zona.nombre "
                             Next
                             SearchStringz &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -411,7 +411,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringc As String = ",cnombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstConcesiones.SelectedItems.Count - 1
-                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringc &= "WHEN concesion.nombre='" & frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringc &= " THEN concesion.nombre "
                             Next
                             SearchStringc &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -419,7 +419,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringp As String = ",pnombre=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstPtosVenta.SelectedItems.Count - 1
-                                SearchStringp &= "WHEN puntos.nombre='" & frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringp &= "WHEN puntos.nombre='" & frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringp &= " THEN puntos.nombre "
                             Next
                             SearchStringp &= "ELSE  '" & Chr(158) & " RESTO' END"
@@ -427,7 +427,7 @@ Partial Friend Module Funciones
 
                             Dim SearchStringpr As String = ",nprov=" & "CASE "
                             For i = 0 To frmSeleccion_new.Dev_LstProvincia.SelectedItems.Count - 1
-                                SearchStringpr &= "WHEN provincia.provincia='" & frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString.ToString.Substring(InStr(frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
+                                SearchStringpr &= "WHEN provincia.provincia='" & frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString.Substring(InStr(frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString, " | ") + 2, frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString.Length - InStr(frmSeleccion_new.Dev_LstProvincia.SelectedItems(i).ToString, " | ") - 2).Replace("'", "''") & "'"
                                 SearchStringpr &= " THEN provincia.provincia "
                             Next
                             SearchStringpr &= "ELSE  '" & Chr(158) & " RESTO' END"

@@ -136,7 +136,7 @@ Partial Public Class frmSeleccion_new
                     ' InStr is 1-based, so its result plus 2 is the 0-based index just past " | ".
                     ' For "28 | Madrid", InStr gives 3, the start is 5 and the length is 11 - 3 -
                     ' 2 = 6, giving "Madrid".
-                    agrListTerritorio(cont) = Dev_LstProvincia.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstProvincia.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstProvincia.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstProvincia.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstProvincia.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstProvincia.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstProvincia.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstProvincia.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 
@@ -147,7 +147,7 @@ Partial Public Class frmSeleccion_new
                 agrListTerritorio = (New Object(Dev_LstPtosVenta.SelectedItems.Count - 1) {})
 
                 For I = 0 To Dev_LstPtosVenta.SelectedItems.Count - 1
-                    agrListTerritorio(cont) = Dev_LstPtosVenta.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstPtosVenta.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstPtosVenta.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstPtosVenta.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstPtosVenta.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstPtosVenta.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstPtosVenta.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstPtosVenta.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 
@@ -160,7 +160,7 @@ Partial Public Class frmSeleccion_new
                 agrListTerritorio = (New Object(Dev_LstConcesiones.SelectedItems.Count - 1) {})
 
                 For I = 0 To Dev_LstConcesiones.SelectedItems.Count - 1
-                    agrListTerritorio(cont) = Dev_LstConcesiones.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstConcesiones.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstConcesiones.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstConcesiones.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstConcesiones.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstConcesiones.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstConcesiones.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstConcesiones.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 
@@ -171,7 +171,7 @@ Partial Public Class frmSeleccion_new
                 agrListTerritorio = (New Object(Dev_LstZonas.SelectedItems.Count - 1) {})
 
                 For I = 0 To Dev_LstZonas.SelectedItems.Count - 1
-                    agrListTerritorio(cont) = Dev_LstZonas.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstZonas.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstZonas.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstZonas.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstZonas.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstZonas.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstZonas.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstZonas.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 
@@ -181,7 +181,7 @@ Partial Public Class frmSeleccion_new
                 agrListTerritorio = (New Object(Dev_LstAM.SelectedItems.Count - 1) {})
 
                 For I = 0 To Dev_LstAM.SelectedItems.Count - 1
-                    agrListTerritorio(cont) = Dev_LstAM.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstAM.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstAM.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstAM.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstAM.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstAM.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstAM.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstAM.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 
@@ -192,7 +192,7 @@ Partial Public Class frmSeleccion_new
                 agrListTerritorio = (New Object(Dev_LstRegiones.SelectedItems.Count - 1) {})
 
                 For I = 0 To Dev_LstRegiones.SelectedItems.Count - 1
-                    agrListTerritorio(cont) = Dev_LstRegiones.SelectedItems(I).ToString.ToString.Substring(InStr(Me.Dev_LstRegiones.SelectedItems(I).ToString.ToString, " | ") + 2, Me.Dev_LstRegiones.SelectedItems(I).ToString.ToString.Length - InStr(Me.Dev_LstRegiones.SelectedItems(I).ToString.ToString, " | ") - 2)
+                    agrListTerritorio(cont) = Dev_LstRegiones.SelectedItems(I).ToString.Substring(InStr(Me.Dev_LstRegiones.SelectedItems(I).ToString, " | ") + 2, Me.Dev_LstRegiones.SelectedItems(I).ToString.Length - InStr(Me.Dev_LstRegiones.SelectedItems(I).ToString, " | ") - 2)
                     cont = cont + 1
                 Next
 

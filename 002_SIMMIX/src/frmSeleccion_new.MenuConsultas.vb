@@ -269,7 +269,7 @@ Partial Public Class frmSeleccion_new
         ' for later IN clauses.
         If Dev_LstMercado.SelectedItems.Count > 0 Then
             For n = 0 To Dev_LstMercado.SelectedItems.Count - 1
-                VarMapas.Var_Mercado = VarMapas.Var_Mercado & "'" & Dev_LstMercado.SelectedItems(n).ToString.ToString.Trim.Replace("'", "''") & "',"
+                VarMapas.Var_Mercado = VarMapas.Var_Mercado & "'" & Dev_LstMercado.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
             Next
         Else
             For n = 0 To Dev_LstMercado.Items.Count - 1
@@ -284,7 +284,7 @@ Partial Public Class frmSeleccion_new
         VarMapas.Var_Seg = ""
         If Dev_LstSegmento.SelectedItems.Count > 0 Then
             For n = 0 To Dev_LstSegmento.SelectedItems.Count - 1
-                VarMapas.Var_Seg = VarMapas.Var_Seg & "'" & Dev_LstSegmento.SelectedItems(n).ToString.ToString.Trim.Replace("'", "''") & "',"
+                VarMapas.Var_Seg = VarMapas.Var_Seg & "'" & Dev_LstSegmento.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
             Next
         Else
             ' With no segment selected, segments come from the data for the current segmentation,
@@ -312,7 +312,7 @@ Partial Public Class frmSeleccion_new
         VarMapas.Var_SubSeg = ""
         If Dev_LstSubSegmento.SelectedItems.Count > 0 Then
             For n = 0 To Dev_LstSubSegmento.SelectedItems.Count - 1
-                VarMapas.Var_SubSeg = VarMapas.Var_SubSeg & "'" & Dev_LstSubSegmento.SelectedItems(n).ToString.ToString.Trim.Replace("'", "''") & "',"
+                VarMapas.Var_SubSeg = VarMapas.Var_SubSeg & "'" & Dev_LstSubSegmento.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
             Next
         Else
             Dim mysqlsubseg As String = "SELECT SUBSEG " & _
@@ -365,7 +365,7 @@ Partial Public Class frmSeleccion_new
                         ' Contains checks the joined item string, so this is a substring test. A
                         ' selected brand "AB" also passes if the list holds "XABY".
                         If lista.Contains(Dev_LstMarca.SelectedItems(n)) Then
-                            VarMapas.Var_Marca = VarMapas.Var_Marca & "'" & Dev_LstMarca.SelectedItems(n).ToString.ToString.Trim.Replace("'", "''") & "',"
+                            VarMapas.Var_Marca = VarMapas.Var_Marca & "'" & Dev_LstMarca.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
                         End If
                     Next
                 End If
@@ -401,7 +401,7 @@ Partial Public Class frmSeleccion_new
         Else
             If Dev_LstMarca.SelectedItems.Count > 0 Then
                 For n = 0 To Dev_LstMarca.SelectedItems.Count - 1
-                    VarMapas.Var_Marca = VarMapas.Var_Marca & "'" & Dev_LstMarca.SelectedItems(n).ToString.ToString.Trim.Replace("'", "''") & "',"
+                    VarMapas.Var_Marca = VarMapas.Var_Marca & "'" & Dev_LstMarca.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
                 Next
             Else
                 Dim mysqlmarca As String = "SELECT MARCA " & _
