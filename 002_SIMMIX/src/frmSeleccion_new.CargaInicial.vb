@@ -149,12 +149,11 @@ Partial Public Class frmSeleccion_new
                 Dim btnVentasSuyas As New BarButtonItem
                 btnVentasSuyas.Name = "InfDetOtros"
                 btnVentasSuyas.Caption = "Ventas suyas fuera (Pump Out)"
-                Dim btnPumpOut As BarButtonItem = btnVentasSuyas
-                AddHandler btnPumpOut.ItemClick,
+                AddHandler btnVentasSuyas.ItemClick,
                 Sub(s, args)
                     InformeDetOtrosDev()
                 End Sub
-                PopVentas.AddItem(btnPumpOut)
+                PopVentas.AddItem(btnVentasSuyas)
 
                 Dim btnResumenConcesiones As New BarButtonItem
                 btnResumenConcesiones.Name = "Resumen"
