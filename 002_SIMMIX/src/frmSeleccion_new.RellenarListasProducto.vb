@@ -165,12 +165,12 @@ Partial Class frmSeleccion_new
                     End If
                 Next i
 
-                Dim NejaPorLista As Boolean = False
+                Dim SenderEncontrado As Boolean = False
                 For Each EntryControl In L
                     If EntryControl = NombreSender Then
-                        NejaPorLista = True
+                        SenderEncontrado = True
                     End If
-                    If NejaPorLista Then
+                    If SenderEncontrado Then
                         For Each cntrl As Object In Dev_TabProducto.Controls
                             If cntrl.GetType().ToString = "DevExpress.XtraEditors.GroupControl" Then
                                 For Each cntrlGrp As Object In cntrl.Controls
