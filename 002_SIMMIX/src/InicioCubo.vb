@@ -441,7 +441,7 @@ Public Class InicioCubo
             MyExp = Me.Dimensiones.Controls.Item(l)
             iTop = 28
             For i As Integer = 0 To MyExp.Controls.Count - 1
-                CType(MyExp.Controls.Item(i), NButton).Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                CType(MyExp.Controls.Item(i), NButton).Location = New System.Drawing.Point(iLeft, iTop)
                 iTop = iTop + 20
             Next
         Next
@@ -456,7 +456,7 @@ Public Class InicioCubo
             MyExp = Me.Medidas.Controls.Item(l)
             iTop = 28
             For i As Integer = 0 To MyExp.Controls.Count - 1
-                CType(MyExp.Controls.Item(i), NButton).Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                CType(MyExp.Controls.Item(i), NButton).Location = New System.Drawing.Point(iLeft, iTop)
                 iTop = iTop + 20
             Next
         Next
@@ -472,7 +472,7 @@ Public Class InicioCubo
 
         For i As Integer = 0 To MyExp.Controls.Count - 1
             MyBtn = MyExp.Controls.Item(i)
-            MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+            MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
             iTop = iTop + 20
         Next
         MyExp = Me.Filtros
@@ -484,15 +484,15 @@ Public Class InicioCubo
                 Case 0
                     iTop = 28
                     iLeft = 9
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
                 Case 1
                     iLeft = 9
                     iTop = 48
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
                 Case Is > 1
                     iLeft = MyExp.Controls.Item(n - 2).Location.X + 106
                     iTop = MyExp.Controls.Item(n - 2).Location.Y
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
             End Select
 
         Next
@@ -504,15 +504,15 @@ Public Class InicioCubo
                 Case 0
                     iTop = 28
                     iLeft = 9
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
                 Case 1
                     iLeft = 9
                     iTop = 48
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
                 Case Is > 1
                     iLeft = MyExp.Controls.Item(n - 2).Location.X + 106
                     iTop = MyExp.Controls.Item(n - 2).Location.Y
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
             End Select
 
         Next
@@ -524,11 +524,11 @@ Public Class InicioCubo
                 Case 0 To 4
                     iLeft = 9
                     iTop = 28 + n * 20
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
                 Case Is > 4
                     iLeft = MyExp.Controls.Item(n - 5).Location.X + 106
                     iTop = MyExp.Controls.Item(n - 5).Location.Y
-                    MyBtn.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+                    MyBtn.Location = New System.Drawing.Point(iLeft, iTop)
             End Select
             MyBtn.Enabled = False
             MyBtn.Enabled = True
@@ -579,7 +579,7 @@ Public Class InicioCubo
                 iTop = CType(ExpTemp.Controls.Item(ExpTemp.Controls.Count - 5), NButton).Location.Y
             End If
         End If
-        MyBtnTemp.Location = New System.Drawing.Point(iLeft, CType(iTop, Integer))
+        MyBtnTemp.Location = New System.Drawing.Point(iLeft, iTop)
 
 
         If MyBtnTemp.Parent.Parent.Name = "Dimensiones" Then
