@@ -112,34 +112,32 @@ namespace APP_Launcher
                 CircularProgressBar1.mostrarPorcentaje = _mostrarPorcentaje;
                 CircularProgressBar1.Thickness = _thickness;
                 CircularProgressBar1 = null;
-                Form row = frm;
-                row.ControlBox = false;
-                row.ShowInTaskbar = false;
-                row.TopMost = true;
-                row.FormBorderStyle = FormBorderStyle.FixedToolWindow;
+                frm.ControlBox = false;
+                frm.ShowInTaskbar = false;
+                frm.TopMost = true;
+                frm.FormBorderStyle = FormBorderStyle.FixedToolWindow;
                 if (_texto is object)
                 {
                     var lbl = new Label() { Left = _size + 10, Top = 25, Font = new Font("Lucida Sans Unicode", 14f, FontStyle.Regular, GraphicsUnit.Pixel), Text = _texto };
                     frm.Controls.Add(lbl);
-                    row.Height = _size;
-                    row.Width = _size + 25 + lbl.Width + 10;
+                    frm.Height = _size;
+                    frm.Width = _size + 25 + lbl.Width + 10;
                 }
                 else
                 {
-                    row.Height = _size;
-                    row.Width = _size + 25;
+                    frm.Height = _size;
+                    frm.Width = _size + 25;
                 }
 
-                row.TopMost = true;
-                row.Show();
+                frm.TopMost = true;
+                frm.Show();
                 frm.Refresh();
                 if (_frmParent is object)
                 {
                     // La diferencia colocar en el centro del contenedor
-                    row.Left = (int)Math.Round(_frmParent.Left + (_frmParent.Width - row.Width) / 2d);
-                    row.Top = (int)Math.Round(_frmParent.Top + (_frmParent.Height - row.Height) / 2d);
+                    frm.Left = (int)Math.Round(_frmParent.Left + (_frmParent.Width - frm.Width) / 2d);
+                    frm.Top = (int)Math.Round(_frmParent.Top + (_frmParent.Height - frm.Height) / 2d);
                 }
-                row = null;
                 Application.DoEvents();
                 // Este método termina cuando se envía la señal en valor de verdadero que se comprueba con cancelProgress.WaitOne(0, false)
                 // Mientras tanto el progress chart queda animado permanentemente entre 0 a 100% relod de porcentaje
@@ -208,35 +206,33 @@ namespace APP_Launcher
                 CircularProgressBar1.mostrarPorcentaje = _mostrarPorcentaje;
                 CircularProgressBar1.Thickness = _thickness;
                 CircularProgressBar1 = null;
-                Form row = frm;
-                row.ShowInTaskbar = false;
-                row.ControlBox = false;
-                row.FormBorderStyle = FormBorderStyle.FixedToolWindow;
+                frm.ShowInTaskbar = false;
+                frm.ControlBox = false;
+                frm.FormBorderStyle = FormBorderStyle.FixedToolWindow;
                 if (texto is object)
                 {
                     var lbl = new Label() { Left = _size + 10, Top = 25, Font = new Font("Lucida Sans Unicode", 14f, FontStyle.Regular, GraphicsUnit.Pixel), Text = texto, AutoSize = false, Width = sizeLabelText };
                     frm.Controls.Add(lbl);
-                    row.Height = _size;
-                    row.Width = _size + 25 + lbl.Width + 10;
+                    frm.Height = _size;
+                    frm.Width = _size + 25 + lbl.Width + 10;
                 }
                 else
                 {
-                    row.Height = _size;
-                    row.Width = _size + 25;
+                    frm.Height = _size;
+                    frm.Width = _size + 25;
                 }
 
-                row.TopMost = true;
-                row.Show();
+                frm.TopMost = true;
+                frm.Show();
                 frm.Refresh();
                 if (frmParent is object)
                 {
                     // La diferencia colocar en el centro del contenedor
-                    row.Left = (int)Math.Round(frmParent.Left + (frmParent.Width - row.Width) / 2d);
-                    row.Top = (int)Math.Round(frmParent.Top + (frmParent.Height - row.Height) / 2d);
+                    frm.Left = (int)Math.Round(frmParent.Left + (frmParent.Width - frm.Width) / 2d);
+                    frm.Top = (int)Math.Round(frmParent.Top + (frmParent.Height - frm.Height) / 2d);
                 }
                 // Se recobra el focus porque sobre el progressChart el focus se pierde
-                row.Focus();
-                row = null;
+                frm.Focus();
                 Application.DoEvents();
             }
             catch (Exception)
