@@ -18,7 +18,7 @@ namespace APP_Launcher
     {
         // Campos
         private HttpManager httpManager;
-        private static InstalacionManager EInstance = (InstalacionManager)null;
+        private static InstalacionManager EInstance = null;
 
         /// <summary>
         /// Constructor de la clase InstalacionManager.
@@ -35,7 +35,7 @@ namespace APP_Launcher
             {
                 if (InstalacionManager.EInstance == null)
                     InstalacionManager.EInstance = new InstalacionManager();
-                return (object)InstalacionManager.EInstance;
+                return InstalacionManager.EInstance;
             }
         }
 
@@ -48,7 +48,7 @@ namespace APP_Launcher
         {
             try
             {
-                return this.httpManager.GetDataTable("Instalador/getTableFicheros", (object)o_entornoInstalacion, true, new TimeSpan());
+                return this.httpManager.GetDataTable("Instalador/getTableFicheros", o_entornoInstalacion, true, new TimeSpan());
             }
             catch (Exception ex)
             {
@@ -65,25 +65,20 @@ namespace APP_Launcher
         {
             try
             {
-                var entornoInstalacion = o_entornoInstalacion;
+                if (!Directory.Exists(o_entornoInstalacion.pathLocalyPathDestino))
+                    Directory.CreateDirectory(o_entornoInstalacion.pathLocalyPathDestino);
                 
-                if (!Directory.Exists(entornoInstalacion.pathLocalyPathDestino))
-                    Directory.CreateDirectory(entornoInstalacion.pathLocalyPathDestino);
-                
-                if (entornoInstalacion.obligatorio)
+                if (o_entornoInstalacion.obligatorio)
                 {
-                    if (File.Exists(entornoInstalacion.pathLocalPathDestinoyFichero))
-                        File.Delete(entornoInstalacion.pathLocalPathDestinoyFichero);
+                    if (File.Exists(o_entornoInstalacion.pathLocalPathDestinoyFichero))
+                        File.Delete(o_entornoInstalacion.pathLocalPathDestinoyFichero);
                     this.descargarYgrabarFichero(o_entornoInstalacion);
                 }
-                else if (!File.Exists(entornoInstalacion.pathLocalPathDestinoyFichero))
+                else if (!File.Exists(o_entornoInstalacion.pathLocalPathDestinoyFichero))
                     this.descargarYgrabarFichero(o_entornoInstalacion);
-                
-                entornoInstalacion = (EntornoInstalacionModel)null;
             }
-            catch (Exception ex1)
+            catch (Exception ex)
             {
-                var ex = ex1;
                 throw ex;
             }
             return true;
@@ -97,19 +92,18 @@ namespace APP_Launcher
         {
             try
             {
-                var o_ms = this.httpManager.GetStream("Instalador/getFichero", (object)new EntornoInstalacionModel()
+                var o_ms = this.httpManager.GetStream("Instalador/getFichero", new EntornoInstalacionModel()
                 {
                     pathServidor = o_entornoInstalacion.pathServidor
                 }, true, new TimeSpan());
                 var o_fs = new System.IO.FileStream(o_entornoInstalacion.pathLocalPathDestinoyFichero, FileMode.OpenOrCreate, FileAccess.Write);
 
                 o_ms.Position = 0L;
-                o_ms.CopyTo((Stream)o_fs);
+                o_ms.CopyTo(o_fs);
                 o_fs.Close();
             }
-            catch (Exception ex1)
+            catch (Exception ex)
             {
-                var ex = ex1;
                 throw ex;
             }
         }
@@ -125,19 +119,18 @@ namespace APP_Launcher
             try
             {
                 var obj1 = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
-                var obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, (Type)null, "CreateShortcut", new object[1] { $"{ShortCutPath}\\{ShortCutName}.lnk" }, (string[])null, (Type[])null, (bool[])null));
+                var obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, null, "CreateShortcut", new object[1] { $"{ShortCutPath}\\{ShortCutName}.lnk" }, null, null, null));
 
-                NewLateBinding.LateSet(obj2, (Type)null, "TargetPath", new object[1] { TargetPath }, (string[])null, (Type[])null);
-                NewLateBinding.LateSet(obj2, (Type)null, "IconLocation", new object[1] { TargetPath + ", 0" }, (string[])null, (Type[])null);
-                NewLateBinding.LateSet(obj2, (Type)null, "WindowStyle", new object[1] { 1 }, (string[])null, (Type[])null);
+                NewLateBinding.LateSet(obj2, null, "TargetPath", new object[1] { TargetPath }, null, null);
+                NewLateBinding.LateSet(obj2, null, "IconLocation", new object[1] { TargetPath + ", 0" }, null, null);
+                NewLateBinding.LateSet(obj2, null, "WindowStyle", new object[1] { 1 }, null, null);
                 
                 var argArray = new object[0] { };
 
-                var obj3 = NewLateBinding.LateCall(obj2, (Type)null, "Save", argArray, (string[])null, (Type[])null, (bool[])null, true);
+                var obj3 = NewLateBinding.LateCall(obj2, null, "Save", argArray, null, null, null, true);
             }
-            catch (Exception ex1)
+            catch (Exception ex)
             {
-                var ex = ex1;
                 throw ex;
             }
         }
@@ -167,21 +160,18 @@ namespace APP_Launcher
                 // muestro la progressChart mientras se descargan los ficheros
                 if (grpProgress != null)
                 {
-                    var form = o_progMessage;
+                    o_progMessage.FormBorderStyle = FormBorderStyle.None;
+                    o_progMessage.TopLevel = false;
                     
-                    form.FormBorderStyle = FormBorderStyle.None;
-                    form.TopLevel = false;
-                    form = (Form)null;
-                    
-                    grpProgress.Controls.Add((Control)o_progMessage);
+                    grpProgress.Controls.Add(o_progMessage);
                     if (btnInstall != null) btnInstall.Visible = false;
                     if (btnProxy != null) btnProxy.Visible = false;
                     grpProgress.Visible = true;
                     
-                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (Form)null, 75, 0, 10, true, (string)null);
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, null, 75, 0, 10, true, null);
                 }
                 else
-                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, (Form)null, 75, 300, 10, true, $"Descargando {o_entornoInstalacion.producto}");
+                    startProgressChart.mostrarProgressChartWithP(ref o_progMessage, 0, null, 75, 300, 10, true, $"Descargando {o_entornoInstalacion.producto}");
                 
                 // creo carpeta y subcarpeta si no existen
                 if (!Directory.Exists(folderPath)) 
@@ -190,38 +180,34 @@ namespace APP_Launcher
                 if (!Directory.Exists(tempPath))
                     Directory.CreateDirectory(tempPath);
 
-                foreach (DataRow row in (InternalDataCollectionBase)dataTableFicheros.Rows)
+                foreach (DataRow row in dataTableFicheros.Rows)
                 {
                     // recupero datos del model devuelto
-                    var from = o_entornoInstalacion;
-                    
-                    from.fichero = Conversions.ToString(row["Fichero"]);
-                    from.pathDestino = Conversions.ToString(row["PathDestino"]);
-                    from.pathLocalyPathDestino = $"{from.pathLocal}\\TEMP{from.pathDestino}\\";
-                    from.pathLocalPathDestinoyFichero = $"{from.pathLocalyPathDestino}{from.fichero}";
-                    if (!EstaDentroDe(from.pathLocalyPathDestino, tempPath)
-                        || !EstaDentroDe(from.pathLocalPathDestinoyFichero, tempPath)
-                        || !EstaDentroDe(from.pathLocalyPathDestino.Replace("TEMP\\", ""), folderPath)
-                        || !EstaDentroDe(from.pathLocalPathDestinoyFichero.Replace("TEMP\\", string.Empty), folderPath))
-                        throw new InvalidDataException($"La ruta de destino del fichero {from.fichero} no es válida.");
-                    from.pathServidor = Conversions.ToString(row["PathServidor"]);
-                    from.obligatorio = Conversions.ToBoolean(row["Obligatorio"]);
-                    from.version = Conversions.ToString(row["Version"]);
-                    from.hashMD5 = Conversions.ToString(row["HashMD5"]);
+                    o_entornoInstalacion.fichero = Conversions.ToString(row["Fichero"]);
+                    o_entornoInstalacion.pathDestino = Conversions.ToString(row["PathDestino"]);
+                    o_entornoInstalacion.pathLocalyPathDestino = $"{o_entornoInstalacion.pathLocal}\\TEMP{o_entornoInstalacion.pathDestino}\\";
+                    o_entornoInstalacion.pathLocalPathDestinoyFichero = $"{o_entornoInstalacion.pathLocalyPathDestino}{o_entornoInstalacion.fichero}";
+                    if (!EstaDentroDe(o_entornoInstalacion.pathLocalyPathDestino, tempPath)
+                        || !EstaDentroDe(o_entornoInstalacion.pathLocalPathDestinoyFichero, tempPath)
+                        || !EstaDentroDe(o_entornoInstalacion.pathLocalyPathDestino.Replace("TEMP\\", ""), folderPath)
+                        || !EstaDentroDe(o_entornoInstalacion.pathLocalPathDestinoyFichero.Replace("TEMP\\", string.Empty), folderPath))
+                        throw new InvalidDataException($"La ruta de destino del fichero {o_entornoInstalacion.fichero} no es válida.");
+                    o_entornoInstalacion.pathServidor = Conversions.ToString(row["PathServidor"]);
+                    o_entornoInstalacion.obligatorio = Conversions.ToBoolean(row["Obligatorio"]);
+                    o_entornoInstalacion.version = Conversions.ToString(row["Version"]);
+                    o_entornoInstalacion.hashMD5 = Conversions.ToString(row["HashMD5"]);
                     
                     // actualizo barra progressChart
                     if (grpProgress != null)
                     {
-                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), (string)null);
+                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), null);
                         ++index;
                     }
                     else
                     {
-                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), from.fichero);
+                        startProgressChart.valorProgressChartWithP(ref o_progMessage, checked((int)Math.Round(Math.Round((double)(index * 100) / (double)count, 0))), o_entornoInstalacion.fichero);
                         ++index;
                     }
-                    
-                    from = (EntornoInstalacionModel)null;
                     
                     // compruebo si hay nueva versión del fichero
                     if (this.hayNuevaVersion(o_entornoInstalacion))
@@ -264,18 +250,16 @@ namespace APP_Launcher
                 {
                     Directory.Delete(tempPath, true);
                 }
-                catch (Exception ex1)
+                catch (Exception ex)
                 {
-                    var ex = ex1;
                     throw ex;
                 }
 
                 return true;
 
             }
-            catch (Exception ex1)
+            catch (Exception ex)
             {
-                var ex = ex1;
                 throw ex;
             }
 
@@ -309,9 +293,8 @@ namespace APP_Launcher
         /// <returns>Verdadero si hay una nueva versión disponible, falso si no hay ninguna nueva versión.</returns>
         private bool hayNuevaVersion(EntornoInstalacionModel o_entornoInstalacion)
         {
-            var entornoInstalacion = o_entornoInstalacion;
-            var path = entornoInstalacion.pathLocalyPathDestino.Replace("TEMP\\", string.Empty);
-            var fileName = string.Format("{0}{1}", (object)path, (object)entornoInstalacion.fichero);
+            var path = o_entornoInstalacion.pathLocalyPathDestino.Replace("TEMP\\", string.Empty);
+            var fileName = string.Format("{0}{1}", path, o_entornoInstalacion.fichero);
 
             if (!File.Exists(fileName))
                 return true;
@@ -333,7 +316,7 @@ namespace APP_Launcher
         {
             try
             {
-                var dataTable = this.httpManager.GetDataTable("Instalador/getVersion", (object)new { producto = producto }, true, new TimeSpan());
+                var dataTable = this.httpManager.GetDataTable("Instalador/getVersion", new { producto = producto }, true, new TimeSpan());
 
                 if (dataTable != null && dataTable.Rows.Count > 0)
                 {
