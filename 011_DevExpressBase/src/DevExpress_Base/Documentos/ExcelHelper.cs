@@ -28,7 +28,7 @@ namespace DevExpress_Base.Documentos
                 {
                     // Recalculates before saving so the file stores current formula results.
                     myWorkbook.CalculateFull();
-                    myWorkbook.SaveDocument((Stream)stream, DocumentFormat.OpenXml);
+                    myWorkbook.SaveDocument(stream, DocumentFormat.OpenXml);
                 }
             }
             catch(Exception eee)
@@ -58,7 +58,7 @@ namespace DevExpress_Base.Documentos
                         codificacion = Encoding.UTF8;
                     }
                     myWorkbook.Options.Export.Csv.Encoding = codificacion;
-                    myWorkbook.SaveDocument((Stream)stream, DocumentFormat.Csv);
+                    myWorkbook.SaveDocument(stream, DocumentFormat.Csv);
                 }
             }
             catch (Exception eee)
@@ -285,12 +285,12 @@ namespace DevExpress_Base.Documentos
                 // Headers come from public and non-public instance fields, not properties.
                 // Reflection does not guarantee their order. Data starts one row below the
                 // headers.
-                FieldInfo[] properties = typeof(T).GetFields(BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance);
-                int callePlan = 0;
-                foreach (var property in properties)
+                FieldInfo[] fields = typeof(T).GetFields(BindingFlags.NonPublic | BindingFlags.Public | BindingFlags.Instance);
+                int columna = 0;
+                foreach (var field in fields)
                 {
-                    ws.Cells[0, callePlan].Value = property.Name;
-                    callePlan = callePlan + 1;
+                    ws.Cells[0, columna].Value = field.Name;
+                    columna = columna + 1;
                 }
                 ws.Import(list, 1, 0);
             }
