@@ -100,7 +100,7 @@ namespace RadialMenu.User_Control
                 BarSubItem barSubItem = new BarSubItem(barManager1, caption) {Tag="SubItem" };
 
                 //Sección de los SubItems
-                BarItem item2 = barSubItem as BarItem;
+                BarItem item2 = barSubItem;
                 switch (tamañoIconos)
                 {
                     case TamañoIconos.pequeño:
@@ -182,7 +182,7 @@ namespace RadialMenu.User_Control
                     // Busque la posición del nombre de icono enviado.
                     if (ImageCol.Images.InnerImages[i].Name.ToString().ToUpper() == nombreIcono.ToUpper())
                     {
-                        posicionIconoEnImageList=Convert.ToInt32(i);
+                        posicionIconoEnImageList=i;
                         break;
                     }
                 }
