@@ -352,8 +352,8 @@ Public Class UC_EdTramosMapa
         For i As Integer = 0 To numVals - 1
             If Not IsDBNull(obj_DatosYPaletas.DtDatos.Rows(i).Item(0)) Then lstMedidas.Add(obj_DatosYPaletas.DtDatos.Rows(i).Item(0))
         Next
-        Dim temp As New TramosManager
-        Dim Lista As List(Of TramosModel) = temp.calcularTramosIguales(lstMedidas, r)
+        Dim manager As New TramosManager
+        Dim Lista As List(Of TramosModel) = manager.calcularTramosIguales(lstMedidas, r)
         Dim t As Integer = Lista.Count
         ' Fills only as many rows as the calculation returns. Later rows keep their text, and the
         ' result must not exceed nine ranges.
