@@ -137,20 +137,17 @@ Public Class VectorItemsLayerManager
 
     'Crear ShapeFileDataAdapter
     Private Function GetShapeFileDataAdapterFromResources(ByVal _shpResource As Byte(), ByVal _dbfResource As Byte()) As ShapefileDataAdapter
-        ' Despite its name, shxStream carries the DBF attribute bytes. LoadFromStream receives
-        ' geometry first, then attributes.
-        Dim shpStream, shxStream As MemoryStream
+        ' LoadFromStream receives geometry first, then attributes.
+        Dim shpStream, dbfStream As MemoryStream
         shpStream = Nothing
-        shxStream = Nothing
+        dbfStream = Nothing
         Try
             Dim adapter As New ShapefileDataAdapter
-            Dim amiBytes As Byte() = _shpResource
-            Dim dbfBytes As Byte() = _dbfResource
 
-            shpStream = New MemoryStream(amiBytes)
-            shxStream = New MemoryStream(dbfBytes)
+            shpStream = New MemoryStream(_shpResource)
+            dbfStream = New MemoryStream(_dbfResource)
 
-            adapter.LoadFromStream(shpStream, shxStream)
+            adapter.LoadFromStream(shpStream, dbfStream)
             Return adapter
         Catch ex As Exception
             Throw
