@@ -118,16 +118,14 @@ namespace APP_Launcher
         {
             try
             {
-                var obj1 = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
-                var obj2 = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(obj1, null, "CreateShortcut", new object[1] { $"{ShortCutPath}\\{ShortCutName}.lnk" }, null, null, null));
+                var shell = RuntimeHelpers.GetObjectValue(Interaction.CreateObject("WScript.Shell", ""));
+                var shortcut = RuntimeHelpers.GetObjectValue(NewLateBinding.LateGet(shell, null, "CreateShortcut", new object[1] { $"{ShortCutPath}\\{ShortCutName}.lnk" }, null, null, null));
 
-                NewLateBinding.LateSet(obj2, null, "TargetPath", new object[1] { TargetPath }, null, null);
-                NewLateBinding.LateSet(obj2, null, "IconLocation", new object[1] { TargetPath + ", 0" }, null, null);
-                NewLateBinding.LateSet(obj2, null, "WindowStyle", new object[1] { 1 }, null, null);
-                
-                var argArray = new object[0] { };
+                NewLateBinding.LateSet(shortcut, null, "TargetPath", new object[1] { TargetPath }, null, null);
+                NewLateBinding.LateSet(shortcut, null, "IconLocation", new object[1] { TargetPath + ", 0" }, null, null);
+                NewLateBinding.LateSet(shortcut, null, "WindowStyle", new object[1] { 1 }, null, null);
 
-                var obj3 = NewLateBinding.LateCall(obj2, null, "Save", argArray, null, null, null, true);
+                NewLateBinding.LateCall(shortcut, null, "Save", new object[0] { }, null, null, null, true);
             }
             catch (Exception ex)
             {
