@@ -12,7 +12,7 @@ Public Class DiasLaborablesPaisManager
     Private diaslaborablesDAO As DiasLaborablesPaisDAO
 
     ''' <summary>
-    ''' The calendar's answer for a working day. esLaborable compares against the same literal "1".
+    ''' The calendar's answer for a working day; esLaborable compares against it.
     ''' </summary>
     Public Const LABORABLE_CONST As String = "1"
     Public Const FESTIVO_CONST As String = "0"
@@ -68,7 +68,7 @@ Public Class DiasLaborablesPaisManager
     End Function
     Public Function esLaborable(ByVal fecha As String, Optional ByVal pais As String = "ES") As Boolean
 
-        If (diaslaborablesDAO.esLaborable(fecha, pais).CompareTo("1") = 0) Then
+        If (diaslaborablesDAO.esLaborable(fecha, pais).CompareTo(LABORABLE_CONST) = 0) Then
 
             Return True
 
