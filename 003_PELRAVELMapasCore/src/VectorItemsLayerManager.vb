@@ -192,7 +192,7 @@ Public Class VectorItemsLayerManager
 
     Private Function SciNotationToDecimal(ByVal stringToReplace As String) As String
         Dim sciPattern = "^[+|-]?\d\.?\d{0,}[E|e|X|x](10)?[\^\*]?[+|-]?\d+$"
-        Dim logString = stringToReplace
+        Dim resultado = stringToReplace
 
         ' The scan runs only when an uppercase E is present. Text containing only a lowercase
         ' e passes through unchanged.
@@ -203,11 +203,11 @@ Public Class VectorItemsLayerManager
                 ' For example, 1.5E-05 becomes 0.000015. ToString follows the current culture,
                 ' so a decimal comma is turned back into a dot. Replace changes every
                 ' occurrence of the token.
-                logString = logString.Replace(match, Decimal.Parse(match, NumberStyles.Float, CultureInfo.InvariantCulture).ToString().Replace(",", "."))
+                resultado = resultado.Replace(match, Decimal.Parse(match, NumberStyles.Float, CultureInfo.InvariantCulture).ToString().Replace(",", "."))
             Next
         End If
 
-        Return logString
+        Return resultado
     End Function
 
 #End Region
