@@ -216,11 +216,10 @@ Public Class MapControlManager
             leyend.Header = header
             leyend.Description = description
             leyend.LeyendLayerName = layerName
-            Dim leyendList As ColorListLegendExtended = leyend
-            leyendList.HeaderStyle.Font = headerFont
-            leyendList.ItemStyle.Font = itemFont
+            leyend.HeaderStyle.Font = headerFont
+            leyend.ItemStyle.Font = itemFont
             For Each item As ColorLegendItem In items
-                leyendList.CustomItems.Add(item)
+                leyend.CustomItems.Add(item)
             Next
 
             ' Any earlier legend for the same layer is replaced, so there is at most one per
@@ -233,8 +232,8 @@ Public Class MapControlManager
                 End If
             Next
 
-            leyendList.LeyendLayerName = layerName
-            mapCtl.Legends.Add(leyendList)
+            leyend.LeyendLayerName = layerName
+            mapCtl.Legends.Add(leyend)
 
         Catch ex As Exception
             LoggerHelper.Error(ex.Message)
