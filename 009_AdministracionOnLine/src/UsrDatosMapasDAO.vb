@@ -828,12 +828,12 @@ WHERE udm.IDUNICO = @IdUnico
         End Try
     End Function
 
-    Public Function getCuotaProvincial(ByVal o_liderProvincialMarcas As StringModel) As DataTable
+    Public Function getCuotaProvincial(ByVal o_idUnico As StringModel) As DataTable
         Try
 
             Dim queryString As String = CUOTAPROVINCIAL
             ' This overload takes the map id from StringModel.Str.
-            Return getDataTable(queryString, New String() {"IdUnico"}, New Object() {o_liderProvincialMarcas.Str}, "Table")
+            Return getDataTable(queryString, New String() {"IdUnico"}, New Object() {o_idUnico.Str}, "Table")
 
         Catch ex As Exception
             Throw

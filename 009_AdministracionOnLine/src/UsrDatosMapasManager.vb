@@ -98,9 +98,9 @@ Public Class UsrDatosMapasManager
     ''' Overload for a StringModel argument. The compiler picks between the two getCuotaProvincial
     ''' methods by the argument's declared type.
     ''' </summary>
-    Public Function getCuotaProvincial(ByVal o_liderProvincialMarcas As StringModel) As DataTable
+    Public Function getCuotaProvincial(ByVal o_idUnico As StringModel) As DataTable
         Try
-            Return d_usrDatosMapas.getCuotaProvincial(o_liderProvincialMarcas)
+            Return d_usrDatosMapas.getCuotaProvincial(o_idUnico)
         Catch ex As System.Exception
             Throw
         End Try
