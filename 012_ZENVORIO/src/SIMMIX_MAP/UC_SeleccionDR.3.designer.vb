@@ -1,6 +1,0 @@
-Namespace SIMMIX_MAP
-Partial Class UC_SeleccionDR
-    Inherits DevExpress.XtraEditors.XtraUserControl
-
-End Class
-End Namespace
