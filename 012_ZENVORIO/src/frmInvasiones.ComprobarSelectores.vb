@@ -82,11 +82,11 @@ Partial Public Class frmInvasiones
             ' means "all licences".
             If Me.Dev_LstLicencias.SelectedItems.Count > 0 Then
                 For i = 0 To Me.Dev_LstLicencias.SelectedItems.Count - 1
-                    VarProducto.Var_Licencias = VarProducto.Var_Licencias & "'" & Me.Dev_LstLicencias.SelectedItems(i).ToString.ToString.Trim & "',"
+                    VarProducto.Var_Licencias = VarProducto.Var_Licencias & "'" & Me.Dev_LstLicencias.SelectedItems(i).ToString.Trim & "',"
                 Next
             Else
                 For i = 0 To Me.Dev_LstLicencias.Items.Count - 1
-                    VarProducto.Var_Licencias = VarProducto.Var_Licencias & "'" & Me.Dev_LstLicencias.Items(i).ToString.ToString.Trim & "',"
+                    VarProducto.Var_Licencias = VarProducto.Var_Licencias & "'" & Me.Dev_LstLicencias.Items(i).ToString.Trim & "',"
                 Next
             End If
             'Quitamos ultima coma
@@ -101,11 +101,11 @@ Partial Public Class frmInvasiones
         ' while the list has items.
         If Me.Dev_LstMercado.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstMercado.SelectedItems.Count - 1
-                VarProducto.Var_Mercado = VarProducto.Var_Mercado & "'" & Me.Dev_LstMercado.SelectedItems(i).ToString.ToString.Trim & "',"
+                VarProducto.Var_Mercado = VarProducto.Var_Mercado & "'" & Me.Dev_LstMercado.SelectedItems(i).ToString.Trim & "',"
             Next
         Else
             For i = 0 To Me.Dev_LstMercado.Items.Count - 1
-                VarProducto.Var_Mercado = VarProducto.Var_Mercado & "'" & Me.Dev_LstMercado.Items(i).ToString.ToString.Trim & "',"
+                VarProducto.Var_Mercado = VarProducto.Var_Mercado & "'" & Me.Dev_LstMercado.Items(i).ToString.Trim & "',"
             Next
         End If
         'Quitamos ultima coma
@@ -124,14 +124,14 @@ Partial Public Class frmInvasiones
                 ' Consultas holds the raw quoted values, untrimmed. The footer uses a two-space
                 ' separator and keeps its trailing spaces; only Consultas and SEG_CC are shortened
                 ' after the loop.
-                VarProducto.Var_SEGCC_Consultas = VarProducto.Var_SEGCC_Consultas & "'" & Me.Dev_LstSegCC.SelectedItems(i).ToString.ToString & "',"
-                VarProducto.Var_SEG_CC_footer = VarProducto.Var_SEG_CC_footer & Me.Dev_LstSegCC.SelectedItems(i).ToString.ToString & "  "
+                VarProducto.Var_SEGCC_Consultas = VarProducto.Var_SEGCC_Consultas & "'" & Me.Dev_LstSegCC.SelectedItems(i).ToString & "',"
+                VarProducto.Var_SEG_CC_footer = VarProducto.Var_SEG_CC_footer & Me.Dev_LstSegCC.SelectedItems(i).ToString & "  "
 
                 ' Braces are stripped and the text is split on "-". Only the first and last parts
                 ' are used, through UBound. Example: "{1200-1599}" gives " CC between 1200 and
                 ' 1599 or". A value with no "-" gives "between X and X". CInt throws if either
                 ' part is not numeric.
-                segCC = Replace(Me.Dev_LstSegCC.SelectedItems(i).ToString.ToString.Trim, "{", "")
+                segCC = Replace(Me.Dev_LstSegCC.SelectedItems(i).ToString.Trim, "{", "")
                 segCC = Replace(segCC, "}", "")
                 Dim aux_segCC() As String
                 aux_segCC = Split(segCC, "-")
@@ -154,7 +154,7 @@ Partial Public Class frmInvasiones
             ' Values are quoted but not trimmed or quote-escaped. A single quote inside an item
             ' would end the literal early.
             For i = 0 To Me.Dev_LstSegmento.SelectedItems.Count - 1
-                VarProducto.Var_Seg = VarProducto.Var_Seg & "'" & Me.Dev_LstSegmento.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Seg = VarProducto.Var_Seg & "'" & Me.Dev_LstSegmento.SelectedItems(i).ToString & "',"
             Next
             ' Safe because the Count check guarantees at least one "'x'," was appended, so there
             ' is always a trailing comma to remove.
@@ -166,7 +166,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstSubSegmento.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstSubSegmento.SelectedItems.Count - 1
-                VarProducto.Var_SubSeg = VarProducto.Var_SubSeg & "'" & Me.Dev_LstSubSegmento.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_SubSeg = VarProducto.Var_SubSeg & "'" & Me.Dev_LstSubSegmento.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_SubSeg = VarProducto.Var_SubSeg.Remove(VarProducto.Var_SubSeg.Length - 1, 1)
         Else
@@ -176,7 +176,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstMarca.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstMarca.SelectedItems.Count - 1
-                VarProducto.Var_Marca = VarProducto.Var_Marca & "'" & Me.Dev_LstMarca.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Marca = VarProducto.Var_Marca & "'" & Me.Dev_LstMarca.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_Marca = VarProducto.Var_Marca.Remove(VarProducto.Var_Marca.Length - 1, 1)
         Else
@@ -186,7 +186,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstModelo.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstModelo.SelectedItems.Count - 1
-                VarProducto.Var_Modelo = VarProducto.Var_Modelo & "'" & Me.Dev_LstModelo.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Modelo = VarProducto.Var_Modelo & "'" & Me.Dev_LstModelo.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_Modelo = VarProducto.Var_Modelo.Remove(VarProducto.Var_Modelo.Length - 1, 1)
         Else
@@ -199,7 +199,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstModelYear.SelectedItems.Count - 1
                 ' Model years are left unquoted, so they form a numeric list rather than a string
                 ' list.
-                VarProducto.Var_ModelYear = VarProducto.Var_ModelYear & Me.Dev_LstModelYear.SelectedItems(i).ToString.ToString & ","
+                VarProducto.Var_ModelYear = VarProducto.Var_ModelYear & Me.Dev_LstModelYear.SelectedItems(i).ToString & ","
             Next
             VarProducto.Var_ModelYear = VarProducto.Var_ModelYear.Remove(VarProducto.Var_ModelYear.Length - 1, 1)
         Else
@@ -211,7 +211,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstSerieAño.SelectedItems.Count - 1
                 ' Unquoted numeric list. Replace swaps every "-" in the text for "0", so a lone
                 ' "-" becomes 0.
-                VarProducto.Var_SerieAnio = VarProducto.Var_SerieAnio & Replace(Me.Dev_LstSerieAño.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_SerieAnio = VarProducto.Var_SerieAnio & Replace(Me.Dev_LstSerieAño.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_SerieAnio = VarProducto.Var_SerieAnio.Remove(VarProducto.Var_SerieAnio.Length - 1, 1)
         Else
@@ -223,7 +223,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstSerieMes.SelectedItems.Count - 1
                 ' Same "-" to "0" replacement as Serie Año, but these values are quoted as
                 ' strings.
-                VarProducto.Var_SerieMes = VarProducto.Var_SerieMes & "'" & Replace(Me.Dev_LstSerieMes.SelectedItems(i).ToString.ToString.Trim, "-", "0") & "',"
+                VarProducto.Var_SerieMes = VarProducto.Var_SerieMes & "'" & Replace(Me.Dev_LstSerieMes.SelectedItems(i).ToString.Trim, "-", "0") & "',"
             Next
             VarProducto.Var_SerieMes = VarProducto.Var_SerieMes.Remove(VarProducto.Var_SerieMes.Length - 1, 1)
         Else
@@ -233,7 +233,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstBodyType.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstBodyType.SelectedItems.Count - 1
-                VarProducto.Var_BodyType = VarProducto.Var_BodyType & "'" & Me.Dev_LstBodyType.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_BodyType = VarProducto.Var_BodyType & "'" & Me.Dev_LstBodyType.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_BodyType = VarProducto.Var_BodyType.Remove(VarProducto.Var_BodyType.Length - 1, 1)
         Else
@@ -245,7 +245,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstNPtas.SelectedItems.Count - 1
                 ' Unquoted list with "-" replaced by "0". Emisiones, CC, NumCil, CV, Peso, Precio
                 ' and Promocion follow the same rule.
-                VarProducto.Var_NPtas = VarProducto.Var_NPtas & Replace(Me.Dev_LstNPtas.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_NPtas = VarProducto.Var_NPtas & Replace(Me.Dev_LstNPtas.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_NPtas = VarProducto.Var_NPtas.Remove(VarProducto.Var_NPtas.Length - 1, 1)
         Else
@@ -255,7 +255,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstTraccion.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstTraccion.SelectedItems.Count - 1
-                VarProducto.Var_Traccion = VarProducto.Var_Traccion & "'" & Me.Dev_LstTraccion.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Traccion = VarProducto.Var_Traccion & "'" & Me.Dev_LstTraccion.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_Traccion = VarProducto.Var_Traccion.Remove(VarProducto.Var_Traccion.Length - 1, 1)
         Else
@@ -265,7 +265,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstFuel.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstFuel.SelectedItems.Count - 1
-                VarProducto.Var_Fuel = VarProducto.Var_Fuel & "'" & Me.Dev_LstFuel.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Fuel = VarProducto.Var_Fuel & "'" & Me.Dev_LstFuel.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_Fuel = VarProducto.Var_Fuel.Remove(VarProducto.Var_Fuel.Length - 1, 1)
         Else
@@ -275,7 +275,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstEmisiones.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstEmisiones.SelectedItems.Count - 1
-                VarProducto.Var_Emisiones = VarProducto.Var_Emisiones & Replace(Me.Dev_LstEmisiones.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_Emisiones = VarProducto.Var_Emisiones & Replace(Me.Dev_LstEmisiones.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_Emisiones = VarProducto.Var_Emisiones.Remove(VarProducto.Var_Emisiones.Length - 1, 1)
         Else
@@ -285,7 +285,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstCC.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstCC.SelectedItems.Count - 1
-                VarProducto.Var_CC = VarProducto.Var_CC & Replace(Me.Dev_LstCC.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_CC = VarProducto.Var_CC & Replace(Me.Dev_LstCC.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_CC = VarProducto.Var_CC.Remove(VarProducto.Var_CC.Length - 1, 1)
         Else
@@ -295,7 +295,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstNumCil.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstNumCil.SelectedItems.Count - 1
-                VarProducto.Var_NumCil = VarProducto.Var_NumCil & Replace(Me.Dev_LstNumCil.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_NumCil = VarProducto.Var_NumCil & Replace(Me.Dev_LstNumCil.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_NumCil = VarProducto.Var_NumCil.Remove(VarProducto.Var_NumCil.Length - 1, 1)
         Else
@@ -305,7 +305,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstCV.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstCV.SelectedItems.Count - 1
-                VarProducto.Var_CV = VarProducto.Var_CV & Replace(Me.Dev_LstCV.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_CV = VarProducto.Var_CV & Replace(Me.Dev_LstCV.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_CV = VarProducto.Var_CV.Remove(VarProducto.Var_CV.Length - 1, 1)
         Else
@@ -315,7 +315,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstCambio.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstCambio.SelectedItems.Count - 1
-                VarProducto.Var_Cambio = VarProducto.Var_Cambio & "'" & Me.Dev_LstCambio.SelectedItems(i).ToString.ToString & "',"
+                VarProducto.Var_Cambio = VarProducto.Var_Cambio & "'" & Me.Dev_LstCambio.SelectedItems(i).ToString & "',"
             Next
             VarProducto.Var_Cambio = VarProducto.Var_Cambio.Remove(VarProducto.Var_Cambio.Length - 1, 1)
         Else
@@ -325,7 +325,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstPeso.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstPeso.SelectedItems.Count - 1
-                VarProducto.Var_Peso = VarProducto.Var_Peso & Replace(Me.Dev_LstPeso.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_Peso = VarProducto.Var_Peso & Replace(Me.Dev_LstPeso.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_Peso = VarProducto.Var_Peso.Remove(VarProducto.Var_Peso.Length - 1, 1)
         Else
@@ -335,7 +335,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstPrecio.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstPrecio.SelectedItems.Count - 1
-                VarProducto.Var_Precio = VarProducto.Var_Precio & Replace(Me.Dev_LstPrecio.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_Precio = VarProducto.Var_Precio & Replace(Me.Dev_LstPrecio.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_Precio = VarProducto.Var_Precio.Remove(VarProducto.Var_Precio.Length - 1, 1)
         Else
@@ -345,7 +345,7 @@ Partial Public Class frmInvasiones
         ')))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))))
         If Me.Dev_LstPromocion.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstPromocion.SelectedItems.Count - 1
-                VarProducto.Var_Promocion = VarProducto.Var_Promocion & Replace(Me.Dev_LstPromocion.SelectedItems(i).ToString.ToString.Trim, "-", "0") & ","
+                VarProducto.Var_Promocion = VarProducto.Var_Promocion & Replace(Me.Dev_LstPromocion.SelectedItems(i).ToString.Trim, "-", "0") & ","
             Next
             VarProducto.Var_Promocion = VarProducto.Var_Promocion.Remove(VarProducto.Var_Promocion.Length - 1, 1)
         Else
@@ -357,7 +357,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstVersion.SelectedItems.Count - 1
                 ' Single quotes are doubled so an apostrophe in a version name stays inside its
                 ' literal. Example: O'Neil becomes 'O''Neil'.
-                VarProducto.Var_Version = VarProducto.Var_Version & "'" & Me.Dev_LstVersion.SelectedItems(i).ToString.ToString.Replace("'", "''") & "',"
+                VarProducto.Var_Version = VarProducto.Var_Version & "'" & Me.Dev_LstVersion.SelectedItems(i).ToString.Replace("'", "''") & "',"
             Next
             VarProducto.Var_Version = VarProducto.Var_Version.Remove(VarProducto.Var_Version.Length - 1, 1)
         Else
@@ -373,7 +373,7 @@ Partial Public Class frmInvasiones
                 ' gives the prefix length: "01 | Norte" gives InStr 4 and Substring(0, 3) = "01".
                 ' If an item has no " | ", InStr returns 0 and Substring(0, -1) throws
                 ' ArgumentOutOfRangeException.
-                VarTerritorio.Var_Region = VarTerritorio.Var_Region & Me.Dev_LstRegiones.SelectedItems(i).ToString.ToString.Substring(0, InStr(Me.Dev_LstRegiones.SelectedItems(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Region = VarTerritorio.Var_Region & Me.Dev_LstRegiones.SelectedItems(i).ToString.Substring(0, InStr(Me.Dev_LstRegiones.SelectedItems(i).ToString, " | ") - 1) & ","
                 ' The Consulta variant keeps the whole display text, separator included, quoted
                 ' and untrimmed.
                 VarTerritorio.Var_Region_Consulta = VarTerritorio.Var_Region_Consulta & "'" & Me.Dev_LstRegiones.SelectedItems(i).ToString & "',"
@@ -391,7 +391,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstZonas.SelectedItems.Count - 1
                 ' Same " | " prefix extraction as Region, with the same exception when the
                 ' separator is missing.
-                VarTerritorio.Var_Zona = VarTerritorio.Var_Zona & Me.Dev_LstZonas.SelectedItems(i).ToString.ToString.Substring(0, InStr(Me.Dev_LstZonas.SelectedItems(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Zona = VarTerritorio.Var_Zona & Me.Dev_LstZonas.SelectedItems(i).ToString.Substring(0, InStr(Me.Dev_LstZonas.SelectedItems(i).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Zona_Consulta = VarTerritorio.Var_Zona_Consulta & "'" & Me.Dev_LstZonas.SelectedItems(i).ToString & "',"
             Next
             VarTerritorio.Var_Zona = VarTerritorio.Var_Zona.Remove(VarTerritorio.Var_Zona.Length - 1, 1).Trim
@@ -405,7 +405,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstConcesiones.SelectedItems.Count - 1
                 ' Same " | " prefix extraction as Region, with the same exception when the
                 ' separator is missing.
-                VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion & Me.Dev_LstConcesiones.SelectedItems(i).ToString.ToString.Substring(0, InStr(Me.Dev_LstConcesiones.SelectedItems(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion & Me.Dev_LstConcesiones.SelectedItems(i).ToString.Substring(0, InStr(Me.Dev_LstConcesiones.SelectedItems(i).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Concesion_Consulta = VarTerritorio.Var_Concesion_Consulta & "'" & Me.Dev_LstConcesiones.SelectedItems(i).ToString & "',"
             Next
             VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion.Remove(VarTerritorio.Var_Concesion.Length - 1, 1).Trim
@@ -419,7 +419,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstPtosVenta.SelectedItems.Count - 1
                 ' Same " | " prefix extraction as Region, with the same exception when the
                 ' separator is missing.
-                VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta & Me.Dev_LstPtosVenta.SelectedItems(i).ToString.ToString.Substring(0, InStr(Me.Dev_LstPtosVenta.SelectedItems(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta & Me.Dev_LstPtosVenta.SelectedItems(i).ToString.Substring(0, InStr(Me.Dev_LstPtosVenta.SelectedItems(i).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_PtosVenta_Consulta = VarTerritorio.Var_PtosVenta_Consulta & "'" & Me.Dev_LstPtosVenta.SelectedItems(i).ToString & "',"
             Next
             VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta.Remove(VarTerritorio.Var_PtosVenta.Length - 1, 1).Trim
@@ -433,7 +433,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstProvincia.SelectedItems.Count - 1
                 ' Same " | " prefix extraction as Region, with the same exception when the
                 ' separator is missing.
-                VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia & Me.Dev_LstProvincia.SelectedItems(i).ToString.ToString.Substring(0, InStr(Me.Dev_LstProvincia.SelectedItems(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia & Me.Dev_LstProvincia.SelectedItems(i).ToString.Substring(0, InStr(Me.Dev_LstProvincia.SelectedItems(i).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Provincia_Consulta = VarTerritorio.Var_Provincia_Consulta & "'" & Me.Dev_LstProvincia.SelectedItems(i).ToString & "',"
             Next
             VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia.Remove(VarTerritorio.Var_Provincia.Length - 1, 1).Trim
@@ -447,7 +447,7 @@ Partial Public Class frmInvasiones
             For i = 0 To Me.Dev_LstMunicipio.SelectedItems.Count - 1
                 ' Municipio values are trimmed and have single quotes doubled, since place names
                 ' can contain apostrophes.
-                VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio & "'" & Replace(Me.Dev_LstMunicipio.SelectedItems(i).ToString.ToString.Trim, "'", "''") & "',"
+                VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio & "'" & Replace(Me.Dev_LstMunicipio.SelectedItems(i).ToString.Trim, "'", "''") & "',"
             Next
             VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio.Remove(VarTerritorio.Var_Municipio.Length - 1, 1)
         Else
@@ -458,7 +458,7 @@ Partial Public Class frmInvasiones
         If Me.Dev_LstCP.SelectedItems.Count > 0 Then
             For i = 0 To Me.Dev_LstCP.SelectedItems.Count - 1
                 ' Postcodes are quoted as strings, not numbers, so leading zeros survive.
-                VarTerritorio.Var_Cp = VarTerritorio.Var_Cp & "'" & Me.Dev_LstCP.SelectedItems(i).ToString.ToString.Trim & "',"
+                VarTerritorio.Var_Cp = VarTerritorio.Var_Cp & "'" & Me.Dev_LstCP.SelectedItems(i).ToString.Trim & "',"
             Next
             VarTerritorio.Var_Cp = VarTerritorio.Var_Cp.Remove(VarTerritorio.Var_Cp.Length - 1, 1)
         Else

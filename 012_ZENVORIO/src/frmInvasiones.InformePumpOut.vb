@@ -173,7 +173,7 @@ Partial Public Class frmInvasiones
                     IdPest += 1
                     etiquetaDev = etiquetaDev + IdPest.ToString
                     DevTab = New DevExpress.XtraTab.XtraTabPage
-                    DevTab.Text = etiquetaDev.ToString
+                    DevTab.Text = etiquetaDev
                     If exportConsulta.Ruta = "" OrElse (exportConsulta.Ruta <> "" AndAlso exportConsulta.SinExportar) Then
                         Dim frm = frmInformesDev
                         frm.Show()

@@ -412,10 +412,10 @@ Partial Public Class UC_SeleccionDR
 
                 ' These three fields are appended to rather than assigned, so whatever they held
                 ' before stays in front. The footer separates items with two spaces.
-                VarProducto.Var_SEGCC_Consultas += ("'" & Dev_LstSegCC.SelectedItems(k).ToString.ToString & "',")
-                VarProducto.Var_SEG_CC_footer += (Dev_LstSegCC.SelectedItems(k).ToString.ToString & "  ")
+                VarProducto.Var_SEGCC_Consultas += ("'" & Dev_LstSegCC.SelectedItems(k).ToString & "',")
+                VarProducto.Var_SEG_CC_footer += (Dev_LstSegCC.SelectedItems(k).ToString & "  ")
 
-                scc = Replace(Dev_LstSegCC.SelectedItems(k).ToString.ToString.Trim, "{", String.Empty)
+                scc = Replace(Dev_LstSegCC.SelectedItems(k).ToString.Trim, "{", String.Empty)
                 scc = Replace(scc, "}", String.Empty)
                 sccArray = Split(scc, "-")
                 scc = " CC between " & CInt(sccArray(0)) & " and " & CInt(sccArray(UBound(sccArray))) & " or"

@@ -339,7 +339,7 @@ Partial Public Class frmRed5
 
     Private Sub cmbMantPVProvincia_EditValueChanged(sender As Object, e As EventArgs) Handles cmbMantPVProvincia.EditValueChanged
         If Not cmbMantPVProvincia.ItemIndex = -1 Then
-            Dim selText As String = cmbMantPVProvincia.Text.ToString
+            Dim selText As String = cmbMantPVProvincia.Text
             Try
                 Me.cmbMantPVLocalidad.EditValue = ""
                 Dim selColum As String = "select distinct nmuni from administracionOnline.dbo.territorio_7 where provincia='" & Replace(selText, "'", "''") & "' order by 1"
@@ -365,8 +365,8 @@ Partial Public Class frmRed5
 
     Private Sub cmbMantPVLocalidad_EditValueChanged(sender As Object, e As EventArgs) Handles cmbMantPVLocalidad.EditValueChanged
         If Not cmbMantPVProvincia.ItemIndex = -1 Then
-            Dim selText As String = cmbMantPVProvincia.Text.ToString
-            Dim selText2 As String = cmbMantPVLocalidad.Text.ToString
+            Dim selText As String = cmbMantPVProvincia.Text
+            Dim selText2 As String = cmbMantPVLocalidad.Text
             Try
                 Me.cmbMantPVCP.EditValue = ""
                 Dim selColum As String = "select distinct cpost from administracionOnline.dbo.territorio_7  where provincia='" & Replace(selText, "'", "''") & "'  and nmuni='" & Replace(selText2, "'", "''") & "' order by 1"

@@ -239,8 +239,8 @@ Partial Public Class frmRed5
         ' Runs only while a province is selected. The query uses the displayed province and
         ' municipality text, not the field named provincia.
         If cmbMantConcesProvincia.ItemIndex <> -1 Then
-            Dim provincia As String = cmbMantConcesProvincia.Text.ToString
-            Dim municipio As String = cmbMantConcesLocalidad.Text.ToString
+            Dim provincia As String = cmbMantConcesProvincia.Text
+            Dim municipio As String = cmbMantConcesLocalidad.Text
             Try
                 ' Cleared first so a postcode from the previous municipality is not kept after the
                 ' municipality changes.
@@ -347,7 +347,7 @@ Partial Public Class frmRed5
     End Sub
     Private Sub cmbMantConcesProvincia_EditValueChanged(sender As Object, e As EventArgs) Handles cmbMantConcesProvincia.EditValueChanged
         If cmbMantConcesProvincia.ItemIndex <> -1 Then
-            Dim provincia As String = cmbMantConcesProvincia.Text.ToString
+            Dim provincia As String = cmbMantConcesProvincia.Text
             Try
                 ' When the municipality value actually changes, clearing it raises its
                 ' EditValueChanged, which in turn clears the postcode.
