@@ -260,7 +260,7 @@ Partial Public Class frmInformesDev
                 End If
             End If
 
-            ' Ticket 7650 Todas las cajas de Pob 1 a 5 y las de T. 
+            ' Todas las cajas de Pob 1 a 5 y las de T. 
             If e.DataField.ToString() = "T.Pob" Or e.DataField.ToString() = "T.Pob.1" Or e.DataField.ToString() = "T.Pob.2" Or e.DataField.ToString() = "T.Pob.3" Or e.DataField.ToString() = "T.Pob.4" Or e.DataField.ToString() = "T.Pob.5" Then
                 ' "T.Pob.1" becomes "Pob1", so cap is that population's column grand total.
                 Dim cap As Double = e.GetColumnGrandTotal(sender.Fields(e.DataField.ToString.Replace("T.", "").Replace(".", "")))
