@@ -53,7 +53,7 @@ Partial Public Class frmInformesDev
 
             ' The maximum is the number of values plus one. For example, three values give UBound
             ' 2 and a maximum of 4.
-            MostrarProgressBar("Simmix", "Exportando a multiples hojas...", UBound(arrayPestañas) + 2, CType(Me, Form), 0, False)
+            MostrarProgressBar("Simmix", "Exportando a multiples hojas...", UBound(arrayPestañas) + 2, Me, 0, False)
             PerformStep("Exportando en diferentes hojas")
             Dim xlsxOptions As New XlsxExportOptions()
             xlsxOptions.TextExportMode = TextExportMode.Value
