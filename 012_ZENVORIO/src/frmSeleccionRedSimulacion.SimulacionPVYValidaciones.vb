@@ -339,7 +339,7 @@ Partial Public Class frmSeleccionRedSimulacion
         txtPorcentajeVolumenMercado.Enabled = False
         ' Resetting the percentage raises its EditValueChanged, which puts the current volume back
         ' into txtVolumenMercado.
-        txtPorcentajeVolumenMercado.Text = CStr(0)
+        txtPorcentajeVolumenMercado.Text = "0"
     End Sub
 
     Private Sub txtVolumenMercado_EditValueChanged(sender As Object, e As EventArgs) Handles txtVolumenMercado.EditValueChanged
@@ -378,7 +378,7 @@ Partial Public Class frmSeleccionRedSimulacion
             txtPorcentajeVolumenMercado.Text = FormatNumber(txtPorcentajeVolumenMercado.EditValue, 2)
             If labelVolumenMercadoActual.Text <> "" Then
                 If labelVolumenMercadoActual.Text = "0" Then
-                    txtVolumenMercado.Text = CStr(0)
+                    txtVolumenMercado.Text = "0"
                     Exit Sub
                 End If
                 If txtPorcentajeVolumenMercado.Text = "0,00" Then
