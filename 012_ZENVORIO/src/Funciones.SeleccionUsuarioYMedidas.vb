@@ -193,7 +193,7 @@ Partial Module Funciones
             For iX = 0 To ds.Tables("table").Columns.Count - 1
                 ' Each header name is double-quoted and followed by a tab, so every line ends with
                 ' a trailing tab before the line break.
-                Rcd += """" & ds.Tables("table").Columns(iX).ColumnName & """" & Chr(9)
+                Rcd += """" & ds.Tables("table").Columns(iX).ColumnName & """" & vbTab
             Next
             If idiomaIngles Then
                 ' UCase is applied to the whole header, so column names are upper-cased only when
@@ -204,7 +204,7 @@ Partial Module Funciones
             End If
             ' Every line ends with Chr(10) followed by Chr(13), and any reader of these files has
             ' to accept that order.
-            Print(numFichero, Rcd & Chr(10) & Chr(13))
+            Print(numFichero, Rcd & vbLf & vbCr)
             Rcd = ""
 
             Try
@@ -214,7 +214,7 @@ Partial Module Funciones
                         ' Only String columns are quoted; other types are written through ToString
                         ' and so follow the current culture's number format.
                         If tipo = "System.String" Then
-                            Rcd += """" & ds.Tables("table").Rows(iX).Item(iY).ToString & """" & Chr(9)
+                            Rcd += """" & ds.Tables("table").Rows(iX).Item(iY).ToString & """" & vbTab
                         Else
 
                             'Si se ha seleccionado dispersar entornos, tiene que dispersarlos aleatoriamente
@@ -230,7 +230,7 @@ Partial Module Funciones
                                         ' 0.00903 = 0.004515.
                                         Dim toAddX As Double = ((-1 + Rnd() * 2)) * kms100
                                         Dim newLatitud As Double = Convert.ToDouble(ds.Tables("table").Rows(iX).Item(iY)) + toAddX
-                                        Rcd += newLatitud.ToString & Chr(9)
+                                        Rcd += newLatitud.ToString & vbTab
 
                                     Case "LONGITUD", "LONGITUDE"
                                         Dim kms100 As Double = 0.01186 'Variacion maxima en grados
@@ -240,16 +240,16 @@ Partial Module Funciones
                                         ' latitude one.
                                         Dim toAddY As Double = ((-1 + Rnd() * 2)) * kms100
                                         Dim newLongitud As Double = Convert.ToDouble(ds.Tables("table").Rows(iX).Item(iY)) + toAddY
-                                        Rcd += newLongitud.ToString & Chr(9)
+                                        Rcd += newLongitud.ToString & vbTab
                                 End Select
 
                             Else
-                                Rcd += ds.Tables("table").Rows(iX).Item(iY).ToString & Chr(9)
+                                Rcd += ds.Tables("table").Rows(iX).Item(iY).ToString & vbTab
                             End If
 
                         End If
                     Next
-                    Print(numFichero, Rcd & Chr(10) & Chr(13))
+                    Print(numFichero, Rcd & vbLf & vbCr)
                     Rcd = ""
                 Next
             Catch ex As Exception
