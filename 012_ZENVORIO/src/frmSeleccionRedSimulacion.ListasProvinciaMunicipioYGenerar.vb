@@ -151,7 +151,7 @@ Partial Public Class frmSeleccionRedSimulacion
         Next indice
     End Sub
 
-    Private Sub NavInforme_Click(sender As Object, e As System.EventArgs) Handles NavGenerar.ElementClick
+    Private Sub NavGenerar_ElementClick(sender As Object, e As System.EventArgs) Handles NavGenerar.ElementClick
 
         ComprobarSelectores()
         CalculaCPs()
