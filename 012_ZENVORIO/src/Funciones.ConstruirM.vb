@@ -31,7 +31,7 @@ Partial Module Funciones
             TablaFrom = "mmes"
         End If
 
-        Dim SewCan As Boolean = False
+        Dim canalesIncluidos As Boolean = False
 
         For i As Integer = 0 To UBound(dimensiones)
             Select Case dimensiones(i)
@@ -49,13 +49,13 @@ Partial Module Funciones
                         SelectM = SelectM & UserInfo.CanalesMarca & " as canales,"
                         GroupM = GroupM & UserInfo.CanalesMarca & ","
                     Else
-                        If Not SewCan Then
+                        If Not canalesIncluidos Then
                             SelectM = SelectM & "can.canales,"
                             GroupM = GroupM & "can.canales,"
                         End If
                     End If
 
-                    SewCan = True
+                    canalesIncluidos = True
 
                 Case "'Dsg SubCanales'"
                     SelectM = SelectM & "can.desgsubcanal,"
@@ -274,17 +274,17 @@ Partial Module Funciones
             'NO PUEDO PONER NADA DE RENTING CANALES||SUBCANALES EN MATRIZ_P
             'LO PONGO EN EL MERGE DESPUÉS
             WhereM = WhereM & " CAN.CANALES=STR*TABLAMATRIX*STR.CANALES AND "
-            If Not SewCan Then
+            If Not canalesIncluidos Then
                 If UserInfo.UsarCanalesMarca AndAlso UserInfo.CanalesMarca.Length > 0 Then
                     SelectM = SelectM & UserInfo.CanalesMarca & " as canales,"
                     GroupM = GroupM & UserInfo.CanalesMarca & ","
                 Else
-                    If Not SewCan Then
+                    If Not canalesIncluidos Then
                         SelectM = SelectM & "can.canales,"
                         GroupM = GroupM & "can.canales,"
                     End If
                 End If
-                SewCan = True
+                canalesIncluidos = True
             End If
         End If
 
