@@ -346,7 +346,7 @@ Partial Public Class frmInformesDev
 
 
     End Sub
-    Private Sub BarButtonItem3_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarBtnListaCampos.ItemClick
+    Private Sub BarBtnListaCampos_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarBtnListaCampos.ItemClick
 
 
         Try
@@ -399,7 +399,7 @@ Partial Public Class frmInformesDev
         End If
 
     End Sub
-    Private Sub CheckEdit1_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkMostrarValoresPorc.CheckedChanged
+    Private Sub chkMostrarValoresPorc_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkMostrarValoresPorc.CheckedChanged
 
         Try
             With CType(ChartDev.Diagram, XYDiagram)
@@ -422,7 +422,7 @@ Partial Public Class frmInformesDev
 
         End Try
     End Sub
-    Private Sub SpinEdit1_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles spinMedMov.EditValueChanged
+    Private Sub spinMedMov_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles spinMedMov.EditValueChanged
 
         Try
             ' Changing the period rebuilds the moving average with the new value.
