@@ -1,5 +1,5 @@
 Partial Module GenerarCubos
-#Region "FUNCIONES AUXILIARES CREAR CUBOS Y TABLAS MATRICES FASE II"
+#Region "FUNCIONES AUXILIARES CREAR CUBOS Y TABLAS MATRICES"
 
     Private Function ConstruirSelectA(ByVal MatrizDim As Object, ByRef SelectA As String) As Boolean 'SELECT DE LOS CUBOS DE MATRICES
         Dim FromM As String = ""
