@@ -15,8 +15,8 @@ Partial Public Class UserC_gridCoberturas
 
             ' Restores the previous header first, so clicking the same band again still ends
             ' underlined.
-            If sorted_column IsNot Nothing Then
-                sorted_column.AppearanceHeader.Font = apariencia_columna_cabecera_default
+            If sorted_band IsNot Nothing Then
+                sorted_band.AppearanceHeader.Font = apariencia_columna_cabecera_default
             End If
 
             ' Read the order before ClearSorting resets it. An unsorted column goes to Descending
@@ -30,7 +30,7 @@ Partial Public Class UserC_gridCoberturas
             End If
 
             h.Band.Columns.Item(0).OwnerBand.AppearanceHeader.Font = apariencia_columna_cabecera_seleccionada
-            sorted_column = h.Band.Columns.Item(0).OwnerBand
+            sorted_band = h.Band.Columns.Item(0).OwnerBand
         End If
     End Sub
 

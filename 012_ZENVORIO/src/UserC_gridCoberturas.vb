@@ -16,6 +16,6 @@ Partial Public Class UserC_gridCoberturas
     ''' This field is typed GridBand, so whatever it holds is a band, not a BandedGridColumn. It is
     ''' Private and not WithEvents, so no Handles clause can attach to it.
     ''' </summary>
-    Private sorted_column As GridBand
+    Private sorted_band As GridBand
 
 End Class

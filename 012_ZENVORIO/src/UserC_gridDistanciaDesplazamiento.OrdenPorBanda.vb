@@ -28,8 +28,8 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
             Dim original_font As New Font(h.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily,
                 h.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold)
 
-            If Not sorted_column Is Nothing Then
-                sorted_column.AppearanceHeader.Font = original_font
+            If Not sorted_band Is Nothing Then
+                sorted_band.AppearanceHeader.Font = original_font
             End If
 
             ' The order is read before ClearSorting, which resets it. An unsorted column (None)
@@ -44,8 +44,7 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
 
             h.Band.Columns(0).OwnerBand.AppearanceHeader.Font = newFont
 
-            ' Holds the band, not the column.
-            sorted_column = h.Band.Columns(0).OwnerBand
+            sorted_band = h.Band.Columns(0).OwnerBand
 
         End If
     End Sub

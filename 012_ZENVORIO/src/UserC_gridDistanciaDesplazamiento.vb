@@ -14,10 +14,10 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' Despite its name this field is typed GridBand, not a column, so it can hold only a band such
+    ''' This field is typed GridBand, so it can hold only a band such
     ''' as gridMenos5Completo. A BandedGridColumn cannot be assigned to it. It is Private and not
     ''' WithEvents, so no Handles clause can bind to it, and it stays Nothing until some code
     ''' assigns it.
     ''' </summary>
-    Private sorted_column As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Private sorted_band As DevExpress.XtraGrid.Views.BandedGrid.GridBand
 End Class

@@ -156,8 +156,8 @@ Partial Public Class frmGridCoberturas
                     Dim newFontErase As New Font(Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily, Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold)
                     ' Drops the underline from the band sorted before, so only the current sort
                     ' band stays marked.
-                    If sorted_column IsNot Nothing Then
-                        sorted_column.AppearanceHeader.Font = newFontErase
+                    If sorted_band IsNot Nothing Then
+                        sorted_band.AppearanceHeader.Font = newFontErase
                     End If
                     ' The first click on a band sorts descending. Later clicks alternate between
                     ' ascending and descending. ClearSorting first, so only one band sorts the
@@ -170,7 +170,7 @@ Partial Public Class frmGridCoberturas
                         Load.Band.Columns(0).SortOrder = ColumnSortOrder.Descending
                     End If
                     Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font = newFont
-                    sorted_column = Load.Band.Columns(0).OwnerBand
+                    sorted_band = Load.Band.Columns(0).OwnerBand
                 End If
             End If
         End Sub

@@ -180,10 +180,9 @@ Partial Public Class frmGridCoberturas
     Private mostrarEnMillones As Boolean = False
 
     ''' <summary>
-    ''' Despite its name, this holds a GridBand, not a column. It is Nothing until a band is
-    ''' assigned.
+    ''' The band whose header marks the current sort. It is Nothing until a band is assigned.
     ''' </summary>
-    Private sorted_column As DevExpress.XtraGrid.Views.BandedGrid.GridBand = Nothing
+    Private sorted_band As DevExpress.XtraGrid.Views.BandedGrid.GridBand = Nothing
 
     ''' <summary>
     ''' Every control field below is Nothing until InitializeComponent has run, so nothing may touch
