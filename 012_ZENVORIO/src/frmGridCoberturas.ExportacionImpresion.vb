@@ -145,15 +145,15 @@ Partial Public Class frmGridCoberturas
         End Sub
 
         Private Sub GridViewBrowse_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles advBandedGridView1.MouseDown
-            Dim View As BandedGridView = CType(advBandedGridView1, BandedGridView)
-            Dim Load As BandedGridHitInfo = View.CalcHitInfo(e.Location)
+            Dim View As BandedGridView = advBandedGridView1
+            Dim hitInfo As BandedGridHitInfo = View.CalcHitInfo(e.Location)
 
-            If Load.InBandPanel AndAlso Load.Band IsNot Nothing Then
+            If hitInfo.InBandPanel AndAlso hitInfo.Band IsNot Nothing Then
                 ' Only the band's first column is sorted. A band with no columns ignores the
                 ' click.
-                If Load.Band.Columns.Count > 0 Then
-                    Dim newFont As New Font(Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily, Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold Or FontStyle.Underline)
-                    Dim newFontErase As New Font(Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily, Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold)
+                If hitInfo.Band.Columns.Count > 0 Then
+                    Dim newFont As New Font(hitInfo.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily, hitInfo.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold Or FontStyle.Underline)
+                    Dim newFontErase As New Font(hitInfo.Band.Columns(0).OwnerBand.AppearanceHeader.Font.FontFamily, hitInfo.Band.Columns(0).OwnerBand.AppearanceHeader.Font.SizeInPoints, FontStyle.Bold)
                     ' Drops the underline from the band sorted before, so only the current sort
                     ' band stays marked.
                     If sorted_band IsNot Nothing Then
@@ -162,15 +162,15 @@ Partial Public Class frmGridCoberturas
                     ' The first click on a band sorts descending. Later clicks alternate between
                     ' ascending and descending. ClearSorting first, so only one band sorts the
                     ' grid at a time.
-                    If Load.Band.Columns(0).SortOrder = ColumnSortOrder.Descending Then
+                    If hitInfo.Band.Columns(0).SortOrder = ColumnSortOrder.Descending Then
                         sender.ClearSorting()
-                        Load.Band.Columns(0).SortOrder = ColumnSortOrder.Ascending
+                        hitInfo.Band.Columns(0).SortOrder = ColumnSortOrder.Ascending
                     Else
                         sender.ClearSorting()
-                        Load.Band.Columns(0).SortOrder = ColumnSortOrder.Descending
+                        hitInfo.Band.Columns(0).SortOrder = ColumnSortOrder.Descending
                     End If
-                    Load.Band.Columns(0).OwnerBand.AppearanceHeader.Font = newFont
-                    sorted_band = Load.Band.Columns(0).OwnerBand
+                    hitInfo.Band.Columns(0).OwnerBand.AppearanceHeader.Font = newFont
+                    sorted_band = hitInfo.Band.Columns(0).OwnerBand
                 End If
             End If
         End Sub
