@@ -30,10 +30,10 @@ Partial Public Class UserC_gridCoberturas
 		Dim dsDatosMarcasCompetencia As DataSet = PELRAVEL_Base.WebDs.MyReader(String.Concat("Select distinct g.marca ", _
 																					   " from dbo.Cobertura_Marcas_GeoRedes g,administracionOnline.dbo.usrMarcasCompetenciaOnline m ", _
 																					   " where g.MARCA <> '", Replace(UserInfo.NombreMarcaVentas, "'", "''"), "' and g.MARCA=m.MARCA ", _
-																					   " and m.iduser='", Replace(CStr(UserInfo.IdUser), "'", "''"), "' ", _
-																					   " and m.passuser='", Replace(CStr(UserInfo.PassUser), "'", "''"), "' ", _
-																					   " and m.Product='", Replace(CStr(UserInfo.Product), "'", "''"), "' ", _
-																					   " and m.BbDd='", Replace(CStr(UserInfo.DataBase), "'", "''"), "' ", _
+																					   " and m.iduser='", Replace(UserInfo.IdUser, "'", "''"), "' ", _
+																					   " and m.passuser='", Replace(UserInfo.PassUser, "'", "''"), "' ", _
+																					   " and m.Product='", Replace(UserInfo.Product, "'", "''"), "' ", _
+																					   " and m.BbDd='", Replace(UserInfo.DataBase, "'", "''"), "' ", _
 																					   " order by 1 "), True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
 		Dim listaMarcasFinal = ""
 		Dim listamarcas As New List(Of String)

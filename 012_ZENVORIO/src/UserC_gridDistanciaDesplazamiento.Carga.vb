@@ -9,10 +9,10 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
         SplashScreenManager.Default.SetWaitFormDescription("Generando grid de Coberturas...")
         ' The user id goes into a SQL string literal, so any single quote in it is doubled
         ' first.
-        Dim dSBase As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(CStr(Declaraciones.UserInfo.IdUser), "'", "''") & "' and seleccion='Base'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
+        Dim dSBase As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
         ' Same columns as the base query and only the seleccion filter differs, so both tables
         ' reaching RecargarGrid have one shape.
-        Dim dS As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(CStr(Declaraciones.UserInfo.IdUser), "'", "''") & "' and seleccion='seleccion'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
+        Dim dS As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='seleccion'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
         RecargarGrid(dSBase, dS)
     End Sub
 End Class
