@@ -5,7 +5,7 @@ Imports DevExpress.XtraSplashScreen
 Partial Public Class UserC_gridDistanciaDesplazamiento
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub UserC_gridCoberturas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub UserC_gridDistanciaDesplazamiento_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         SplashScreenManager.Default.SetWaitFormDescription("Generando grid de Coberturas...")
         ' The user id goes into a SQL string literal, so any single quote in it is doubled
         ' first.
