@@ -123,10 +123,10 @@ Partial Public Class frmMapaSeleccion
             Dim DB As String = UserInfo.DataBase
             Dim idRed As String = UserInfo.idRed
             ' foco en manza* -> seleccionar centro completo con ese cod_post
-            Dim itemSeleccionado2 As MapPath = TryCast(e.Item, MapPath)
+            Dim itemSeleccionado As MapPath = TryCast(e.Item, MapPath)
             ' Only postal-code shapes (MapPath) change the selection. Any other item falls through
             ' with no effect.
-            If Not itemSeleccionado2 Is Nothing Then
+            If Not itemSeleccionado Is Nothing Then
                 ' The data panel is built on the first click that needs it. Later code reads
                 ' Controls(0) as that UC_InforConc, so nothing else may be added to PanelDatos
                 ' first.
@@ -138,23 +138,23 @@ Partial Public Class frmMapaSeleccion
                 If Not DockDatos.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible Then
                     DockDatos.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Visible 'HACER VISIBLE!!!! donde el usuario
                 End If
-                Dim UC_Datos2 As UC_InforConc
-                UC_Datos2 = TryCast(PanelDatos.Controls(0), UC_InforConc)
+                Dim UC_Datos As UC_InforConc
+                UC_Datos = TryCast(PanelDatos.Controls(0), UC_InforConc)
 
 
                 If Not Deseleccionar Then
                     ' This style belongs to the layer, so it colours every selected item in it.
                     ' Alpha 60 of 255 is about 24% opaque red.
-                    itemSeleccionado2.Layer.SelectedItemStyle.Fill = Color.FromArgb(60, 255, 0, 0)
+                    itemSeleccionado.Layer.SelectedItemStyle.Fill = Color.FromArgb(60, 255, 0, 0)
 
-                    m_mapaSeleccion.iluminarTodasLasGeometriasDelCp(MapCtrl, itemSeleccionado2)
+                    m_mapaSeleccion.iluminarTodasLasGeometriasDelCp(MapCtrl, itemSeleccionado)
 
                 Else
                     deseleccionarTodosLosItemsDelMapa = True
                     ' The shapes are unlit only when the code is already in the panel's list.
                     ' Alt-clicking a code that was never selected leaves the map as it is.
-                    If UC_Datos2.getListaCps.IndexOf(itemSeleccionado2.Attributes("COD_POSTAL").Value) <> -1 Then
-                        m_mapaSeleccion.desiluminarTodasLasGeometriasDelCp(MapCtrl, itemSeleccionado2)
+                    If UC_Datos.getListaCps.IndexOf(itemSeleccionado.Attributes("COD_POSTAL").Value) <> -1 Then
+                        m_mapaSeleccion.desiluminarTodasLasGeometriasDelCp(MapCtrl, itemSeleccionado)
 
                     End If
                     deseleccionarTodosLosItemsDelMapa = False
@@ -163,7 +163,7 @@ Partial Public Class frmMapaSeleccion
 
                 ' The same rows are fetched when selecting and when deselecting. añadirBorrarLinea
                 ' adds them or removes them depending on Deseleccionar.
-                Dim Cp As String = CStr(itemSeleccionado2.Attributes("COD_POSTAL").Value)
+                Dim Cp As String = CStr(itemSeleccionado.Attributes("COD_POSTAL").Value)
                 Dim infoConc As List(Of InforConcExcel_Model)
                 ' Users with fleet access get fleet figures limited to UserInfo.añosParque.
                 ' Everyone else gets registrations.
@@ -174,7 +174,7 @@ Partial Public Class frmMapaSeleccion
                 End If
 
                 For Each infoCon In infoConc
-                    UC_Datos2.añadirBorrarLinea(infoCon, Deseleccionar)
+                    UC_Datos.añadirBorrarLinea(infoCon, Deseleccionar)
                 Next
             End If
 
