@@ -316,7 +316,7 @@ Partial Public Class frmMapaSeleccion
             lstCps.PrimaryKey = columns
 
             For Each path As MapItem In shapeLayer.Data.Items
-                If lstCps.Rows.Find(DirectCast(path.Attributes("COD_POSTAL").Value, Object).ToString) Is Nothing = True Then
+                If lstCps.Rows.Find(path.Attributes("COD_POSTAL").Value.ToString) Is Nothing = True Then
                     ' Shapes outside the list are made fully transparent rather than removed, so
                     ' the layer keeps all shapes for the next call.
                     TryCast(path, MapPath).Fill = Color.FromArgb(0, 0, 0, 0)
