@@ -11,10 +11,10 @@ Partial Public Class UserC_gridCoberturas
     Private Sub UserC_gridCoberturas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DevExpress.XtraSplashScreen.SplashScreenManager.Default.SetWaitFormDescription("Generando grid de Coberturas...")
         ' Doubling single quotes keeps the user id inside the SQL literal.
-        Dim dse = WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base'", True, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
+        Dim dsBase = WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base'", True, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
         ' Same columns and user filter as the base query, but only rows marked 'seleccion'.
-        Dim dse2 = WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='seleccion'", True, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
+        Dim dsSeleccion = WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='seleccion'", True, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
         ' Base set goes first, selected set second.
-        RecargarGrid(dse, dse2)
+        RecargarGrid(dsBase, dsSeleccion)
     End Sub
 End Class

@@ -12,7 +12,7 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
         Dim dSBase As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
         ' Same columns as the base query and only the seleccion filter differs, so both tables
         ' reaching RecargarGrid have one shape.
-        Dim dS As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='seleccion'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
-        RecargarGrid(dSBase, dS)
+        Dim dSSeleccion As DataSet = PELRAVEL_Base.WebDs.MyReader("select Marca, Radio, Población, por, mmes, porMercado from " & Declaraciones.UserInfo.bbddVentas & ".dbo.Cobertura where ID_USUARIO='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='seleccion'", True, "YOUR_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
+        RecargarGrid(dSBase, dSSeleccion)
     End Sub
 End Class
