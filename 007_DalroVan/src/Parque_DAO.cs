@@ -87,7 +87,7 @@ namespace DalroVan
                     { "@Provincia", crearListaIn(_o.Provincias) }
                 };
                 // All tokens are replaced in one pass, so inserted text is never scanned again.
-                sql = Regex.Replace(sql, "@(Edad|Modelo|Fuel|Canal|Transferido|GrisPropio|Provincia)", m => valores[m.Value]);
+                sql = Regex.Replace(sql, string.Join("|", valores.Keys), m => valores[m.Value]);
 
                 return sql;
             }
