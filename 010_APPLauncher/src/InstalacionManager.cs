@@ -291,8 +291,7 @@ namespace APP_Launcher
         /// <returns>Verdadero si hay una nueva versión disponible, falso si no hay ninguna nueva versión.</returns>
         private bool hayNuevaVersion(EntornoInstalacionModel o_entornoInstalacion)
         {
-            var path = o_entornoInstalacion.pathLocalyPathDestino.Replace("TEMP\\", string.Empty);
-            var fileName = string.Format("{0}{1}", path, o_entornoInstalacion.fichero);
+            var fileName = o_entornoInstalacion.pathLocalPathDestinoyFichero.Replace("TEMP\\", string.Empty);
 
             if (!File.Exists(fileName))
                 return true;
