@@ -67,8 +67,8 @@ Public Class MatrixDAO
             For Each bbdd As String In bbdds
                 For Each tableType As String In tableTypes
                     For Each sufix In sufixes
-                        resultList.Add(New Tuple(Of String, Integer)($"{bbdd}.{tableType}{sufix}", updResults(updResultsIdx)))
-                        updResultsIdx += 1
+                        resultList.Add(New Tuple(Of String, Integer)($"{bbdd}.{tableType}{sufix}", updResults(updResultsIdx) + updResults(updResultsIdx + 1)))
+                        updResultsIdx += 2
                     Next
                 Next
             Next
