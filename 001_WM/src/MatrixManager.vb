@@ -74,7 +74,9 @@ Public Class MatrixManager
         Dim d_max_mat As DateTime = DateTime.MinValue
 
         Try
-            DateTime.TryParseExact(fecha, "yyyyMMdd", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d_fecha)
+            If Not DateTime.TryParseExact(fecha, "yyyyMMdd", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d_fecha) Then
+                Return False
+            End If
 
             ' The configured date is checked first, so the matrix is not queried when that date
             ' already rules the day out. A maximum of DateTime.MinValue counts as no data and
@@ -96,7 +98,7 @@ Public Class MatrixManager
             Return resul
 
         Catch ex As Exception
-            Return resul
+            Return False
         End Try
 
     End Function
