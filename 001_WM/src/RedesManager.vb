@@ -244,7 +244,7 @@ Public Class RedesManager
     End Function
 
     Public Function getZonas_Redes(ByVal BbDd As String, ByVal id_red As Integer) As List(Of Zona_Redes)
-        Return redesDAO.getZonas_Redes("galvalia_2012", id_red)
+        Return redesDAO.getZonas_Redes(BbDd, id_red)
     End Function
 
     Public Function getRegionRedesDT(ByVal BbDd As String, ByVal idRed As Integer, ByVal empresa As String) As DataTable
@@ -261,6 +261,7 @@ Public Class RedesManager
         Try
             Return redesDAO.getConcesionesPorCaracteristicas(BbDd, Provincias, IdRed, CaracteristicasChecked, CaracteristicasUnChecked)
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString())
             Return Nothing
         End Try
     End Function
@@ -269,6 +270,7 @@ Public Class RedesManager
         Try
             Return redesDAO.getPuntosVentaPorCaracteristicas(BbDd, Provincias, IdRed, CaracteristicasChecked, CaracteristicasUnChecked)
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString())
             Return Nothing
         End Try
     End Function
