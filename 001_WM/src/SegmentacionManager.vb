@@ -56,7 +56,7 @@ Public Class SegmentacionManager
     Public Function chequeoFechaSegmentacionOficial(ByVal fecha As DateTime, ByVal dataBase As String, ByVal marca As String) As Boolean
         Try
 
-            If segmentacionDAO.getSegmentacionOficialModel(dataBase, marca).LAST_MOD >= fecha Then
+            If segmentacionDAO.getSegmentacionOficialModel(dataBase, marca) IsNot Nothing AndAlso segmentacionDAO.getSegmentacionOficialModel(dataBase, marca).LAST_MOD >= fecha Then
                 Return True
             Else
                 Return False
