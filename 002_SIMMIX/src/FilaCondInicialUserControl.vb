@@ -16,7 +16,7 @@ Public Class FilaCondInicialUserControl
             Dim xNewCondicion As Boolean = True
             For popo As Integer = 0 To UserControlInterface.FlpCondIniciales.Controls.Count - 1
                 If TypeOf UserControlInterface.FlpCondIniciales.Controls(popo) Is FilaCondInicialUserControl Then
-                    Dim xComboCampos As ComboBox = UserControlInterface.FlpCondIniciales.Controls(popo).Controls(0)
+                    Dim xComboCampos As ComboBox = UserControlInterface.FlpCondIniciales.Controls(popo).Controls("cmbCampos")
                     Dim xCampo As String = xComboCampos.Text
                     If xCampo = xCondicion Then
                         xNewCondicion = False
@@ -32,9 +32,9 @@ Public Class FilaCondInicialUserControl
                 Dim x As Integer = 0
                 For Each condicion As Control In UserControlInterface.FlpCondIniciales.Controls
                     If TypeOf condicion Is FilaCondInicialUserControl Then
-                        Dim xComboCampos As ComboBox = UserControlInterface.FlpCondIniciales.Controls(x).Controls(0)
+                        Dim xComboCampos As ComboBox = UserControlInterface.FlpCondIniciales.Controls(x).Controls("cmbCampos")
                         Dim xCampo As String = xComboCampos.Text
-                        If xCampo = xCondicion Then
+                        If condicion Is frm Then
 
                             xComboCampos.Text = xCampo
 
@@ -47,26 +47,26 @@ Public Class FilaCondInicialUserControl
                                 xTipoCampo = "Texto"
                                 xComboCampos.Tag = xTipoCampo
                                 xCondicion = "MARCA"
-                                Dim ComboOperador As ComboBox = UserControlInterface.FlpCondIniciales.Controls(x).Controls(1)
+                                Dim ComboOperador As ComboBox = UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboOperador")
                                 ComboOperador.Text = "Igual"
                             End If
 
                             If xTipoCampo = "Numerico" Then
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(2).Visible = True
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValor").Visible = True
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("txtValor").Visible = False
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValorS").Visible = False
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(5).Visible = False
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("CheckBoxTodos").Visible = False
 
                             ElseIf xTipoCampo = "Texto" Then
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(2).Visible = False
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValor").Visible = False
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("txtValor").Visible = True
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValorS").Visible = False
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(5).Visible = False
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("CheckBoxTodos").Visible = False
                             Else
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(2).Visible = False
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValor").Visible = False
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("txtValor").Visible = False
                                 UserControlInterface.FlpCondIniciales.Controls(x).Controls("ComboBoxValorS").Visible = True
-                                UserControlInterface.FlpCondIniciales.Controls(x).Controls(5).Visible = True
+                                UserControlInterface.FlpCondIniciales.Controls(x).Controls("CheckBoxTodos").Visible = True
                             End If
                         End If
 
