@@ -327,6 +327,8 @@ Partial Module Funciones
         End If
 
         ' GroupG also groups by marca, but GroupEfectividad does not.
+        If GroupG.EndsWith(",") Then GroupG = GroupG.Substring(0, GroupG.Length - 1)
         GroupG = GroupG & ",marca"
+        Return True
     End Function
 End Module
