@@ -197,7 +197,7 @@ Partial Module Funciones
             Case "05" : Str_Acum = Str_Acum & "May"
             Case "06" : Str_Acum = Str_Acum & "Jun"
             Case "07" : Str_Acum = Str_Acum & "Jul"
-            Case "08" : Str_Acum = Str_Acum & "Ago"
+            Case "08" : Str_Acum = Str_Acum & "Aug"
             Case "09" : Str_Acum = Str_Acum & "Sep"
             Case "10" : Str_Acum = Str_Acum & "Oct"
             Case "11" : Str_Acum = Str_Acum & "Nov"
@@ -219,7 +219,7 @@ Partial Module Funciones
                     Dim selectAcumulado As String = "cast('" & Str_Acum & "' as char) as strMes,cast('" & selAñoHasta & "' as char) as strAnio,"
                     Dim selectAcumuladoGastoMedio As String = "(SUBSTRING(CONVERT(VARCHAR(10), fecha, 105), 4,2)+' '+left(DATENAME(MM, fecha),3))  as strMes,  cast(year(fecha) as char) as strAnio,"
 
-                    If is_GastoMedioMed() And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then
+                    If (is_GastoMedioMed() Or is_GastoMedioElectMed()) And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then
                         SelectG_Acum = SelectG.Replace("str(YEAR(fecha)) AS strAnio,str(MONTH(fecha)) AS strMes,", selectAcumulado)
                         SelectG = SelectG.Replace("str(YEAR(fecha)) AS strAnio,str(MONTH(fecha)) AS strMes,", selectAcumuladoGastoMedio)
                     Else
