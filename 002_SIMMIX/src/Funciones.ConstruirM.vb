@@ -130,7 +130,7 @@ Partial Module Funciones
                 End If
             ElseIf dimensiones(i) = "'Real/Prev.'" Then
                 SelectM = SelectM & "'Real/Prev.'=CASE WHEN fecha > '" & dateUser.DateDataUserFormat2 & "' THEN 'Prev.' ELSE 'Real' END,"
-                GroupM = GroupM & "CASE WHEN fecha > '" & dateUser.DateDataUserFormat2 & " ' THEN 'Prev.' ELSE 'Real' END,"
+                GroupM = GroupM & "CASE WHEN fecha > '" & dateUser.DateDataUserFormat2 & "' THEN 'Prev.' ELSE 'Real' END,"
             End If
         Next i
 
