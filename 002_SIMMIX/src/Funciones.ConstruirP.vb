@@ -12,8 +12,8 @@ Imports DevExpress.XtraGrid.Views.Layout
 Partial Module Funciones
 
     Private Sub ConstruirP(ByRef SelectP As String, ByRef FromP As String, ByRef WhereP As String, ByRef GroupP As String)
-        FromP = "from SEG_ID_SEGMENTACIONES WHERE SEG_ID_SEGMENTACIONES.ID_SEG='" & Replace(UserInfo.idSeg, "'", "''") & "' " & _
-                " inner join #datosD datos on SEG_ID_SEGMENTACIONES.PRICARID=datos.PRICARID "
+        FromP = "from SEG_ID_SEGMENTACIONES " & _
+                " inner join #datosD datos on SEG_ID_SEGMENTACIONES.PRICARID=datos.PRICARID and SEG_ID_SEGMENTACIONES.ID_SEG='" & Replace(UserInfo.idSeg, "'", "''") & "' "
         WhereP = "where "
 
         With VarProducto
