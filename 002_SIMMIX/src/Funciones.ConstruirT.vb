@@ -23,7 +23,7 @@ Partial Friend Module Funciones
                                     " AND idr_idp.ID_RED = region.ID_RED) " &
                                     "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia " &
                                     "ON idr_idp.IDPROV = provincia.IDPROV " &
-                                    " AND provincia.IdUser='" & UserInfo.IdUser & "' and provincia.PassUser='" & UserInfo.PassUser & "' " &
+                                    " AND provincia.IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and provincia.PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' " &
                                     " AND provincia.Bbdd='" & UserInfo.DataBase & "' " &
                                     "AND provincia.Product='" & UserInfo.Product & "' " &
                                     "AND idr_idp.EMPRESA='" & UserInfo.Red & "' " &
@@ -155,7 +155,7 @@ Partial Friend Module Funciones
                 Else 'POBLACION
                     SelectT = "Select p.IdProv,p.Provincia as nprov,convert(varchar(25),'') AS HABITAT,0 as POB,0 as POB1,0 as POB2,0 as POB3,0 as POB4,0 as POB5 "
 
-                    If SelectM.Contains("nmuni") OrElse SelectM.Contains("cpost") Then
+                    If SelectM.Contains("nmuni") OrElse SelectM.Contains("cpost") OrElse (is_CuboPoblacion() AndAlso Not isMapaDundas) Then
                         SelectT = SelectT & ",terr.NMUNI,CPOST "
                     End If
 
@@ -393,11 +393,11 @@ Partial Friend Module Funciones
                             SelectT = SelectT.Replace(",puntos.NOMBRE as pnombre", SearchStringp)
 
 
-                            Dim SearchString As String = CadenaGrupoT.Replace("agtr", "pnombre")
+                            Dim SearchString As String = CadenaGrupoT.Replace("agtr", "nprov")
                             For i = 0 To UBound(agrListTerritorio)
                                 SearchString = SearchString.Replace("THEN '" & agrListTerritorio(i) & "'", "THEN provincia.provincia")
                             Next
-                            SelectT = SelectT.Replace(",provincia.provincia AS nprov", SearchString)
+                            SelectT = SelectT.Replace(",provincia.provincia as nprov", SearchString)
                         End If
 
                         If agrTerritorio = "nmuni" Then
