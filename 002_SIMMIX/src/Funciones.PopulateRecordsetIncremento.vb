@@ -113,13 +113,14 @@ Partial Module Funciones
             Dim fecBast = fec.Substring(6, 4) & fec.Substring(3, 2) & fec.Substring(0, 2)
             WhereM = WhereM & " fecha>='" & fecBast & "' and "
         End If
-        WhereM = " where "
+        WhereM = " where " & WhereM
         If is_canales_o_subcanales() Or is_AgrupadoSubCanales() Then
             WhereM = WhereM & " CAN.CANALES=INCREMENTO_CALCULADO.CANALES AND CAN.DESGSUBCANAL=INCREMENTO_CALCULADO.SUBCANAL AND "
             WhereM = WhereM & " CAN.RENTING  = Incremento_Calculado.TIPO_DATO  AND"
             If Not usar_Canales Then
-                SelectM = SelectM & ", " & UserInfo.CanalesMarca & " as canales"
-                GroupM = GroupM & ", " & UserInfo.CanalesMarca
+                Dim exprCanales As String = If(UserInfo.UsarCanalesMarca AndAlso UserInfo.CanalesMarca.Length > 0, UserInfo.CanalesMarca, "can.canales")
+                SelectM = SelectM & ", " & exprCanales & " as canales"
+                GroupM = GroupM & ", " & exprCanales
                 usar_Canales = True
             End If
         End If
