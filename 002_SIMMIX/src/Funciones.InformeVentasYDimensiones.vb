@@ -178,7 +178,7 @@ Partial Module Funciones
         cubo = Split(VarCubo.VarCuboV & "," & VarCubo.VarCuboH & "," & VarCubo.VarCuboF, ",")
 
         For Each cubov As String In cubo
-            If cubov = "" Then Exit For
+            If cubov = "" Then Continue For
             permitir2 = True
             For Each dimension In [dim]
                 If cubov = dimension Then
