@@ -268,6 +268,7 @@ Partial Module Funciones
                 Next
             Catch ex As Exception
                 MsgBox(ex.Message)
+                FileClose(nfile)
                 Return False
             End Try
             FileClose(nfile)
