@@ -588,11 +588,11 @@ Partial Module Funciones
             is_GeoNivel1 = True
         End If
 
-        If InStr(1, VarCubo.VarCuboH, "G.Nivel 2") <> 0 Then
+        If InStr(1, VarCubo.VarCuboH, "G.Nivel 1") <> 0 Then
             is_GeoNivel1 = True
         End If
 
-        If InStr(1, VarCubo.VarCuboF, "G.Nivel 3") <> 0 Then
+        If InStr(1, VarCubo.VarCuboF, "G.Nivel 1") <> 0 Then
             is_GeoNivel1 = True
         End If
     End Function
