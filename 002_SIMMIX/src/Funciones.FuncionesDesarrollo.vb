@@ -60,7 +60,7 @@ Partial Module Funciones
         If InStr(1, Declaraciones.VarCubo.VarCuboF, "'Municipio'") <> 0 Then is_Not_Geografia = False
         If InStr(1, Declaraciones.VarCubo.VarCuboV, "'Municipio-Cp'") <> 0 Then is_Not_Geografia = False
         If InStr(1, Declaraciones.VarCubo.VarCuboH, "'Municipio-Cp'") <> 0 Then is_Not_Geografia = False
-        If InStr(1, Declaraciones.VarCubo.VarCuboF, "'Municipio-CP'") <> 0 Then is_Not_Geografia = False
+        If InStr(1, Declaraciones.VarCubo.VarCuboF, "'Municipio-Cp'") <> 0 Then is_Not_Geografia = False
         If InStr(1, Declaraciones.VarCubo.VarCuboV, "'Cp'") <> 0 Then is_Not_Geografia = False
         If InStr(1, Declaraciones.VarCubo.VarCuboH, "'Cp'") <> 0 Then is_Not_Geografia = False
         If InStr(1, Declaraciones.VarCubo.VarCuboF, "'Cp'") <> 0 Then is_Not_Geografia = False
