@@ -667,18 +667,22 @@ Partial Module Funciones
                         groupDim = groupDim & "edad_vn,"
 
                     Case "'Tr. Edad Usado'"
-                        ' FillSqlTramos is called once for SelectG and again for SelectG_Acum.
+                        ' FillSqlTramos is called once and its text goes into SelectG and SelectG_Acum.
                         ' GROUP BY uses the raw age, as in the other range cases.
-                        SelectG = SelectG & frmTramosComp.FillSqlTramos("EDAD USADO") & ","
+                        Dim resp As String = frmTramosComp.FillSqlTramos("EDAD USADO")
+                        If resp = "" Then MsgBox("No hay tramos de edad usado", MsgBoxStyle.Exclamation, "Simmix") : ContruirSelectGFromDimensiones = False : Exit For
+                        SelectG = SelectG & resp & ","
                         GroupG = GroupG & "edad_usado" & ","
-                        SelectG_Acum = SelectG_Acum & frmTramosComp.FillSqlTramos("EDAD USADO") & ","
+                        SelectG_Acum = SelectG_Acum & resp & ","
                         selectDim = selectDim & "trUsadoAg,"
                         groupDim = groupDim & "trUsadoAg,"
 
                     Case "'Tr. Edad VN'"
-                        SelectG = SelectG & frmTramosComp.FillSqlTramos("EDAD VN") & ","
+                        Dim resp As String = frmTramosComp.FillSqlTramos("EDAD VN")
+                        If resp = "" Then MsgBox("No hay tramos de edad VN", MsgBoxStyle.Exclamation, "Simmix") : ContruirSelectGFromDimensiones = False : Exit For
+                        SelectG = SelectG & resp & ","
                         GroupG = GroupG & "edad_vn" & ","
-                        SelectG_Acum = SelectG_Acum & frmTramosComp.FillSqlTramos("EDAD VN") & ","
+                        SelectG_Acum = SelectG_Acum & resp & ","
                         selectDim = selectDim & "trVNAg,"
                         groupDim = groupDim & "trVNAg,"
 
