@@ -79,6 +79,11 @@ Partial Module Funciones
             bmp = New Bitmap(ms)
             outBmp = New Bitmap(bmp, newSize)
         Catch ex As System.SystemException
+        Finally
+            If bmp IsNot Nothing Then
+                bmp.Dispose()
+            End If
+            ms.Dispose()
         End Try
         Return outBmp
     End Function
