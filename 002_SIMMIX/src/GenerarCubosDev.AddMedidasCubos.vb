@@ -182,7 +182,7 @@ Partial Public Module GenerarCubosDev
             SetStylePorc(pivotGridSales5, Pgrid)
             '................PROY [VOLUMEN PROYECT. SIN PORCENT. DE PARTICIP. EN VTAS.]
             Dim Tasa As Double = (diasFaltan + diasTranscurridos) / diasTranscurridos
-            Dim pivotGridSales7 As PivotGridField = New PivotGridField("AA", PivotArea.DataArea)
+            Dim pivotGridSales7 As PivotGridField = New PivotGridField("PROYAA", PivotArea.DataArea)
             With pivotGridSales7
                 pivotGridSales7.Name = System.Guid.NewGuid.ToString
                 pivotGridSales7.CellFormat.FormatString = "#,0"
@@ -230,7 +230,7 @@ Partial Public Module GenerarCubosDev
                 Pgrid.Fields.Add(pivotGridSales12)
             End With
             '........% Proyecc.
-            Dim pivotGridSales8 As PivotGridField = New PivotGridField("POU", PivotArea.DataArea)
+            Dim pivotGridSales8 As PivotGridField = New PivotGridField("PORCPROY", PivotArea.DataArea)
             With pivotGridSales8
                 ' Fixed Name rather than a Guid, so this field can be located by that exact name.
                 pivotGridSales8.Name = "PorcProy"
