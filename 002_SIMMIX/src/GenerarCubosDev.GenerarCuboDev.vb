@@ -240,6 +240,8 @@ Partial Public Module GenerarCubosDev
                     .EndUpdate()
                 End With
             End If
+            RemoveHandler Pgrid.CellDoubleClick, New PivotCellEventHandler(AddressOf frmInformesDev.Pgrid_CellDoubleClick)
+            RemoveHandler Pgrid.FieldVisibleChanged, New PivotFieldEventHandler(AddressOf frmInformesDev.Pgrid_FieldVisibleChanged)
             AddHandler Pgrid.CellDoubleClick, New PivotCellEventHandler(AddressOf frmInformesDev.Pgrid_CellDoubleClick)
             AddHandler Pgrid.FieldVisibleChanged, New PivotFieldEventHandler(AddressOf frmInformesDev.Pgrid_FieldVisibleChanged)
             With Pgrid
