@@ -72,7 +72,7 @@ Partial Public Module GenerarCubosDev
                 ' Double.ToString follows the current culture and may use a decimal comma. SQL
                 ' needs a point, so "1,5" is sent as 1.5. The DECLARE is put in front so @pond
                 ' exists before the report query uses it.
-                sqlcubo = String.Format("DECLARE  @pond   as decimal set @pond={0} {1}", Pond.ToString().Replace(",", "."), sqlcubo)
+                sqlcubo = String.Format("DECLARE  @pond   as float set @pond={0} {1}", Pond.ToString().Replace(",", "."), sqlcubo)
 
                 If (UserInfo.accessSegm3 And is_Segmento3()) Or (UserInfo.accessSegm4 And is_Segmento4()) Then
                     ' The swap keeps the alias SEG_ID_SEGMENTACIONES, so column references
@@ -86,6 +86,7 @@ Partial Public Module GenerarCubosDev
                 ds = WebDs.MyReaderEstatistics(sqlcubo, True, "CLAVE_SERVICIO", "datos", UserInfo.DataBase)
                 ' Statistics are read by column position from the first row, so the column order
                 ' of the Estadisticas table must not change.
+                estadisticas.ExecutionTime = CDbl(ds.Tables("Estadisticas").Rows(0).Item(0))
                 estadisticas.ConnectionTime = CDbl(ds.Tables("Estadisticas").Rows(0).Item(1))
                 estadisticas.NetworkServerTime = CDbl(ds.Tables("Estadisticas").Rows(0).Item(2))
                 estadisticas.BytesReceived = CDbl(ds.Tables("Estadisticas").Rows(0).Item(3))
