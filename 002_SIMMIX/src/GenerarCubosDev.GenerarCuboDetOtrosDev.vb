@@ -131,9 +131,9 @@ Partial Public Module GenerarCubosDev
                 .OptionsCustomization.CustomizationFormStyle = CustomizationFormStyle.Excel2007
                 .OptionsCustomization.AllowHideFields = AllowHideFieldsType.Always
 
-                .BestFit()
-
                 .DataSource = ds.Tables("datos")
+
+                .BestFit()
 
             End With
 
