@@ -75,11 +75,13 @@ Partial Module Funciones
                 sqlcubo = sqlcubo.Replace("matrix_ap", "matrix_a")
                 '--- 09/03/2020 En esta tabla no existe control de los Missings ni de los plazos fijos
                 UserInfo.tableQuery = "matrix_a"
+                ConstruirSelectA = True
                 Exit Function
             ElseIf InStr(1, sqlcubo, "matrix_am") <> 0 Then
                 sqlcubo = sqlcubo.Replace("matrix_am", "matrix_a")
                 '--- 09/03/2020 En esta tabla no existe control de los Missings ni de los plazos fijos
                 UserInfo.tableQuery = "matrix_a"
+                ConstruirSelectA = True
                 Exit Function
             End If
         End If
@@ -210,8 +212,13 @@ Partial Module Funciones
             '2024-06-17 contra la tabla de canales usando esas claves y las condiciones sobre canal y subcanal
             WhereM = WhereM + " CAN.CANALES=STR*TABLAMATRIX*STR.CANALES AND CAN.DESGSUBCANAL=STR*TABLAMATRIX*STR.SUBCANAL AND CAN.RENTING =STR*TABLAMATRIX*STR.TIPO_DATO   AND "
             If Not HayCanales Then
-                SelectM = SelectM + UserInfo.CanalesMarca & " as canales,"
-                GroupM = GroupM + UserInfo.CanalesMarca & ","
+                If UserInfo.CanalesMarca <> "" Then
+                    SelectM = SelectM + UserInfo.CanalesMarca & " as canales,"
+                    GroupM = GroupM + UserInfo.CanalesMarca & ","
+                Else
+                    SelectM = SelectM + "can.canales,"
+                    GroupM = GroupM + "can.canales,"
+                End If
                 HayCanales = True
             End If
         End If
