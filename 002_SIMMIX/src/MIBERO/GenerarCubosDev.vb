@@ -362,10 +362,10 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            ' Switches the grid-wide mode back to Default. If a later entry sets
-                            ' UseSummaryValues again, that later setting applies to this field
-                            ' too, and the reverse also holds.
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            ' Switches the grid-wide mode to Default unless an earlier entry set
+                            ' UseSummaryValues. If a later entry sets UseSummaryValues, that
+                            ' later setting applies to this field too.
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
@@ -399,7 +399,7 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
@@ -434,7 +434,7 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
@@ -467,7 +467,7 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
@@ -501,7 +501,7 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
@@ -534,7 +534,7 @@ Partial Public Module GenerarCubosDev
                             .UnboundType = DevExpress.Data.UnboundColumnType.Integer
                             .CellFormat.FormatString = "#,0"
                             .CellFormat.FormatType = FormatType.Custom
-                            Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
+                            If Pgrid.OptionsData.DataFieldUnboundExpressionMode <> DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.UseSummaryValues Then Pgrid.OptionsData.DataFieldUnboundExpressionMode = DevExpress.XtraPivotGrid.DataFieldUnboundExpressionMode.Default
                             .Caption = aux1
                             .AreaIndex = area
                             .Options.ShowUnboundExpressionMenu = True
