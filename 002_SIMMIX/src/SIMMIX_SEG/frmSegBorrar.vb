@@ -52,7 +52,7 @@ Public Class frmSegBorrar
                     "Left Join " &
                     "(select distinct ru.*,u.iduser as nombre_usuario from Segmentaciones_Usuarios ru, " &
                     "administracionOnline.dbo.usrkeysOnline u where u.IdUnico = ru.ID_USER) a " &
-                    "on r.ID_SEG = a.ID_SEG "
+                    "on r.ID_SEG = a.ID_SEG order by r.ID_SEG "
 
             Dim ds As New DataSet
             ds = WebDs.MyReader(sql, True, "DB_PASSWORD_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -219,8 +219,8 @@ Public Class frmSegBorrar
             End If
 
 
-            ' EliminarSegmentaciones shows its own errors and does not rethrow, so the reload and
-            ' the success message below run either way.
+            ' EliminarSegmentaciones shows its own errors and rethrows them, so the reload and
+            ' the success message below run only when the delete succeeds.
             EliminarSegmentaciones(lista)
             ' Reloading rebuilds the rows from the database, which clears every tick.
             CargarGrid()
@@ -252,6 +252,7 @@ Public Class frmSegBorrar
 
         Catch ex As Exception
             MessageBox.Show("Error al eliminar segmentación" + vbCrLf + ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
 
