@@ -140,6 +140,7 @@ Partial Public Class frmSegmentacionNew
             End If
             cargando = False
         Catch ex As Exception
+            cargando = False
             MessageBox.Show("Error cargando mercados" & vbCrLf & ex.ToString, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
