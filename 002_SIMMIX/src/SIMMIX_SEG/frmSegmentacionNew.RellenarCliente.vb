@@ -282,7 +282,7 @@ Partial Public Class frmSegmentacionNew
                             Dev_lstSubSegmento.Items.Add(CadenaSegmento & " | " & DtSubSegmentos.Tables("Table").Rows(i).Item(0).ToString)
                         Next i
                     Else
-                        DtSubSegmentos = WebDs.MyReader("SELECT DISTINCT SUBSEG.SUBSEG,N,NOMBRE FROM SUBSEG WHERE ID_SEG=" & UserInfo.idSeg & " AND IDUNICO='" & Replace(UserInfo.IdUnico, "'", "''") & "' AND SEG = " & VarProducto.Var_Seg & " ORDER BY N", True, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+                        DtSubSegmentos = WebDs.MyReader("SELECT DISTINCT SUBSEG.SUBSEG,N,NOMBRE FROM SUBSEG WHERE ID_SEG=" & UserInfo.idSeg & " AND IDUNICO='" & Replace(UserInfo.IdUnico, "'", "''") & "' AND SEG IN (" & VarProducto.Var_Seg & ") ORDER BY N", True, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
 
                         If DtSubSegmentos.Tables("Table").Rows.Count > 0 Then
                             For i As Integer = 0 To DtSubSegmentos.Tables("Table").Rows.Count - 1
@@ -338,9 +338,6 @@ Partial Public Class frmSegmentacionNew
                 Next
             End If
 
-            grdCliente.Visible = True
-            CargarGrid(todasMarcadas)
-
             For iselect As Integer = 0 To Dev_lstSegmento.Items.Count - 1
                 Dev_lstSegmento.SetSelected(iselect, False)
             Next iselect
@@ -349,10 +346,16 @@ Partial Public Class frmSegmentacionNew
                 Dev_lstMercado.SetSelected(iselect, False)
             Next iselect
 
+            ComprobarCombos()
+            grdCliente.Visible = True
+            CargarGrid(todasMarcadas)
+
             Cursor.Current = Cursors.Default
 
             cargando = False
         Catch ex As Exception
+            cargando = False
+            Cursor.Current = Cursors.Default
             MessageBox.Show("Error rellenando segmentos: " & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
