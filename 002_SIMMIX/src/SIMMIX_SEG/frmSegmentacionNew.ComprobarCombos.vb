@@ -227,6 +227,8 @@ Partial Public Class frmSegmentacionNew
             End If
         Catch ex As Exception
             MessageBox.Show("Error rellenando subsegmentos: " + ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Cursor.Current = Cursors.Default
+            cargando = False
         End Try
     End Sub
 
