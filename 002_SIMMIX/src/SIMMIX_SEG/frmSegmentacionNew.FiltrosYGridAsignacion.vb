@@ -334,18 +334,21 @@ Partial Public Class frmSegmentacionNew
 
 
                 Dim rds As New DataSet
-                ' From here any runtime error jumps to fin and ends the sub, so lists after the
-                ' failing one are not refilled.
-                On Error GoTo fin
-                rds = PELRAVEL_Base.WebDs.MyReader(Sql, True, "ACCION_PLACEHOLDER", "Table", UserInfo.DataBase)
+                ' A runtime error while reading is shown to the user, and the remaining lists are
+                ' still refilled.
+                Try
+                    rds = PELRAVEL_Base.WebDs.MyReader(Sql, True, "ACCION_PLACEHOLDER", "Table", UserInfo.DataBase)
 
-                If rds.Tables("Table").Rows.Count > 0 Then
-                    For i As Integer = 0 To rds.Tables("Table").Rows.Count - 1
-                        ' The query returns only the CadenaSel column, so column 0 is the value.
-                        ' DISTINCT and ORDER BY make the list unique and sorted.
-                        lst.Items.Add(rds.Tables("Table").Rows(i)(0).ToString)
-                    Next
-                End If
+                    If rds.Tables("Table").Rows.Count > 0 Then
+                        For i As Integer = 0 To rds.Tables("Table").Rows.Count - 1
+                            ' The query returns only the CadenaSel column, so column 0 is the value.
+                            ' DISTINCT and ORDER BY make the list unique and sorted.
+                            lst.Items.Add(rds.Tables("Table").Rows(i)(0).ToString)
+                        Next
+                    End If
+                Catch ex As Exception
+                    MessageBox.Show("Error llenando lista " & CadenaSel & ": " & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
 
                 lst.ValueMember = CadenaSel
 
@@ -395,7 +398,7 @@ fin:
                 Sql &= "SELECT TOP 100 SEG_ID.MERCADO, SUBSEG.SEG as SEGMENTO, SUBSEG.SUBSEG as SUBSEGMENTO," &
                 "DATOS.MARCA, DATOS.MODELO,DATOS.NPTAS as CICLOS, DATOS.NUMCIL,DATOS.CC, DATOS.CV,DATOS.EMISIONES,DATOS.SERIEANIO as [AÑO SER]," &
                 "DATOS.SERIEMES as [MES SER],DATOS.PESO,DATOS.PRECIO, DATOS.PROMOCION " &
-                "FROM DATOS, SUBSEG AS SUBSEG, SEG_ID AS SEG_ID " &
+                "FROM #datosD DATOS, SUBSEG AS SUBSEG, SEG_ID AS SEG_ID " &
                 "WHERE DATOS.PRICARID = SEG_ID.PRICARID " &
                 "AND SEG_ID.SEG = SUBSEG.SEG " &
                 "AND SEG_ID.SUBSEG = SUBSEG.SUBSEG " &
