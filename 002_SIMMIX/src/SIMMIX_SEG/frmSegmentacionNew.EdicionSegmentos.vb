@@ -70,6 +70,7 @@ Partial Public Class frmSegmentacionNew
             miNSegmento = Replace(Dev_lstSegmento.SelectedItem.ToString.Remove(0, J), "'", "''")
 
             MyReader("UPDATE SEG_ID SET SEG='" & "####" & "',SUBSEG='" & "####" & "' WHERE SEG='" & miNSegmento & "' and  SEG_ID.ID_SEG=" & UserInfo.idSeg & " AND SEG_ID.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
+            MyReader("DELETE FROM SUBSEG WHERE SEG='" & miNSegmento & "' AND SUBSEG.ID_SEG=" & UserInfo.idSeg & " AND SUBSEG.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
             MyReader("DELETE FROM SEG WHERE SEG='" & miNSegmento & "' AND SEG.ID_SEG=" & UserInfo.idSeg & "  AND SEG.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
             GCMercado_Click(sender, e)
             tnpMenu.HideDropDownWindow()
@@ -207,8 +208,18 @@ Partial Public Class frmSegmentacionNew
             i = InStr(1, Dev_lstSegmento.SelectedItem.ToString, " | ") + 2
             miSegmento = Dev_lstSegmento.SelectedItem.ToString.Remove(i - 3, Dev_lstSegmento.SelectedItem.ToString.Length - (i - 3))
             miNSegmento = Replace(Dev_lstSegmento.SelectedItem.ToString.Remove(0, i), "'", "''")
+            Sql = "SELECT * FROM SEG AS SEG WHERE N=" & Dev_TxtN.Text & " AND N<>" & miSegmento & " AND SEG.ID_SEG=" & UserInfo.idSeg & " AND SEG.IDUNICO='" & UserInfo.IdUnico & "'"
+            Dim Ds As New DataSet
+            Ds = MyReader(Sql, True, "SERVICE_KEY", "Table", UserInfo.DataBase)
+            If Ds.Tables("Table").Rows.Count > 0 Then
+                MessageBox.Show("El número de Segmento ya está en uso.", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                HabilitarControles(True)
+                Exit Sub
+            End If
             Sql = "UPDATE SEG SET N=" & Dev_TxtN.Text & ",SEG='" & Replace(Dev_TxtNombre.Text, "'", "''") & "',NOMBRE='" & Replace(Dev_TxtNombre.Text, "'", "''") & "' WHERE N=" & miSegmento & " AND SEG='" & miNSegmento & "' AND  SEG.ID_SEG=" & UserInfo.idSeg & " AND SEG.IDUNICO='" & UserInfo.IdUnico & "'"
             MyReader(Sql, False, "SERVICE_KEY", "Table", UserInfo.DataBase)
+            MyReader("UPDATE SUBSEG SET SEG='" & Replace(Dev_TxtNombre.Text, "'", "''") & "' WHERE SEG='" & miNSegmento & "' AND SUBSEG.ID_SEG=" & UserInfo.idSeg & " AND SUBSEG.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
+            MyReader("UPDATE SEG_ID SET SEG='" & Replace(Dev_TxtNombre.Text, "'", "''") & "' WHERE SEG='" & miNSegmento & "' AND SEG_ID.ID_SEG=" & UserInfo.idSeg & " AND SEG_ID.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
         End If
         If Dev_BtnUpdate.Tag = 3 Then   'INSERTAR SUBSEGMENTO
             i = InStr(1, Dev_lstSegmento.SelectedItem.ToString, " | ") + 2
@@ -236,6 +247,7 @@ Partial Public Class frmSegmentacionNew
             miNSubSegmento = Replace(Dev_lstSubSegmento.SelectedItem.ToString.Remove(0, i), "'", "''")
             Sql = "UPDATE SUBSEG SET N=" & Dev_TxtN.Text & ",SUBSEG='" & Replace(Dev_TxtNombre.Text, "'", "''") & "',NOMBRE='" & Replace(Dev_TxtNombre.Text, "'", "''") & "' WHERE N=" & miSegmento & " AND SEG='" & miNSegmento & "' AND SUBSEG='" & miNSubSegmento & "' AND SUBSEG.ID_SEG=" & UserInfo.idSeg & " AND  SUBSEG.IDUNICO='" & UserInfo.IdUnico & "'"
             MyReader(Sql, False, "SERVICE_KEY", "Table", UserInfo.DataBase)
+            MyReader("UPDATE SEG_ID SET SUBSEG='" & Replace(Dev_TxtNombre.Text, "'", "''") & "' WHERE SEG='" & miNSegmento & "' AND SUBSEG='" & miNSubSegmento & "' AND SEG_ID.ID_SEG=" & UserInfo.idSeg & " AND SEG_ID.IDUNICO='" & UserInfo.IdUnico & "'", False, "SERVICE_KEY", "Table", UserInfo.DataBase)
         End If
 
         ahora = Now
