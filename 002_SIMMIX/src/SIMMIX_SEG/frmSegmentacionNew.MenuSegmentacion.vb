@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraBars.Navigation
 Imports DevExpress.XtraEditors
@@ -8,13 +9,35 @@ Namespace SIMMIX_SEG
 Partial Public Class frmSegmentacionNew
     Inherits DevExpress.XtraEditors.XtraForm
 
+    Private PopupAnterior As PopupMenu
+
+    Private Sub LiberarPopupAnterior()
+        If PopupAnterior Is Nothing Then Exit Sub
+        Dim Items As New List(Of BarItem)
+        ReunirItems(PopupAnterior.ItemLinks, Items)
+        PopupAnterior.Dispose()
+        For Each It As BarItem In Items
+            It.Dispose()
+        Next
+        PopupAnterior = Nothing
+    End Sub
+
+    Private Sub ReunirItems(ByVal Links As BarItemLinkCollection, ByVal Items As List(Of BarItem))
+        For Each Link As BarItemLink In Links
+            Items.Add(Link.Item)
+            If TypeOf Link.Item Is BarSubItem Then ReunirItems(CType(Link.Item, BarSubItem).ItemLinks, Items)
+        Next
+    End Sub
+
     Private Sub navPublicar_ItemClick(sender As Object, e As NavElementEventArgs) Handles navPublicar.ElementClick
         Dim Pop_Segmentacion As PopupMenu
         Dim Btn_Segmentacion As BarButtonItem
         Dim SQL As String
         Dim Ds_Segmentaciones As New DataSet
 
+        LiberarPopupAnterior()
         Pop_Segmentacion = New PopupMenu
+        PopupAnterior = Pop_Segmentacion
         Pop_Segmentacion.Manager = Me.BarManager1
         Pop_Segmentacion.MenuAppearance.MenuCaption.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
         Pop_Segmentacion.ShowCaption = False
@@ -83,7 +106,9 @@ Partial Public Class frmSegmentacionNew
         Dim Ds_Seg As New DataSet
         Dim SegAct As String
 
+        LiberarPopupAnterior()
         Pop_Segmentos = New PopupMenu
+        PopupAnterior = Pop_Segmentos
         Pop_Segmentos.Manager = Me.BarManager1
         Pop_Segmentos.MenuAppearance.MenuCaption.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
         Pop_Segmentos.ShowCaption = True
@@ -332,6 +357,7 @@ Partial Public Class frmSegmentacionNew
 
         If Not procesoCancelado Then
             If nombreSeg.Length > 0 Then
+                Dim NuevoID As Integer = 0
                 Try
                     Cursor.Current = Cursors.WaitCursor
                     'Insertamos la nueva segmentación en la tabla de segmentaciones
@@ -346,7 +372,7 @@ Partial Public Class frmSegmentacionNew
 
                     If Ds.Tables.Count > 0 Then
                         If Ds.Tables(0).Rows.Count > 0 Then
-                            Dim NuevoID As Integer = CInt(Ds.Tables(0).Rows(0).Item(0))
+                            NuevoID = CInt(Ds.Tables(0).Rows(0).Item(0))
 
                             'Insertamos los elementos de la segmentación
                             SQL = "Insert into Seg_Segmentaciones (ID_SEG,SEG,N,NOMBRE) "
@@ -396,7 +422,19 @@ Partial Public Class frmSegmentacionNew
                     End If
 
                 Catch ex As Exception
-                    MsgBox("Error creando la segmentación", MsgBoxStyle.OkOnly, "Simmix")
+                    If NuevoID > 0 Then
+                        Try
+                            SQL = "Delete Seg_Segmentaciones where ID_SEG = " & NuevoID.ToString & " "
+                            SQL = SQL & "Delete Subseg_Segmentaciones where ID_SEG = " & NuevoID.ToString & " "
+                            SQL = SQL & "Delete Seg_Id_Segmentaciones where ID_SEG = " & NuevoID.ToString & " "
+                            SQL = SQL & "Delete Segmentaciones_Usuarios where ID_SEG = " & NuevoID.ToString & " "
+                            SQL = SQL & "Delete Segmentaciones_Mantenimiento where ID_SEG = " & NuevoID.ToString & " "
+                            SQL = SQL & "Delete Segmentaciones where ID_SEG = " & NuevoID.ToString & " "
+                            WebDs.MyReader(SQL, False, "<webds-password>", "Table", UserInfo.DataBase)
+                        Catch
+                        End Try
+                    End If
+                    MsgBox("Error creando la segmentación: " & ex.Message, MsgBoxStyle.OkOnly, "Simmix")
                 End Try
                 Cursor.Current = Cursors.Default
             Else
