@@ -6,6 +6,7 @@ Public Class frmAgrupados
     Public tipoAgrupado As String
     Public campoAgrupado As String
     Public tablaCampoAgrupado As String
+    Private repCheckAgrupado As RepositoryItemCheckEdit
 
     Private Sub btnAgregar_Click(sender As Object, e As EventArgs) Handles BtnAgregar.ItemClick
 
@@ -185,7 +186,7 @@ final:
                     sql = "select DISTINCT SUBCANAL from [administracionOnline].dbo.CANAL_SUBCANAL where product='" & UserInfo.Product & "' order by 1"
                 ElseIf campoAgrupado = "SUBSEG" Or campoAgrupado = "SEG" Then
                     sql = "select " & campoAgrupado & " from " & tablaCampoAgrupado & " where  ID_SEG='" & UserInfo.idSeg & "' group by " & campoAgrupado & " order by 1"
-                ElseIf campoAgrupado = "cambio" Or campoAgrupado = "fuel" Or campoAgrupado = "traccion" Or campoAgrupado = "modelo" Or campoAgrupado = "bodytype" Then
+                ElseIf campoAgrupado = "cambio" Or campoAgrupado = "fuel" Or campoAgrupado = "traccion" Or campoAgrupado = "modelo" Or campoAgrupado = "marca + '|' + modelo" Or campoAgrupado = "bodytype" Then
                     sql = "select " & campoAgrupado & " from " & tablaCampoAgrupado & " a,(select PRICARID FROM SEG_ID_SEGMENTACIONES WHERE ID_SEG=" & UserInfo.idSeg & ") seg where a.PRICARID=seg.PRICARID group by " & campoAgrupado & " order by 1"
                 Else
                     sql = "select " & campoAgrupado & " from " & tablaCampoAgrupado & " group by " & campoAgrupado & " order by 1"
@@ -235,10 +236,13 @@ final:
 
                     .PopulateColumns(ds.Tables("Table"))
 
-                    repCheck = New RepositoryItemCheckEdit
+                    If repCheckAgrupado Is Nothing Then
+                        repCheckAgrupado = New RepositoryItemCheckEdit
 
-                    AddHandler repCheck.EditValueChanged, AddressOf ActualizaRegistroGrid
-                    Grid1.RepositoryItems.Add(repCheck)
+                        AddHandler repCheckAgrupado.EditValueChanged, AddressOf ActualizaRegistroGrid
+                        Grid1.RepositoryItems.Add(repCheckAgrupado)
+                    End If
+                    repCheck = repCheckAgrupado
 
                     ' Asigna el estilo del checkbox
                     colCheck = Me.GridView2.Columns("Check")
@@ -346,6 +350,7 @@ final:
             With LstAgrupados
                 For iX As Integer = 0 To UBound(listaSels)
                     .Items.Add(listaSels(iX))
+                    .SetSelected(iX, True)
                 Next
             End With
 
