@@ -338,7 +338,7 @@ Partial Class frmAgrupadosMarcas
         Me.IconOptions.Image = CType(resources.GetObject("frmAgrupadosMarcas.IconOptions.Image"), System.Drawing.Image)
         Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.MaximizeBox = False
-        Me.MaximumSize = New System.Drawing.Size(800, 399)
+        Me.MaximumSize = New System.Drawing.Size(0, 0)
         Me.MinimizeBox = False
         Me.Name = "frmAgrupadosMarcas"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
