@@ -8,6 +8,7 @@ Public Class frmAgrupadosMarcas
     Public tipoAgrupado As String
     Public campoAgrupado As String
     Public tablaCampoAgrupado As String
+    Private toolTip1 As ToolTip
 
     Private Function SqlTexto(ByVal valor As Object) As String
         Return Replace(CStr(valor), "'", "''")
@@ -156,10 +157,10 @@ Public Class frmAgrupadosMarcas
 
             Try
                 PELRAVEL_Base.WebDs.MyReader(mySQL, False, DESKey, "Table", UserInfo.DataBase)
+                lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
             Catch ex As Exception
                 XtraMessageBox.Show("Error borrando grupo: " & Microsoft.VisualBasic.ChrW(13) & Microsoft.VisualBasic.ChrW(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
             End Try
-            lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
         Else
             Exit Sub
         End If
@@ -171,7 +172,7 @@ Public Class frmAgrupadosMarcas
     End Sub
 
     Private Sub frmAgrupadosMarcas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim toolTip1 As New ToolTip
+        If toolTip1 Is Nothing Then toolTip1 = New ToolTip
         toolTip1.AutoPopDelay = 5000
         toolTip1.InitialDelay = 500
         toolTip1.ReshowDelay = 500
@@ -267,10 +268,10 @@ Public Class frmAgrupadosMarcas
             Dim mySQL As String = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & SqlTexto(UserInfo.Product) & "' and BBDD='" & SqlTexto(UserInfo.DataBase) & "' AND NOMBREGRUPO='" & SqlTexto(xNomGrupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(xNomSubGrupo) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "'"
             Try
                 PELRAVEL_Base.WebDs.MyReader(mySQL, False, DESKey, "Table", UserInfo.DataBase)
+                lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
             Catch ex As Exception
                 XtraMessageBox.Show("Error borrando subgrupo: " & Microsoft.VisualBasic.ChrW(13) & Microsoft.VisualBasic.ChrW(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
             End Try
-            lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
         Else
             Exit Sub
         End If
@@ -368,7 +369,7 @@ Public Class frmAgrupadosMarcas
             Exit Sub
         End If
 
-        Dim mySQL As String = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBRESUBGRUPO='" & SqlTexto(txtSubGrupo.Text) & "' WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & SqlTexto(UserInfo.Product) & "' and BBDD='" & SqlTexto(UserInfo.DataBase) & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' " & _
+        Dim mySQL As String = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBRESUBGRUPO='" & SqlTexto(txtSubGrupo.Text) & "', Sel=REPLACE(Sel,'" & SqlTexto("THEN """ & TextoSel(lstSubGrupo.SelectedItem.ToString) & """") & "','" & SqlTexto("THEN """ & TextoSel(txtSubGrupo.Text) & """") & "') WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & SqlTexto(UserInfo.Product) & "' and BBDD='" & SqlTexto(UserInfo.DataBase) & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' " & _
                               "AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' AND NOMBRESUBGRUPO='" & SqlTexto(lstSubGrupo.SelectedItem.ToString) & "'"
         Try
             PELRAVEL_Base.WebDs.MyReader(mySQL, False, DESKey, "Table", UserInfo.DataBase)
