@@ -123,7 +123,7 @@ Public Class frmCambiarContraseña
 
             For i As Integer = 0 To pass.Length - 1
                 Select Case pass(i).ToString
-                    Case 0, 1, 2, 3, 4, 5, 6, 7, 8, 9
+                    Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
                         bNumeros = True
                     Case "!", "|", "·", "#", "$", "%", "&", "¬", "/", "(", ")", "=", "?", "¿", "¡", "+", "*", "]", "^", "[", "¨", "{", "}", "ç", ",", ";", ".", ":", "-", "_", "\", "º", "ª"
                         bSimbolos = True
