@@ -459,6 +459,13 @@ Public Class frmConsultas
         frmSeleccion_new.ComprobarCubo()
 
         Try
+            If frmSeleccion_new.Dev_LstAñoDesde.SelectedItems.Count = 0 _
+            Or frmSeleccion_new.Dev_LstAñoHasta.SelectedItems.Count = 0 _
+            Or frmSeleccion_new.Dev_LstMesDesde.SelectedItems.Count = 0 _
+            Or frmSeleccion_new.Dev_LstMesHasta.SelectedItems.Count = 0 Then
+                MsgBox("Falta alguna selección de tiempo", vbCritical, "Simmix")
+                Exit Sub
+            End If
             Dim myQuery = "Select * from administracionOnline.dbo.usrconsultasOnline_7 WHERE CARPETA='" + SqlTexto(carpeta) + "' AND NOMBRE='" + SqlTexto(consulta) + "' AND IDUSER='" + SqlTexto(UserInfo.IdUser) + "' AND PASSUSER='" + SqlTexto(UserInfo.PassUser) + "' and PRODUCT='" + SqlTexto(UserInfo.Product) + "' and BBDD='" + SqlTexto(UserInfo.DataBase) & "'"
             Dim Myds As New DataSet
             Myds = WebDs.MyReader(myQuery, True, "<WEBDS_KEY>", "Table", UserInfo.DataBase)
@@ -472,13 +479,6 @@ Public Class frmConsultas
                 End If
             End If
 
-            If frmSeleccion_new.Dev_LstAñoDesde.SelectedItems.Count = 0 _
-            Or frmSeleccion_new.Dev_LstAñoHasta.SelectedItems.Count = 0 _
-            Or frmSeleccion_new.Dev_LstMesDesde.SelectedItems.Count = 0 _
-            Or frmSeleccion_new.Dev_LstMesHasta.SelectedItems.Count = 0 Then
-                MsgBox("Falta alguna selección de tiempo", vbCritical, "Simmix")
-                Exit Sub
-            End If
             ' Later checks override earlier ones, so if several buttons are checked the highest
             ' code wins. Same numbering as the Select Case in CargarConsulta.
             Dim tiempos As Integer = 0
