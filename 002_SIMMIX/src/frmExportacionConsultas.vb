@@ -251,7 +251,11 @@ Public Class frmExportacionConsultas
         If RadioGroup1.SelectedIndex = 0 Then
             extension = "'.xls'"
         Else
-            extension = "'.msicube'"
+            If Not Declaraciones.UserInfo.accesoCCube Then
+                extension = "'.pelravelCube'"
+            Else
+                extension = "'.cube'"
+            End If
         End If
 
         AccionSql = "SELECT " &
@@ -342,7 +346,11 @@ Public Class frmExportacionConsultas
 
         Else
             BtnCubeExcel.ImageIndex = 1
-            tipoFichero = "'.msicube'"
+            If Not Declaraciones.UserInfo.accesoCCube Then
+                tipoFichero = "'.pelravelCube'"
+            Else
+                tipoFichero = "'.cube'"
+            End If
             ' This branch only ever disables the button; enabling is left to cargarConsultas.
             If GridView1.RowCount = 0 Then BtnCubeExcel.Enabled = False
 
