@@ -154,9 +154,9 @@ Public Class frmInforUsuario
         Try
             WebDs.MyReader(SQL, False, "WEB_SERVICE_PASSWORD", "Table", UserInfo.DataBase)
 
-            UserInfo.Emailtxt = txEmail.Text.Replace("'", "''")
-            UserInfo.Nombre = TxNombre.Text.Replace("'", "''")
-            UserInfo.Apellidos = TxApellidos.Text.Replace("'", "''")
+            UserInfo.Emailtxt = txEmail.Text
+            UserInfo.Nombre = TxNombre.Text
+            UserInfo.Apellidos = TxApellidos.Text
 
             MostrarInfo("Simmix", "Los cambios se han realizado " & vbNewLine & "corretamente.", Me)
 
