@@ -72,6 +72,8 @@ Public Class frmOpciones
             End With
 
         Catch ex As Exception
+            BtAplicar.Enabled = False
+            XtraMessageBox.Show("Error cargando opciones: " & ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         Finally
             System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -408,7 +410,7 @@ Public Class frmOpciones
                 SqlTexto(UserInfo.PassUser) & "','" & _
                 SqlTexto(UserInfo.Product) & "','" & _
                 SqlTexto(UserInfo.DataBase) & "','SEGBT','" & _
-                SqlTexto(cmbSegAut.SelectedItem.ToString) & "')"
+                SqlTexto(cmbSegBt.SelectedItem.ToString) & "')"
 
             WebDs.MyReader(Sql, False, "<WEBDS_KEY>", "Table", UserInfo.DataBase)
 
