@@ -147,7 +147,7 @@ Partial Public Class frmPass_new
                         ' number with NumeroDesdeMes. In the branch above it holds a number.
                         dateUser.MonthDateDataUser = MesDesdeNumero(12)
                     Else
-                        dateUser.DayDateDataUser = GetLastDayMes(1)
+                        dateUser.DayDateDataUser = GetLastDayMes(dt1.Month - 1, dt1.Year)
                         dateUser.MonthDateDataUser = MesDesdeNumero(dt1.Month - 1)
                     End If
 
@@ -207,7 +207,7 @@ Partial Public Class frmPass_new
 
         If ds.Tables("Table").Rows.Count > 0 Then
             For i As Integer = 0 To ds.Tables("Table").Rows.Count - 1
-                UserInfo.empresasCompetencia &= String.Format("'{0}',", ds.Tables("Table").Rows(i).Item("MARCA"))
+                UserInfo.empresasCompetencia &= String.Format("'{0}',", SqlLiteral(ds.Tables("Table").Rows(i).Item("MARCA")))
             Next
         End If
 
@@ -432,7 +432,7 @@ Partial Public Class frmPass_new
 
                     ' Placeholder tokens are filled with this user's values before the layout is
                     ' loaded.
-                    XmlDoc.InnerXml = XmlDoc.InnerXml.Replace("[[iduser]]", UserInfo.IdUser).Replace("[[empresa]]", UserInfo.Red).Replace("[[idseg]]", UserInfo.idSeg).Replace("[[uri]]", UserInfo.urlDashBoard)
+                    XmlDoc.InnerXml = XmlDoc.InnerXml.Replace("[[iduser]]", System.Security.SecurityElement.Escape(Convert.ToString(UserInfo.IdUser))).Replace("[[empresa]]", System.Security.SecurityElement.Escape(Convert.ToString(UserInfo.Red))).Replace("[[idseg]]", System.Security.SecurityElement.Escape(Convert.ToString(UserInfo.idSeg))).Replace("[[uri]]", System.Security.SecurityElement.Escape(Convert.ToString(UserInfo.urlDashBoard)))
 
                     Dim newStr As New MemoryStream()
                     XmlDoc.Save(newStr)
