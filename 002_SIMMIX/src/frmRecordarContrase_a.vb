@@ -7,6 +7,7 @@ Imports NorraNix.Declaraciones
 Public Class frmRecordarContraseña
     Public MailServer As New ServerMails
     Public Report As New classReport
+    Private mailEnviado As Boolean
 
     Private Sub frmProxy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TxtIdUser.Text = ""
@@ -38,7 +39,7 @@ Public Class frmRecordarContraseña
             mailDestino = ds.Tables("Table").Rows(0).Item("txtEmail").ToString
 
             Me.MandarMail(mailDestino, ds.Tables("Table").Rows(0).Item("IdUSer").ToString + " / " + ds.Tables("Table").Rows(0).Item("Passuser").ToString)
-            Me.DesbloquearUsuario(ds.Tables("Table").Rows(0).Item("IdUSer").ToString, ds.Tables("Table").Rows(0).Item("Passuser").ToString)
+            If mailEnviado Then Me.DesbloquearUsuario(ds.Tables("Table").Rows(0).Item("IdUSer").ToString, ds.Tables("Table").Rows(0).Item("Passuser").ToString)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show(String.Format("Error{0}{1}", vbCrLf, ex.Message), "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -94,6 +95,7 @@ Public Class frmRecordarContraseña
                                Me.Report.M_Contacto, Me.Report.M_To, Me.Report.M_Asunto, Me.Report.M_Mensaje, Me.Report.M_Attach, 0) Then
             ErrMsg &= vbNewLine & Report.M_To
         End If
+        mailEnviado = (ErrMsg = "Errores:")
         If ErrMsg <> "Errores:" Then
             MessageBox.Show("No se ha podido enviar el correo." & vbCrLf & "Por favor, póngase en contacto con soporte (soporte@contoso.example).", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
@@ -105,11 +107,11 @@ Public Class frmRecordarContraseña
                                  ByVal M_Contacto As String, ByVal M_To As String, ByVal M_Asunto As String,
                                  ByVal M_Mensaje As String, ByVal M_Attach As String, ByRef Contador As Integer) As Boolean
         Try
-            Dim smtp As New SmtpClient(DomainCheck)
+            Using smtp As New SmtpClient(DomainCheck)
             smtp.Credentials = New System.Net.NetworkCredential(Sender_User, Sender_Password)
             Dim ma_from As New MailAddress(Sender_Email)
             Dim ma_to As New MailAddress(M_To, M_Contacto)
-            Dim Mensaje As New MailMessage(ma_from, ma_to)
+            Using Mensaje As New MailMessage(ma_from, ma_to)
             Mensaje.IsBodyHtml = False
             Mensaje.Subject = M_Asunto
             Mensaje.Body = M_Mensaje
@@ -123,6 +125,8 @@ Public Class frmRecordarContraseña
             smtp.Send(Mensaje)
             EnviarEmail = True
             Contador += 1
+            End Using
+            End Using
         Catch ex As Exception
             EnviarEmail = False
         End Try
