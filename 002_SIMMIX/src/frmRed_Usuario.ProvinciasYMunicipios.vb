@@ -244,7 +244,6 @@ Partial Public Class frmRed_Usuario
 
         End If
 
-        Dev_lstMantProvincias.Items.Clear()
         Dev_lstAsigProvincias.SetSelected(0, False)
     End Sub
 
