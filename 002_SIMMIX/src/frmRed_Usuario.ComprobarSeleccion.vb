@@ -81,8 +81,8 @@ Partial Public Class frmRed_Usuario
         varAsigCP = ""
         varAsigCPall = ""
 
-        sqlWhereAsigOrMant = "WHERE RED.EMPRESA='" & Declaraciones.UserInfo.Red & "' AND"
-        sqlWhereAsigOrMantAll = "WHERE RED.EMPRESA='" & Declaraciones.UserInfo.Red & "' AND"
+        sqlWhereAsigOrMant = "WHERE RED.EMPRESA='" & Declaraciones.UserInfo.Red & "' AND "
+        sqlWhereAsigOrMantAll = "WHERE RED.EMPRESA='" & Declaraciones.UserInfo.Red & "' AND "
 
         Dim h As Integer
         Dim strText As String
