@@ -101,7 +101,7 @@ Partial Public Class frmRed_Usuario
                         iId_Concesion = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | ") - 1)
                         Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | "), Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | "))
                         iId_PV = Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString, " | ") - 1)
-                        nombrePV = Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString.Substring(InStr(Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString, " | "), Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString.Length - InStr(Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString, " | "))
+                        nombrePV = Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString.Substring(InStr(Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString, " | ") + 2, Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString.Length - InStr(Dev_lstMantPV.Items(Dev_lstMantPV.SelectedIndex).ToString, " | ") - 2)
 
                         varAux_SQL &= " AND concesion.IDCONCESION=" & NumeroSQL(iId_Concesion) & " "
                         varAux_SQL &= " AND puntosventa.IDPV=" & NumeroSQL(iId_PV) & " "
@@ -115,7 +115,7 @@ Partial Public Class frmRed_Usuario
                         RellenarGrid(constPUNTOVENTA, varAux_SQL, nombrePV, "")
                     Else
                         iId_Concesion = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | ") - 1)
-                        nombreConcesion = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | "), Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | "))
+                        nombreConcesion = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | ") + 2, Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString, " | ") - 2)
 
                         varAux_SQL &= " AND concesion.IDCONCESION=" & NumeroSQL(iId_Concesion) & " "
 
@@ -174,7 +174,7 @@ Partial Public Class frmRed_Usuario
             'PROVINCIA_____________________________________________________________________________
             If varMantProvincia.Length > 0 AndAlso Dev_lstMantProvincias.SelectedIndex >= 0 Then
                 Dim idProv As String = Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString, " | ") - 1)
-                Dim nombreProv As String = Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString.Substring(InStr(Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString, " | "), Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString.Length - InStr(Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString, " | "))
+                Dim nombreProv As String = Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString.Substring(InStr(Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString, " | ") + 2, Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString.Length - InStr(Dev_lstMantProvincias.Items(Dev_lstMantProvincias.SelectedIndex).ToString, " | ") - 2)
 
                 varAux_SQL &= " AND idr_idp.IDPROV=" & NumeroSQL(idProv) & " "
 
