@@ -40,8 +40,8 @@ Partial Public Class frmRed_Usuario
                 dt.Columns.Add(constPROVINCIA, GetType(String))
                 dt.Columns.Add("CP", GetType(String))
                 dt.Columns.Add("MUNICIPIO", GetType(String))
-                ' SPLIT(%) is the only numeric column. Its text value must be convertible to
-                ' Double when the row is stored.
+                ' SPLIT(%) is the only numeric column. Its value is copied as-is, so a database
+                ' null stays null, and must be convertible to Double when the row is stored.
                 dt.Columns.Add("SPLIT(%)", GetType(Double))
                 ' Values are copied by position. The query must return at least 15 columns in the
                 ' same order as the columns above. ToString turns a database null into an empty
@@ -61,7 +61,7 @@ Partial Public Class frmRed_Usuario
                                 ds.Tables("Table").Rows(i).Item(11).ToString,
                                 ds.Tables("Table").Rows(i).Item(12).ToString,
                                 ds.Tables("Table").Rows(i).Item(13).ToString,
-                                ds.Tables("Table").Rows(i).Item(14).ToString)
+                                ds.Tables("Table").Rows(i).Item(14))
                 Next
                 ' Columns are created from the table's schema first, so the visibility loop below
                 ' can find them before the data is bound.
