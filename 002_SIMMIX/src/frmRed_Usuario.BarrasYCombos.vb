@@ -11,6 +11,7 @@ Imports PELRAVEL_Base
 Imports System.Windows.Forms
 Imports DevExpress.XtraEditors.ViewInfo
 Imports System.Drawing
+Imports System.Collections.Generic
 
 Partial Public Class frmRed_Usuario
     Inherits DevExpress.XtraEditors.XtraForm
@@ -84,7 +85,7 @@ Partial Public Class frmRed_Usuario
             Next
         End If
 
-        Dim cadena2 As String = "SELECT RIGHT('0'+cast(IDREGION AS varchar)," & TamanoNivel & "),NOMBRE" &
+        Dim cadena2 As String = "SELECT RIGHT(REPLICATE('0'," & TamanoNivel & ")+cast(IDREGION AS varchar)," & TamanoNivel & "),NOMBRE" &
                                 " FROM region_redes_7 WHERE EMPRESA='" & UserInfo.Red & "' " &
                                 " AND ID_RED=" & UserInfo.idRed & " ORDER BY IDREGION"
 
@@ -126,6 +127,8 @@ Partial Public Class frmRed_Usuario
                 printableComponentLink1.CreateDocument()
 
                 printingSystem1.PreviewRibbonFormEx.ShowDialog(Me)
+                printableComponentLink1.Dispose()
+                printingSystem1.Dispose()
                 gvMantenimiento.OptionsView.AllowCellMerge = True
             Case "Dev_Asignacion"
                 gvAsignacion.OptionsView.AllowCellMerge = False
@@ -144,6 +147,8 @@ Partial Public Class frmRed_Usuario
                 printableComponentLink1.EnablePageDialog = True
                 printableComponentLink1.CreateDocument()
                 printingSystem1.PreviewRibbonFormEx.ShowDialog(Me)
+                printableComponentLink1.Dispose()
+                printingSystem1.Dispose()
                 gvAsignacion.OptionsView.AllowCellMerge = True
         End Select
     End Sub
@@ -237,8 +242,32 @@ Partial Public Class frmRed_Usuario
         Cursor.Current = Cursors.Default
     End Sub
 
+    Private menuRedes As PopupMenu
+
+    Private Sub LiberarMenuRedes()
+        If menuRedes Is Nothing Then Return
+        Dim items As New List(Of BarItem)
+        For Each l As BarItemLink In menuRedes.ItemLinks
+            Dim sb As BarSubItem = TryCast(l.Item, BarSubItem)
+            If sb IsNot Nothing Then
+                For Each l2 As BarItemLink In sb.ItemLinks
+                    items.Add(l2.Item)
+                Next
+            End If
+            items.Add(l.Item)
+        Next
+        For Each it As BarItem In items
+            BarManager1.Items.Remove(it)
+            it.Dispose()
+        Next
+        menuRedes.Dispose()
+        menuRedes = Nothing
+    End Sub
+
     Private Sub BarMenuDownload_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarMenuSeleccion.ItemClick
+        LiberarMenuRedes()
         Dim popupMenu As New PopupMenu()
+        menuRedes = popupMenu
         popupMenu.Manager = BarManager1
         popupMenu.MenuAppearance.MenuCaption.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
         popupMenu.ShowCaption = False
