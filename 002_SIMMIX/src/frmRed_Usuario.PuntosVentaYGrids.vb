@@ -72,7 +72,7 @@ Partial Public Class frmRed_Usuario
 
         toolTipController.HideHint()
 
-        Dim toolTipController1 As ToolTipController = New ToolTipController()
+        Dim toolTipController1 As ToolTipController = toolTipController
 
         Dim sbTooltip As StringBuilder = New StringBuilder()
 
@@ -101,7 +101,7 @@ Partial Public Class frmRed_Usuario
             "AND r.IDPROV=" & idProv & " AND r.NMUNI='" & strMuni & "' AND r.CPOST=" & strCP &
             "  AND R.SPLIT>0"
 
-            Dim titulo1 As String = strProv & vbTab & strMuni & vbTab & strCP
+            Dim titulo1 As String = strProv & vbTab & gvMantenimiento.GetRowCellDisplayText(gvMantenimiento.GetSelectedRows()(0), "MUNICIPIO") & vbTab & strCP
 
             dts = WebDs.MyReader(str, True, "<WEBDS_KEY>", "Inf", UserInfo.DataBase)
 
@@ -134,7 +134,7 @@ Partial Public Class frmRed_Usuario
 
         toolTipController.HideHint()
 
-        Dim toolTipController1 As ToolTipController = New ToolTipController()
+        Dim toolTipController1 As ToolTipController = toolTipController
 
         Dim sbTooltip As StringBuilder = New StringBuilder()
 
@@ -163,7 +163,7 @@ Partial Public Class frmRed_Usuario
             "AND r.IDPROV=" & idProv & " AND r.NMUNI='" & strMuni & "' AND r.CPOST=" & strCP &
             "  AND R.SPLIT>0"
 
-            Dim titulo1 As String = strProv & vbTab & strMuni & vbTab & strCP
+            Dim titulo1 As String = strProv & vbTab & gvAsignacion.GetRowCellDisplayText(gvAsignacion.GetSelectedRows()(0), "MUNICIPIO") & vbTab & strCP
 
             dts = WebDs.MyReader(str, True, "<WEBDS_KEY>", "Inf", UserInfo.DataBase)
 
