@@ -339,6 +339,7 @@ Partial Public Class frmSeleccion_new
 
 
             Dev_LstCP.BeginUpdate()
+            Try
 
             Dev_LstCP.Items.Clear()
             Dim ds As New DataSet
@@ -349,7 +350,9 @@ Partial Public Class frmSeleccion_new
                 Next
             End If
 
-            Dev_LstCP.EndUpdate()
+            Finally
+                Dev_LstCP.EndUpdate()
+            End Try
             DesmarcarLista(Dev_LstCP)
 
         Catch ex As Exception
