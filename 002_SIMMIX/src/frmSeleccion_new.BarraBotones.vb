@@ -361,7 +361,7 @@ Partial Public Class frmSeleccion_new
             Else
 
                 'Cargo un vector con las letras para agrupar marcas
-                Dim _aGrupoMarca(6) As String
+                Dim _aGrupoMarca(7) As String
                 ' Each label lists the initials of its group. It doubles as the submenu name and
                 ' caption.
                 _aGrupoMarca(0) = "{A B C D}"
@@ -371,6 +371,7 @@ Partial Public Class frmSeleccion_new
                 _aGrupoMarca(4) = "{P Q R S}"
                 _aGrupoMarca(5) = "{T U V W}"
                 _aGrupoMarca(6) = "{X Y Z}"
+                _aGrupoMarca(7) = "{Otras}"
 
                 Dim _aContadorMarcasGrupo(6) As Integer
 
@@ -379,8 +380,8 @@ Partial Public Class frmSeleccion_new
 
                 ' aMarcasGrupo was just sized to one slot per brand and holds each brand's group
                 ' index as text. The later comparison with j converts that text back. The flags
-                ' mark which of the seven groups get a submenu at all.
-                Dim aMarcasGrupoExist(6) As Boolean
+                ' mark which of the eight groups get a submenu at all.
+                Dim aMarcasGrupoExist(7) As Boolean
 
                 aMarcasGrupoExist(0) = False
                 aMarcasGrupoExist(1) = False
@@ -392,10 +393,10 @@ Partial Public Class frmSeleccion_new
 
                 'rellenmos las posiciones con sus marcas correspondientes.
                 For i = 0 To UBound(aMarcas)
-                    ' Only the first character decides the group, matched as an upper-case letter,
-                    ' and Ñ belongs with M to O. A name starting with anything else sets no flag.
+                    ' Only the first character decides the group, matched upper-case without accents,
+                    ' and Ñ belongs with M to O. A name starting with anything else goes to the last group.
                     ' An empty name makes Substring throw, and the Catch below reports it.
-                    Select Case aMarcas(i).ToString.Substring(0, 1)
+                    Select Case aMarcas(i).ToString.Normalize(System.Text.NormalizationForm.FormD).Substring(0, 1).ToUpperInvariant
                         Case "A", "B", "C", "D"
                             aMarcasGrupoExist(0) = True
                             aMarcasGrupo(i) = 0
@@ -418,12 +419,15 @@ Partial Public Class frmSeleccion_new
                         Case "X", "Y", "Z"
                             aMarcasGrupoExist(6) = True
                             aMarcasGrupo(i) = 6
+                        Case Else
+                            aMarcasGrupoExist(7) = True
+                            aMarcasGrupo(i) = 7
                     End Select
                 Next
 
-                ' Groups are built in the fixed order 0 to 6. Brands inside each group keep the
+                ' Groups are built in the fixed order 0 to 7. Brands inside each group keep the
                 ' order of aMarcas, so the sorted database source gives sorted submenus.
-                For j = 0 To 6
+                For j = 0 To 7
                     If aMarcasGrupoExist(j) Then
 
                         Dim _BarGrupo As BarSubItem = New BarSubItem
@@ -433,7 +437,7 @@ Partial Public Class frmSeleccion_new
                         'rellenamos la lista con las marcas del grupo
                         For i = 0 To UBound(aMarcas)
                             ' Each pass over all brands picks only those of group j. This costs
-                            ' seven scans of aMarcas at most, one per group that exists.
+                            ' eight scans of aMarcas at most, one per group that exists.
                             If aMarcasGrupo(i) = j Then
                                 Dim brnMarca As New BarButtonItem()
                                 brnMarca.Tag = aMarcas(i)
