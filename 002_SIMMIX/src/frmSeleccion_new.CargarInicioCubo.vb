@@ -59,6 +59,10 @@ Partial Public Class frmSeleccion_new
         VarCubo.VarCuboF = VarCubo.VarCuboF.Replace("'Semana + Dia',", "").Replace("'Semana + Dia'", "")
         VarCubo.VarCuboF = VarCubo.VarCuboF.Replace("'Dia',", "").Replace("'Dia'", "")
 
+        VarCubo.VarCuboV = VarCubo.VarCuboV.TrimEnd(","c)
+        VarCubo.VarCuboH = VarCubo.VarCuboH.TrimEnd(","c)
+        VarCubo.VarCuboF = VarCubo.VarCuboF.TrimEnd(","c)
+
         VarCubo.VarCuboM = ""
 
     End Sub
@@ -437,6 +441,7 @@ Partial Public Class frmSeleccion_new
         Dim listaItemsindex As String = "" 'abiertos
         Dim listaItemsindexC As String 'cerrados
         Dim gpoMarcas As Boolean = False
+        Dim posGpoMarcas As Integer
         Dim IPanelCambiado As Integer
 
         For i = 0 To IC.GrpSelectoresDimensiones.Count - 1
@@ -444,6 +449,7 @@ Partial Public Class frmSeleccion_new
             ' gpoMarcas records whether the group already came from the dimension tables.
             If IC.GrpSelectoresDimensiones(i).Name = "Grupos de Marcas" Then
                 gpoMarcas = True
+                posGpoMarcas = i - 1
             End If
         Next
 
@@ -493,14 +499,14 @@ Partial Public Class frmSeleccion_new
 
                 'Prepara en Cadena todos los indexes abiertos
                 For i = 0 To informacion.Tables("Table").Rows.Count - 1
-                    listaItemsindex = listaItemsindex & CDbl(CStr(CInt(gpoMarcas) * 100 + (i + 1))) + IPanelCambiado & ","
+                    listaItemsindex = listaItemsindex & CDbl(CStr(posGpoMarcas * 100 + (i + 1))) + IPanelCambiado & ","
                 Next
 
 
                 For i = 0 To informacion.Tables("Table").Rows.Count - 1
-                    Dim itemindexCerrado As Long = CLng(CDbl(CStr(CInt(gpoMarcas) * 100 + (i + 1))) + IPanelCambiado)
+                    Dim itemindexCerrado As Long = CLng(CDbl(CStr(posGpoMarcas * 100 + (i + 1))) + IPanelCambiado)
                     listaItemsindexC = Replace(listaItemsindex, itemindexCerrado & ",", "")
-                    IC.CrearItemDentroGrupo(InicioCubo.Panel.SelectorDimensiones, (CInt(gpoMarcas) + 1), itemindexCerrado, itemindexCerrado, informacion.Tables("Table").Rows(i)(0), listaItemsindexC)
+                    IC.CrearItemDentroGrupo(InicioCubo.Panel.SelectorDimensiones, (posGpoMarcas + 1), itemindexCerrado, itemindexCerrado, informacion.Tables("Table").Rows(i)(0), listaItemsindexC)
                     UserInfo.GruposMarcas = UserInfo.GruposMarcas & "'" & TextoSql(informacion.Tables("Table").Rows(i)(0).ToString()) & "',"
 
                 Next
