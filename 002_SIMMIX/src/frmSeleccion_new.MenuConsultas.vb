@@ -362,9 +362,9 @@ Partial Public Class frmSeleccion_new
                         lista = lista & dr.Item("items").ToString.Replace("""", "")
                     Next
                     For n = 0 To Dev_LstMarca.SelectedItems.Count - 1
-                        ' Contains checks the joined item string, so this is a substring test. A
-                        ' selected brand "AB" also passes if the list holds "XABY".
-                        If lista.Contains(Dev_LstMarca.SelectedItems(n)) Then
+                        ' The joined item string is split on commas and each trimmed item is
+                        ' compared whole, so a selected brand "AB" does not match "XABY".
+                        If Array.IndexOf(Array.ConvertAll(Of String, String)(lista.Split(","c), Function(s) s.Trim), Dev_LstMarca.SelectedItems(n).ToString.Trim) >= 0 Then
                             VarMapas.Var_Marca = VarMapas.Var_Marca & "'" & Dev_LstMarca.SelectedItems(n).ToString.Trim.Replace("'", "''") & "',"
                         End If
                     Next
