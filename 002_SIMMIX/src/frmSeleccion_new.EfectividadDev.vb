@@ -349,8 +349,8 @@ Partial Public Class frmSeleccion_new
                 Else
                     overlayHandle = ShowProgressPanel(Me)
                 End If
-                ' cargando stays True for the whole clear-and-reload and is reset only on the
-                ' success path near the end.
+                ' cargando stays True for the whole clear-and-reload and is reset on the
+                ' success path near the end, or in the Catch when a step fails.
                 cargando = True
                 filtrosConsultaCargada = ""
                 agrProducto = ""
@@ -521,10 +521,13 @@ Partial Public Class frmSeleccion_new
             GrpConcesiones.Text = UserInfo.nivelesRed.Nivel3
             grpPtosVenta.Text = UserInfo.nivelesRed.Nivel4
 
-            ' limpiando is cleared only when every step succeeded. The empty Catch leaves it and
-            ' cargando at True.
+            ' limpiando is cleared here when every step succeeded. The Catch clears it and
+            ' cargando when a step fails.
             limpiando = False
         Catch ex As Exception
+            cargando = False
+            limpiando = False
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
         Finally
             CloseProgressPanel(overlayHandle)
             Cursor.Current = Cursors.Default
