@@ -25,9 +25,9 @@ Partial Public Class frmSeleccion_new
                 BarAñoCurso.Checked = False
                 BarAñoMovil.Checked = False
             Case "Semanal"
-                ' Only the month numbers are compared, not the year. For example, data dated in
-                ' January with DiaDatos in February gives 1 < 2, which selects the closed month.
-                If Month(dateUser.DateDataUser) < Month(dateUser.DiaDatos) Then
+                ' Year and month are compared together. For example, data dated in
+                ' January with DiaDatos in February selects the closed month.
+                If Year(dateUser.DateDataUser) * 12 + Month(dateUser.DateDataUser) < Year(dateUser.DiaDatos) * 12 + Month(dateUser.DiaDatos) Then
                     TiemposMesCerrado()
                     BarMesCerrado.Checked = True
                     BarMesCurso.Checked = False
@@ -251,7 +251,7 @@ Partial Public Class frmSeleccion_new
             ' The user's channels are applied after the list is filled, and only then is the first
             ' item deselected.
             seleccionarCanalesUsuario(Me.Dev_LstCanales)
-            Me.Dev_LstCanales.SetSelected(0, False)
+            If Me.Dev_LstCanales.Items.Count > 0 Then Me.Dev_LstCanales.SetSelected(0, False)
 
             With Me.Dev_LstActividad
                 If ds.Tables("Table4").Rows.Count > 0 Then
@@ -272,8 +272,8 @@ Partial Public Class frmSeleccion_new
                     For i As Integer = 0 To ds.Tables("Table5").Rows.Count - 1
                         .Items.Add(ds.Tables("Table5").Rows(i).Item(0).ToString & " | " & ds.Tables("Table5").Rows(i).Item(1).ToString)
                     Next
+                    .SetSelected(0, False)
                 End If
-                .SetSelected(0, False)
             End With
 
             With Me.Dev_LstServicio
