@@ -156,8 +156,8 @@ Partial Public Class frmSeleccion_new
                         For r = 0 To ds.Tables("Table4").Rows.Count - 1
                             .Items.Add(ds.Tables("Table4").Rows(r).Item(0).ToString & " | " & ds.Tables("Table4").Rows(r).Item(1).ToString)
                         Next
+                        .SetSelected(0, False)
                     End If
-                    .SetSelected(0, False)
                 End With
             End If
 
