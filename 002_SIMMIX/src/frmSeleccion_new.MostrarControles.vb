@@ -260,7 +260,7 @@ Partial Public Class frmSeleccion_new
     Private Sub MostrarGrupo(ByVal MyGb As GroupControl, ByVal MyTop As Integer, ByVal MyLeft As Integer)
         With MyGb
             .Visible = True
-            .Location = New Point(MyTop, MyLeft)
+            .Location = New Point(MyLeft, MyTop)
             Dim Altura As Long = .Height
             .Height = 0
             Do
