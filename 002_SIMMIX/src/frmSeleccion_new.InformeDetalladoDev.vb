@@ -44,6 +44,8 @@ Partial Public Class frmSeleccion_new
         If ComprobarRegiones() Then
             If DevExpress.XtraEditors.XtraMessageBox.Show("Se han seleccionado regiones que contienen provincias comunes, lo que puede provocar que aparezcan datos duplicados en el cubo, ¿está seguro que quiere continuar?", "Comprobar Regiones", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                 BarBtnVentas.Enabled = True
+                Cursor.Current = Cursors.Default
+                CloseProgressPanel(splashHandle)
                 Exit Sub
             End If
         End If
@@ -115,6 +117,9 @@ Partial Public Class frmSeleccion_new
         ' If any of the four time lists has no selection, the report stops with a message. When an
         ' export folder is set, no message is shown and the rest of the method is skipped.
         If Dev_LstAñoDesde.SelectedItems.Count = 0 Or Dev_LstAñoHasta.SelectedItems.Count = 0 Or Dev_LstMesDesde.SelectedItems.Count = 0 Or Dev_LstMesHasta.SelectedItems.Count = 0 Then
+            BarBtnVentas.Enabled = True
+            Cursor.Current = Cursors.Default
+            CloseProgressPanel(splashHandle)
             If exportConsulta.Carpeta = "" Then
                 MsgBox("Falta alguna selección de tiempo", MsgBoxStyle.Critical, "Simmix")
                 BarBtnVentas.Enabled = True
@@ -139,6 +144,9 @@ Partial Public Class frmSeleccion_new
             ' month and year for both passes this check. When an export folder is set, no message
             ' is shown and nothing after this check runs.
             If fechaDesde > fechaHasta Then
+                BarBtnVentas.Enabled = True
+                Cursor.Current = Cursors.Default
+                CloseProgressPanel(splashHandle)
                 If exportConsulta.Carpeta = "" Then
                     BarBtnVentas.Enabled = True
                     MsgBox("Compruebe que la fecha final es mayor o igual que la fecha inicial", MsgBoxStyle.Critical, "Simmix")
@@ -250,8 +258,10 @@ Partial Public Class frmSeleccion_new
                     Cursor.Current = Cursors.Default
 
                     BarBtnVentas.Enabled = True
+                    CloseProgressPanel(splashHandle)
                     With UserInfo
                         .LastQuery = Now
+                        .LastQueryTime = (.EndQuery - .StartQuery).TotalMilliseconds / 1000
                         ' Single quotes are doubled so the values stay inside their SQL string
                         ' literals. Numeric values have commas replaced by dots because a culture
                         ' with a decimal comma would format 2500 / 1000 as "2,5", which would
@@ -355,6 +365,7 @@ Partial Public Class frmSeleccion_new
                             listaDeFechasEstadistica.Add(dateUser.DateDataUser)
                         End If
 
+                        Try
                         With UserInfo
                             .LastQuery = Now
                             'Variables MultiCubo
@@ -377,6 +388,9 @@ Partial Public Class frmSeleccion_new
                             MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(.IdUser, "'", "''") & "','','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & VarCubo.VarCuboV.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboH.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboF.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboM.ToString.Replace("'", "''") & "','" & fechaInicial.strString & "','" & fechaFinal.strString & "','" & Replace(UserInfo.tableQuery, "'", "''") & "'," & .NumReg & "," & Replace(estadisticas.ExecutionTime / 1000, ",", ".") & "," & Replace((estadisticas.ConnectionTime - estadisticas.NetworkServerTime) / 1000, ",", ".") & "," & Replace(estadisticas.ConnectionTime / 1000, ",", ".") & "," & Replace(.LastQueryTime, ",", ".") & "," & Replace(estadisticas.BytesReceived / 1024, ",", ".") & ")", False, "<password>", "Table", UserInfo.DataBase)
 
                         End With
+                        Catch ex As SqlException
+                            MsgBox("ERROR " + ex.Message, MsgBoxStyle.Critical, "Simmix")
+                        End Try
 
                         If exportConsulta.Carpeta <> "" Then
 
