@@ -42,7 +42,9 @@ Partial Public Class frmSeleccion_new
         If ComprobarRegiones() Then
             If XtraMessageBox.Show("Se han seleccionado regiones que contienen provincias comunes, lo que puede provocar que aparezcan datos duplicados en el cubo, ¿está seguro que quiere continuar?", "Comprobar Regiones",
                                                                              MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
-                barBtnGenerarDev.Enabled = True
+                BarBtnVentas.Enabled = True
+                Cursor.Current = Cursors.Default
+                CloseProgressPanel(dxFrmSplash)
                 Exit Sub
             End If
         End If
@@ -114,6 +116,9 @@ Partial Public Class frmSeleccion_new
         Dim t As New NorraNix.Fecha
 
         If Dev_LstAñoDesde.SelectedItems.Count = 0 Or Dev_LstAñoHasta.SelectedItems.Count = 0 Or Dev_LstMesDesde.SelectedItems.Count = 0 Or Dev_LstMesHasta.SelectedItems.Count = 0 Then
+            BarBtnVentas.Enabled = True
+            Cursor.Current = Cursors.Default
+            CloseProgressPanel(dxFrmSplash)
             If exportConsulta.Carpeta = "" Then
                 MsgBox("Falta alguna selección de tiempo", MsgBoxStyle.Critical, "Simmix")
                 BarBtnVentas.Enabled = True
@@ -131,6 +136,9 @@ Partial Public Class frmSeleccion_new
             Dim fInicio As New Date(Convert.ToInt32(Dev_LstAñoDesde.SelectedItem.ToString), Convert.ToInt32(NumeroDesdeMes(Dev_LstMesDesde.SelectedItem.ToString)), 1)
             Dim fFin As New Date(Convert.ToInt32(Dev_LstAñoHasta.SelectedItem.ToString), Convert.ToInt32(NumeroDesdeMes(Dev_LstMesHasta.SelectedItem.ToString)), 28)
             If fInicio > fFin Then
+                BarBtnVentas.Enabled = True
+                Cursor.Current = Cursors.Default
+                CloseProgressPanel(dxFrmSplash)
                 If exportConsulta.Carpeta = "" Then
                     BarBtnVentas.Enabled = True
                     MsgBox("Compruebe que la fecha final es mayor o igual que la fecha inicial", MsgBoxStyle.Critical, "Simmix")
@@ -215,10 +223,11 @@ Partial Public Class frmSeleccion_new
                     Application.DoEvents()
                     Cursor.Current = Cursors.Default
                     BarBtnVentas.Enabled = True
+                    CloseProgressPanel(dxFrmSplash)
 
                     With UserInfo
                         .LastQuery = Now
-                        MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(.IdUser, "'", "''") & "','" & Replace(.PassUser, "'", "''") & "','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & Replace(VarCubo.VarCuboV, "'", "''") & "','" & Replace(VarCubo.VarCuboH, "'", "''") & "','" & Replace(VarCubo.VarCuboF, "'", "''") &
+                        MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(.IdUser, "'", "''") & "','','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & Replace(VarCubo.VarCuboV, "'", "''") & "','" & Replace(VarCubo.VarCuboH, "'", "''") & "','" & Replace(VarCubo.VarCuboF, "'", "''") &
                         "','" & Replace(VarCubo.VarCuboM, "'", "''") & "','" & Replace(f.strString, "'", "''") & "','" & Replace(t.strString, "'", "''") & "','" & Replace(UserInfo.tableQuery, "'", "''") & "'," & .NumReg & "," & Replace(estadisticas.ExecutionTime / 1000.0, ",", ".") & "," & Replace((estadisticas.ConnectionTime - estadisticas.NetworkServerTime) / 1000.0, ",", ".") & "," & Replace(estadisticas.ConnectionTime / 1000.0, ",", ".") & "," & Replace(.LastQueryTime, ",", ".") & "," & Replace(estadisticas.BytesReceived / 1024.0, ",", ".") & ")", False, "<PASSWORD>", "Table", UserInfo.DataBase)
                     End With
 
@@ -323,7 +332,7 @@ Partial Public Class frmSeleccion_new
                             VarCubo.VarCuboM = ""
                         End If
 
-                        MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(.IdUser, "'", "''") & "','" & Replace(.PassUser, "'", "''") & "','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & VarCubo.VarCuboV.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboH.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboF.ToString.Replace("'", "''") &
+                        MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(.IdUser, "'", "''") & "','','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & VarCubo.VarCuboV.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboH.ToString.Replace("'", "''") & "','" & VarCubo.VarCuboF.ToString.Replace("'", "''") &
                         "','" & VarCubo.VarCuboM.ToString.Replace("'", "''") & "','" & Replace(f.strString, "'", "''") & "','" & Replace(t.strString, "'", "''") & "','" & Replace(UserInfo.tableQuery, "'", "''") & "'," & .NumReg & "," & Replace(estadisticas.ExecutionTime / 1000.0, ",", ".") & "," & Replace((estadisticas.ConnectionTime - estadisticas.NetworkServerTime) / 1000.0, ",", ".") & "," & Replace(estadisticas.ConnectionTime / 1000.0, ",", ".") & "," & Replace(.LastQueryTime, ",", ".") & "," & Replace(estadisticas.BytesReceived / 1024.0, ",", ".") & ")", False, "<PASSWORD>", "Table", UserInfo.DataBase)
                     End With
 
