@@ -143,8 +143,8 @@ NadaMas:
             fecDesde.strString = Me.Dev_LstAñoDesde.SelectedItem.ToString() & "-" & NumeroDesdeMes(Me.Dev_LstMesDesde.SelectedItem.ToString()) & "-" & "01"
             fecHasta.strString = Me.Dev_LstAñoHasta.SelectedItem.ToString() & "-" & NumeroDesdeMes(Me.Dev_LstMesHasta.SelectedItem.ToString()) & "-" & "28"
 
-            ' Convert.ToInt32 throws on non-numeric list text. The outer Catch ends the run with
-            ' no message.
+            ' Convert.ToInt32 throws on non-numeric list text. The outer Catch shows the error
+            ' and ends the run.
             Dim dt As New Date(Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItem.ToString()), Convert.ToInt32(NumeroDesdeMes(Me.Dev_LstMesDesde.SelectedItem.ToString())), 1)
             Dim di As New Date(Convert.ToInt32(Me.Dev_LstAñoHasta.SelectedItem.ToString()), Convert.ToInt32(NumeroDesdeMes(Me.Dev_LstMesHasta.SelectedItem.ToString())), 28)
 
@@ -272,13 +272,13 @@ NadaMas:
                 With UserInfo
                     Try
                         .LastQuery = Now()
+                        .LastQueryTime = (.EndQuery - .StartQuery).TotalMilliseconds / 1000
 
                         ' Single quotes are doubled inside the SQL literals. Numbers have ","
                         ' replaced with "." because CStr follows the current culture. For example,
                         ' 1234 ms gives 1.234 seconds, which becomes "1,234" under a comma-decimal
                         ' culture and is sent as "1.234". Bytes are sent as KB. LastQueryTime is
-                        ' only assigned further down, so this row carries the previous run's
-                        ' value. A failed insert is ignored.
+                        ' set from this run's query span just above. A failed insert is ignored.
                         WebDs.MyReader("Insert into administracionOnline.dbo.estadisticasOnline values " & "('" & Replace(.IdUser, "'", "''") & "','***','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(sqlcubo, "'", "''") & "','" & Replace(VarCubo.VarCuboV, "'", "''") & "','" & Replace(VarCubo.VarCuboH, "'", "''") & "','" & Replace(VarCubo.VarCuboF, "'", "''") & "','" & Replace(VarCubo.VarCuboM, "'", "''") & "','" & fecDesde.strString & "','" & fecHasta.strString & "','" & Replace(UserInfo.tableQuery, "'", "''") & "'," & .NumReg & "," & Replace(CStr(estadisticas.ExecutionTime / 1000), ",", ".") & "," & Replace(CStr((estadisticas.ConnectionTime - estadisticas.NetworkServerTime) / 1000), ",", ".") & "," & Replace(CStr(estadisticas.ConnectionTime / 1000), ",", ".") & "," & Replace(CStr(.LastQueryTime), ",", ".") & "," & Replace(CStr(estadisticas.BytesReceived / 1024), ",", ".") & ")", False, "YOUR_WEBDS_PASSWORD", "Table", UserInfo.DataBase)
 
                     Catch ex As Exception
@@ -449,6 +449,7 @@ NadaMas:
             End Try
             frmInformesDev.Focus()
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             CloseProgressPanel(overlayHandle)
             Application.DoEvents()
