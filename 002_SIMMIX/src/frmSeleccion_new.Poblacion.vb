@@ -44,6 +44,7 @@ Partial Public Class frmSeleccion_new
         UserInfo.NumReg = Nothing
         If frmPass_new.MostrarAdvertencias(20) Then
             btnPob.Enabled = True
+            CloseProgressPanel(ProgressPanel1)
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -55,10 +56,13 @@ Partial Public Class frmSeleccion_new
             ' In export mode (Carpeta not empty) no dialog is shown, and the run is abandoned as
             ' soon as a region problem is found.
             If exportConsulta.Carpeta <> "" Then
+                btnPob.Enabled = True
+                CloseProgressPanel(ProgressPanel1)
                 Exit Sub
             Else
                 If XtraMessageBox.Show("No hay ninguna region seleccionada, compruebe la seleccion", "Comprobar Regiones", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                     btnPob.Enabled = True
+                    CloseProgressPanel(ProgressPanel1)
                     Exit Sub
                 End If
             End If
@@ -70,6 +74,7 @@ Partial Public Class frmSeleccion_new
             Else
                 If XtraMessageBox.Show("Se han seleccionado regiones que contienen provincias comunes, lo que puede provocar que aparezcan datos duplicados en el cubo, ¿está seguro que quiere continuar?", "Comprobar Regiones", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                     btnPob.Enabled = True
+                    CloseProgressPanel(ProgressPanel1)
                     Exit Sub
                 End If
             End If
@@ -98,7 +103,11 @@ Partial Public Class frmSeleccion_new
             If exportConsulta.Carpeta = "" Then
                 XtraMessageBox.Show("Falta alguna selección de tiempo", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 btnPob.Enabled = True
+                CloseProgressPanel(ProgressPanel1)
                 Exit Sub
+            Else
+                btnPob.Enabled = True
+                CloseProgressPanel(ProgressPanel1)
             End If
         Else
             'Comprobar fechas
@@ -122,7 +131,11 @@ Partial Public Class frmSeleccion_new
                 If exportConsulta.Carpeta = "" Then
                     btnPob.Enabled = True
                     XtraMessageBox.Show("Compruebe que la fecha final es mayor o igual que la fecha inicial", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    CloseProgressPanel(ProgressPanel1)
                     Exit Sub
+                Else
+                    btnPob.Enabled = True
+                    CloseProgressPanel(ProgressPanel1)
                 End If
             Else
                 '---------------------------
@@ -134,14 +147,21 @@ Partial Public Class frmSeleccion_new
                     If exportConsulta.Carpeta = "" Then
                         XtraMessageBox.Show("Tiene que haber al menos una dimensión en 'Vertical'", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         btnPob.Enabled = True
+                        CloseProgressPanel(ProgressPanel1)
                         Exit Sub
+                    Else
+                        btnPob.Enabled = True
+                        CloseProgressPanel(ProgressPanel1)
                     End If
                 ElseIf VarCubo.VarCuboM = "" Then
                     If exportConsulta.Carpeta = "" Then
                         XtraMessageBox.Show("Tiene que haber al menos una medida.", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                        MsgBox("Tiene que haber al menos una medida", vbCritical, "Simmix")
                         btnPob.Enabled = True
+                        CloseProgressPanel(ProgressPanel1)
                         Exit Sub
+                    Else
+                        btnPob.Enabled = True
+                        CloseProgressPanel(ProgressPanel1)
                     End If
                 Else
                     '---------------------------
@@ -224,6 +244,8 @@ Partial Public Class frmSeleccion_new
                     If DimensionesDenegadasPoblacion(nombreDimensionDenegada) Then
                         XtraMessageBox.Show("No puede estar la dimension " + nombreDimensionDenegada + " para el informe de población.", "Simmix", MessageBoxButtons.OK)
                         btnPob.Enabled = True
+                        CloseProgressPanel(ProgressPanel1)
+                        Cursor.Current = Cursors.Default
                         Exit Sub
                     End If
 
