@@ -246,6 +246,7 @@ Partial Public Class frmSeleccion_new
         BarAñoMovil.Checked = False
         BarMesCerrado.Checked = False
         BarHastaHoy.Checked = False
+        BarHastaMesCerrado.Checked = False
 
         cargandoFechas = False
 
@@ -346,7 +347,7 @@ Partial Public Class frmSeleccion_new
         Dim i As Integer
 
         If dateUser.DateDataUser = UserInfo.AñoHasta & "-" & Long.Parse(UserInfo.MesHasta).ToString("00") & "-" & Long.Parse(GetLastDayMes(UserInfo.MesHasta, UserInfo.AñoHasta)).ToString("00") Then
-            TiemposMesEnCurso()
+            TiemposHastaDiaHoy()
             Exit Sub
         Else
             If UserInfo.MesHasta = 1 Then
