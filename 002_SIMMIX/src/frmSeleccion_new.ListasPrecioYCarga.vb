@@ -255,7 +255,7 @@ Partial Public Class frmSeleccion_new
 
                 ' Dev_LstSegCC is always excluded, so its selection survives a clear.
                 If _objCtrl.GetType.ToString = "DevExpress.XtraEditors.ListBoxControl" AndAlso _
-                    _objCtrl.name <> "Dev_LstSegCC" Then
+                    _objCtrl.name = dato AndAlso _objCtrl.name <> "Dev_LstSegCC" Then
                     _objCtrl.UnSelectAll()
                 End If
             Next
