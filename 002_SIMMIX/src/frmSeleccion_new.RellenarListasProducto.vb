@@ -204,6 +204,7 @@ Partial Class frmSeleccion_new
                                                 strSQL = strSQL + String.Format(" SELECT {0} FROM #datosD DATOS,SEG_ID_SEGMENTACIONES WHERE DATOS.PRICARID=SEG_ID_SEGMENTACIONES.PRICARID  and SEG_ID_SEGMENTACIONES.ID_SEG={1} {2} group by {3} order by {3}", nombreLista, UserInfo.idSeg, WHERE, campo)
                                                 If cntrlGrp.name <> "Dev_LstSegCC" Then
                                                     cntrlGrp.BeginUpdate()
+                                                    Try
                                                     cntrlGrp.items.clear()
                                                     If cntrlGrp.Name = "Dev_LstMercado" And UserInfo.Product.Substring(0, 3) = "2wm" Then 'Gestionamos el control de merecado
                                                         strSQL = "select * into #datosD from datos "
@@ -225,7 +226,9 @@ Partial Class frmSeleccion_new
                                                             cntrlGrp.Items.Add(valorItem)
                                                         Next
                                                     End If
-                                                    cntrlGrp.EndUpdate()
+                                                    Finally
+                                                        cntrlGrp.EndUpdate()
+                                                    End Try
 
                                                     cntrlGrp.refresh()
                                                     cntrlGrp.refresh()
