@@ -207,7 +207,7 @@ Public Class frmTramosComp
     End Sub
 
     Private Sub gvTramos_RowCellClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellClickEventArgs) Handles gvTramos.RowCellClick
-        If DirectCast(gvTramos.GetRow(e.RowHandle), DataRowView).Row(e.Column.FieldName) = True Then
+        If DirectCast(gvTramos.GetRow(e.RowHandle), DataRowView).Row("Check") = True Then
             gvTramos.SetFocusedRowCellValue("Check", False)
         Else
             gvTramos.SetFocusedRowCellValue("Check", True)
@@ -488,7 +488,7 @@ Public Class frmTramosComp
             MsgBox("El valor inicial debe ser menor que el valor final", MsgBoxStyle.Information, "Simmix") : Exit Sub
         End If
         Select Case tipoTramo
-            Case "CC", "CV", "EMISIONES", "EMISIONESWLTP", "SEGCC", "PESO", "EDAD USADO", "PRECIO", "PROMOCIÓN", "ALTURA", "ANCHURA", "LONGITUD", "AUTONOMIA ELECTRICOS"
+            Case "CC", "CV", "EMISIONES", "EMISIONESWLTP", "SEGCC", "PESO", "EDAD USADO", "PRECIO", "PROMOCIÓN", "BATALLA", "PMA", "ALTURA", "ANCHURA", "LONGITUD", "AUTONOMIA ELECTRICOS"
                 If CLng(txtDesde.Text) < 0 Then
                     MsgBox("El valor inicial debe ser igual o mayor que 0", MsgBoxStyle.Information, "Simmix") : Exit Sub
                 End If
@@ -658,7 +658,7 @@ Public Class frmTramosComp
             GuardarGruposTramos("", txtNewGroup.Text)
         End If
         If respuesta = MsgBoxResult.Yes Then
-            GuardarGruposTramos(UserInfo.grTramos, txtNewGroup.Text) 'ESCRIBIMOS PARA ELIMINAR EL ANTIGUO GRUPO Y PASAR A ACTUALIZAR EL NUEVO
+            GuardarGruposTramos(txtNewGroup.Text, txtNewGroup.Text) 'ESCRIBIMOS PARA ELIMINAR EL ANTIGUO GRUPO Y PASAR A ACTUALIZAR EL NUEVO
         End If
         respuesta = Nothing
     End Sub
