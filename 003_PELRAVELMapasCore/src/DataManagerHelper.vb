@@ -31,7 +31,7 @@ Public Class DataManagerHelper
                         ' Valor is reset on every row, so rows with no match end up with no value.
                         ' Etiqueta is only overwritten when a label is built.
                         itm("Valor") = DBNull.Value
-                        Dim key As String = itm(itemName)
+                        Dim key As String = If(itm.IsNull(itemName), Nothing, CStr(itm(itemName)))
 
                         If key IsNot Nothing Then
 
