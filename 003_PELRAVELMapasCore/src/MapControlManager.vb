@@ -263,7 +263,7 @@ Public Class MapControlManager
             End If
 
             If mapCtl IsNot Nothing AndAlso mapCtl.Legends IsNot Nothing Then
-                For Each leyenda As MapLegendBase In mapCtl.Legends
+                For Each leyenda As MapLegendBase In mapCtl.Legends.ToList()
                     Dim colorListLegend = TryCast(leyenda, ColorListLegend)
                     ' Legends are matched on Description here, not on LeyendLayerName.
                     If colorListLegend IsNot Nothing AndAlso colorListLegend.Description = nombreCapa Then
