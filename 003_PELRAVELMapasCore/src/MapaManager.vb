@@ -663,8 +663,8 @@ Public Class MapaManager
         If TypeOf TryCast(mapCtrl.Layers.Item(nombreCapa), VectorItemsLayerBase).Data Is SqlGeometryItemStorage Then
           Dim dt As SqlGeometryItemStorage = CType(TryCast(mapCtrl.Layers.Item(nombreCapa), VectorItemsLayerBase).Data, SqlGeometryItemStorage)
           For i As Integer = 0 To dt.Items.Count - 1
-            ' Only DBNull is skipped in this branch; the other branch also skips Nothing.
-            If Not dt.Items(i).Attributes.Item("Valor").Value.Equals(DBNull.Value) Then
+            ' Nothing and DBNull are both skipped, as in the other branch.
+            If Not dt.Items(i).Attributes.Item("Valor").Value Is Nothing AndAlso Not dt.Items(i).Attributes.Item("Valor").Value.Equals(DBNull.Value) Then
               Dim r As DataRow = valores.NewRow
               r.Item("datos") = dt.Items(i).Attributes.Item("Valor").Value
               valores.Rows.Add(r)
@@ -1057,9 +1057,9 @@ Public Class MapaManager
       For i As Integer = 0 To Marcas.Count - 1
         NombeImagen = "LOGO_" + Marcas(i) + ".PNG"
         For j As Integer = 0 To ImageCol.Images.Count - 1
-          ' Only the image name is upper-cased, so a brand in Marcas must already be upper case to
-          ' match. A brand with no matching image gets no request and no layer.
-          If ImageCol.Images.InnerImages(j).Name.ToString.ToUpper = NombeImagen Then
+          ' Both names are upper-cased, so the match ignores the case of the brand in Marcas.
+          ' A brand with no matching image gets no request and no layer.
+          If ImageCol.Images.InnerImages(j).Name.ToString.ToUpper = NombeImagen.ToUpper Then
             IdImagen = j
             ' Unlike the own-brand branch, this endpoint is called for any BbDd value.
             dt = _HttpManager.GetDataTable("GeoRedes/GeoRedesDesarrolloRed/getPushPinPuntosPorGeoRedes", CrearArrayObjetos(BbDd, IdRed, InProvincias, Marcas(i)), True, Nothing)
