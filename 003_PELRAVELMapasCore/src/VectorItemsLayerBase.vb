@@ -106,8 +106,8 @@ Public MustInherit Class VectorItemsLayerBase
 
             ' Set what values will be used for colorization 
             Dim colorizeValueProvider As ShapeAttributeValueProvider = New ShapeAttributeValueProvider
-            ' Colour is read from each shape's NAME_2 attribute.
-            colorizeValueProvider.AttributeName = "NAME_2"
+            ' Colour is read from each shape's Valor attribute.
+            colorizeValueProvider.AttributeName = "Valor"
             chColorize.ValueProvider = colorizeValueProvider
             Return chColorize
 
