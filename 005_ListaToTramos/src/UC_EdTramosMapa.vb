@@ -316,7 +316,7 @@ Public Class UC_EdTramosMapa
         Dim tupla As List(Of Tuple(Of Single, Single, Color)) = New List(Of Tuple(Of Single, Single, Color))
         Try
             ' Any exception in this loop returns the ranges collected up to that point.
-            For i As Integer = 1 To tramoDesde.Count
+            For i As Integer = 1 To tramoDesde.Count - 1
                 Dim valor As Single?
                 Dim valorHasta As Single?
                 If IsNumeric(tramoDesde(i).Text) Then
@@ -330,8 +330,8 @@ Public Class UC_EdTramosMapa
                     valorHasta = Nothing
                 End If
                 Dim color As Color = colorArray(i).Color
-                ' Rows where neither bound is numeric are skipped.
-                If valor.HasValue OrElse valorHasta.HasValue Then
+                ' Rows where either bound is not numeric are skipped.
+                If valor.HasValue AndAlso valorHasta.HasValue Then
                     tupla.Add(New Tuple(Of Single, Single, Color)(valor, valorHasta, color))
                 End If
             Next
@@ -347,6 +347,7 @@ Public Class UC_EdTramosMapa
     ''' Non-numeric cells throw.
     ''' </summary>
     Private Sub CalculoTramos(r As Integer)
+        If obj_DatosYPaletas.DtDatos Is Nothing Then Exit Sub
         Dim numVals As Integer = obj_DatosYPaletas.DtDatos.Rows.Count
         Dim lstMedidas As New List(Of Decimal)
         For i As Integer = 0 To numVals - 1
