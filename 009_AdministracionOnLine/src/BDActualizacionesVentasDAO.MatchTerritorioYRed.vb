@@ -120,6 +120,7 @@ Partial Friend Class BDActualizacionesVentasDAO
             NMUNI_PELRAVEL = destino(0)("NMUNI")
         Else
             'Match 1 --> M
+            NMUNI_ORIGEN = origen(1)
             NMUNI_PELRAVEL = destino(0)("NMUNI")
             For d = 0 To destino.Count - 1
                 If NMUNI_PELRAVEL <> destino(d)("NMUNI") Then
