@@ -231,7 +231,7 @@ Partial Class BDActualizacionesVentasDAO
     End Function
 
     Friend Function BorrarVentasFTR(ByVal venta As ClassVenta) As Integer
-        executeNonQuery("delete FROM [" & venta.Bbdd.Replace("Ventas_", "") & "].[dbo].[Ventas_Fichero] where year(FECHA_MAT)=" & Year(CDate(venta.FechaDesde)) & " And month(FECHA_MAT)=" & Month(CDate(venta.FechaDesde)))
+        executeNonQuery("delete FROM [" & venta.Bbdd.Replace("Ventas_", "") & "].[dbo].[Ventas_Fichero] where year(FECHA_MAT)=" & CInt(venta.FechaDesde.Substring(0, 4)) & " And month(FECHA_MAT)=" & CInt(venta.FechaDesde.Substring(4, 2)))
         Return 0
     End Function
 
@@ -241,7 +241,7 @@ Partial Class BDActualizacionesVentasDAO
     End Function
 
     Friend Function UpdateRegistroVentasFechas(ByVal venta As ClassVenta) As Integer
-        executeNonQuery(UPDATE_REGISTRO_VENTAS_FECHAS, New String() {"File_ID", "Año", "Mes"}, New Object() {venta.FileID.ToString, Year(CDate(venta.FechaDesde)), Month(CDate(venta.FechaDesde))})
+        executeNonQuery(UPDATE_REGISTRO_VENTAS_FECHAS, New String() {"File_ID", "Año", "Mes"}, New Object() {venta.FileID.ToString, CInt(venta.FechaDesde.Substring(0, 4)), CInt(venta.FechaDesde.Substring(4, 2))})
         Return 0
     End Function
 End Class
