@@ -33,7 +33,7 @@ Partial Friend Class BDActualizacionesVentasDAO
             Return 0
         Catch ex As Exception
             MsgBox(ex.Message)
-            Return 0
+            Throw
         End Try
     End Function
 
