@@ -40,11 +40,11 @@ Partial Friend Class BDActualizacionesVentasDAO
             Case "LCV"
                 If tipoVenta.ToString = "VO" Then
                     redes.Add("1340")
-                    Return New ClassVenta(marca, tipoVenta, TipoRedVentas.ID_RED, TipoNivelRed.CONCESION, "galvalia_2012", "LCV", "VN", "Hoja1", "A1:F", "''", "BASTIDOR", redes)
+                    Return New ClassVenta(marca, tipoVenta, TipoRedVentas.ID_RED, TipoNivelRed.CONCESION, "galvalia_2012", "LCV", "VO", "Hoja1", "A1:F", "''", "BASTIDOR", redes)
                 Else  'VN
                     redes.Add("141")
                     redes.Add("142")
-                    Return New ClassVenta(marca, tipoVenta, TipoRedVentas.ID_RED, TipoNivelRed.CONCESION, "galvalia_2012", "LCV", "VO", "Informe1", "A1:O", "''", "BASTIDOR_M", redes)
+                    Return New ClassVenta(marca, tipoVenta, TipoRedVentas.ID_RED, TipoNivelRed.CONCESION, "galvalia_2012", "LCV", "VN", "Informe1", "A1:O", "''", "BASTIDOR_M", redes)
                 End If
             Case "SKO"
                 redes.Add("61")
