@@ -21,8 +21,10 @@ Public Class CanalSubcanalManager
         End Function
         Public Function getDistinctCanalesDesgsubcanalByProduct(product As String) As DataTable
             Try
-                Dim dataRows As DataTable = (From dat In getCanalesSubcanales()
-                                 Where dat.Field(Of String)("PRODUCT") = product).CopyToDataTable
+                Dim source As DataTable = getCanalesSubcanales()
+                Dim query = From dat In source
+                                 Where dat.Field(Of String)("PRODUCT") = product
+                Dim dataRows As DataTable = If(query.Any(), query.CopyToDataTable, source.Clone())
                 dataRows.Columns.Remove("PRODUCT")
                 dataRows.Columns.Remove("SUBCANAL")
                 dataRows.Columns.Remove("RENTING")
