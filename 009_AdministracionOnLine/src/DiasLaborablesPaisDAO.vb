@@ -184,7 +184,7 @@ Public Class DiasLaborablesPaisDAO
             datos = getDataTable(SELECT_MISMO_DIA_LABORABLE_ANIO_ANTERIOR, sqlparameters, values, sqlDbTypes, "Table", False, Nothing)
 
             ' Month and day are left-padded to two digits, e.g. 3 and 7 become "03" and "07".
-            respuesta = fecha.Remove(4, 4) & mes.PadLeft(2, "0") & datos.Rows(0).Item(0).ToString.PadLeft(2, "0")
+            respuesta = año & mes.PadLeft(2, "0") & datos.Rows(0).Item(0).ToString.PadLeft(2, "0")
         Catch ex As Exception
             LoggerHelper.Error(SELECT_DIASRESTANTES_EN_MES)
             LoggerHelper.Error("Argumento: " & fecha)
@@ -270,7 +270,7 @@ Public Class DiasLaborablesPaisDAO
             ' rethrown.
             Return datos.Rows(0).Item(0)
         Catch ex As Exception
-            LoggerHelper.Error(SELECT_DIASRESTANTES_EN_MES)
+            LoggerHelper.Error(SELECT_DIAS_LABORABLES_EN_MES)
             LoggerHelper.Error("Argumento: " & fecha)
             LoggerHelper.Error(ex.Message)
             Throw ex
@@ -327,7 +327,7 @@ Public Class DiasLaborablesPaisDAO
             ' The return value is read before Finally disposes the table.
             Return datos.Rows(0).Item(0)
         Catch ex As Exception
-            LoggerHelper.Error(SELECT_DIA_PRIMER_LUNES_TRAS_LABORABLES)
+            LoggerHelper.Error(SELECT_DIA_PRIMER_LUNES_TRAS_14)
             LoggerHelper.Error("Argumento: " & fecha)
             LoggerHelper.Error(ex.Message)
             Throw ex
