@@ -399,6 +399,10 @@ Public Class DiasLaborablesPaisManager
             If (Integer.Parse(dia) < 14 OrElse
                 Integer.Parse(dia) < getDiaDePrimerLunesTrasDia14(fecha, "ES")) Then
 
+                If laborablesVirtualesPasados = 0 Then
+                    laborablesVirtualesPasados = 1
+                End If
+
                 Dim diaMesAnterior As String = getDiaMesAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesVirtualesPasados, "ES")
 
                 Return diaMesAnterior
@@ -499,7 +503,7 @@ Public Class DiasLaborablesPaisManager
 
             Dim laborablesVirtualesRestantes As Integer = getDiasRestantesLaborablesEnMes(fecha, False, pais)
             Dim laborablesVirtualesPasados As Integer = getDiasPasadosLaborablesEnMes(fecha, False, pais)
-            Dim laborablesTotalesMesAnterior = getDiasLaborablesEnMesAnioPasado(fecha, "ES")
+            Dim laborablesTotalesMesAnterior = getDiasLaborablesEnMesDosAniosPasados(fecha, "ES")
 
 
             ' The reference date is first moved back one year by FechasHelper, then handed to the
@@ -541,11 +545,12 @@ Public Class DiasLaborablesPaisManager
         Try
 
 
-            ' Only the year moves back two; month and day are kept. For 29 February, New DateTime
-            ' throws when the target year is not a leap year, and the Catch logs and rethrows.
+            ' Only the year moves back two; month and day are kept. For 29 February, the day is
+            ' limited to the last day of that month in the target year.
             Dim anio As String = DateAndTime.Year(Date.ParseExact(fecha, "yyyyMMdd", Nothing)) - 2
             Dim mes As String = DateAndTime.Month(Date.ParseExact(fecha, "yyyyMMdd", Nothing))
             Dim dia As String = DateAndTime.Day(Date.ParseExact(fecha, "yyyyMMdd", Nothing))
+            Dim diaDestino As Integer = Math.Min(Integer.Parse(dia), DateTime.DaysInMonth(Integer.Parse(anio), Integer.Parse(mes)))
 
             Dim laborablesVirtualesRestantes As Integer = getDiasRestantesLaborablesEnMes(fecha, False, pais)
             Dim laborablesVirtualesPasados As Integer = getDiasPasadosLaborablesEnMes(fecha, False, pais)
@@ -557,13 +562,13 @@ Public Class DiasLaborablesPaisManager
                 Integer.Parse(dia) < getDiaDePrimerLunesTrasDia14(fecha, "ES")) Then
 
                 '' antes del control de cierre SEDA del dia 14
-                Dim diaMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), Integer.Parse(dia)).ToString("yyyyMMdd"), laborablesVirtualesPasados, "ES")
+                Dim diaMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesVirtualesPasados, "ES")
 
                 Return diaMesAnterior
 
             Else
 
-                Dim diasMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), Integer.Parse(dia)).ToString("yyyyMMdd"), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
+                Dim diasMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
 
                 Return diasMesAnterior
 
