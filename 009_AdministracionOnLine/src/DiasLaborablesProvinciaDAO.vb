@@ -35,12 +35,12 @@ Public Class DiasLaborablesProvinciaDAO
             Dim mes As String = Month(DateTime.ParseExact(fecha, "yyyyMMdd", Nothing))
             Dim dia As String = Day(DateTime.ParseExact(fecha, "yyyyMMdd", Nothing))
 
-            Dim values() As Object = {año, mes, dia, provincia}
+            Dim values() As Object = {año, mes, If(incluirDia, dia, CStr(CInt(dia) - 1)), provincia}
             Dim sqlDbTypes() As SqlDbType = {SqlDbType.Int, SqlDbType.Int, SqlDbType.Int, SqlDbType.NVarChar}
             datos = getDataTable(SELECT_DIASPASADOS, m_parameters, values, sqlDbTypes, "Table", False, Nothing)
-            ' Example: 10 working days up to and including the given day returns 11.
+            ' Example: 10 working days up to and including the given day returns 10.
             If incluirDia Then
-                Return Int32.Parse(datos.Rows(0).Item(0)) + 1
+                Return Int32.Parse(datos.Rows(0).Item(0))
             Else
                 Return datos.Rows(0).Item(0)
             End If
