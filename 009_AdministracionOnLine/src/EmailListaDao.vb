@@ -21,7 +21,7 @@ Public Class EmailListaDAO
             Return getDataTable(SELECT_EMAILS_BY_IDREPORT, {"IdReport"}, {CStr(idReport)})
         Catch ex As Exception
             LoggerHelper.Error(ex.Message)
-            Return Nothing
+            Throw
         End Try
     End Function
 
