@@ -211,11 +211,12 @@ Public Class TerritorioDAO
     End Function
 
     ''' <summary>
-    ''' The coordinates are substituted into the SQL text with CStr, not bound as parameters.
+    ''' The coordinates are substituted into the SQL text in invariant culture, not bound as parameters.
     ''' </summary>
     Friend Function getDistanciaLinealFromGeoLocation(lat1 As Double, lon1 As Double, lat2 As Double, lon2 As Double) As DataTable
         Try
-            Dim sQuery As String = GET_DISTANCIA_LINEAS_FROM_GEOLOCATION.Replace("@lat1", CStr(lat1)).Replace("@lon1", CStr(lon1)).Replace("@lat2", CStr(lat2)).Replace("@lon2", CStr(lon2))
+            Dim inv As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InvariantCulture
+            Dim sQuery As String = GET_DISTANCIA_LINEAS_FROM_GEOLOCATION.Replace("@lat1", lat1.ToString(inv)).Replace("@lon1", lon1.ToString(inv)).Replace("@lat2", lat2.ToString(inv)).Replace("@lon2", lon2.ToString(inv))
 
             Return getDataTable(sQuery)
         Catch ex As Exception
