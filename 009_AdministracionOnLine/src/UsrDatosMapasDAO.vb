@@ -525,7 +525,7 @@ FROM
 NMUNI nvarchar(50),
 CPOST nvarchar(5),
 Marca nvarchar(50),
-Mat smallint,
+Mat int,
 MS float,
 Ranking smallint) 
 INSERT INTO #TablaCuota
@@ -671,7 +671,8 @@ WHERE udm.IDUNICO = @IdUnico
 
     Private Const BORRAR_DATOSMAPA_USUARIO As String = "
         DELETE FROM administracionOnline.dbo.usrDatosMapas
-        WHERE IDUNICO = @IdUnico"
+        WHERE IDUNICO = @IdUnico
+        SELECT @@ROWCOUNT"
 
     ''' <summary>
     ''' A count of 0 means the map has no rows.
