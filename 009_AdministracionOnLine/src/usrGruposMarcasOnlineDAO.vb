@@ -34,7 +34,11 @@ Public Class usrGruposMarcasOnlineDAO
                     sel = sel & " " & Replace(dt.Rows(k).Item("Sel"), """", "'")
                 Next
             End If
-            sel = " SUBGRUPOSMARCA=CASE " & sel & " ELSE 'RESTO MARCAS' END "
+            If Trim(sel) = "" Then
+                sel = " SUBGRUPOSMARCA='RESTO MARCAS' "
+            Else
+                sel = " SUBGRUPOSMARCA=CASE " & sel & " ELSE 'RESTO MARCAS' END "
+            End If
             If isMarca = False Then
                 sel &= ",marca "
             End If
