@@ -41,6 +41,7 @@ Public Class usrLiderProvincialMarcas_DAO
     Friend Function selectMarcasUsuario(IdUser As String) As LiderProvincialMarcas_Model
         Try
             Dim dt = getDataTable(SELECTMARCASPORUSUARIO, {"IdUser"}, {IdUser})
+            If dt.Rows.Count = 0 Then Return New LiderProvincialMarcas_Model With {.ListaMarcas = New List(Of String)}
 
             Dim listaMarcas As New List(Of String)
             listaMarcas.AddRange(dt.Rows(0).Item("listaMarcas").ToString().Split(","))
