@@ -171,15 +171,27 @@ Public Module Declaraciones
     Public Sub cerrarAplicaciones()
         Try
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_RED")
-                Dim processID As Integer = pro.Id
-                System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString)).CloseMainWindow()
+                Using pro
+                    Dim processID As Integer = pro.Id
+                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString))
+                        p.CloseMainWindow()
+                    End Using
+                End Using
             Next
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_MAP")
-                Dim processID As Integer = pro.Id
-                System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString)).CloseMainWindow()
+                Using pro
+                    Dim processID As Integer = pro.Id
+                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString))
+                        p.CloseMainWindow()
+                    End Using
+                End Using
             Next
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_COBERTURAS")
-                System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(pro.Id.ToString)).CloseMainWindow()
+                Using pro
+                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(pro.Id.ToString))
+                        p.CloseMainWindow()
+                    End Using
+                End Using
             Next
         Catch ex As Exception
         End Try
