@@ -128,9 +128,9 @@ Public Module Export
     ''' </summary>
     Public Sub ExportCube(ByVal Grid As DevExpress.XtraPivotGrid.PivotGridControl, ByVal FileName As String)
 
+        Dim frmshow As New Form
         Try
             'tema forma
-            Dim frmshow As New Form
             ' Showing the form and then hiding it gives the grid a window handle without
             ' displaying it.
             frmshow.Controls.Add(Grid)
@@ -159,7 +159,7 @@ Public Module Export
                 Grid.OptionsPrint.PrintFilterHeaders = DevExpress.Utils.DefaultBoolean.False
                 Grid.OptionsPrint.PrintDataHeaders = DevExpress.Utils.DefaultBoolean.False
                 Grid.OptionsPrint.PrintColumnHeaders = DevExpress.Utils.DefaultBoolean.False
-                Grid.OptionsPrint.PrintColumnHeaders = DevExpress.Utils.DefaultBoolean.False
+                Grid.OptionsPrint.PrintRowHeaders = DevExpress.Utils.DefaultBoolean.False
                 Grid.OptionsPrint.PrintUnusedFilterFields = False
                 Grid.OptionsPrint.PrintHeadersOnEveryPage = False
                 Grid.OptionsView.HideAllTotals()
@@ -182,8 +182,10 @@ Public Module Export
                 printaleComponentLink.CreateDocument()
                 printaleComponentLink.ExportToXls(FileName, xlsOptions)
             Catch ex As Exception
-
-
+                Throw
+            Finally
+                printaleComponentLink.Dispose()
+                printingSystem1.Dispose()
             End Try
 
 
@@ -198,7 +200,9 @@ Public Module Export
             System.Threading.Thread.CurrentThread.CurrentCulture = myCulture
 
         Catch ex As Exception
-
+            Throw
+        Finally
+            frmshow.Dispose()
         End Try
 
     End Sub
