@@ -6,7 +6,7 @@ Partial Module Funciones
 
     Private Sub ConstruirP(ByRef SelectP As String, ByRef FromP As String, ByRef WhereP As String, ByRef GroupP As String)
 
-        FromP = "from " & "SEG_ID_SEGMENTACIONES " & "WHERE SEG_ID_SEGMENTACIONES.ID_SEG=" & UserInfo.idSeg & "  inner join #datosD datos on SEG_ID_SEGMENTACIONES.PRICARID=datos.PRICARID "
+        FromP = "from " & "SEG_ID_SEGMENTACIONES " & " inner join #datosD datos on SEG_ID_SEGMENTACIONES.PRICARID=datos.PRICARID and SEG_ID_SEGMENTACIONES.ID_SEG=" & UserInfo.idSeg & " "
 
         WhereP = "where "
 
@@ -281,6 +281,7 @@ Partial Module Funciones
             GroupEfectividad = GroupEfectividad.Substring(0, GroupEfectividad.Length - 1)
         End If
         GroupG = GroupG & ",marca"
+        ConstruirEfectividad = True
     End Function
 
     Private Function ConstruirGVentas(ByRef SelectG As String, ByRef WhereG As String, ByRef GroupG As String) As Boolean
