@@ -82,8 +82,12 @@ Partial Module Funciones
                     FromT = FromT & "AND red.ID_RED = " & UserInfo.idRed & " "
                     FromT = FromT & "AND red.ID_RED = puntos.ID_RED "
                     FromT = FromT & "and red.IDPV = puntos.IDPV "
-                    FromT = FromT & " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                    FromT = FromT & " WHERE "
                     WhereT = ""
+
+                    If VarTerritorio.Var_Region <> "" Then
+                        WhereT = WhereT & " region.IDREGION in (" & VarTerritorio.Var_Region & ") and"
+                    End If
 
                     If VarTerritorio.Var_Zona <> "" AndAlso agrTerritorio <> "znombre" Then
                         WhereT = WhereT & " zona.idzona in (" & VarTerritorio.Var_Zona & ") and"
@@ -135,7 +139,7 @@ Partial Module Funciones
                     If WhereT.Length <> 0 Then
                         WhereT = Left(WhereT, Len(WhereT) - 4)
                     Else
-                        FromT = Left(FromT, Len(FromT) - 4)
+                        FromT = Left(FromT, Len(FromT) - 6)
                     End If
                     SelectT = SelectT & FromT & WhereT & GroupT
                 ElseIf VarTerritorio.Var_Municipio = "" AndAlso VarTerritorio.Var_Cp = "" AndAlso VarCubo.VarCuboF IsNot Nothing AndAlso VarCubo.VarCuboH IsNot Nothing AndAlso VarCubo.VarCuboV IsNot Nothing AndAlso Not VarCubo.VarCuboF.Contains("'Municipio'") AndAlso Not VarCubo.VarCuboH.Contains("'Municipio'") AndAlso Not VarCubo.VarCuboM.Contains("'Municipio'") AndAlso Not VarCubo.VarCuboV.Contains("'Municipio'") AndAlso Not VarCubo.VarCuboF.Contains("'Cp'") AndAlso Not VarCubo.VarCuboH.Contains("'Cp'") AndAlso Not VarCubo.VarCuboM.Contains("'Cp'") AndAlso Not VarCubo.VarCuboV.Contains("'Cp'") Then
