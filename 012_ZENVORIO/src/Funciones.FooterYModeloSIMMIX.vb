@@ -270,7 +270,7 @@ Partial Module Funciones
 
                     .Marca = VarMapas.Var_Marca
                     .Mercado = VarMapas.Var_Mercado
-                    .Seg = VarMapas.Var_Mercado
+                    .Seg = VarMapas.Var_Seg
                     .SubSeg = VarMapas.Var_SubSeg
 
                 End With
