@@ -535,7 +535,17 @@ Partial Module Funciones
                     Case "'Tr. Edad Usado'"
                         '11-08-08
                         'COGEMOS LOS RANGOS DEFINIDOS POR EL USUARIO CON LA CONSULTA PREDEFINIDA DE PP.GG
-                        SelectG = SelectG & frmTramos.FillSqlTramos("EDAD USADO") & ","
+                        Dim sql_Tramos As String
+
+                        sql_Tramos = frmTramos.FillSqlTramos("EDAD USADO")
+
+                        If sql_Tramos = "" Then
+                            MsgBox("No hay tramos de edad usado", MsgBoxStyle.Exclamation, "Simmix")
+                            bAllTramosOk = False
+                            Exit For
+                        End If
+
+                        SelectG = SelectG & sql_Tramos & ","
                         GroupG = GroupG & "edad_usado,"
                         ' FillSqlTramos is called a second time with the same argument to fill
                         ' SelectG_Acum.
@@ -547,7 +557,17 @@ Partial Module Funciones
                     Case "'Tr. Edad VN'"
                         '11-08-08
                         'COGEMOS LOS RANGOS DEFINIDOS POR EL USUARIO CON LA CONSULTA PREDEFINIDA DE PP.GG
-                        SelectG = SelectG & frmTramos.FillSqlTramos("EDAD VN") & ","
+                        Dim sql_Tramos As String
+
+                        sql_Tramos = frmTramos.FillSqlTramos("EDAD VN")
+
+                        If sql_Tramos = "" Then
+                            MsgBox("No hay tramos de edad VN", MsgBoxStyle.Exclamation, "Simmix")
+                            bAllTramosOk = False
+                            Exit For
+                        End If
+
+                        SelectG = SelectG & sql_Tramos & ","
                         GroupG = GroupG & "edad_vn,"
                         SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD VN") & ","
 
