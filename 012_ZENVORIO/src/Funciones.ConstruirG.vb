@@ -183,7 +183,7 @@ Partial Module Funciones
         Str_Acum = "Jan-"
         If is_AcumuladoJapones() Then Str_Acum = "Apr-"
 
-        MesesString = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Ago", "Sep", "Oct", "Nov", "Dec"}
+        MesesString = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
         ' selMesHasta must be 1 to 12 or the index is out of range. Example: 6 gives "Jan-Jun", or
         ' "Apr-Jun" for the Japanese accumulation.
         Str_Acum &= MesesString(selMesHasta - 1)
@@ -356,8 +356,8 @@ Partial Module Funciones
     Public Function is_GeoNivel1() As Boolean
         Dim sw = False
         If InStr(1, VarCubo.VarCuboV, "G.Nivel 1") Then sw = True
-        If InStr(1, VarCubo.VarCuboH, "G.Nivel 2") Then sw = True
-        If InStr(1, VarCubo.VarCuboF, "G.Nivel 3") Then sw = True
+        If InStr(1, VarCubo.VarCuboH, "G.Nivel 1") Then sw = True
+        If InStr(1, VarCubo.VarCuboF, "G.Nivel 1") Then sw = True
         Return sw
     End Function
 
