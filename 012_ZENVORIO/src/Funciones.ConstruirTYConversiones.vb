@@ -157,7 +157,7 @@ Partial Module Funciones
                 Else
                     ' antiguo
                     If VarTerritorio.Var_Municipio = "" AndAlso VarTerritorio.Var_Cp = "" Then
-                        If VarCubo.VarCuboF IsNot Nothing AndAlso VarCubo.VarCuboH IsNot Nothing AndAlso VarCubo.VarCuboV IsNot Nothing Then
+                        If VarCubo.VarCuboF IsNot Nothing AndAlso VarCubo.VarCuboH IsNot Nothing AndAlso VarCubo.VarCuboM IsNot Nothing AndAlso VarCubo.VarCuboV IsNot Nothing Then
                             If Not VarCubo.VarCuboF.Contains("'Municipio'") AndAlso
                             Not VarCubo.VarCuboH.Contains("'Municipio'") AndAlso
                             Not VarCubo.VarCuboM.Contains("'Municipio'") AndAlso
@@ -254,6 +254,8 @@ Normal:
 
         Catch ex As SystemException
             Return Nothing
+        Finally
+            If Bitmap1 IsNot Nothing Then Bitmap1.Dispose()
         End Try
 
         Return Bitmap2
