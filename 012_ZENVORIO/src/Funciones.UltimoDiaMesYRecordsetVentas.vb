@@ -18,7 +18,7 @@ Partial Module Funciones
             ' day 0, the +1 moves to the first of the next month, and one second back lands on the
             ' month's last day. For mes "04" that is 30 April, so it returns "30". Doubling quotes
             ' keeps mes and año inside the literal.
-            Dim sql As String = "SELECT day(DATEADD(s,-1,DATEADD(mm, DATEDIFF(m,0,'01/" & Replace(mes, "'", "''") & "/" & Replace(año, "'", "''") & "')+1,0)))"
+            Dim sql As String = "SET DATEFORMAT dmy; SELECT day(DATEADD(s,-1,DATEADD(mm, DATEDIFF(m,0,'01/" & Replace(mes, "'", "''") & "/" & Replace(año, "'", "''") & "')+1,0)))"
 
             Dim ds As New DataSet
             ds = WebDs.MyReader(sql, True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
@@ -78,12 +78,17 @@ Partial Module Funciones
             End Try
 
             IconoBuffer = WebDs.GetIcono("YOUR_SERVICE_KEY", IconoServidor)
-            Dim buffer As New FileStream(iconoLocal, FileMode.OpenOrCreate, FileAccess.Write)
+            Using buffer As New FileStream(iconoLocal, FileMode.OpenOrCreate, FileAccess.Write)
 
-            buffer.Write(IconoBuffer, 0, IconoBuffer.Length)
-            buffer.Close()
+                buffer.Write(IconoBuffer, 0, IconoBuffer.Length)
+                buffer.Close()
+            End Using
 
         Catch ex As Exception
+            Try
+                File.Delete(iconoLocal)
+            Catch ex2 As Exception
+            End Try
             DescargaIcono = False
             Exit Function
         End Try
