@@ -149,7 +149,7 @@ Partial Module Funciones
                     inicioMarcas = "marca=CASE "
                     finMarcas = "ELSE  '" + Chr(158) + " RESTO' END"
 
-                    Dim select_g As String = "SELECT * FROM administracionOnline.dbo.usrGruposmarcasOnline WHERE IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' and Product='" & Replace(UserInfo.Product, "'", "''") & "' and BbDd='" & Replace(UserInfo.DataBase, "'", "''") & "' And NOMBREGRUPO = " & GrupoMarcas
+                    Dim select_g As String = "SELECT * FROM administracionOnline.dbo.usrGruposmarcasOnline WHERE IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' and Product='" & Replace(UserInfo.Product, "'", "''") & "' and BbDd='" & Replace(UserInfo.DataBase, "'", "''") & "' And NOMBREGRUPO = '" & Replace(GrupoMarcas, "'", "''") & "'"
 
                     Dim DsGrupoMarcas As New DataSet
                     DsGrupoMarcas = WebDs.MyReader(select_g, True, "WEBDS_PASSWORD_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -160,9 +160,8 @@ Partial Module Funciones
 
                     If SelMarcas <> "" Then
                         sqlGrupoMarcas = inicioMarcas & SelMarcas & finMarcas
+                        sqlMapas = sqlMapas.Replace("marca", sqlGrupoMarcas)
                     End If
-
-                    sqlMapas = sqlMapas.Replace("marca", sqlGrupoMarcas)
                 End If
             End If
         End If
