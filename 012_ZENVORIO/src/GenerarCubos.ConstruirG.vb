@@ -169,7 +169,7 @@ Partial Public Module GenerarCubos
             Case "05" : Str_Acum = Str_Acum & "May"
             Case "06" : Str_Acum = Str_Acum & "Jun"
             Case "07" : Str_Acum = Str_Acum & "Jul"
-            Case "08" : Str_Acum = Str_Acum & "Ago"
+            Case "08" : Str_Acum = Str_Acum & "Aug"
             Case "09" : Str_Acum = Str_Acum & "Sep"
             Case "10" : Str_Acum = Str_Acum & "Oct"
             Case "11" : Str_Acum = Str_Acum & "Nov"
