@@ -451,6 +451,12 @@ Partial Public Module GenerarCubos
                         ' SelectG_Acum, and selectDim and groupDim use trUsadoAg.
                         Dim edadusado = frmTramos.FillSqlTramos("EDAD USADO")
 
+                        If edadusado = "" Then
+                            MsgBox("No hay tramos de edad usado", MsgBoxStyle.Exclamation, "Simmix")
+                            ContruirSelectGFromDimensiones = False
+                            Exit Function
+                        End If
+
                         SelectG = SelectG & edadusado & ","
                         GroupG = GroupG & "edad_usado,"
                         SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD USADO") & ","
@@ -460,6 +466,12 @@ Partial Public Module GenerarCubos
 
                         ' Grouped on raw edad_vn. The range expression goes into SelectG and
                         ' SelectG_Acum, and selectDim and groupDim use trVNAg.
+                        If frmTramos.FillSqlTramos("EDAD VN") = "" Then
+                            MsgBox("No hay tramos de edad VN", MsgBoxStyle.Exclamation, "Simmix")
+                            ContruirSelectGFromDimensiones = False
+                            Exit Function
+                        End If
+
                         SelectG = SelectG & frmTramos.FillSqlTramos("EDAD VN") & ","
                         GroupG = GroupG & "edad_vn,"
                         SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD VN") & ","
