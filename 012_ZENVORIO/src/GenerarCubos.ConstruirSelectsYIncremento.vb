@@ -355,11 +355,13 @@ Partial Public Module GenerarCubos
 
 
     Private Function addColor(r1 As Integer, g1 As Integer, b1 As Integer, r2 As Integer, g2 As Integer, b2 As Integer) As Drawing.Color
-        ' When a sum exceeds 255, red keeps r1 while green and blue take the average. For example,
+        ' When a sum exceeds 255, that channel takes the average. For example,
         ' 200+100 gives 150. A half is rounded to even on conversion (301/2 gives 150), so results
         ' stay within 0..255 for inputs in that range.
         If (r1 + r2) <= 255 Then
             r1 = (r1 + r2)
+        Else
+            r1 = (r1 + r2) / 2
         End If
 
         If (g1 + g2) <= 255 Then
@@ -420,9 +422,9 @@ Partial Public Module GenerarCubos
                 strDia = dia.Year.ToString() & dia.Month.ToString().PadLeft(2, "0") & dia.Day.ToString().PadLeft(2, "0")
 
                 inic_A = inic.AddYears(-1)
-                ' This shifts the end date rather than taking the end of the prior month. When the
-                ' prior year is a leap year, a February range ends on the 28th.
-                fin_A = fin.AddYears(-1)
+                ' The end date is the last day of the same month in the prior year, so a leap
+                ' February ends on the 29th.
+                fin_A = inic_A.AddMonths(1).AddDays(-1)
 
                 strInicioAnterior = inic_A.Year.ToString() & inic_A.Month.ToString().PadLeft(2, "0") & inic_A.Day.ToString().PadLeft(2, "0")
                 strFinAnterior = fin_A.Year.ToString() & fin_A.Month.ToString().PadLeft(2, "0") & fin_A.Day.ToString().PadLeft(2, "0")
