@@ -298,8 +298,13 @@ Partial Module GenerarCubos
         If is_canales_o_subcanales() Or is_AgrupadoSubCanales() Then
             WhereM &= " CAN.CANALES=STR*TABLAMATRIX*STR.CANALES AND CAN.DESGSUBCANAL=STR*TABLAMATRIX*STR.SUBCANAL AND CAN.RENTING collate Modern_Spanish_CI_AS=STR*TABLAMATRIX*STR.TIPO_DATO  collate Modern_Spanish_CI_AS AND "
             If blnCanales = False Then
-                SelectM &= UserInfo.CanalesMarca & " as canales,"
-                GroupM &= UserInfo.CanalesMarca & ","
+                If CBool(UserInfo.UsarCanalesMarca) AndAlso UserInfo.CanalesMarca.Length > 0 Then
+                    SelectM &= UserInfo.CanalesMarca & " as canales,"
+                    GroupM &= UserInfo.CanalesMarca & ","
+                Else
+                    SelectM &= "can.canales,"
+                    GroupM &= "can.canales,"
+                End If
                 blnCanales = True
             End If
         End If
