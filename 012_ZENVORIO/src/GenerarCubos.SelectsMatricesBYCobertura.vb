@@ -91,14 +91,16 @@ Partial Module GenerarCubos
                 Var_Agrgeo = "m." & agrTerritorio
             End If
 
-            If GroupG.LastIndexOf(",") = GroupG.Length - 1 Then
+            If GroupG.Length = 0 Then
+                GroupG = " group by agtr "
+            ElseIf GroupG.LastIndexOf(",") = GroupG.Length - 1 Then
                 GroupG = GroupG & "agtr "
             Else : GroupG = GroupG & ",agtr "
             End If
         End If
 
         If SelectG.LastIndexOf(",") = SelectG.Length - 1 Then SelectG = SelectG.Substring(0, SelectG.Length - 1)
-        If GroupG.LastIndexOf(",") = GroupG.Length - 1 Then GroupG = GroupG.Substring(0, GroupG.Length - 1)
+        If GroupG.Length > 0 AndAlso GroupG.LastIndexOf(",") = GroupG.Length - 1 Then GroupG = GroupG.Substring(0, GroupG.Length - 1)
 
         'Provincias Desagregadas
         If UserInfo.desgloseProvincial = Geografia_End Then
@@ -208,12 +210,13 @@ Partial Module GenerarCubos
             fecha = fechaAux.Substring(6, 4) & fechaAux.Substring(3, 2) & fechaAux.Substring(0, 2)
             WhereM = WhereM & " fecha>=" & "'" & fecha & "' and "
         End If
-        WhereM = " where "
+        WhereM = " where " & WhereM
         If is_canales_o_subcanales() Or is_AgrupadoSubCanales() Then
             WhereM = WhereM & " CAN.CANALES=DBO.INCREMENTO_CALCULADO.CANALES AND CAN.DESGSUBCANAL=DBO.INCREMENTO_CALCULADO.SUBCANAL AND "
             If CanalesAdd = False Then
-                SelectM = SelectM & ", " & UserInfo.CanalesMarca & " as canales"
-                GroupM = GroupM & ", " & UserInfo.CanalesMarca
+                Dim canalExpr As String = If(UserInfo.CanalesMarca <> "", UserInfo.CanalesMarca, "can.canales")
+                SelectM = SelectM & ", " & canalExpr & " as canales"
+                GroupM = GroupM & ", " & canalExpr
                 CanalesAdd = True
             End If
         End If
