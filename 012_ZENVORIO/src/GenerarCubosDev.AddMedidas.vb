@@ -83,8 +83,8 @@ Partial Public Module GenerarCubosDev
                     ' This option belongs to the whole grid, not to this field. UseSummaryValues
                     ' makes expressions work on the summed values of each cell, so the result is a
                     ' ratio of totals rather than a total of per-row ratios. The population-rate
-                    ' blocks set it back to Default, and the last block run in the loop decides
-                    ' the mode for every expression field.
+                    ' blocks keep row-level evaluation through their own field setting, so this
+                    ' grid-wide mode holds for every other expression field.
                     pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.UseSummaryValues
                     ' Expressions refer to other fields through ExpressionFieldName, so the text
                     ' is built from the fields found at this moment.
@@ -315,9 +315,8 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    ' Switches the grid-wide mode back to row-level evaluation; see the note at
-                    ' the growth block.
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    ' Row-level evaluation for this field only; see the note at the growth block.
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
@@ -346,7 +345,7 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
@@ -375,7 +374,7 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
@@ -404,7 +403,7 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
@@ -434,7 +433,7 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
@@ -464,7 +463,7 @@ Partial Public Module GenerarCubosDev
                     .UnboundType = UnboundColumnType.Integer
                     .CellFormat.FormatString = "#,0"
                     .CellFormat.FormatType = DevExpress.Utils.FormatType.Custom
-                    pgrid.OptionsData.DataFieldUnboundExpressionMode = DataFieldUnboundExpressionMode.Default
+                    .UnboundExpressionMode = FieldUnboundExpressionMode.DataSource
                     .Caption = Varnombre
                     .AreaIndex = nfila
                     .Options.ShowUnboundExpressionMenu = True
