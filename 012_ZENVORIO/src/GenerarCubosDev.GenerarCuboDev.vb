@@ -165,6 +165,7 @@ Public Partial Module GenerarCubosDev
                     Exit Function
                 End If
             Catch ex As Exception
+                SplashScreenManager.CloseForm(False)
                 MsgBox(ex.Message)
                 ' Exit Function returns the default False.
                 Exit Function
@@ -239,6 +240,8 @@ Public Partial Module GenerarCubosDev
                 End With
 
             End If
+            RemoveHandler Pgrid.CellDoubleClick, AddressOf frmInformesDev.Pgrid_CellDoubleClick
+            RemoveHandler Pgrid.FieldVisibleChanged, AddressOf frmInformesDev.Pgrid_FieldVisibleChanged
             AddHandler Pgrid.CellDoubleClick, AddressOf frmInformesDev.Pgrid_CellDoubleClick
             AddHandler Pgrid.FieldVisibleChanged, AddressOf frmInformesDev.Pgrid_FieldVisibleChanged
 
