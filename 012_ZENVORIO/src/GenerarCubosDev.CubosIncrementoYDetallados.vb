@@ -52,7 +52,7 @@ Partial Public Module GenerarCubosDev
                 ' ToString follows the current culture, so where the decimal separator is a comma,
                 ' 1,5 must become 1.5 for the SQL literal. The DECLARE is prefixed to the shared
                 ' sqlcubo, so the query can read @pond and sqlcubo keeps the prefixed text.
-                sqlcubo = "DECLARE  @pond   as decimal set @pond=" & dt.ToString().Replace(",", ".") & " " & sqlcubo
+                sqlcubo = "DECLARE  @pond   as float set @pond=" & dt.ToString().Replace(",", ".") & " " & sqlcubo
 
                 ' The returned DataSet must hold a "datos" table and an "Estadisticas" table. Row
                 ' 0 of "Estadisticas" must have four numeric columns in this order: execution
@@ -149,10 +149,10 @@ Partial Public Module GenerarCubosDev
                 .OptionsCustomization.CustomizationFormStyle = DevExpress.XtraPivotGrid.Customization.CustomizationFormStyle.Excel2007
                 .OptionsCustomization.AllowHideFields = AllowHideFieldsType.Always
                 .EndUpdate()
-                .BestFit()
-                ' Data is bound last, after EndUpdate, so every field area and option is already
+                ' Data is bound after EndUpdate, so every field area and option is already
                 ' set when the grid first receives rows.
                 .DataSource = miReader.Tables("datos")
+                .BestFit()
             End With
 
 
