@@ -65,9 +65,9 @@ Module ImpresionEventos
         e.Graph.DrawBrick(brick)
         Dim myObj As ImageBrick
 
-        ' The map starts at y 30, under the 34-high title. Its height leaves room for that title:
+        ' The map starts at y 34, under the 34-high title. Its height leaves room for that title:
         ' with a usable height of 1000 it is 1000 * 0.96 - 34 = 926.
-        myObj = e.Graph.DrawImage(myimage, New RectangleF(0, 30, PageRectangle.Width * 0.96, PageRectangle.Height * 0.96 - 34))
+        myObj = e.Graph.DrawImage(myimage, New RectangleF(0, 34, PageRectangle.Width * 0.96, PageRectangle.Height * 0.96 - 34))
 
         myObj.BorderWidth = 0
         myObj.SizeMode = ImageSizeMode.ZoomImage
@@ -88,11 +88,14 @@ Module ImpresionEventos
                             sfname)
 
 
-        Dim myimg = System.Drawing.Image.FromFile(sfname)
-        ' The x offset centres half the image width: a page 800 wide and an image 400 wide give
-        ' (800 - 200) / 2 = 300. The box is a fixed 500 x 200, and Squeeze shrinks larger images
+        Dim myimg As System.Drawing.Image
+        Using imgArchivo = System.Drawing.Image.FromFile(sfname)
+            myimg = New System.Drawing.Bitmap(imgArchivo)
+        End Using
+        ' The x offset centres the box: a page 800 wide gives (800 - 500) / 2 = 150.
+        ' The box is a fixed 500 x 200, and Squeeze shrinks larger images
         ' to fit it.
-        Dim myLogo As ImageBrick = e.Graph.DrawImage(myimg, New RectangleF((PageRectangle.Width - (myimg.Width / 2)) / 2,
+        Dim myLogo As ImageBrick = e.Graph.DrawImage(myimg, New RectangleF((PageRectangle.Width - 500) / 2,
                                                                            0,
                                                                            500, 200))
         myLogo.BorderWidth = 0
