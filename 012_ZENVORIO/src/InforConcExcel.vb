@@ -209,7 +209,7 @@ Public Class InforConcExcel_Manager
             ' on 7, removing one row gives insertaTotal(ws, 5) and a total on row 6.
             Dim RowsDeleted As Integer = 0
             '-- procedemos a eliminar la línea incsertada:
-            For i As Integer = 4 To lastRow - 1
+            For i As Integer = lastRow - 1 To 4 Step -1
                 ' Compared as text because the cell holds a spreadsheet value, not the model's
                 ' String.
                 If CType(ws.Cells(i, 3), CellRange).Value.ToString = o_InfConc.Cpost.ToString Then
@@ -298,7 +298,9 @@ Public Class InforConcExcel_Manager
     Public Sub inicializaPlantilla(ByRef UC_InforConc As UC_InforConc)
 
         Try
+            Dim oldControl As System.Windows.Forms.Control = UC_InforConc.Controls(0)
             UC_InforConc.Controls.RemoveAt(0)
+            oldControl.Dispose()
 
             Dim Myxls As New DevExpress.XtraSpreadsheet.SpreadsheetControl()
             With Myxls
