@@ -270,7 +270,7 @@ Public Class InicioDll
                             dateUser.DayDateDataUser = GetLastDayMes(1)
                             dateUser.MonthDateDataUser = (MesDesdeNumero(12))
                         Else
-                            dateUser.DayDateDataUser = GetLastDayMes(1)
+                            dateUser.DayDateDataUser = GetLastDayMes((d.Month - 1).ToString, d.Year.ToString)
                             dateUser.MonthDateDataUser = (MesDesdeNumero(d.Month - 1))
                         End If
                         dateUser.YearDateDataUser = d.Year.ToString
