@@ -21,7 +21,10 @@ Namespace My
             ' The temp folder is removed before the database work and outside the Try, so a failed
             ' delete below cannot skip it.
             If My.Computer.FileSystem.DirectoryExists(PathTemp) Then
-                My.Computer.FileSystem.DeleteDirectory(PathTemp, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                Try
+                    My.Computer.FileSystem.DeleteDirectory(PathTemp, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                Catch ex As System.IO.IOException
+                End Try
             End If
 
             ' Only SqlException is caught here, so other errors from these calls still propagate.
