@@ -104,7 +104,7 @@ Public Class ObjetoDeInicioParaDesarrollo
             .VentasMesHasta = 12,
             .bbddVentas = "Ventas_SEA",
             .dataBaseRED = "[galvalia_2012].dbo.",
-            .empresasCompetencia = "'VALVIVIA','CITROËN','DACIA','FIAT','FORD','HONDA','HYUNDAI','MAZDA','MITSUBISHI','NISSAN','OPEL','PEUGEOT','RENAULT','SEAT',''SKODA',SUZUKI','TOYOTA','VOLKSWAGEN'",
+            .empresasCompetencia = "'VALVIVIA','CITROËN','DACIA','FIAT','FORD','HONDA','HYUNDAI','MAZDA','MITSUBISHI','NISSAN','OPEL','PEUGEOT','RENAULT','SEAT','SKODA','SUZUKI','TOYOTA','VOLKSWAGEN'",
             .grTramos = "Gr.Tramos.1",
             .idRed = "64",
             .idSeg = "0",
