@@ -60,7 +60,9 @@ Public Class PrintMapa_Manager
             ' when the detail area is created, not when the link is added.
             Dim ms As New MemoryStream()
             map.ExportToImage(ms, System.Drawing.Imaging.ImageFormat.Png)
-            mapImage = Image.FromStream(ms)
+            Using img As Image = Image.FromStream(ms)
+                mapImage = New Bitmap(img)
+            End Using
             ms.Dispose()
 
             Dim link_mapa = New Link()
