@@ -33,6 +33,8 @@ Module Funciones
                     Else
                         Espera(esperaSeg)
                     End If
+                Else
+                    finalizado = True
                 End If
             End While
             If tableName <> "" Then
@@ -85,6 +87,10 @@ Module Funciones
             bmnew = New Bitmap(bm, mySize)
         Catch s As SystemException
 
+        Finally
+            If bm IsNot Nothing Then
+                bm.Dispose()
+            End If
         End Try
 
         Return bmnew
@@ -503,6 +509,7 @@ Module Funciones
                 Next
             Catch EX As Exception
                 MsgBox(EX.Message)
+                FileClose(FICHERO)
                 Return False
             End Try
             FileClose(FICHERO)
