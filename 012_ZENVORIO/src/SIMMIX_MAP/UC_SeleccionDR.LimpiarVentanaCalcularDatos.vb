@@ -19,7 +19,7 @@ Partial Public Class UC_SeleccionDR
         Dim floatForm As New XtraForm
         Try
 
-            ' limpiando is reset to False only at the end of the Try block.
+            ' limpiando is reset to False at the end of the Try block or when an error is caught.
             limpiando = True
 
             Dim pos As Integer = 1
@@ -130,7 +130,8 @@ Partial Public Class UC_SeleccionDR
             limpiando = False
 
         Catch ex As Exception
-
+            limpiando = False
+            XtraMessageBox.Show(ex.Message)
         Finally
             Cursor.Current = Cursors.Default
         End Try
@@ -183,9 +184,9 @@ Partial Public Class UC_SeleccionDR
             Case "Diario"
                 TiemposMesEnCurso()
             Case "Semanal"
-                ' Only month numbers are compared, so a data month of 3 against a current data
-                ' month of 4 picks the closed-month range.
-                If Month(CDate(dateUser.DateDataUser)) < Month(CDate(dateUser.DiaDatos)) Then
+                ' Year and month are compared together, so a data month of 3 against a current data
+                ' month of 4 in the same year picks the closed-month range.
+                If Year(CDate(dateUser.DateDataUser)) * 12 + Month(CDate(dateUser.DateDataUser)) < Year(CDate(dateUser.DiaDatos)) * 12 + Month(CDate(dateUser.DiaDatos)) Then
                     TiemposMesCerrado()
                 Else
                     TiemposMesEnCurso()
@@ -217,8 +218,8 @@ Partial Public Class UC_SeleccionDR
         Dim Sql As String = String.Empty
         Dim myDS As New DataSet
 
-        ' A failure in any query or table lookup ends the fill silently, and lists filled up to
-        ' that point keep their items.
+        ' A failure in any query or table lookup ends the fill and is passed to the caller, and
+        ' lists filled up to that point keep their items.
         Try
 
             ' Licencias------------------
@@ -293,7 +294,9 @@ Partial Public Class UC_SeleccionDR
 
             'Seleccionamos los canales
             Funciones.seleccionarCanalesUsuario(Dev_LstCanales)
-            Dev_LstCanales.SetSelected(0, False)
+            If Dev_LstCanales.Items.Count > 0 Then
+                Dev_LstCanales.SetSelected(0, False)
+            End If
 
             With Dev_LstActividad
                 If myDS.Tables("Table4").Rows.Count > 0 Then
@@ -305,6 +308,7 @@ Partial Public Class UC_SeleccionDR
             End With
             Exit Sub
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
@@ -435,12 +439,13 @@ Partial Public Class UC_SeleccionDR
                         For pos As Integer = 0 To myDS.Tables("Table4").Rows.Count - 1
                             .Items.Add(myDS.Tables("Table4").Rows(pos)(0).ToString & " | " & myDS.Tables("Table4").Rows(pos)(1).ToString)
                         Next
+                        .SetSelected(0, False)
                     End If
-                    .SetSelected(0, False)
                 End With
             End If
             Exit Sub
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
