@@ -233,8 +233,8 @@ Partial Public Class UC_SeleccionDR
 
             strwhere = ("Select DISTINCT RIGHT('00'+cast(IDPROV AS varchar),2), PROVINCIA ")
             strwhere = strwhere & ("from administracionOnline.dbo.usrProvinciasOnline ")
-            strwhere = strwhere & String.Format("where IdUser = '{0}' ", Declaraciones.UserInfo.IdUser)
-            strwhere = strwhere & String.Format("and PassUser = '{0}' ", Declaraciones.UserInfo.PassUser)
+            strwhere = strwhere & String.Format("where IdUser = '{0}' ", Declaraciones.UserInfo.IdUser.Replace("'", "''"))
+            strwhere = strwhere & String.Format("and PassUser = '{0}' ", Declaraciones.UserInfo.PassUser.Replace("'", "''"))
             strwhere = strwhere & String.Format("and Product = '{0}' ", Declaraciones.UserInfo.Product)
             strwhere = strwhere & String.Format("and BbDd = '{0}' ", Declaraciones.UserInfo.DataBase)
 
