@@ -202,7 +202,7 @@ Partial Public Class UC_SeleccionDR
                     If UserInfo.idRed = "0" Then
                         sql = String.Format("select nmuni from {0} t, administracionOnline.dbo.usrProvinciasOnline p where t.idprov=p.idprov and t.idprov in({1}) " & _
                                             " and tipo <> 'B' " & _
-                                            " and IdUser='{2}' and  PassUser='{3}' and  Product='{4}' and  BbDd='{5}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase)
+                                            " and IdUser='{2}' and  PassUser='{3}' and  Product='{4}' and  BbDd='{5}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, CStr(UserInfo.IdUser).Replace("'", "''"), CStr(UserInfo.PassUser).Replace("'", "''"), UserInfo.Product, UserInfo.DataBase)
                         sql += "group by nmuni order by nmuni"
                     Else
                         If VarTerritorio.Var_Zona = String.Empty Then
@@ -256,6 +256,7 @@ Partial Public Class UC_SeleccionDR
             Application.DoEvents()
             sender.Refresh()
             If cargando = False Then
+                Dev_LstCP.BeginUpdate()
                 Try
                     Cursor.Current = Cursors.WaitCursor
                     ComprobarSelectores()
@@ -264,7 +265,6 @@ Partial Public Class UC_SeleccionDR
                                         " and nmuni in({2}) " & _
                                         " and IdUser='{3}' and  PassUser='{4}' and  Product='{5}' and  BbDd='{6}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, VarTerritorio.Var_Municipio, UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase)
                     sql += "group by cp_terr order by cp_terr"
-                    Dev_LstCP.BeginUpdate()
                     Dev_LstCP.Items.Clear()
                     Dim ds As New DataSet
                     ds = WebDs.MyReader(sql, True, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
@@ -274,10 +274,11 @@ Partial Public Class UC_SeleccionDR
                             Dev_LstCP.Items.Add(ds.Tables("Table").Rows(i).Item(0).ToString)
                         Next
                     End If
-                    Dev_LstCP.EndUpdate()
-                    Dev_LstCP.UnSelectAll()
                 Catch ex As Exception
                     XtraMessageBox.Show(String.Format("Error rellenando combos: {0}{1}", Chr(13) + Chr(10), ex.Message), "Simmix", MessageBoxButtons.OK)
+                Finally
+                    Dev_LstCP.EndUpdate()
+                    Dev_LstCP.UnSelectAll()
                 End Try
                 Cursor.Current = Cursors.Default
             End If
