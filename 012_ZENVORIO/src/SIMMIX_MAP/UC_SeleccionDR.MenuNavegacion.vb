@@ -300,6 +300,7 @@ Partial Public Class UC_SeleccionDR
         'desmarcamos los que et están seleccionados
         TileNavMapa.Tile.Checked = False
         MapaMatr.Tile.Checked = False
+        MapaCuotas.Tile.Checked = False
         TileNavMapa.Enabled = True
         TileNavMapa.Appearance.BackColor = New Color() 'backcolor
         TileNavMapa.AppearanceHovered.BackColor = New Color() 'backcolorhovered
@@ -368,6 +369,8 @@ Partial Public Class UC_SeleccionDR
                     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                 Else
                     isError = True
+                    startProgressChart.ocultarProgressChart()
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
                     DevExpress.XtraEditors.XtraMessageBox.Show("Error al crear la tabla con los datos seleccionados", "SIMMIX_COBERTURAS", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
 
