@@ -42,15 +42,15 @@ Partial Public Class UC_SeleccionDR
         Else
             ' A year outside the bounds matches no branch and leaves the month list empty.
             If Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) = UserInfo.AñoDesde Then
-                For i = 0 To 23
+                For i = 0 To 11
                     If i + 1 >= UserInfo.MesDesde Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) < UserInfo.AñoHasta Then '7.0.7
-                For i = 0 To 23
+                For i = 0 To 11
                     Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) = UserInfo.AñoHasta Then '7.0.7
-                For i = 0 To 23
+                For i = 0 To 11
                     If i + 1 <= UserInfo.MesHasta Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1)) '7.0.7
                 Next
             End If
@@ -338,7 +338,7 @@ Partial Public Class UC_SeleccionDR
     Public Sub TiemposHastaMesCerrado()
 
         If dateUser.DateDataUser = (UserInfo.AñoHasta & "-" & Long.Parse(UserInfo.MesHasta).ToString("00") & "-" & Long.Parse(GetLastDayMes(UserInfo.MesHasta, UserInfo.AñoHasta)).ToString("00")) Then
-            TiemposMesEnCurso()
+            TiemposHastaDiaHoy()
         Else
 
             Dim AnioDesde As Long
