@@ -35,13 +35,17 @@ Namespace SIMMIX_MAP
             Dim añoH As Long
             Dim mesH As String
 
-            ' A tipofecha of 12 covers Meses(0) to Meses(11), both in AñoHasta - 1, so there is no
-            ' wrap.
+            ' A tipofecha of 12 covers Meses(0) to Meses(11) of a single year, so there is no
+            ' wrap: AñoHasta when MesHasta is 12, otherwise AñoHasta - 1.
             If tipofecha = 12 Then
-                añoD = UserInfo.AñoHasta - 1
+                If Long.Parse(UserInfo.MesHasta) = 12 Then
+                    añoD = UserInfo.AñoHasta
+                Else
+                    añoD = UserInfo.AñoHasta - 1
+                End If
                 mesD = Meses(0)
 
-                añoH = UserInfo.AñoHasta - 1
+                añoH = añoD
                 mesH = Meses(11)
             Else
                 ' Otherwise the window crosses the year boundary. For tipofecha 5 it runs from
