@@ -207,7 +207,19 @@ Partial Public Class UC_SeleccionDR
         If incluida = True Then
             Me.Dev_LstModelo.UnSelectAll()
         End If
-        If UserInfo.Product <> "2wm" Or UserInfo.Product = "2wm_2012" Then
+        If UserInfo.Product = "2wm" Or UserInfo.Product = "2wm_2012" Then
+            Me.Dev_LstSerieAño.UnSelectAll()
+            Me.Dev_LstSerieMes.UnSelectAll()
+            Me.Dev_LstNPtas.UnSelectAll()
+            Me.Dev_LstNumCil.UnSelectAll()
+            Me.Dev_LstFuel.UnSelectAll()
+            Me.Dev_LstCC.UnSelectAll()
+            Me.Dev_LstCV.UnSelectAll()
+            Me.Dev_LstEmisiones.UnSelectAll()
+            Me.Dev_LstPeso.UnSelectAll()
+            Me.Dev_LstPrecio.UnSelectAll()
+            Me.Dev_LstPromocion.UnSelectAll()
+        Else
             Me.Dev_LstModelYear.UnSelectAll()
             Me.Dev_LstSerieAño.UnSelectAll()
             Me.Dev_LstSerieMes.UnSelectAll()
