@@ -304,7 +304,7 @@ Partial Public Class UC_SeleccionDR
                 ' The full type name is compared as a string, so subclasses of ListBoxControl are
                 ' not matched. Dev_LstSegCC always keeps its selection. ctrl is Object, so these
                 ' calls are late-bound.
-                If ctrl.GetType.ToString = "DevExpress.XtraEditors.ListBoxControl" AndAlso ctrl.name <> "Dev_LstSegCC" Then ctrl.UnSelectAll()
+                If ctrl.GetType.ToString = "DevExpress.XtraEditors.ListBoxControl" AndAlso ctrl.name <> "Dev_LstSegCC" AndAlso ctrl.name = lst Then ctrl.UnSelectAll()
             Next
         Next
     End Sub
