@@ -214,9 +214,11 @@ Partial Public Class UC_SeleccionDR
 
                                             If Not lClick.name = "Dev_LstSegCC" Then
                                                 lClick.BeginUpdate()
+                                                Try
                                                 lClick.items.clear()
 
                                                 If lClick.Name = "Dev_LstMercado" And (UserInfo.Product = "2wm" Or UserInfo.Product = "2wm_2012") Then
+                                                    SbSqll.Clear()
                                                     SbSqll.Append(UserInfo.strUpdateModelos)
                                                     SbSqll.AppendFormat(" SELECT DISTINCT s.mercado FROM datos d, administracionOnline.dbo.usrMercadosOnline m,[{0}].dbo.SEG_ID_SEGMENTACIONES s WHERE M.iduser='{1}' AND M.passuser='{2}' AND M.Product='{3}' AND M.BbDd='{4}' and s.ID_SEG={5} and s.mercado=m.mercado and s.pricarid=d.pricarid {6} ORDER BY 1", UserInfo.Product, Replace(UserInfo.IdUser, "'", "''"), Replace(UserInfo.PassUser, "'", "''"), Replace(UserInfo.Product, "'", "''"), Replace(UserInfo.DataBase, "'", "''"), UserInfo.idSeg, sqlFrom)
                                                 End If
@@ -228,7 +230,9 @@ Partial Public Class UC_SeleccionDR
                                                     If String.IsNullOrEmpty(line) OrElse line.Equals("0") Then line = "-"
                                                     lClick.Items.Add(line)
                                                 Next
+                                                Finally
                                                 lClick.EndUpdate()
+                                                End Try
                                                 lClick.refresh()
                                             End If
                                         Else
