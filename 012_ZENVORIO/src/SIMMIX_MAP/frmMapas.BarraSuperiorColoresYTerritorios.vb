@@ -131,7 +131,7 @@ Partial Public Class frmMapas
                 .PercentColumnName = dt.Columns.Item(nombreColumna_Value).ToString,
                 .ShowNameOnLabel = True,
                 .ShowValueOnLabel = True,
-                .ShowPercentOnLabel = showPercentDecimals,
+                .ShowPercentOnLabel = False,
                 .ShowPercentDecimals = showPercentDecimals,
                 .ShowValueDecimals = showValueDecimals,
                 .DataSource = dt
