@@ -117,7 +117,9 @@ Partial Public Class frmMapas
         obj_tramos.DtPaletas = dtPaletas
         obj_tramos.DtDatos = dt_datos
 
-        MostrarTramos(obj_tramos, firstmap)
+        If MostrarTramos(obj_tramos, firstmap) Then
+            Exit Sub
+        End If
 
         'Para matriculaciones el parámetro Tramos_a_Matriculaciones debe ser
         Dim TipoValor As String = "Nothing"
