@@ -95,7 +95,7 @@ Partial Public Class frmMapas
             Throw
 
         Finally
-            Cursor.Current = Cursors.WaitCursor
+            Cursor.Current = Cursors.Default
 
         End Try
 
@@ -147,7 +147,8 @@ Partial Public Class frmMapas
                 esMapaCuotas = True
             End If
 
-            If UC_SeleccionDR1.TileNavMapa.Caption = "Cuota" Then
+            If UC_SeleccionDR1.TileNavMapa.Caption = "Cuotas" Then
+                dt = _HttpManager.GetDataTable("AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getDatosMapaMatr", arrayObject, True, Nothing)
                 columnCodigo = dt.Columns(0).ToString
                 ' This is spliced into the tooltip pattern as "{Valor:F2}", which shows two
                 ' decimals, so 12.3456 shows as 12.35. Otherwise the pattern is the unformatted
