@@ -121,7 +121,7 @@ Module Funciones
     ''' only for String columns. Returns False when there are no rows; the file, opened for Output,
     ''' is then left empty.
     ''' </summary>
-    Public Function CrearFicheroFromSQL(sql As String, FileName As String, Optional ByVal idiomaIngles As Boolean = False, Optional ByVal numRecords As Integer = 0) As Boolean
+    Public Function CrearFicheroFromSQL(sql As String, FileName As String, Optional ByVal idiomaIngles As Boolean = False, Optional ByRef numRecords As Integer = 0) As Boolean
         Dim MyReader As Object
 
         Dim i As Integer
@@ -130,13 +130,13 @@ Module Funciones
 
         MyReader = FreeFile()
         LinCompleta = ""
-        FileOpen(MyReader, FileName, OpenMode.Output, OpenAccess.Write)
 
         Dim dstemporal As New DataSet
         ' The result table is named "table" and read back under that name below.
         dstemporal = WebDs.MyReader(sql, True, "CHANGE_ME", "table", UserInfo.DataBase)
 
         If dstemporal.Tables("table").Rows.Count > 0 Then
+            FileOpen(MyReader, FileName, OpenMode.Output, OpenAccess.Write)
             'poner la fila de los titulos
             With dstemporal.Tables("table")
 
@@ -174,6 +174,7 @@ Module Funciones
                     Next f
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    FileClose(MyReader)
                     Return False
                 End Try
             End With
@@ -181,6 +182,7 @@ Module Funciones
             numRecords = dstemporal.Tables("table").Rows.Count
             Return True
         Else
+            FileOpen(MyReader, FileName, OpenMode.Output, OpenAccess.Write)
             FileClose(MyReader)
             Return False
         End If
@@ -210,7 +212,7 @@ Module Funciones
             .Caption = MyCaption,
             .Name = MyName
         }
-        PopUp.AddItem(NewSubMenu)
+        PopUp.AddItem(NewSubMenu).BeginGroup = beginGroup
 
         Return NewSubMenu
 
