@@ -44,7 +44,8 @@ Public Class frmBorradoRedes
             "from Redes_Usuarios ru, " &
             "administracionOnline.dbo.usrkeysOnline u " &
             "where u.IdUnico = ru.ID_USER) a " &
-            "on r.id_red = a.id_red "
+            "on r.id_red = a.id_red " &
+            "order by r.id_red "
 
             Dim dataSet As New DataSet
             dataSet = WebDs.MyReader(query, True, "<WEBDS_PASSWORD>", "Table", UserInfo.DataBase)
