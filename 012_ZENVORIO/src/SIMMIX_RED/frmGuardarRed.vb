@@ -75,7 +75,7 @@ Public Class frmGuardarRed
         Me.lstSubEmpresa.Enabled = True
         Me.lstSubEmpresa.Visible = True
 
-        If oDs.Tables.Item("Table").Rows().Count() > 1 Then
+        If oDs.Tables.Item("Table").Rows().Count() > 0 Then
             Me.lstSubEmpresa.Items.Clear()
 
             ' strSql still holds whichever query returned the rows, so the list shows the DEFAULT
@@ -167,7 +167,7 @@ Public Class frmGuardarRed
                 For Each rwTab In objDs.Tables.Item("Table").Rows
                     Me.lstCarpetas.Items.Add(rwTab("CARPETA").ToString)
                 Next
-                Me.lstCarpetas.SetSelected(0, False)
+                If Me.lstCarpetas.Items.Count > 0 Then Me.lstCarpetas.SetSelected(0, False)
             End If
         Catch ex As Exception
             MessageBox.Show("Error cargando la lista de carpetas existentes" & vbCrLf & ex.ToString, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -214,8 +214,11 @@ Public Class frmGuardarRed
             data = PELRAVEL_Base.WebDs.GetIcono("YOUR_DB_PASSWORD", IconoServidor)
             If data Is Nothing = False Then
                 myStream = New System.IO.FileStream(iconoLocal, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write)
-                myStream.Write(data, 0, data.Length)
-                myStream.Close()
+                Try
+                    myStream.Write(data, 0, data.Length)
+                Finally
+                    myStream.Close()
+                End Try
             End If
         Catch ex As Exception
             Return False
