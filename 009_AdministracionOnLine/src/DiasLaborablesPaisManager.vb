@@ -512,6 +512,10 @@ Public Class DiasLaborablesPaisManager
                 Integer.Parse(dia) < getDiaDePrimerLunesTrasDia14(fecha, "ES")) Then
 
                 '' antes del control de cierre SEDA del dia 14
+                If laborablesVirtualesPasados = 0 Then
+                    laborablesVirtualesPasados = 1
+                End If
+
                 Dim diaMesAnterior As String = getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(FechasHelper.fechaAñoAnterior(fecha), laborablesVirtualesPasados, "ES")
 
                 Return diaMesAnterior
@@ -562,6 +566,10 @@ Public Class DiasLaborablesPaisManager
                 Integer.Parse(dia) < getDiaDePrimerLunesTrasDia14(fecha, "ES")) Then
 
                 '' antes del control de cierre SEDA del dia 14
+                If laborablesVirtualesPasados = 0 Then
+                    laborablesVirtualesPasados = 1
+                End If
+
                 Dim diaMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesVirtualesPasados, "ES")
 
                 Return diaMesAnterior
