@@ -73,6 +73,13 @@ Public Class MapasTests
     End Sub
 
     <Fact>
+    Public Sub MarcasUsuario_SinMarcasGuardadas_NingunaMarca()
+        Dim m As LiderProvincialMarcas_Model = usrLiderProvincialMarcasManager.Instance.selectMarcasUsuario(Datos.Unico("u"))
+
+        Assert.Empty(m.ListaMarcas)
+    End Sub
+
+    <Fact>
     Public Sub InsertarNuevasMarcasUsuario_CopiaLosColoresPorDefectoQueLeFaltan()
         Dim usuario As String = Datos.Unico("u")
         Dim marca As String = Datos.Unico("Marca")

@@ -37,4 +37,18 @@ Public Class TerritorioTests
         Assert.Equal(900.0, CDbl(dt.Rows.Cast(Of DataRow)().Single()("Tiempo_S")))
     End Sub
 
+    <Fact>
+    Public Sub GetDistanciaLinealFromGeoLocation_EnCulturaEspañola()
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Dim territorio As TerritorioManager = TerritorioManager.Instance
+            ' Madrid to Soria, about 180 km in a straight line.
+            Dim metros As Integer = CInt(territorio.getDistanciaLinealFromGeoLocation(40.4168, -3.7038, 41.7665, -2.4790).Rows(0)(0))
+            Assert.InRange(metros, 160000, 200000)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+    End Sub
+
 End Class
