@@ -68,4 +68,24 @@ Public Class CapasTests
         Assert.Equal(Color.Transparent, provincia("01").Fill)
     End Sub
 
+    <Fact>
+    Public Sub MapRowsWithoutKeyGetNoValueWhileTheOtherRowsGetTheirs()
+        Dim mapaDT As New DataTable
+        mapaDT.Columns.Add("IdProv", GetType(String))
+        mapaDT.Columns.Add("Valor", GetType(Double))
+        mapaDT.Columns.Add("Etiqueta", GetType(String))
+        mapaDT.Rows.Add(DBNull.Value, 1.0, "")
+        mapaDT.Rows.Add("28", DBNull.Value, "")
+        Dim datos As New DataTable
+        datos.Columns.Add("IdProv", GetType(String))
+        datos.Columns.Add("Matriculaciones", GetType(Double))
+        datos.Rows.Add("28", 900.0)
+        Dim colorize As New ColorizeModel With {.DataSource = datos, .SourceKeyColumnName = "IdProv", .ValueColumnName = "Matriculaciones", .ShowNameOnLabel = False}
+
+        DataManagerHelper.ActualizarDatosSQL(mapaDT, colorize, "IdProv")
+
+        Assert.True(IsDBNull(mapaDT.Rows(0)("Valor")))
+        Assert.Equal(900.0, CDbl(mapaDT.Rows(1)("Valor")))
+    End Sub
+
 End Class
