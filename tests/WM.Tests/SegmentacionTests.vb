@@ -11,4 +11,11 @@ Public Class SegmentacionTests
         Assert.False(segmentaciones.chequeoFechaSegmentacion(New Date(2024, 3, 11), "galvalia_2012", idSeg))
     End Sub
 
+    <Fact>
+    Public Sub ChequeoFechaSegmentacionOficial_MarcaSinSegmentacionOficial()
+        Dim segmentaciones As SegmentacionManager = SegmentacionManager.Instance
+
+        Assert.False(segmentaciones.chequeoFechaSegmentacionOficial(New Date(2024, 3, 10), "galvalia_2012", Datos.Unico("M")))
+    End Sub
+
 End Class
