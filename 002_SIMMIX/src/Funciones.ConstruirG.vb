@@ -208,7 +208,7 @@ Partial Module Funciones
             Select Case MatrizDim(i)
                 Case "'Trimestre + Mes'", "'Mes + Semana'", "'Semana + Dia'", "'Mes + Semana'", "'Semana + Dia'", "'Dia'"
                     If tempAñoMesAcumulado = 0 Then
-                        If Not (is_GastoMedioMed() And Not is_AñoMes() And Not is_Mes() And Not is_Año()) Then
+                        If Not ((is_GastoMedioMed() Or is_GastoMedioElectMed()) And Not is_AñoMes() And Not is_Mes() And Not is_Año()) Then
                             SelectG = SelectG & "fecha,"
                             GroupG = GroupG & "fecha,"
                         End If

@@ -255,7 +255,7 @@ Partial Module Funciones
                     End If
                 Case "'Trimestre + Mes'", "'Mes + Semana'", "'Semana + Dia'", "'Mes + Semana'", "'Semana + Dia'", "'Dia'"
                     If tempAñoMesAcumulado = 0 Then
-                        If is_GastoMedioMed() And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then 'si estan estos indicadores metemos la fecha con año y mes
+                        If (is_GastoMedioMed() Or is_GastoMedioElectMed()) And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then 'si estan estos indicadores metemos la fecha con año y mes
                             SelectM = SelectM.Replace("fecha,", "DATEADD (HH, 5,fecha)  as fecha,")
                         Else
                             SelectM = SelectM & "DATEADD (HH, 5,fecha)  as fecha,"
@@ -265,7 +265,7 @@ Partial Module Funciones
                     End If
                 Case "'Acumulado'", "'Acum. japonés'"
                     If tempAñoMes = 0 And tempAñoMesAcumulado = 0 Then
-                        If is_GastoMedioMed() And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then 'si estan estos indicadores metemos la fecha con año y mes
+                        If (is_GastoMedioMed() Or is_GastoMedioElectMed()) And Not is_AñoMes() And Not is_Mes() And Not is_Año() Then 'si estan estos indicadores metemos la fecha con año y mes
                             SelectM = SelectM.Replace("fecha,", "DATEADD (HH, 5,fecha)  as fecha,")
                         Else
                             SelectM = SelectM & "DATEADD (HH, 5,fecha)  as fecha,"
