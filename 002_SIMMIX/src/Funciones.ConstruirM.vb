@@ -232,7 +232,7 @@ Partial Module Funciones
             Case Is = "07"
                 Str_Acum = Str_Acum & "Jul"
             Case Is = "08"
-                Str_Acum = Str_Acum & "Ago"
+                Str_Acum = Str_Acum & "Aug"
             Case Is = "09"
                 Str_Acum = Str_Acum & "Sep"
             Case Is = "10"

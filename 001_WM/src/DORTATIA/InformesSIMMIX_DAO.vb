@@ -896,7 +896,7 @@ final:
             mesInicio = "Apr-"
         End If
 
-        Dim meses() As String = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Ago", "Sep", "Oct", "Nov", "Dec"}
+        Dim meses() As String = {"Jan", "Feb", "Mar", "Apr", "May", "Jun", "Jul", "Aug", "Sep", "Oct", "Nov", "Dec"}
 
         mesInicio &= meses(mesFin - 1)
 
@@ -1570,8 +1570,8 @@ construirSelect:
                 mesInicio &= "Jul"
                 mesFin &= "Jul"
             Case "08"
-                mesInicio &= "Ago"
-                mesFin &= "Ago"
+                mesInicio &= "Aug"
+                mesFin &= "Aug"
             Case "09"
                 mesInicio &= "Sep"
                 mesFin &= "Sep"
