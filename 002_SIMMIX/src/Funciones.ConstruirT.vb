@@ -162,8 +162,8 @@ Partial Friend Module Funciones
                     SelectT &= " into #tempT "
                     SelectT &= "from " & UserInfo.tablaTerritorio & " terr, administracionOnline.dbo.usrProvinciasOnline p "
                     SelectT &= "where terr.idprov = p.idprov "
-                    SelectT &= "and IdUser='" & UserInfo.IdUser & "' "
-                    SelectT &= "and PassUser='" & UserInfo.PassUser & "' "
+                    SelectT &= "and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' "
+                    SelectT &= "and PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' "
                     SelectT &= "and Product='" & UserInfo.Product & "' "
                     SelectT &= "and BbDd='" & UserInfo.DataBase & "' "
                     If is_CuboPoblacion() AndAlso Not isMapaDundas Then
@@ -198,7 +198,7 @@ Partial Friend Module Funciones
                                         "AND idr_idp.ID_RED = region.ID_RED) " &
                                         "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia " &
                                         "ON idr_idp.IDPROV = provincia.IDPROV " &
-                                        " AND provincia.IdUser='" & UserInfo.IdUser & "' and provincia.PassUser='" & UserInfo.PassUser & "'  " &
+                                        " AND provincia.IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and provincia.PassUser='" & UserInfo.PassUser.Replace("'", "''") & "'  " &
                                         "AND provincia.Bbdd='" & UserInfo.DataBase & "' " &
                                         "AND provincia.Product='" & UserInfo.Product & "' " &
                                         "AND idr_idp.EMPRESA='" & UserInfo.Red & "' " &
@@ -485,8 +485,8 @@ Partial Friend Module Funciones
                         SelectT &= " into #tempT "
                         SelectT &= "from " & UserInfo.tablaTerritorio & " terr, administracionOnline.dbo.usrProvinciasOnline p "
                         SelectT &= "where terr.idprov = p.idprov "
-                        SelectT &= "and IdUser='" & UserInfo.IdUser & "' "
-                        SelectT &= "and PassUser='" & UserInfo.PassUser & "' "
+                        SelectT &= "and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' "
+                        SelectT &= "and PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' "
                         SelectT &= "and Product='" & UserInfo.Product & "' "
                         SelectT &= "and BbDd='" & UserInfo.DataBase & "' "
                     End If
