@@ -49,4 +49,31 @@ Public Class ConsultasTests
         frm.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub Grabar_EncimaSinTiempoElegido_ConservaLaGuardada()
+        Elegir(seleccion.Dev_LstAñoDesde, "2023")
+        Elegir(seleccion.Dev_LstMesDesde, "01")
+        Elegir(seleccion.Dev_LstAñoHasta, "2024")
+        Elegir(seleccion.Dev_LstMesHasta, "06")
+        Dim frm As New frmConsultas()
+        Dialogos.Durante(
+            Sub()
+                frm.Show()
+                frm.Dev_txtCarpeta.Text = "Mensuales"
+                frm.Dev_btnAddCarpeta.PerformClick()
+                frm.Dev_LstCarpetas.SelectedItem = "Mensuales"
+                frm.Dev_txtConsulta.Text = "Primer semestre"
+                frm.Dev_btnAddConsulta.PerformClick()
+            End Sub)
+        seleccion.Dev_LstMesHasta.SelectedIndex = -1
+
+        Dim mensajes = Dialogos.Durante(Sub() frm.Dev_btnAddConsulta.PerformClick(), respuesta:=DialogResult.Yes)
+
+        Assert.Contains(mensajes, Function(m) m.Contains("Falta alguna selección de tiempo"))
+        Dim filas = Datos.Sql.Tabla("SELECT MESHASTA FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales' AND NOMBRE = 'Primer semestre'", UserInfo.IdUser)
+        Assert.Equal(1, filas.Rows.Count)
+        Assert.Equal("06", filas.Rows(0)("MESHASTA"))
+        frm.Dispose()
+    End Sub
+
 End Class

@@ -26,4 +26,17 @@ Public Class OpcionesTests
         Assert.Equal({"Foggy"}, tema.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("VALOR"))).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub Aplicar_GuardaLaSegmentacionBTConSuPropioValor()
+        Dim frm As New frmOpciones()
+        Dialogos.Durante(Sub() frm.Show())
+        frm.cmbSegAut.SelectedItem = "YES"
+        frm.cmbSegBt.SelectedItem = "NO"
+
+        Dialogos.Durante(Sub() Dialogos.Pulsar(frm.BtAplicar))
+
+        Dim segBt As DataTable = Datos.Sql.Tabla("SELECT VALOR FROM administracionOnline.dbo.usrOpcionesOnline WHERE IdUser = @p0 AND Tipo = 'SEGBT'", usuario)
+        Assert.Equal({"NO"}, segBt.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("VALOR"))).ToArray())
+    End Sub
+
 End Class
