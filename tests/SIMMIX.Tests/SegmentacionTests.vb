@@ -91,6 +91,24 @@ Public Class SegmentacionTests
     End Sub
 
     <Fact>
+    Public Sub EditarSegmento_RenombraTambienSusSubsegmentosYVersiones()
+        frm.Dev_lstSegmento.Items.Clear()
+        frm.Dev_lstSegmento.Items.Add("01 | A")
+        frm.Dev_lstSegmento.SelectedItem = "01 | A"
+
+        Dialogos.Durante(
+            Sub()
+                Dialogos.Pulsar(frm.segEditar)
+                frm.Dev_TxtNombre.Text = "B"
+                frm.Dev_BtnUpdate.PerformClick()
+            End Sub)
+
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.SEG WHERE IDUNICO = @p0 AND SEG = 'B'", UserInfo.IdUnico).Rows.Count)
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.SUBSEG WHERE IDUNICO = @p0 AND SEG = 'B' AND SUBSEG = 'A1'", UserInfo.IdUnico).Rows.Count)
+        Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM galvalia_2012.dbo.SEG_ID WHERE IDUNICO = @p0 AND SEG = 'B' AND PRICARID = 'P1'", UserInfo.IdUnico).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub AsignarAExistente_SustituyeSusSegmentosPorLosDeLaCopia()
         Dim existente As Integer = NuevaSegmentacion(Datos.Unico("Existente"))
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Seg_Segmentaciones (N, SEG, NOMBRE, ID_SEG) VALUES ('1', 'Z', 'Antiguo', @p0)", existente)
