@@ -295,7 +295,7 @@ Partial Public Class frmSeleccion_new
                 ' culture "2,5" would split into two values.
                 WebDs.MyReader("Insert into administracionOnline.dbo.estadisticasOnline values (" _
                                & "'" & EscaparComillas(.IdUser) & "'," _
-                               & "'" & EscaparComillas(.PassUser) & "'," _
+                               & "''," _
                                & "'" & EscaparComillas(UserInfo.Product) & "'," _
                                & "'" & EscaparComillas(.DataBase) & "'," _
                                & "'" & .AccessDateTime & "'," _
