@@ -55,6 +55,27 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AñoHasta_ConLosDatosEnUnSoloAño_OfreceSoloSusMeses()
+        ' The user's data run from January to June 2003 (Informe.Usuario).
+        Informe.Usuario("MH")
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    ' The key the user lets go of in the year list, as the list raises it.
+                    GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                        Invoke(frm.Dev_LstAñoHasta, New Object() {New KeyEventArgs(Keys.Down)})
+                End Sub)
+
+            Assert.Equal(6, frm.Dev_LstMesHasta.Items.Count)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>

@@ -32,4 +32,34 @@ Public Class GruposMarcasTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GuardarPerfilDeTramos_SobreOtroExistente_LoSustituyeYConservaElActual()
+        UserInfo = Sesion.Nueva(Datos.Unico("T"), "Clave.2024")
+        Dim actual As String = Datos.Unico("Perfil"), otro As String = Datos.Unico("Perfil")
+        UserInfo.grTramos = actual
+        ' The user's current ranges, and one saved range in each of the two profiles.
+        Dim tramos As String = "INSERT INTO administracionOnline.dbo.usrTramosOnline{0} (IdUser, PassUser, Product, BbDd, Tipo, Id, Sel, Desde, Hasta, items{1}) VALUES (@p0, 'Clave.2024', 'galvalia', 'galvalia_2012', 'CC', '0-1000', '', 0, 1000, ''{2})"
+        Datos.Sql.Run(String.Format(tramos, "", "", ""), UserInfo.IdUser)
+        For Each perfil In {actual, otro}
+            Datos.Sql.Run(String.Format(tramos, "Grupos", ", NOMBREGRUPOCOMBINACION", ", @p1"), UserInfo.IdUser, perfil)
+        Next
+        Dim frm As New frmTramosComp()
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    Dialogos.Pulsar(frm.btnAddGrupoAgrupado)
+                    frm.txtNewGroup.Text = otro
+                    frm.SimpleButton1.PerformClick()
+                End Sub, respuesta:=DialogResult.Yes)
+
+            Dim filas = Function(perfil As String) Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.usrTramosOnlineGrupos WHERE IdUser = @p0 AND NOMBREGRUPOCOMBINACION = @p1", UserInfo.IdUser, perfil).Rows.Count
+            Assert.True(mensajes.Any(Function(m) m.Contains("sobreescribir")), String.Join(" | ", mensajes))
+            Assert.Equal(1, filas(otro))
+            Assert.Equal(1, filas(actual))
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
 End Class
