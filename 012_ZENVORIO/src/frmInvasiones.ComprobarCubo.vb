@@ -211,6 +211,10 @@ Partial Public Class frmInvasiones
         VarCubo.VarCuboF = VarCubo.VarCuboF.Replace("'Semana + Dia',", "").Replace("'Semana + Dia'", "")
         VarCubo.VarCuboF = VarCubo.VarCuboF.Replace("'Dia',", "").Replace("'Dia'", "")
 
+        VarCubo.VarCuboV = VarCubo.VarCuboV.TrimEnd(","c)
+        VarCubo.VarCuboH = VarCubo.VarCuboH.TrimEnd(","c)
+        VarCubo.VarCuboF = VarCubo.VarCuboF.TrimEnd(","c)
+
         ' All measures are dropped, not only time-related ones.
         VarCubo.VarCuboM = ""
     End Sub
