@@ -135,7 +135,7 @@ Partial Public Class frmInvasiones
                     ' AñoHasta/MesHasta.
                     If (Dev_LstAñoDesde.SelectedItems(0)).ToString = UserInfo.AñoDesde Then
                         For i = 0 To 11
-                            If i + 1 >= UserInfo.MesDesde Then
+                            If i + 1 >= UserInfo.MesDesde AndAlso (UserInfo.AñoDesde <> UserInfo.AñoHasta OrElse i + 1 <= UserInfo.MesHasta) Then
                                 Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
@@ -192,7 +192,7 @@ Partial Public Class frmInvasiones
                 Else
                     If (Dev_LstAñoHasta.SelectedItems(0)).ToString = UserInfo.AñoDesde Then
                         For i = 0 To 11
-                            If i + 1 >= UserInfo.MesDesde Then
+                            If i + 1 >= UserInfo.MesDesde AndAlso (UserInfo.AñoDesde <> UserInfo.AñoHasta OrElse i + 1 <= UserInfo.MesHasta) Then
                                 Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
