@@ -94,6 +94,7 @@ namespace DevExpress.XtraPivotGrid
         public DefaultBoolean PrintColumnHeaders { get; set; }
         public DefaultBoolean PrintDataHeaders { get; set; }
         public DefaultBoolean PrintFilterHeaders { get; set; }
+        public DefaultBoolean PrintRowHeaders { get; set; }
         public bool PrintHeadersOnEveryPage { get; set; }
         public bool PrintUnusedFilterFields { get; set; }
         public VerticalContentSplittingMode VerticalContentSplitting { get; set; }
