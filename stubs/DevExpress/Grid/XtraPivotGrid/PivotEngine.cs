@@ -1,7 +1,7 @@
 // Stands in for DevExpress (the pivot grid's data engine): groups the source rows by the row and column fields
 // (with date intervals, filters, sort orders, sort by summary and top values), summarizes each data field per
 // cell as its SummaryType says (count, sum, min, max, average, custom through the CustomSummary event, unbound
-// expressions over the summaries) and turns the summaries into the shown values (percentages, ranks).
+// expressions over the summaries or over each source row) and turns the summaries into the shown values (percentages, ranks).
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -294,14 +294,18 @@ namespace DevExpress.XtraPivotGrid
         {
             var rows = RowsOf(row, column);
             bool bound = Has(f);
-            bool useSummaries = !string.IsNullOrEmpty(f.UnboundExpression) && (grid.OptionsData.DataFieldUnboundExpressionMode == DataFieldUnboundExpressionMode.UseSummaryValues || !bound);
+            bool expression = !string.IsNullOrEmpty(f.UnboundExpression);
+            // an expression works on the cell's summaries (grid mode UseSummaryValues, field mode Default),
+            // else an unbound field's expression works on each source row and its results are summarized
+            bool useSummaries = expression && f.UnboundExpressionMode == FieldUnboundExpressionMode.Default && grid.OptionsData.DataFieldUnboundExpressionMode == DataFieldUnboundExpressionMode.UseSummaryValues;
+            bool perRow = expression && !useSummaries && !bound;
             object result = null;
             int count = 0; decimal sum = 0; object min = null, max = null;
-            if (bound)
+            if (bound || perRow)
             {
                 foreach (var i in rows)
                 {
-                    object x = Source[i][f.FieldName];
+                    object x = perRow ? RowValue(f, Source[i]) : Source[i][f.FieldName];
                     if (x is DBNull || x == null) continue;
                     count++;
                     if (Export.TableExport.IsNumber(x) || x is string) sum += ToDecimal(x);
@@ -311,7 +315,7 @@ namespace DevExpress.XtraPivotGrid
             }
             if (useSummaries)
                 result = new ExpressionEvaluator(name => Summary(row, column, FieldByExpressionName(name))).Evaluate(f.UnboundExpression);
-            else if (bound)
+            else if (bound || perRow)
             {
                 switch (f.SummaryType)
                 {
@@ -329,6 +333,26 @@ namespace DevExpress.XtraPivotGrid
                 result = e.CustomValue;
             }
             return result;
+        }
+
+        readonly HashSet<PivotGridField> rowComputing = new HashSet<PivotGridField>();
+
+        /// <summary>An unbound field's expression on one source row: a field it names gives its column's value on that row,
+        /// or its own expression's value there.</summary>
+        object RowValue(PivotGridField f, DataRow r)
+        {
+            if (!rowComputing.Add(f)) return null;
+            try
+            {
+                return new ExpressionEvaluator(name =>
+                {
+                    var g = FieldByExpressionName(name);
+                    if (g == null) return null;
+                    if (Has(g)) return r[g.FieldName] is DBNull ? null : r[g.FieldName];
+                    return string.IsNullOrEmpty(g.UnboundExpression) ? null : RowValue(g, r);
+                }).Evaluate(f.UnboundExpression);
+            }
+            finally { rowComputing.Remove(f); }
         }
 
         PivotGridField FieldByExpressionName(string name)

@@ -27,6 +27,9 @@ namespace DevExpress.XtraPivotGrid
     public enum PivotFilterType { Excluded, Included }
     public enum PivotGridValueType { Value, Total, GrandTotal, CustomTotal }
     public enum DataFieldUnboundExpressionMode { Default, UseSummaryValues }
+    /// <summary>How one field's unbound expression is worked out: Default follows the grid's OptionsData setting,
+    /// DataSource works it out on each source row and summarizes the results.</summary>
+    public enum FieldUnboundExpressionMode { Default, DataSource }
     public enum AllowHideFieldsType { Never, Always, WhenCustomizationFormVisible }
     public enum PivotGridScrolling { Control, CellsArea }
     public enum ExcelFilterNumericValuesTabFilterType { Default, List, Range }
@@ -149,6 +152,8 @@ namespace DevExpress.XtraPivotGrid
         public UnboundColumnType UnboundType { get { return unboundType; } set { unboundType = value; Changed(); } }
         string expr;
         public string UnboundExpression { get { return expr; } set { expr = value; Changed(); } }
+        FieldUnboundExpressionMode exprMode;
+        public FieldUnboundExpressionMode UnboundExpressionMode { get { return exprMode; } set { exprMode = value; Changed(); } }
         public string UnboundFieldName { get; set; }
         /// <summary>The name an unbound expression uses for this field: [name].</summary>
         public string ExpressionFieldName { get { return !string.IsNullOrEmpty(Name) ? Name : FieldName; } }
