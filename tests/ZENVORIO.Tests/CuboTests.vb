@@ -83,6 +83,32 @@ Public Class CuboTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Medidas_PrecioConTasaDePoblacion_EsElCocienteDeLosTotales()
+        Dim medidas As String = VarCubo.VarCuboM
+        Dim vendedor As String = Datos.Unico("A")
+        Dim t As New DataTable()
+        t.Columns.Add("nombre_venta", GetType(String))
+        t.Columns.Add("mmes", GetType(Integer))
+        t.Columns.Add("facturax", GetType(Decimal))
+        t.Rows.Add(vendedor, 1, 100D)
+        t.Rows.Add(vendedor, 3, 500D)
+        Dim p As New DevExpress.XtraPivotGrid.PivotGridControl()
+        p.Fields.Add(New DevExpress.XtraPivotGrid.PivotGridField("nombre_venta", DevExpress.XtraPivotGrid.PivotArea.RowArea) With {.Name = "nombre_venta"})
+        Try
+            GenerarCubosDev.Pgrid = p
+            VarCubo.VarCuboM = "'Matricul.','Precio','T.Pob'"
+            GetType(GenerarCubosDev).GetMethod("AddMedidas", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, {New String() {"Matricul."}, DevExpress.XtraPivotGrid.PivotArea.DataArea})
+            p.DataSource = t
+            Dim precio = p.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().Single(Function(c) c.Caption = "Precio")
+            ' 600 € over 4 registrations, not 100 + 500 / 3 from row by row.
+            Assert.Equal(150D, CDec(p.GetCellValue(New Object() {}, New Object() {vendedor}, precio)))
+        Finally
+            VarCubo.VarCuboM = medidas
+            p.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
