@@ -42,7 +42,7 @@ Partial Module Funciones
                     FromT = FromT & "and red.IDPV = puntos.IDPV "
 
                     'Condiciones geograficas
-                    FromT = FromT & " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                    FromT = FromT & " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                     WhereT = ""
 
 
@@ -90,7 +90,7 @@ Partial Module Funciones
                     If Len(WhereT) Then
                         WhereT = Microsoft.VisualBasic.Left(WhereT, Len(WhereT) - 4)
                     Else
-                        FromT = Microsoft.VisualBasic.Left(FromT, Len(FromT) - 4)
+                        FromT = Microsoft.VisualBasic.Left(FromT, Len(FromT) - If(FromT.EndsWith(" WHERE "), 6, 4))
                     End If
                     SelectT = SelectT & FromT & WhereT & GroupT
                 Else

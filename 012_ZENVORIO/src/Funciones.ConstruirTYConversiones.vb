@@ -86,10 +86,10 @@ Partial Module Funciones
                         If Not agrTerritorio = "" Then
                             FromT = FromT & " WHERE region.IDREGION in (" & 0 & ") AND "
                         Else
-                            FromT = FromT & " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                            FromT = FromT & " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                         End If
                     Else
-                        FromT = FromT & " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                        FromT = FromT & " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                     End If
 
                     WhereT = ""
@@ -146,7 +146,7 @@ Partial Module Funciones
 
                     Else
 
-                        FromT = Mid(FromT, 1, Len(FromT) - 4)
+                        FromT = Mid(FromT, 1, Len(FromT) - If(FromT.EndsWith(" WHERE "), 6, 4))
                     End If
 
                     ' ELIMINAMS LAS TABLAS TEMPORALES
