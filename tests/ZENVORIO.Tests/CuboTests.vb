@@ -109,6 +109,17 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ExportarCubo_AUnaCarpetaQueNoExiste_AvisaDelFallo()
+        Inicio.Usuario()
+        Dim ruta As String = IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("sincarpeta"), "cubo.xls")
+        Using f As New frmInformesDev()
+            Dim p = Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(Datos.Unico("A"), 3)})
+            Assert.ThrowsAny(Of Exception)(Sub() Export.ExportCube(p, ruta))
+        End Using
+        Assert.False(IO.File.Exists(ruta))
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
