@@ -249,7 +249,7 @@ Partial Public Class frmInvasiones
         ' Same completeness test as TiemposMesCerrado. Only the Hasta lists are set here, so the
         ' current Desde selection is kept.
         If FechaMax = FechaActual Then
-            TiemposMesEnCurso()
+            TiemposHastaDiaHoy()
         Else
             Dim añoDesde As Long
             Dim mesDesde As String
@@ -397,10 +397,14 @@ Partial Public Class frmInvasiones
         Dim numElem As Integer
         Dim i As Integer
 
-        ' A last complete month of 12 is taken as the full calendar year before AñoHasta, from
-        ' Meses(0) to Meses(11).
+        ' A last complete month of 12 is taken as a full calendar year, from Meses(0) to
+        ' Meses(11): AñoHasta when MesHasta is 12, otherwise AñoHasta - 1.
         If mesDesdeAñoAnterior = 12 Then
-            añoDesde = UserInfo.AñoHasta - 1
+            If Long.Parse(UserInfo.MesHasta) = 12 Then
+                añoDesde = UserInfo.AñoHasta
+            Else
+                añoDesde = UserInfo.AñoHasta - 1
+            End If
             mesDesde = Meses(0)
             añoHasta = añoDesde
             mesHasta = Meses(11)
