@@ -208,10 +208,10 @@ Partial Public Class UC_SeleccionDR
                         If VarTerritorio.Var_Zona = String.Empty Then
                             sql = String.Format("select nmuni from {0} t, administracionOnline.dbo.usrProvinciasOnline p where t.idprov=p.idprov and t.idprov in({1}) " & _
                                            " and tipo <> 'B' " & _
-                                           " and IdUser='{2}' and  PassUser='{3}' and  Product='{4}' and  BbDd='{5}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase)
+                                           " and IdUser='{2}' and  PassUser='{3}' and  Product='{4}' and  BbDd='{5}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, CStr(UserInfo.IdUser).Replace("'", "''"), CStr(UserInfo.PassUser).Replace("'", "''"), UserInfo.Product, UserInfo.DataBase)
                             sql += "group by nmuni order by nmuni"
                         Else
-                            sql = String.Format("SELECT nmuni INTO   #t FROM   administracionOnline.dbo.territorio_7 t,        administracionOnline.dbo.usrProvinciasOnline p WHERE  t.idprov = p.idprov        AND t.idprov IN({0})        AND tipo <> 'B'        AND IdUser = '{1}'        AND PassUser = '{2}'        AND Product = '{3}'        AND BbDd = '{4}' GROUP  BY nmuni SELECT t.nmuni FROM   {5}red_redes_7 red,        #t t WHERE  red.NMUNI = t.nmuni        AND red.ID_RED = {6}        AND red.IDZONA IN ({7}) ", VarTerritorio.Var_Provincia, UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase, UserInfo.dataBaseRED, UserInfo.idRed, VarTerritorio.Var_Zona)
+                            sql = String.Format("SELECT nmuni INTO   #t FROM   administracionOnline.dbo.territorio_7 t,        administracionOnline.dbo.usrProvinciasOnline p WHERE  t.idprov = p.idprov        AND t.idprov IN({0})        AND tipo <> 'B'        AND IdUser = '{1}'        AND PassUser = '{2}'        AND Product = '{3}'        AND BbDd = '{4}' GROUP  BY nmuni SELECT t.nmuni FROM   {5}red_redes_7 red,        #t t WHERE  red.NMUNI = t.nmuni        AND red.ID_RED = {6}        AND red.IDZONA IN ({7}) ", VarTerritorio.Var_Provincia, CStr(UserInfo.IdUser).Replace("'", "''"), CStr(UserInfo.PassUser).Replace("'", "''"), UserInfo.Product, UserInfo.DataBase, UserInfo.dataBaseRED, UserInfo.idRed, VarTerritorio.Var_Zona)
                             If VarTerritorio.Var_Concesion <> String.Empty Then
                                 sql += String.Format(" and red.IDCONCESION in ({0}) ", VarTerritorio.Var_Concesion)
                             End If
@@ -263,7 +263,7 @@ Partial Public Class UC_SeleccionDR
                     Dim sql As String
                     sql = String.Format("select RIGHT('00000'+cast(cp_terr AS varchar),5) as CPOST from {0} t, administracionOnline.dbo.usrProvinciasOnline p  where t.idprov=p.idprov and p.idprov in({1}) " & _
                                         " and nmuni in({2}) " & _
-                                        " and IdUser='{3}' and  PassUser='{4}' and  Product='{5}' and  BbDd='{6}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, VarTerritorio.Var_Municipio, UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase)
+                                        " and IdUser='{3}' and  PassUser='{4}' and  Product='{5}' and  BbDd='{6}'", UserInfo.tablaTerritorio, VarTerritorio.Var_Provincia, VarTerritorio.Var_Municipio, CStr(UserInfo.IdUser).Replace("'", "''"), CStr(UserInfo.PassUser).Replace("'", "''"), UserInfo.Product, UserInfo.DataBase)
                     sql += "group by cp_terr order by cp_terr"
                     Dev_LstCP.Items.Clear()
                     Dim ds As New DataSet
