@@ -157,4 +157,23 @@ Public Class MapasTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InforConc_QuitarUnCpConDosConcesiones_BorraSusDosFilas()
+        Inicio.Usuario()
+        Using f As New Form(), lista As New UC_InforConc With {.Dock = DockStyle.Fill}
+            f.Controls.Add(lista)
+            f.Show()
+            ' The postal code 08001 shared by two dealers, then 08002: rows 4 to 6 under the header.
+            lista.añadirBorrarLinea(New InforConcExcel_Model With {.Concesionario = "A", .Cpost = "08001"}, False)
+            lista.añadirBorrarLinea(New InforConcExcel_Model With {.Concesionario = "B", .Cpost = "08001"}, False)
+            lista.añadirBorrarLinea(New InforConcExcel_Model With {.Concesionario = "A", .Cpost = "08002"}, False)
+            ' The user removes 08001 from the map: every row of that postal code goes.
+            lista.añadirBorrarLinea(New InforConcExcel_Model With {.Concesionario = "A", .Cpost = "08001"}, True)
+
+            Dim ws = CType(lista.Controls(0), DevExpress.XtraSpreadsheet.SpreadsheetControl).ActiveWorksheet
+            Assert.Equal("08002", CType(ws.Cells(4, 3), DevExpress.Spreadsheet.CellRange).Value.ToString())
+            Assert.Equal("Total", CType(ws.Cells(5, 4), DevExpress.Spreadsheet.CellRange).Value.ToString())
+        End Using
+    End Sub
+
 End Class

@@ -399,4 +399,22 @@ Public Class RedTests
         Assert.Equal({idArma + 1, 5}, zonas.Rows(0).ItemArray.Select(Function(v) CInt(v)).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub GuardarRed_ConUnSoloTipoDeRed_LoOfreceParaElegir()
+        Inicio.Usuario()
+        ' A company of this run with a single network type of its own.
+        Dim redUsuario As String = UserInfo.Red
+        UserInfo.Red = Datos.Unico("Empresa")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrTipoSubempresas (tipo, PRODUCT, Empresa) VALUES ('VN', @p0, @p1)", UserInfo.Product, UserInfo.Red)
+        Try
+            Using dialogos As New Dialogos(), g As New SIMMIX_RED.frmGuardarRed()
+                g.Show()
+                Assert.Equal({"VN"}, g.lstSubEmpresa.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray())
+            End Using
+        Finally
+            Datos.Sql.Run("DELETE FROM administracionOnline.dbo.usrTipoSubempresas WHERE Empresa = @p0", UserInfo.Red)
+            UserInfo.Red = redUsuario
+        End Try
+    End Sub
+
 End Class
