@@ -184,7 +184,7 @@ Partial Module Funciones
             Case "05" : Str_Acum &= "May" : Str_Acum2 &= "May"
             Case "06" : Str_Acum &= "Jun" : Str_Acum2 &= "Jun"
             Case "07" : Str_Acum &= "Jul" : Str_Acum2 &= "Jul"
-            Case "08" : Str_Acum &= "Ago" : Str_Acum2 &= "Ago"
+            Case "08" : Str_Acum &= "Aug" : Str_Acum2 &= "Aug"
             Case "09" : Str_Acum &= "Sep" : Str_Acum2 &= "Sep"
             Case "10" : Str_Acum &= "Oct" : Str_Acum2 &= "Oct"
             Case "11" : Str_Acum &= "Nov" : Str_Acum2 &= "Nov"
