@@ -67,10 +67,10 @@ Partial Friend Module Funciones
                         If agrTerritorio <> "" Then
                             FromT &= " WHERE region.IDREGION in (0) AND "
                         Else
-                            FromT &= " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                            FromT &= " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                         End If
                     Else
-                        FromT &= " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                        FromT &= " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                     End If
 
                     WhereT = ""
@@ -119,7 +119,7 @@ Partial Friend Module Funciones
                     If WhereT.Length Then
                         WhereT = Left(WhereT, Len(WhereT) - 4)
                     Else
-                        FromT = Left(FromT, Len(FromT) - 4)
+                        FromT = Left(FromT, Len(FromT) - If(FromT.EndsWith(" WHERE "), 6, 4))
                     End If
                     SelectT = SelectT & FromT & WhereT & GroupT
 
