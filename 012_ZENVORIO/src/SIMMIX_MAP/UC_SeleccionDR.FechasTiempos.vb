@@ -43,7 +43,7 @@ Partial Public Class UC_SeleccionDR
             ' A year outside the bounds matches no branch and leaves the month list empty.
             If Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) = UserInfo.AñoDesde Then
                 For i = 0 To 11
-                    If i + 1 >= UserInfo.MesDesde Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
+                    If i + 1 >= UserInfo.MesDesde AndAlso (UserInfo.AñoDesde <> UserInfo.AñoHasta OrElse i + 1 <= UserInfo.MesHasta) Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) < UserInfo.AñoHasta Then '7.0.7
                 For i = 0 To 11
@@ -89,7 +89,7 @@ Partial Public Class UC_SeleccionDR
         Else
             If Convert.ToInt32(Me.Dev_LstAñoHasta.SelectedItems(0)) = UserInfo.AñoDesde Then
                 For i = 0 To 11
-                    If i + 1 >= UserInfo.MesDesde Then Me.Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
+                    If i + 1 >= UserInfo.MesDesde AndAlso (UserInfo.AñoDesde <> UserInfo.AñoHasta OrElse i + 1 <= UserInfo.MesHasta) Then Me.Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoHasta.SelectedItems(0)) < UserInfo.AñoHasta Then
                 For i = 0 To 11
