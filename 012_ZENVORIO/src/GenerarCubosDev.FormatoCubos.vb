@@ -220,7 +220,7 @@ Partial Public Module GenerarCubosDev
             Dim Prd As Double = (diasFaltan + diasTranscurridos) / diasTranscurridos
 
 
-            Dim PProyi As New PivotGridField("AA", PivotArea.DataArea)
+            Dim PProyi As New PivotGridField("PROYAA", PivotArea.DataArea)
 
             With PProyi
                 .Name = System.Guid.NewGuid.ToString
@@ -276,7 +276,7 @@ Partial Public Module GenerarCubosDev
             .Fields.Add(PProy)
 
 
-            Dim PPorcProy As New PivotGridField("POU", PivotArea.DataArea)
+            Dim PPorcProy As New PivotGridField("PORCPROY", PivotArea.DataArea)
 
             With PPorcProy
                 .Name = "PorcProy"
