@@ -145,11 +145,16 @@ Public Class IncrementoTests
     Public Sub IncrementoDiario_PorMarca_MuestraElAñoAnterior()
         Informe.Usuario("D")
         Dim marca As String = Datos.Unico("MI"), version As String = Datos.Unico("V")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", version, marca)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", version)
-        ' June 2003 so far: 12 registrations (matrix_a; matrix_asm and matrix_sm date the latest data), 10 the year before.
+        Dim marcaNueva As String = Datos.Unico("MI"), versionNueva As String = Datos.Unico("V")
+        For Each fila In {({version, marca}), ({versionNueva, marcaNueva})}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", fila(0), fila(1))
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", fila(0))
+        Next
+        ' June 2003 up to the 11th (8 of Madrid's 21 working days): 12 registrations (matrix_a; matrix_asm and matrix_sm date
+        ' the latest data), 10 the year before; the new brand: 8 registrations, none the year before.
         For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm"}
-            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-10', 12, 8, 28, 'MADRID', 28001)", version)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-11', 12, 8, 28, 'MADRID', 28001)", version)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-11', 8, 0, 28, 'MADRID', 28001)", versionNueva)
         Next
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Incremento_Calculado (PRICARID, fecha, MATRAA, IDPROV, nmuni, cpost) VALUES (@p0, '2002-06-10', 10, 28, 'MADRID', 28001)", version)
         ' Madrid's working days of June 2003, by which the report weighs the month's days to come.
@@ -175,59 +180,17 @@ Public Class IncrementoTests
                 End Sub)
 
             Dim pivot As DevExpress.XtraPivotGrid.PivotGridControl = GenerarCubosDev.Pgrid
-            Dim valor = Function(campo As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {marca}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
+            Dim valor = Function(campo As String, m As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {m}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
             Assert.True(frmInformesDev Is pivot.FindForm(), String.Join(" | ", mensajes))
-            Assert.Equal(12.0, valor("mmes"))
-            Assert.Equal(10.0, valor("matraa"))
+            Assert.Equal(12.0, valor("mmes", marca))
+            Assert.Equal(10.0, valor("matraa", marca))
+            ' With no registrations the year before, the projection is the month so far scaled by the month's working days.
+            Assert.Equal(8.0 * (Funciones.diasFaltan + Funciones.diasTranscurridos) / Funciones.diasTranscurridos, valor("PROY", marcaNueva), 6)
         Finally
             frm.Dispose()
             frmInformesDev.Close()
             For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm", "Incremento_Calculado"}
-                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID = @p0", version)
-            Next
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub IncrementoDiario_SinAñoAnterior_ProyectaPorLosDiasLaborables()
-        Informe.Usuario("D")
-        Dim marca As String = Datos.Unico("MI"), version As String = Datos.Unico("V")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", version, marca)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", version)
-        ' June 2003 up to the 11th (8 of Madrid's 21 working days): 8 registrations, none the year before.
-        For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm"}
-            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-11', 8, 0, 28, 'MADRID', 28001)", version)
-        Next
-        If Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.DiasLaborables WHERE IDPROV = 28 AND AÑO = 2003 AND MES = 6").Rows.Count = 0 Then
-            For dia As Integer = 1 To 30
-                Dim fecha As New Date(2003, 6, dia)
-                Datos.Sql.Run("INSERT INTO administracionOnline.dbo.DiasLaborables (IDPROV, PROVINCIA, FECHA, AÑO, MES, DIA, LABORABLE) VALUES (28, 'MADRID', @p0, 2003, 6, @p1, @p2)", fecha, dia, If(fecha.DayOfWeek = DayOfWeek.Saturday OrElse fecha.DayOfWeek = DayOfWeek.Sunday, 0, 1))
-            Next
-        End If
-        Funciones.cargarFechaFinAñoMovil()
-
-        frmInformesDev.Close()
-        Dim frm As New frmSeleccion_new()
-        Try
-            Dim mensajes = Dialogos.Durante(
-                Sub()
-                    frm.Show()
-                    frm.IC.MoverDimension("Marca", InicioCubo.Panel.CuboVertical)
-                    frm.IC.MoverMedida("Matricul.")
-                    Informe.Periodo(frm, 2003, 5, 5)
-                    Dialogos.Pulsar(frm.BarBtnIncDiarioNorm)
-                End Sub)
-
-            Dim pivot As DevExpress.XtraPivotGrid.PivotGridControl = GenerarCubosDev.Pgrid
-            Dim valor = Function(campo As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {marca}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
-            Assert.True(frmInformesDev Is pivot.FindForm(), String.Join(" | ", mensajes))
-            ' With no registrations the year before, the projection is the month so far scaled by the month's working days.
-            Assert.Equal(8.0 * (Funciones.diasFaltan + Funciones.diasTranscurridos) / Funciones.diasTranscurridos, valor("PROY"), 6)
-        Finally
-            frm.Dispose()
-            frmInformesDev.Close()
-            For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm"}
-                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID = @p0", version)
+                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID IN (@p0, @p1)", version, versionNueva)
             Next
         End Try
     End Sub
