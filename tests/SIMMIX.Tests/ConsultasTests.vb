@@ -46,31 +46,12 @@ Public Class ConsultasTests
 
         Assert.Equal("2023", UserInfo.Consulta.ANODESDE)
         Assert.Equal("06", UserInfo.Consulta.MESHASTA)
-        frm.Dispose()
-    End Sub
 
-    <Fact>
-    Public Sub Grabar_EncimaSinTiempoElegido_ConservaLaGuardada()
-        Elegir(seleccion.Dev_LstAñoDesde, "2023")
-        Elegir(seleccion.Dev_LstMesDesde, "01")
-        Elegir(seleccion.Dev_LstAñoHasta, "2024")
-        Elegir(seleccion.Dev_LstMesHasta, "06")
-        Dim frm As New frmConsultas()
-        Dialogos.Durante(
-            Sub()
-                frm.Show()
-                frm.Dev_txtCarpeta.Text = "Mensuales"
-                frm.Dev_btnAddCarpeta.PerformClick()
-                frm.Dev_LstCarpetas.SelectedItem = "Mensuales"
-                frm.Dev_txtConsulta.Text = "Primer semestre"
-                frm.Dev_btnAddConsulta.PerformClick()
-            End Sub)
+        ' Overwriting it with no end month chosen is refused, and the saved query stays as it was.
         seleccion.Dev_LstMesHasta.SelectedIndex = -1
-
-        Dim mensajes = Dialogos.Durante(Sub() frm.Dev_btnAddConsulta.PerformClick(), respuesta:=DialogResult.Yes)
-
+        mensajes = Dialogos.Durante(Sub() frm.Dev_btnAddConsulta.PerformClick(), respuesta:=DialogResult.Yes)
         Assert.Contains(mensajes, Function(m) m.Contains("Falta alguna selección de tiempo"))
-        Dim filas = Datos.Sql.Tabla("SELECT MESHASTA FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales' AND NOMBRE = 'Primer semestre'", UserInfo.IdUser)
+        filas = Datos.Sql.Tabla("SELECT ANODESDE, MESHASTA FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales' AND NOMBRE = 'Primer semestre'", UserInfo.IdUser)
         Assert.Equal(1, filas.Rows.Count)
         Assert.Equal("06", filas.Rows(0)("MESHASTA"))
         frm.Dispose()
