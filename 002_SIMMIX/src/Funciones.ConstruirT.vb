@@ -23,7 +23,7 @@ Partial Friend Module Funciones
                                     " AND idr_idp.ID_RED = region.ID_RED) " &
                                     "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia " &
                                     "ON idr_idp.IDPROV = provincia.IDPROV " &
-                                    " AND provincia.IdUser='" & UserInfo.IdUser & "' and provincia.PassUser='" & UserInfo.PassUser & "' " &
+                                    " AND provincia.IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and provincia.PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' " &
                                     " AND provincia.Bbdd='" & UserInfo.DataBase & "' " &
                                     "AND provincia.Product='" & UserInfo.Product & "' " &
                                     "AND idr_idp.EMPRESA='" & UserInfo.Red & "' " &
@@ -67,10 +67,10 @@ Partial Friend Module Funciones
                         If agrTerritorio <> "" Then
                             FromT &= " WHERE region.IDREGION in (0) AND "
                         Else
-                            FromT &= " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                            FromT &= " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                         End If
                     Else
-                        FromT &= " WHERE region.IDREGION in (" & VarTerritorio.Var_Region & ") AND "
+                        FromT &= " WHERE " & If(VarTerritorio.Var_Region <> "", "region.IDREGION in (" & VarTerritorio.Var_Region & ") AND ", "")
                     End If
 
                     WhereT = ""
@@ -119,7 +119,7 @@ Partial Friend Module Funciones
                     If WhereT.Length Then
                         WhereT = Left(WhereT, Len(WhereT) - 4)
                     Else
-                        FromT = Left(FromT, Len(FromT) - 4)
+                        FromT = Left(FromT, Len(FromT) - If(FromT.EndsWith(" WHERE "), 6, 4))
                     End If
                     SelectT = SelectT & FromT & WhereT & GroupT
 
@@ -155,15 +155,15 @@ Partial Friend Module Funciones
                 Else 'POBLACION
                     SelectT = "Select p.IdProv,p.Provincia as nprov,convert(varchar(25),'') AS HABITAT,0 as POB,0 as POB1,0 as POB2,0 as POB3,0 as POB4,0 as POB5 "
 
-                    If SelectM.Contains("nmuni") OrElse SelectM.Contains("cpost") Then
+                    If SelectM.Contains("nmuni") OrElse SelectM.Contains("cpost") OrElse (is_CuboPoblacion() AndAlso Not isMapaDundas) Then
                         SelectT = SelectT & ",terr.NMUNI,CPOST "
                     End If
 
                     SelectT &= " into #tempT "
                     SelectT &= "from " & UserInfo.tablaTerritorio & " terr, administracionOnline.dbo.usrProvinciasOnline p "
                     SelectT &= "where terr.idprov = p.idprov "
-                    SelectT &= "and IdUser='" & UserInfo.IdUser & "' "
-                    SelectT &= "and PassUser='" & UserInfo.PassUser & "' "
+                    SelectT &= "and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' "
+                    SelectT &= "and PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' "
                     SelectT &= "and Product='" & UserInfo.Product & "' "
                     SelectT &= "and BbDd='" & UserInfo.DataBase & "' "
                     If is_CuboPoblacion() AndAlso Not isMapaDundas Then
@@ -198,7 +198,7 @@ Partial Friend Module Funciones
                                         "AND idr_idp.ID_RED = region.ID_RED) " &
                                         "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia " &
                                         "ON idr_idp.IDPROV = provincia.IDPROV " &
-                                        " AND provincia.IdUser='" & UserInfo.IdUser & "' and provincia.PassUser='" & UserInfo.PassUser & "'  " &
+                                        " AND provincia.IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and provincia.PassUser='" & UserInfo.PassUser.Replace("'", "''") & "'  " &
                                         "AND provincia.Bbdd='" & UserInfo.DataBase & "' " &
                                         "AND provincia.Product='" & UserInfo.Product & "' " &
                                         "AND idr_idp.EMPRESA='" & UserInfo.Red & "' " &
@@ -393,11 +393,11 @@ Partial Friend Module Funciones
                             SelectT = SelectT.Replace(",puntos.NOMBRE as pnombre", SearchStringp)
 
 
-                            Dim SearchString As String = CadenaGrupoT.Replace("agtr", "pnombre")
+                            Dim SearchString As String = CadenaGrupoT.Replace("agtr", "nprov")
                             For i = 0 To UBound(agrListTerritorio)
                                 SearchString = SearchString.Replace("THEN '" & agrListTerritorio(i) & "'", "THEN provincia.provincia")
                             Next
-                            SelectT = SelectT.Replace(",provincia.provincia AS nprov", SearchString)
+                            SelectT = SelectT.Replace(",provincia.provincia as nprov", SearchString)
                         End If
 
                         If agrTerritorio = "nmuni" Then
@@ -485,8 +485,8 @@ Partial Friend Module Funciones
                         SelectT &= " into #tempT "
                         SelectT &= "from " & UserInfo.tablaTerritorio & " terr, administracionOnline.dbo.usrProvinciasOnline p "
                         SelectT &= "where terr.idprov = p.idprov "
-                        SelectT &= "and IdUser='" & UserInfo.IdUser & "' "
-                        SelectT &= "and PassUser='" & UserInfo.PassUser & "' "
+                        SelectT &= "and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' "
+                        SelectT &= "and PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' "
                         SelectT &= "and Product='" & UserInfo.Product & "' "
                         SelectT &= "and BbDd='" & UserInfo.DataBase & "' "
                     End If

@@ -46,6 +46,14 @@ Public Class ConsultasTests
 
         Assert.Equal("2023", UserInfo.Consulta.ANODESDE)
         Assert.Equal("06", UserInfo.Consulta.MESHASTA)
+
+        ' Overwriting it with no end month chosen is refused, and the saved query stays as it was.
+        seleccion.Dev_LstMesHasta.SelectedIndex = -1
+        mensajes = Dialogos.Durante(Sub() frm.Dev_btnAddConsulta.PerformClick(), respuesta:=DialogResult.Yes)
+        Assert.Contains(mensajes, Function(m) m.Contains("Falta alguna selección de tiempo"))
+        filas = Datos.Sql.Tabla("SELECT ANODESDE, MESHASTA FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales' AND NOMBRE = 'Primer semestre'", UserInfo.IdUser)
+        Assert.Equal(1, filas.Rows.Count)
+        Assert.Equal("06", filas.Rows(0)("MESHASTA"))
         frm.Dispose()
     End Sub
 

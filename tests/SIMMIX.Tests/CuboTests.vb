@@ -55,6 +55,27 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AñoHasta_ConLosDatosEnUnSoloAño_OfreceSoloSusMeses()
+        ' The user's data run from January to June 2003 (Informe.Usuario).
+        Informe.Usuario("MH")
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.Dev_LstAñoHasta.SelectedItem = 2003
+                    ' The key the user lets go of in the year list, as the list raises it.
+                    GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                        Invoke(frm.Dev_LstAñoHasta, New Object() {New KeyEventArgs(Keys.Down)})
+                End Sub)
+
+            Assert.Equal(6, frm.Dev_LstMesHasta.Items.Count)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>
@@ -124,11 +145,16 @@ Public Class IncrementoTests
     Public Sub IncrementoDiario_PorMarca_MuestraElAñoAnterior()
         Informe.Usuario("D")
         Dim marca As String = Datos.Unico("MI"), version As String = Datos.Unico("V")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", version, marca)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", version)
-        ' June 2003 so far: 12 registrations (matrix_a; matrix_asm and matrix_sm date the latest data), 10 the year before.
+        Dim marcaNueva As String = Datos.Unico("MI"), versionNueva As String = Datos.Unico("V")
+        For Each fila In {({version, marca}), ({versionNueva, marcaNueva})}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca) VALUES (@p0, @p1)", fila(0), fila(1))
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, 1, 'TURISMOS', 'A', 'A1')", fila(0))
+        Next
+        ' June 2003 up to the 11th (8 of Madrid's 21 working days): 12 registrations (matrix_a; matrix_asm and matrix_sm date
+        ' the latest data), 10 the year before; the new brand: 8 registrations, none the year before.
         For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm"}
-            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-10', 12, 8, 28, 'MADRID', 28001)", version)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-11', 12, 8, 28, 'MADRID', 28001)", version)
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & tabla & " (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '2003-06-11', 8, 0, 28, 'MADRID', 28001)", versionNueva)
         Next
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Incremento_Calculado (PRICARID, fecha, MATRAA, IDPROV, nmuni, cpost) VALUES (@p0, '2002-06-10', 10, 28, 'MADRID', 28001)", version)
         ' Madrid's working days of June 2003, by which the report weighs the month's days to come.
@@ -154,15 +180,17 @@ Public Class IncrementoTests
                 End Sub)
 
             Dim pivot As DevExpress.XtraPivotGrid.PivotGridControl = GenerarCubosDev.Pgrid
-            Dim valor = Function(campo As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {marca}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
+            Dim valor = Function(campo As String, m As String) CDbl(pivot.GetCellValue(New Object() {}, New Object() {m}, pivot.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField)().First(Function(c) c.FieldName = campo)))
             Assert.True(frmInformesDev Is pivot.FindForm(), String.Join(" | ", mensajes))
-            Assert.Equal(12.0, valor("mmes"))
-            Assert.Equal(10.0, valor("matraa"))
+            Assert.Equal(12.0, valor("mmes", marca))
+            Assert.Equal(10.0, valor("matraa", marca))
+            ' With no registrations the year before, the projection is the month so far scaled by the month's working days.
+            Assert.Equal(8.0 * (Funciones.diasFaltan + Funciones.diasTranscurridos) / Funciones.diasTranscurridos, valor("PROY", marcaNueva), 6)
         Finally
             frm.Dispose()
             frmInformesDev.Close()
             For Each tabla In {"matrix_a", "matrix_sm", "matrix_asm", "Incremento_Calculado"}
-                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID = @p0", version)
+                Datos.Sql.Run("DELETE FROM galvalia_2012.dbo." & tabla & " WHERE PRICARID IN (@p0, @p1)", version, versionNueva)
             Next
         End Try
     End Sub

@@ -233,8 +233,8 @@ Partial Public Class UC_SeleccionDR
 
             strwhere = ("Select DISTINCT RIGHT('00'+cast(IDPROV AS varchar),2), PROVINCIA ")
             strwhere = strwhere & ("from administracionOnline.dbo.usrProvinciasOnline ")
-            strwhere = strwhere & String.Format("where IdUser = '{0}' ", Declaraciones.UserInfo.IdUser)
-            strwhere = strwhere & String.Format("and PassUser = '{0}' ", Declaraciones.UserInfo.PassUser)
+            strwhere = strwhere & String.Format("where IdUser = '{0}' ", Declaraciones.UserInfo.IdUser.Replace("'", "''"))
+            strwhere = strwhere & String.Format("and PassUser = '{0}' ", Declaraciones.UserInfo.PassUser.Replace("'", "''"))
             strwhere = strwhere & String.Format("and Product = '{0}' ", Declaraciones.UserInfo.Product)
             strwhere = strwhere & String.Format("and BbDd = '{0}' ", Declaraciones.UserInfo.DataBase)
 
@@ -250,8 +250,8 @@ Partial Public Class UC_SeleccionDR
                         Declaraciones.VarTerritorio.Var_Region,
                         Declaraciones.VarTerritorio.Var_Zona,
                         Declaraciones.VarTerritorio.Var_Concesion,
-                        Declaraciones.UserInfo.IdUser,
-                        Declaraciones.UserInfo.PassUser,
+                        Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                        Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                         Declaraciones.UserInfo.Product,
                         Declaraciones.UserInfo.DataBase,
                         Declaraciones.UserInfo.idRed,
@@ -264,8 +264,8 @@ Partial Public Class UC_SeleccionDR
                         Declaraciones.VarTerritorio.Var_Region,
                         Declaraciones.VarTerritorio.Var_Zona,
                         Declaraciones.VarTerritorio.Var_Concesion,
-                        Declaraciones.UserInfo.IdUser,
-                        Declaraciones.UserInfo.PassUser,
+                        Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                        Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                         Declaraciones.UserInfo.Product,
                         Declaraciones.UserInfo.DataBase,
                         Declaraciones.UserInfo.idRed,
@@ -277,8 +277,8 @@ Partial Public Class UC_SeleccionDR
                         " and IdUser='{2}' and  PassUser='{3}' and  Product='{4}' and  BbDd='{5}' and idr_idp.ID_RED={6}  and idr_idp.ID_RED=red.ID_RED  ORDER BY provincia.PROVINCIA",
                         Declaraciones.VarTerritorio.Var_Region,
                         Declaraciones.VarTerritorio.Var_Zona,
-                        Declaraciones.UserInfo.IdUser,
-                        Declaraciones.UserInfo.PassUser,
+                        Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                        Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                         Declaraciones.UserInfo.Product,
                         Declaraciones.UserInfo.DataBase,
                         Declaraciones.UserInfo.idRed,
@@ -292,8 +292,8 @@ Partial Public Class UC_SeleccionDR
                         Declaraciones.VarTerritorio.Var_Region,
                         String.Empty,
                         String.Empty,
-                        Declaraciones.UserInfo.IdUser,
-                        Declaraciones.UserInfo.PassUser,
+                        Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                        Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                         Declaraciones.UserInfo.Product,
                         Declaraciones.UserInfo.DataBase,
                         Declaraciones.UserInfo.idRed,
@@ -308,8 +308,8 @@ Partial Public Class UC_SeleccionDR
                 strwhere = "Select RIGHT('00'+cast(IdProv AS varchar),2),provincia from administracionOnline.dbo.provinciasDefaultOnline  order by provincia"
             Else
                 strwhere = String.Format("Select RIGHT('00'+cast(IdProv AS varchar),2),provincia from administracionOnline.dbo.usrProvinciasOnline  where iduser='{0}'  and passuser='{1}' and  Product='{2}' and  BbDd='{3}' order by provincia",
-                                              Declaraciones.UserInfo.IdUser,
-                                              Declaraciones.UserInfo.PassUser,
+                                              Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                                              Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                                               Declaraciones.UserInfo.Product,
                                               Declaraciones.UserInfo.DataBase)
             End If
@@ -318,8 +318,8 @@ Partial Public Class UC_SeleccionDR
             strwhere = String.Format("SELECT distinct RIGHT('00'+cast(idr_idp.IDPROV AS varchar),2), provincia.PROVINCIA FROM idr_idp_redes_7 idr_idp INNER JOIN  administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA ON idr_idp.IDPROV = provincia.IDPROV  WHERE idr_idp.IDREGION in({0}) " &
                                      " and IdUser='{1}' and  PassUser='{2}' and  Product='{3}' and  BbDd='{4}' and idr_idp.ID_RED={5}  ORDER BY provincia.PROVINCIA;",
                                       Declaraciones.VarTerritorio.Var_Region,
-                                      Declaraciones.UserInfo.IdUser,
-                                      Declaraciones.UserInfo.PassUser,
+                                      Declaraciones.UserInfo.IdUser.Replace("'", "''"),
+                                      Declaraciones.UserInfo.PassUser.Replace("'", "''"),
                                       Declaraciones.UserInfo.Product,
                                       Declaraciones.UserInfo.DataBase,
                                       Declaraciones.UserInfo.idRed)
