@@ -547,9 +547,7 @@ Partial Module Funciones
 
                         SelectG = SelectG & sql_Tramos & ","
                         GroupG = GroupG & "edad_usado,"
-                        ' FillSqlTramos is called a second time with the same argument to fill
-                        ' SelectG_Acum.
-                        SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD USADO") & ","
+                        SelectG_Acum = SelectG_Acum & sql_Tramos & ","
 
                         selectDim = selectDim & "trUsadoAg,"
                         groupDim = groupDim & "trUsadoAg,"
@@ -569,7 +567,7 @@ Partial Module Funciones
 
                         SelectG = SelectG & sql_Tramos & ","
                         GroupG = GroupG & "edad_vn,"
-                        SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD VN") & ","
+                        SelectG_Acum = SelectG_Acum & sql_Tramos & ","
 
                         selectDim = selectDim & "trVNAg,"
                         groupDim = groupDim & "trVNAg,"

@@ -459,22 +459,24 @@ Partial Public Module GenerarCubos
 
                         SelectG = SelectG & edadusado & ","
                         GroupG = GroupG & "edad_usado,"
-                        SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD USADO") & ","
+                        SelectG_Acum = SelectG_Acum & edadusado & ","
                         selectDim = selectDim & "trUsadoAg,"
                         groupDim = groupDim & "trUsadoAg,"
                     Case "'Tr. Edad VN'"
 
                         ' Grouped on raw edad_vn. The range expression goes into SelectG and
                         ' SelectG_Acum, and selectDim and groupDim use trVNAg.
-                        If frmTramos.FillSqlTramos("EDAD VN") = "" Then
+                        Dim edadvn = frmTramos.FillSqlTramos("EDAD VN")
+
+                        If edadvn = "" Then
                             MsgBox("No hay tramos de edad VN", MsgBoxStyle.Exclamation, "Simmix")
                             ContruirSelectGFromDimensiones = False
                             Exit Function
                         End If
 
-                        SelectG = SelectG & frmTramos.FillSqlTramos("EDAD VN") & ","
+                        SelectG = SelectG & edadvn & ","
                         GroupG = GroupG & "edad_vn,"
-                        SelectG_Acum = SelectG_Acum & frmTramos.FillSqlTramos("EDAD VN") & ","
+                        SelectG_Acum = SelectG_Acum & edadvn & ","
                         selectDim = selectDim & "trVNAg,"
                         groupDim = groupDim & "trVNAg,"
                     Case "'Agrupados Canales'"
