@@ -56,7 +56,8 @@ Public Class SegmentacionManager
     Public Function chequeoFechaSegmentacionOficial(ByVal fecha As DateTime, ByVal dataBase As String, ByVal marca As String) As Boolean
         Try
 
-            If segmentacionDAO.getSegmentacionOficialModel(dataBase, marca) IsNot Nothing AndAlso segmentacionDAO.getSegmentacionOficialModel(dataBase, marca).LAST_MOD >= fecha Then
+            Dim segmentacionOficial = segmentacionDAO.getSegmentacionOficialModel(dataBase, marca)
+            If segmentacionOficial IsNot Nothing AndAlso segmentacionOficial.LAST_MOD >= fecha Then
                 Return True
             Else
                 Return False
