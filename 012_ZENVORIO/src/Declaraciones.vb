@@ -172,25 +172,17 @@ Public Module Declaraciones
         Try
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_RED")
                 Using pro
-                    Dim processID As Integer = pro.Id
-                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString))
-                        p.CloseMainWindow()
-                    End Using
+                    pro.CloseMainWindow()
                 End Using
             Next
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_MAP")
                 Using pro
-                    Dim processID As Integer = pro.Id
-                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(processID.ToString))
-                        p.CloseMainWindow()
-                    End Using
+                    pro.CloseMainWindow()
                 End Using
             Next
             For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("SIMMIX_COBERTURAS")
                 Using pro
-                    Using p As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(System.Convert.ToInt32(pro.Id.ToString))
-                        p.CloseMainWindow()
-                    End Using
+                    pro.CloseMainWindow()
                 End Using
             Next
         Catch ex As Exception
