@@ -81,22 +81,6 @@ Partial Public Class frmPass_new
 
     End Sub
 
-    Private Shared Function EsVersionMayor(ByVal v1 As String, ByVal v2 As String) As Boolean
-        Dim a() As String = v1.Trim().Split("."c)
-        Dim b() As String = v2.Trim().Split("."c)
-        For i As Integer = 0 To Math.Max(a.Length, b.Length) - 1
-            Dim x As String = If(i < a.Length, a(i).Trim(), "0")
-            Dim y As String = If(i < b.Length, b(i).Trim(), "0")
-            Dim nx, ny As Long
-            If Long.TryParse(x, nx) AndAlso Long.TryParse(y, ny) Then
-                If nx <> ny Then Return nx > ny
-            ElseIf x <> y Then
-                Return String.CompareOrdinal(x, y) > 0
-            End If
-        Next
-        Return False
-    End Function
-
     Public Function MostrarAdvertencias(Optional tipoAdvertencia As Integer = 0) As Boolean
 
         Application.DoEvents()
@@ -117,7 +101,7 @@ Partial Public Class frmPass_new
                     strSQL = "SELECT version FROM administracionOnline.dbo.versiones WHERE app='SIMMIX'"
                     dsAdvertencia = WebDs.MyReader(strSQL, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     Dim nuevaVersion As String = dsAdvertencia.Tables("Table").Rows(0).Item("version").ToString
-                    If EsVersionMayor(nuevaVersion, Convert.ToString(versionSIMMIX)) Then
+                    If APP_Launcher.App_Launcher.comparaVersiones(Convert.ToString(versionSIMMIX), nuevaVersion) Then
                         msg = String.Format("Hay una nueva versión SIMMIX. Ver. {0} " & vbCrLf &
                                             "Actualice para su correcto funcionamiento.", nuevaVersion)
 
