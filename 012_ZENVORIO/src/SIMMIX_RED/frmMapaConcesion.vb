@@ -35,7 +35,7 @@ Public NotInheritable Class frmMapaConcesion
     ''' <summary>
     ''' Pin being dragged. Nothing means no drag is in progress.
     ''' </summary>
-    Private _item As New MapPushpin
+    Private _item As MapPushpin
 
     Private ReadOnly _MapaManager As New MapaManager
 
@@ -166,6 +166,7 @@ Public NotInheritable Class frmMapaConcesion
         Dim myPushPinObject As New MapPushpin()
         ' Looked up by Text, which every creation path sets to tipo.
         myPushPinObject = Me.obtenerPushPinPorText("PushpinLayer", tipo)
+        If myPushPinObject Is Nothing Then Return
         Dim Instruccion As String = ""
 
         If tipo = "PUNTOVENTA" Then
@@ -224,9 +225,9 @@ Public NotInheritable Class frmMapaConcesion
         Dim myPushPinObject As New MapPushpin()
         myPushPinObject = Me.obtenerPushPinPorText("PushpinLayer", tipo)
         If myPushPinObject IsNot Nothing Then
-            ' The typed text is converted to Double using the current culture. Dots become commas
-            ' so that "40.4168" reads as 40,4168 under a comma-decimal culture.
-            central = New GeoPoint(Me.txtlat.Text.ToString.Replace(".", ","), Me.txtlon.Text.ToString.Replace(".", ","))
+            ' The typed text is converted to Double using the invariant culture. Commas become dots
+            ' so that "40,4168" and "40.4168" both read as the same value.
+            central = New GeoPoint(Double.Parse(Me.txtlat.Text.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture), Double.Parse(Me.txtlon.Text.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
             myPushPinObject.Location = central
         Else
 
@@ -237,7 +238,7 @@ Public NotInheritable Class frmMapaConcesion
             myLayer.Data = mystorage
             myLayer.ZIndex = -1
             myLayer.Name = "PushpinLayer"
-            central = New GeoPoint(Me.txtlat.Text.ToString.Replace(".", ","), Me.txtlon.Text.ToString.Replace(".", ","))
+            central = New GeoPoint(Double.Parse(Me.txtlat.Text.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture), Double.Parse(Me.txtlon.Text.ToString.Replace(",", "."), System.Globalization.CultureInfo.InvariantCulture))
             Dim myCollection = mystorage.Items
             Dim myPushPin As New MapPushpin
             myPushPin.Location = central
