@@ -165,6 +165,7 @@ Public Class frmPtes2
                     ' Matches on province, town and postal code and keeps only the first row.
                     ' Column 0 is latitud and column 1 is longitud, which the UPDATE below depends
                     ' on. CP must parse as a number, or NumeroSql throws inside this handler.
+                    Try
                     sql = "select top 1 latitud,longitud from administracionOnline.dbo.territorio_7 where  PROVINCIA='" & Replace(drw("PROVINCIA").ToString, "'", "''") & "' AND " & _
                           " NMUNI='" & Replace(drw("MUNICIPIO").ToString, "'", "''") & "' AND " & _
                           " CPOST=" & NumeroSql(drw("CP").ToString)
@@ -183,6 +184,9 @@ Public Class frmPtes2
                               " AND IDUNICO='" & Replace(UserInfo.IdUnico, "'", "''") & "'"
                     End If
                     WebDs.MyReader(sql, False, "<password>", "Table", UserInfo.DataBase)
+                    Catch ex As Exception
+                        MsgBox("Error al actualizar las coordenadas de la concesion", MsgBoxStyle.Information, "Simmix")
+                    End Try
                 End If
             End If
         End If
@@ -215,6 +219,7 @@ Public Class frmPtes2
                     End With
                 Else
 
+                    Try
                     sql = "select top 1 latitud,longitud from administracionOnline.dbo.territorio_7 where  PROVINCIA='" & Replace(drw("PROVINCIA").ToString, "'", "''") & "' AND " & _
                           " NMUNI='" & Replace(drw("MUNICIPIO").ToString, "'", "''") & "' AND " & _
                           " CPOST=" & NumeroSql(drw("CP").ToString)
@@ -233,6 +238,9 @@ Public Class frmPtes2
                               " AND IDUNICO='" & Replace(UserInfo.IdUnico, "'", "''") & "'"
                     End If
                     WebDs.MyReader(sql, False, "<password>", "Table", UserInfo.DataBase)
+                    Catch ex As Exception
+                        MsgBox("Error al actualizar las coordenadas del punto de venta", MsgBoxStyle.Information, "Simmix")
+                    End Try
                 End If
 
             End If
