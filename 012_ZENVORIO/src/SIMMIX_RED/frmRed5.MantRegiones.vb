@@ -28,8 +28,10 @@ Partial Public Class frmRed5
         End If
         Dim myFechaMod As Date = Now()
         If XtraMessageBox.Show("Esta acción borrará la Región: " & IdRegion & ",¿Está seguro que quiere continuar?", "Borrar la Region: " & NombreRegion, MessageBoxButtons.YesNo) = vbYes Then
-            MyReader("DELETE FROM region_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' " & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+            MyReader("DELETE FROM region_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' " & "DELETE FROM idr_idp_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' " & "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico & "' ", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
 
+        Else
+            Return
         End If
         Cursor.Current = Cursors.WaitCursor
 
@@ -100,7 +102,7 @@ Partial Public Class frmRed5
         End If
         If accionGrupo = constAccionEditar Then
             Dim IdRegion As String = Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | ") - 1)
-            MyReader("DELETE FROM region_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+            MyReader("DELETE FROM region_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "' " & "DELETE FROM idr_idp_7 WHERE IDREGION=" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
 
             MyReader("INSERT INTO region_7 VALUES (" & "'" & UserInfo.IdUnico & "','" & UserInfo.Red & "'," & txtMantRegN.Text.Trim & ",'" & txtMantRegNombre.Text.Trim & "'" & ")", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
             Dim A As Integer
