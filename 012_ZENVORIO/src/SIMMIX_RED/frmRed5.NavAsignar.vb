@@ -2,6 +2,21 @@ Namespace SIMMIX_RED
 Partial Public Class frmRed5
     Inherits DevExpress.XtraEditors.XtraForm
 
+    Private popupmenu5Anterior As DevExpress.XtraBars.PopupMenu
+
+    Private Sub LiberarEnlaces(links As DevExpress.XtraBars.BarItemLinkCollection)
+        Dim items As New System.Collections.Generic.List(Of DevExpress.XtraBars.BarItem)
+        For i As Integer = 0 To links.Count - 1
+            items.Add(links(i).Item)
+        Next
+        For Each item As DevExpress.XtraBars.BarItem In items
+            If TypeOf item Is DevExpress.XtraBars.BarSubItem Then
+                LiberarEnlaces(CType(item, DevExpress.XtraBars.BarSubItem).ItemLinks)
+            End If
+            item.Dispose()
+        Next
+    End Sub
+
     Private Sub navAsignar_ItemClick(sender As Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles navAsignar.ElementClick
         ' The active tab decides which grid must have rows. Any other tab skips the check.
         Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
@@ -20,7 +35,12 @@ Partial Public Class frmRed5
         End Select
 
         ' Creo el PopupMenu
+        If popupmenu5Anterior IsNot Nothing Then
+            LiberarEnlaces(popupmenu5Anterior.ItemLinks)
+            popupmenu5Anterior.Dispose()
+        End If
         Dim popupmenu5 As DevExpress.XtraBars.PopupMenu = New DevExpress.XtraBars.PopupMenu
+        popupmenu5Anterior = popupmenu5
         With popupmenu5
             ' The popup needs a BarManager before items can be shown in it.
             .Manager = BarManager1
