@@ -47,6 +47,7 @@ Partial Public Class frmRed5
                 valorTerritorio = CType(CType(e.Link.OwnerItem, DevExpress.XtraBars.BarSubItem).Tag, String)
                 descripcionTerritorio = itemZona.Tag.ToString.Substring(0, itemZona.Tag.IndexOf("***"))
                 Dim codigo = itemZona.Tag.ToString.Substring(itemZona.Tag.IndexOf("***") + 3, Len(itemZona.Tag.ToString) - itemZona.Tag.IndexOf("***") - 3)
+                tmpIds = RecogerIdsAsign(codigo)
                 elemento = "Asignacion"
 
             Case "PV"
