@@ -110,9 +110,9 @@ Partial Public Class frmRed5
                     subItem.AddItem(itemSubItem)
 
                 Next
-                mnu.ShowPopup(Cursor.Position)
             End If
         End If
+        mnu.ShowPopup(Cursor.Position)
 
 
     End Sub
@@ -167,6 +167,7 @@ Partial Public Class frmRed5
                                 If strErr <> "" Then
                                     strErr = "Existen ya redes oficiales de los siguientes tipos, por favor contacte con Contoso para solucionarlo." + vbCrLf + strErr
                                     XtraMessageBox.Show(strErr, "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                    MyReader("Delete Redes_7 where ID_RED = " & idRed.ToString, False, , , UserInfo.DataBase)
                                     Return
                                 End If
 
@@ -218,7 +219,7 @@ Partial Public Class frmRed5
                         End If
                     End If
                 Catch ex As Exception
-                    XtraMessageBox.Show("Error creando la idRed.ToString", "Simmix", MessageBoxButtons.OK)
+                    XtraMessageBox.Show("Error creando la red: " & ex.Message, "Simmix", MessageBoxButtons.OK)
                 End Try
 
                 Cursor.Current = Cursors.Default
@@ -373,12 +374,12 @@ Partial Public Class frmRed5
                             End If
 
 
+                            MostrarInfo("Simmix", "Red modificada corretamente.", Me)
                         Catch ex As Exception
                             XtraMessageBox.Show("Error modificando la red", "Simmix", MessageBoxButtons.OK)
 
                         End Try
 
-                        MostrarInfo("Simmix", "Red modificada corretamente.", Me)
                         Cursor.Current = Cursors.Default
                     Else
                         XtraMessageBox.Show("El nombre de la red no puede estar vacío", "Simmix", MessageBoxButtons.OK)
