@@ -57,7 +57,7 @@ Partial Public Class frmRed5
             Dim fecha As DateTime = Now
             sql = sql & "Delete Redes_Mantenimiento where ID_USER = '" & UserInfo.IdUnico.Trim & "' "
             sql = sql & "Insert into Redes_Mantenimiento (ID_USER, NOMBRE_EMPRESA, NOMBRE_RED, FECHA_DESCARGA,ULTIMA_MOD) "
-            sql = sql & "values ('" & UserInfo.IdUnico.Trim & "', '" & UserInfo.Red.Trim & "', '" & nombreRed.Trim & "', getdate(), null) "
+            sql = sql & "values ('" & UserInfo.IdUnico.Trim & "', '" & UserInfo.Red.Trim & "', '" & nombreRed.Trim.Replace("'", "''") & "', getdate(), null) "
             sql = sql & "insert into red_7 select distinct '" & UserInfo.IdUnico.Trim & "','" & UserInfo.Red.Trim & "',99,999,t.IDPROV,t.NMUNI,t.CPOST,9999,100,99 from administracionOnline.dbo.territorio_7 t Left Join (select * from red_7 where IDUNICO='" & UserInfo.IdUnico.Trim & "' AND EMPRESA='" & UserInfo.Red.Trim & "' ) red_7 ON red_7.IDPROV = t.IDPROV AND red_7.NMUNI = t.NMUNI AND red_7.CPOST = t.CPOST where red_7.CPOST Is null "
             If sql.Length > 0 Then
                 MyReader(sql, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -169,9 +169,8 @@ Partial Public Class frmRed5
             Query += "DELETE FROM puntosventa_7 WHERE IDARMA=" & Idarma.Trim & " AND IDZONA=" & IdZona.Trim & " AND IDCONCESION=" & IdConcesion.Trim & " AND IDPV=" & idPuntoVenta.Trim & "  AND IDUNICO='" & UserInfo.IdUnico.Trim & "' "
 
             MyReader(Query, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
-            Query += "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico.Trim & "' "
+            Query = "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & UserInfo.IdUnico.Trim & "' "
             MyReader(Query, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
-        End If
 
 
         Cursor.Current = Cursors.WaitCursor
@@ -194,6 +193,7 @@ Partial Public Class frmRed5
         lblLastMod.Visible = True
         lblDatoLastMod.Visible = True
         lblDatoLastMod.Text = fecha.ToShortDateString & " " & fecha.ToShortTimeString
+        End If
         'Oculta el TileNavPane
         Me.TileNavPane1.HideDropDownWindow()
         Cursor.Current = Cursors.Default
