@@ -87,6 +87,7 @@ Partial Public Class frmRed5
             ds = WebDs.MyReader("select * from puntosventa_7 where idarma=" & idArmaSel.Trim & " AND IdZona=" & idZonaSel.Trim & " and IdConcesion=" & idConSel.Trim & " AND IDPV=" & txtMantPVN.Text.Trim & " AND IDUNICO='" & UserInfo.IdUnico.Trim & "'", True, "YOUR_PASSWORD", "Table", UserInfo.DataBase)
             If ds.Tables("Table").Rows.Count > 0 Then
                 XtraMessageBox.Show("Ya existe el Nº:" & txtMantPVN.Text.Trim & " en la zona: " & idZonaSel.Trim & " y concesion:" & idConSel.Trim & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
             WebDs.MyReader("INSERT INTO puntosventa_7 (IDUNICO,EMPRESA,IDPV,NOMBRE,IDZONA,IDCONCESION,DIRECCION,MUNICIPIO,CP,PROVINCIA,TLFNO,FAX,EMAIL,CONTACTO,CODPV,IDARMA) " &
@@ -122,7 +123,7 @@ Partial Public Class frmRed5
             IdArma = idArmaSel.Trim
             IdZona = idZonaSel.Trim
             IdCon = idConSel.Trim
-            IdPv = idPVAnt.Trim
+            IdPv = txtMantPVN.Text.Trim
 
             GrabarCamposAdicionales(constPUNTOVENTA, GC_PV, UserInfo.Red, UserInfo.IdUnico, idArmaSel, idZonaSel, idConSel, IdPv)
         End If
@@ -135,10 +136,10 @@ Partial Public Class frmRed5
         nomPv = Me.txtMantPVNombre.Text.Trim
         dirPV = Me.txtMantPVDireccion.Text.Trim
 
-        If Declaraciones.UserInfo.mapasMappoint = False AndAlso EsEntero(cmbMantConcesCP.Text.Trim) Then
+        If Declaraciones.UserInfo.mapasMappoint = False AndAlso EsEntero(cmbMantPVCP.Text.Trim) Then
             Dim SQ As String
-            SQ = "select top 1 latitud,longitud from administracionOnline.dbo.territorio_7 where  PROVINCIA='" & Replace(Me.cmbMantConcesProvincia.Text.Trim, "'", "''") & "' AND  NMUNI='" & _
-                       Replace(cmbMantConcesLocalidad.Text.Trim, "'", "''") & "' AND  CPOST=" & cmbMantConcesCP.Text.Trim
+            SQ = "select top 1 latitud,longitud from administracionOnline.dbo.territorio_7 where  PROVINCIA='" & Replace(Me.cmbMantPVProvincia.Text.Trim, "'", "''") & "' AND  NMUNI='" & _
+                       Replace(cmbMantPVLocalidad.Text.Trim, "'", "''") & "' AND  CPOST=" & cmbMantPVCP.Text.Trim
             Dim ds2 As New DataSet
             ds2 = WebDs.MyReader(SQ, True, "YOUR_PASSWORD", "Table", UserInfo.DataBase)
 
