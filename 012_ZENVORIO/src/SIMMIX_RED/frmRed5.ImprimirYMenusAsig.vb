@@ -51,6 +51,9 @@ Partial Public Class frmRed5
                 componentLink.CreateDocument()
 
                 printingSys.PreviewRibbonFormEx.ShowDialog(Me)
+                printingSys.PreviewRibbonFormEx.Dispose()
+                componentLink.Dispose()
+                printingSys.Dispose()
 
 
                 'reestablecemos para que funcione bien en general
@@ -74,6 +77,9 @@ Partial Public Class frmRed5
                 componentLink.CreateDocument()
 
                 printingSys.PreviewRibbonFormEx.ShowDialog(Me)
+                printingSys.PreviewRibbonFormEx.Dispose()
+                componentLink.Dispose()
+                printingSys.Dispose()
 
 
                 'reestablecemos para que funcione bien en general
@@ -117,7 +123,7 @@ Partial Public Class frmRed5
                 " INNER JOIN administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA ON red_7.IDPROV = provincia.IDPROV" &
                 " WHERE  arma_7.IDARMA in (" & ColList & ") " &
                 " AND arma_7.IDUNICO ='" & UserInfo.IdUnico & "' " &
-                " and IdUser='" & UserInfo.IdUser & "' and  PassUser='" & UserInfo.PassUser & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
+                " and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and  PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
                 " ORDER BY arma_7.NOMBRE,zona_7.NOMBRE, concesion_7.NOMBRE"
 
             Consulta = Consulta & ",puntosventa_7.NOMBRE"
@@ -174,7 +180,7 @@ Partial Public Class frmRed5
                 " WHERE  arma_7.IDARMA in (" & ColListAM & ") " &
                 " AND zona_7.IDZONA in (" & ColListZona & ") " &
                 " AND zona_7.IDUNICO ='" & UserInfo.IdUnico & "' " &
-                " and IdUser='" & UserInfo.IdUser & "' and  PassUser='" & UserInfo.PassUser & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
+                " and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and  PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
                 " ORDER BY arma_7.NOMBRE,zona_7.NOMBRE, concesion_7.NOMBRE"
 
             Consulta = Consulta & ",puntosventa_7.NOMBRE"
@@ -235,7 +241,7 @@ Partial Public Class frmRed5
                 " AND concesion_7.IDCONCESION in (" & ColListConcesiones & ") " &
                 " AND zona_7.IDUNICO ='" & UserInfo.IdUnico & "' " &
                 " AND concesion_7.IDUNICO ='" & UserInfo.IdUnico & "' " &
-                " and IdUser='" & UserInfo.IdUser & "' and  PassUser='" & UserInfo.PassUser & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
+                " and IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and  PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" &
                 " ORDER BY arma_7.NOMBRE,zona_7.NOMBRE, concesion_7.NOMBRE"
 
             Consulta = Consulta & ",puntosventa_7.NOMBRE"
@@ -365,7 +371,7 @@ Partial Public Class frmRed5
                 " AND puntosventa_7.IDPV in (" & ColListPuntosVenta.Trim & ") " &
                 " AND zona_7.IDUNICO ='" & UserInfo.IdUnico.Trim & "' " &
                 " AND concesion_7.IDUNICO ='" & UserInfo.IdUnico.Trim & "' " &
-                " and IdUser='" & UserInfo.IdUser.Trim & "' and  PassUser='" & UserInfo.PassUser.Trim & "' and  Product='" & UserInfo.Product.Trim & "' and  BbDd='" & UserInfo.DataBase.Trim & "'" &
+                " and IdUser='" & UserInfo.IdUser.Trim.Replace("'", "''") & "' and  PassUser='" & UserInfo.PassUser.Trim.Replace("'", "''") & "' and  Product='" & UserInfo.Product.Trim & "' and  BbDd='" & UserInfo.DataBase.Trim & "'" &
                  " ORDER BY arma_7.NOMBRE,zona_7.NOMBRE, concesion_7.NOMBRE"
             Consulta = Consulta & ",puntosventa_7.NOMBRE"
             Consulta = Consulta & ",provincia.PROVINCIA, RIGHT('0'+cast(red_7.CPOST AS varchar),5), red_7.NMUNI"
