@@ -223,7 +223,7 @@ Partial Public Class frmRed5
 
         If accionGrupo = constAccionInsertar Then
             Dim rs As New DataSet
-            rs = MyReader("select * from puntosventa_7 where IdZona=" & ZoneID & "  and IdConcesion=" & ConId & "  and idpv=" & txtMantPVN.Text & " AND IDUNICO='" & UserInfo.IdUnico & "'", True, "CLAVE_SERVICIO", "Table", UserInfo.DataBase)
+            rs = MyReader("select * from puntosventa_7 where IdArma=" & AMid & " and IdZona=" & ZoneID & "  and IdConcesion=" & ConId & "  and idpv=" & txtMantPVN.Text & " AND IDUNICO='" & UserInfo.IdUnico & "'", True, "CLAVE_SERVICIO", "Table", UserInfo.DataBase)
 
             If rs.Tables("Table").Rows.Count > 0 Then
                 XtraMessageBox.Show("Ya existe el Nº:" & txtMantPVN.Text & " en la zona: " & ZoneID & " y concesion: " & ConId & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
