@@ -69,6 +69,9 @@ Partial Public Class frmRed5
 
             If mysplit <= 0 Or mysplit > 100 Then
                 XtraMessageBox.Show("El porcentaje debe estar entre 0% y 100%", "Simmix", MessageBoxButtons.OK)
+                CambioSplitOriginal = True
+                gvMantenimiento.CancelUpdateCurrentRow()
+                CambioSplitOriginal = False
                 Exit Sub
             End If
 
