@@ -15,7 +15,7 @@ Partial Public Class frmRed5
                     ComprobarSeleccionMantenimiento()
 
                     Sql = "DELETE FROM red_7 "
-                    If sqlWhereAsigOrMant.IndexOf("IDR_IDP") <> 0 Then
+                    If sqlWhereAsigOrMant.IndexOf("IDR_IDP") >= 0 Then
                         Sql = "DELETE red_7 from idr_idp_7 idr_idp "
                     End If
 
@@ -75,7 +75,7 @@ Partial Public Class frmRed5
         If e.Button <> Windows.Forms.MouseButtons.Right Or UserInfo.PuntosVenta = False Then Exit Sub
         If gvMantenimiento.CalcHitInfo(e.Location).HitTest <> DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitTest.Column Then
             toolTipController.HideHint()
-            Dim tipController As New DevExpress.Utils.ToolTipController()
+            Dim tipController As DevExpress.Utils.ToolTipController = toolTipController
             Dim sb As New Text.StringBuilder
 
             Try
@@ -133,7 +133,7 @@ Partial Public Class frmRed5
         If gvAsignacion.CalcHitInfo(e.Location).HitTest <> DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitTest.Column Then
             toolTipController.HideHint()
 
-            Dim tipController As New DevExpress.Utils.ToolTipController()
+            Dim tipController As DevExpress.Utils.ToolTipController = toolTipController
             Dim sb As New Text.StringBuilder
             Try
                 Dim Idz1 As Integer = gvAsignacion.GetRowCellDisplayText(gvAsignacion.GetSelectedRows(0), UserInfo.nivelesRed.Nivel1_Id)
@@ -269,8 +269,8 @@ Partial Public Class frmRed5
         Cursor.Current = Cursors.WaitCursor
         Dim IdAM As String = Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Substring(0,
                                                         InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString, " | ") - 1)
-        Dim NombreAM As String = Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Substring(InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString, " | "),
-            Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Length - InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString, " | "))
+        Dim NombreAM As String = Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Substring(InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString, " | ") + 2,
+            Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Length - InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString, " | ") - 2)
         If IdAM = 99 Then
             XtraMessageBox.Show("El area manager " & Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString & " no se puede borrar.", "Simmix", MessageBoxButtons.OK)
             Exit Sub
@@ -317,6 +317,9 @@ Partial Public Class frmRed5
 
             MyReader(_Select, , , , UserInfo.DataBase)
 
+        Else
+            Cursor.Current = Cursors.Default
+            Exit Sub
         End If
 
         RellenarAreasManager()
