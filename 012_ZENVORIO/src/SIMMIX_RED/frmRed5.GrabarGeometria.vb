@@ -61,6 +61,13 @@ Partial Public Class frmRed5
         If Me.accionGrupo = constAccionEditar Then
             'Recogemos el ID del AM
             Dim IDAM As String = Me.Dev_lstMantAM.Items(Me.Dev_lstMantAM.SelectedIndex).ToString.Substring(0, InStr(Me.Dev_lstMantAM.Items(Me.Dev_lstMantAM.SelectedIndex).ToString, " | ") - 1)
+            If Val(Me.txtMantAMN.Text.Trim) <> Val(IDAM.Trim) Then
+                Dim DtsEd As DataSet = PELRAVEL_Base.WebDs.MyReader("select * from Arma_7 where IDARMA='" & Me.txtMantAMN.Text.Trim & "' AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'", True, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+                If DtsEd.Tables("Table").Rows.Count > 0 Then
+                    DevExpress.XtraEditors.XtraMessageBox.Show("Ya existe en Nº:" & Me.txtMantAMN.Text & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
+                    Exit Sub
+                End If
+            End If
 
             'Actualizamos los valores
             PELRAVEL_Base.WebDs.MyReader("UPDATE Arma_7 SET IDARMA='" & Me.txtMantAMN.Text.Trim & "' ,NOMBRE='" & Me.txtMantAMNombre.Text.Trim.Replace("'", "''") & "' " &
@@ -167,7 +174,7 @@ Partial Public Class frmRed5
             SplashScreenManager.CloseForm(False)
 
         Catch ex As Exception
-
+            XtraMessageBox.Show(ex.Message)
         Finally
             SplashScreenManager.CloseForm(False)
         End Try
@@ -182,11 +189,11 @@ Partial Public Class frmRed5
 
             'Borramos las geometrias existentes para esta red y las volvemos a grabar
             PELRAVEL_Base.WebDs.MyReader("" & _
-                                    " Declare @EMPRESA NVARCHAR(50) = '" & userinfo.Empresa.Trim & "' " & _
-                                    " Declare @IDUSER VARCHAR(20) = '" & userinfo.IdUser.Trim & "' " & _
-                                    " Declare @PASSUSER VARCHAR(20) = '" & userinfo.PassUser.Trim & "' " & _
-                                    " Declare @BBDD VARCHAR(20) = '" & userinfo.DataBase.Trim & "' " & _
-                                    " Declare @PRODUCT VARCHAR(20) = '" & userinfo.Product.Trim & "' " & _
+                                    " Declare @EMPRESA NVARCHAR(50) = '" & userinfo.Empresa.Trim.Replace("'", "''") & "' " & _
+                                    " Declare @IDUSER VARCHAR(20) = '" & userinfo.IdUser.Trim.Replace("'", "''") & "' " & _
+                                    " Declare @PASSUSER VARCHAR(20) = '" & userinfo.PassUser.Trim.Replace("'", "''") & "' " & _
+                                    " Declare @BBDD VARCHAR(20) = '" & userinfo.DataBase.Trim.Replace("'", "''") & "' " & _
+                                    " Declare @PRODUCT VARCHAR(20) = '" & userinfo.Product.Trim.Replace("'", "''") & "' " & _
                                     " Declare @IDUNICO VARCHAR(150) = @PRODUCT + '-' + @BBDD + '-' + @IDUSER + '-' + @PASSUSER " & _
                                     " Select Arma.IDUNICO,Arma.EMPRESA,Arma.IDARMA As idArma,Arma.nombre As anombre,zona.IDZONA As idzona,zona.nombre As znombre,concesion.nombre As cnombre, " & _
                                     " concesion.idconcesion,concesion.codconcesion,puntos.NOMBRE As pnombre,puntos.idpv,puntos.codpv,red.IDPROV As idprov,red.nmuni,red.cpost,((SPLIT * 1.0) / 100) As split " & _
@@ -294,9 +301,8 @@ Partial Public Class frmRed5
                                     Text = tmpControl.Text
                                     Exit For
                                 End If
-                                Text = tmpControl.Text
                             Case "RADIOGROUP"
-                                If TypeOf tmpControl Is DevExpress.XtraEditors.RadioGroup Then
+                                If TypeOf tmpControl Is DevExpress.XtraEditors.RadioGroup AndAlso tmpControl.Name.ToString.Substring(tmpControl.Name.ToString.Length - 8, 8) = dts.Tables("table").Rows(i).Item("NUM_ID").ToString Then
                                     Text = CType(tmpControl, DevExpress.XtraEditors.RadioGroup).SelectedIndex
                                     Exit For
                                 End If
