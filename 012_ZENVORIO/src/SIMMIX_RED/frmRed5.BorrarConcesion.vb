@@ -1,4 +1,5 @@
 Imports DevExpress.XtraEditors
+Imports System.Linq
 
 Namespace SIMMIX_RED
 Partial Class frmRed5
@@ -27,7 +28,7 @@ Partial Class frmRed5
             Dim ds2 As DataSet
             ds2 = PELRAVEL_Base.WebDs.MyReader(str, True, "WEBDS_PASSWORD", "table", Declaraciones.UserInfo.DataBase)
             For k As Integer = 0 To ds2.Tables("table").Rows.Count - 1
-                For Each c As Control In control.Controls
+                For Each c As Control In control.Controls.Cast(Of Control)().ToList()
                     ' Only names longer than 8 characters are checked, so taking the last 8
                     ' characters cannot go out of range.
                     If c.Name.ToString.Length > 8 Then
@@ -73,7 +74,7 @@ Partial Class frmRed5
         Dim idarma As String = Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantAM.Items(Dev_lstMantAM.SelectedIndex).ToString(), " | ") - 1)
         Dim idzona As String = Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString(), " | ") - 1)
         Dim idconcesion As String = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString(), " | ") - 1)
-        Dim nombre As String = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString(), " | "), Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString(), " | "))
+        Dim nombre As String = Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString(), " | ") + 2, Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantConcesiones.Items(Dev_lstMantConcesiones.SelectedIndex).ToString(), " | ") - 2)
 
         ' The unassigned group itself cannot be deleted.
         If idconcesion = 999 Then
@@ -106,12 +107,14 @@ Partial Class frmRed5
             str += "DELETE FROM concesion_7 WHERE IDARMA=" & idarma & " AND IDZONA='" & idzona.Replace("'", "''") & "' AND IDCONCESION=" & idconcesion & " AND IDUNICO='" & idUnico & "' "
             PELRAVEL_Base.WebDs.MyReader(str, False, "WEBDS_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
 
-            str += "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & idUnico & "' "
+            str = "Update Redes_Mantenimiento set ULTIMA_MOD = getdate() where ID_USER = '" & idUnico & "' "
             PELRAVEL_Base.WebDs.MyReader(str, False, "WEBDS_PASSWORD", "Table", Declaraciones.UserInfo.DataBase)
 
+        Else
+            Exit Sub
         End If
 
-        ' The refresh runs whether or not the deletion was confirmed.
+        ' The refresh runs only after a confirmed deletion.
         Cursor.Current = Cursors.WaitCursor
         RellenarAreasManager()
         RellenarRegiones()
