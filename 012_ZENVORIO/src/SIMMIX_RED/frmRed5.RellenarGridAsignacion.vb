@@ -140,7 +140,6 @@ Partial Public Class frmRed5
 
             If UserInfo.PuntosVenta Then
                 Dim spin As New DevExpress.XtraEditors.Repository.RepositoryItemTextEdit()
-                gvAsignacion.PopulateColumns(Me.grdAsignacion)
                 Me.grdAsignacion.RepositoryItems.Add(spin)
                 Dim col As DevExpress.XtraGrid.Columns.GridColumn = gvAsignacion.Columns("SPLIT(%)")
                 col.Name = "colSPLIT"
