@@ -152,7 +152,7 @@ Namespace SIMMIX_RED
             Else
                 Cursor.Current = Cursors.WaitCursor
                 Dim MyItemNumber As String = Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | ") - 1)
-                Dim MyZonaName As String = Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Substring(InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | "), Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Length - InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | "))
+                Dim MyZonaName As String = Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Substring(InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | ") + 2, Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Length - InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | ") - 2)
                 If MyItemNumber = 99 Then
                     XtraMessageBox.Show("La " & UserInfo.nivelesRed.Nivel2 & " " & Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString & " no se puede borrar.", "Simmix", MessageBoxButtons.OK)
                     Exit Sub
@@ -222,7 +222,7 @@ Namespace SIMMIX_RED
 
                     Dim MySql6 As String
                     Dim dsSql6 As DataSet
-                    MySql6 = MySql3 & "Update Redes_Mantenimiento set " & _
+                    MySql6 = "Update Redes_Mantenimiento set " & _
                         "ULTIMA_MOD = getdate() where ID_USER = '" & IDUnico & "' "
                     dsSql6 = WebDs.MyReader(MySql6, False, "<DB_KEY>", "Table", Declaraciones.UserInfo.DataBase)
 
@@ -296,6 +296,19 @@ Namespace SIMMIX_RED
             End If
             If accionGrupo = constAccionEditar Then
                 Dim myItem As String = Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantZonas.Items(Dev_lstMantZonas.SelectedIndex).ToString, " | ") - 1)
+                If Val(txtMantZonaN.Text.Trim) <> Val(myItem) Then
+                    Mysql = "select * from zona_7 " & _
+                                                    "where " & _
+                                                    "IDARMA='" & txtMantZonaAM.Text.Trim & "' and " & _
+                                                    "IdZona='" & txtMantZonaN.Text.Trim & "' AND " & _
+                                                    "EMPRESA='" & Empresa.Trim & "' AND " & _
+                                                    "IDUNICO='" & IDUnico.Trim & "'"
+                    Dim zonasExistentes As DataSet = WebDs.MyReader(Mysql, True, "<DB_KEY>", "Table", Declaraciones.UserInfo.DataBase)
+                    If zonasExistentes.Tables("Table").Rows.Count > 0 Then
+                        XtraMessageBox.Show("Ya existe en Nº:" & txtMantZonaN.Text & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
+                        Exit Sub
+                    End If
+                End If
                 Mysql = "UPDATE zona_7 SET " & _
                                 "IDZONA='" & txtMantZonaN.Text.Trim & "' ," & _
                                 "NOMBRE='" & Replace(txtMantZonaNombre.Text.Trim, "'", "''") & "' " & _
