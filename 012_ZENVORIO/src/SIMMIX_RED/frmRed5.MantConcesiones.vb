@@ -206,7 +206,7 @@ Partial Public Class frmRed5
         End If
         ' 999 is reserved for unassigned territory, the same value the edit handler refuses to
         ' open.
-        If txtMantConcesN.Text = "999" Then
+        If CDbl(txtMantConcesN.Text) = 999 Then
             XtraMessageBox.Show("El ID 999 está reservado para el territorio sin asignar, elija otro ID.", "Simmix", MessageBoxButtons.OK)
             Exit Sub
         End If
@@ -324,7 +324,7 @@ Partial Public Class frmRed5
                 GrabarCamposAdicionales(constPUNTOVENTA, GC_Concesiones, UserInfo.Red, UserInfo.IdUnico, armaSelect, zonaSelect, txtMantConcesN.Text, txtMantConcesN.Text)
             End If
 
-            IdCon = Concesion
+            IdCon = txtMantConcesN.Text.Trim
 
         End If
 
@@ -368,10 +368,10 @@ Partial Public Class frmRed5
                 ' written as a bare number and LATITUD as quoted text.
                 SqlGeo = "UPDATE concesion_7 SET LONGITUD=" & Replace(dstGeo.Tables("Table").Rows(0).Item(1), ",", ".") & ",LATITUD='" & Replace(dstGeo.Tables("Table").Rows(0).Item(0), ",", ".") & "' WHERE IDARMA=" & TextoSql(armaSelect) & " AND IDCONCESION=" & TextoSql(IdCon) & " AND IDZONA=" & TextoSql(zonaSelect) & _
                         " AND IDUNICO=" & TextoSql(UserInfo.IdUnico)
+                MyReader(SqlGeo, False, "CONNECTION_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
             End If
 
-            MyReader(SqlGeo, False, "CONNECTION_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
-            If UserInfo.PuntosVenta = False Then
+            If UserInfo.PuntosVenta = False AndAlso dstGeo.Tables("Table").Rows.Count > 0 Then
                 SqlGeo = "UPDATE puntosventa_7 SET LONGITUD=" & Replace(dstGeo.Tables("Table").Rows(0).Item(1), ",", ".") & ",LATITUD='" & Replace(dstGeo.Tables("Table").Rows(0).Item(0), ",", ".") & "' WHERE IDARMA=" & TextoSql(armaSelect) & " AND IDPV=" & TextoSql(IdCon) & " AND IDCONCESION=" & TextoSql(IdCon) & " AND IDZONA=" & TextoSql(zonaSelect) & _
                         " AND IDUNICO=" & TextoSql(UserInfo.IdUnico)
                 MyReader(SqlGeo, False, "CONNECTION_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
