@@ -390,8 +390,8 @@ Public Class frmSplitTerr
         sqlSelect += " AND idr_idp_7.idprov=red_7.IDPROV)"
         sqlSelect += " INNER JOIN administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA ON red_7.IDPROV = provincia.IDPROV"
         sqlSelect += " WHERE  idr_idp_7.IDUNICO='" & USERINFO.IdUnico & "' " _
-             & " and IdUser='" & Replace(USERINFO.IdUser, "'", "''") & "' and  PassUser='" & Replace(USERINFO.PassUser, "'", "''") & "' and  Product='" & Replace(USERINFO.Product, "'", "''") & "' and  BbDd='" & Replace(USERINFO.DataBase, "'", "''") & "' AND "
-        sqlSelect += sqlWhereAsigTerr
+             & " and IdUser='" & Replace(USERINFO.IdUser, "'", "''") & "' and  PassUser='" & Replace(USERINFO.PassUser, "'", "''") & "' and  Product='" & Replace(USERINFO.Product, "'", "''") & "' and  BbDd='" & Replace(USERINFO.DataBase, "'", "''") & "' "
+        If sqlWhereAsigTerr <> "" Then sqlSelect += " AND " & sqlWhereAsigTerr
         sqlSelect += " ORDER BY arma_7.NOMBRE,zona_7.NOMBRE, concesion_7.NOMBRE"
         sqlSelect += ",puntosventa_7.NOMBRE"
         sqlSelect += ",provincia.PROVINCIA, RIGHT('0'+cast(red_7.CPOST AS varchar),5), red_7.NMUNI"
@@ -561,7 +561,7 @@ Public Class frmSplitTerr
             Dim ds As DataSet = MyReader("select distinct IDPROV,NMUNI as MUNICIPIO,CPOST as CP from administracionOnline.dbo.territorio_7 red_7" _
                 & " where " & sqlWhereAsigTerr, True, , , USERINFO.DataBase)
 
-            sql = "BEGIN TRANSACTION "
+            sql = "SET XACT_ABORT ON BEGIN TRANSACTION "
 
             'Borramos todas las asignaciones que tengas territorio del que vamos a hacer el split
             sql = sql & "DELETE FROM red_7 WHERE IDUNICO='" & USERINFO.IdUnico & "' AND EMPRESA='" & USERINFO.Red & "'  AND " _
@@ -601,7 +601,7 @@ Public Class frmSplitTerr
             suma = suma + gvPV.GetRowCellValue(i, "SPLIT(%)")
         Next
 
-        If Not suma = 100 Then
+        If Math.Abs(suma - 100) > 0.000001 Then
             MsgBox("La suma de los split no suman el 100%", vbInformation, "Simmix")
         Else
             vale = True
