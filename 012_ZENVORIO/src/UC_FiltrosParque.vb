@@ -195,6 +195,7 @@ Public Class UC_FiltrosParque
                 .DisplayMember = "Items"
                 ' Every value starts ticked, so by default no filter narrows the fleet.
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckAñoParque
@@ -202,6 +203,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckModelos
@@ -209,6 +211,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckCanal
@@ -216,6 +219,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckFuel
@@ -223,6 +227,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckGrisPropio
@@ -230,6 +235,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
 
             With Me.CheckTransferido
@@ -237,6 +243,7 @@ Public Class UC_FiltrosParque
                 .ValueMember = "Items"
                 .DisplayMember = "Items"
                 .CheckAll()
+                .Tag = "All"
             End With
         Catch ex As Exception
             XtraMessageBox.Show("Error al rellenar Check Box", "SIMMIX_COBERTURAS", MessageBoxButtons.OK, MessageBoxIcon.Error)
