@@ -136,7 +136,7 @@ Public Class UC_PushPin
         CheckMarcas.DisplayMember = "Marca"
 
         CheckMarcaPropia.Items.Add(New DevExpress.XtraEditors.Controls.CheckedListBoxItem(UserInfo.Empresa, False))
-        CheckMarcaPropia.Items.Item(0).CheckState = CType(-1, CheckState)
+        CheckMarcaPropia.Items.Item(0).CheckState = CheckState.Checked
     End Sub
 
     Private Sub RellenarProvincias()
@@ -279,7 +279,7 @@ Public Class UC_PushPin
         ' Returns the first checked network, or Nothing when none is checked. The ItemCheck
         ' handler keeps it to a single choice.
         If CheckedRed.CheckedItems.Count > 0 Then
-            Return CheckedRed.CheckedItems(0)
+            Return TryCast(CheckedRed.CheckedItems(0), DataRowView).Item("ID_RED").ToString
         Else
             Return Nothing
         End If
