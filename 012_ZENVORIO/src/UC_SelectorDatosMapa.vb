@@ -100,18 +100,11 @@ Public Class UC_SelectorDatosMapa
 
             paginaSeleccionada.Controls.Add(tileMenu)
 
-            If Parent IsNot Nothing Then
-                Parent.Height = 200
-                Parent.Width = 200
-            End If
-
             tileMenu.TileView.OptionsTiles.ItemSize = New Drawing.Size(130, 20)
             tileMenu.TileView.TileTemplate(0).Width = 130
             tileMenu.TileView.TileTemplate(0).Height = 20
             tileMenu.cargaTileMenu(TablaTodo, "Column1")
             tileMenu.TileView.OptionsTiles.ColumnCount = 1
-
-            Me.TipoDatoMapa = "TODO"
 
             If Not paginaSeleccionada Is Nothing Then
                 If Not String.IsNullOrEmpty(paginaSeleccionada.Caption) Then
@@ -120,15 +113,25 @@ Public Class UC_SelectorDatosMapa
                             If TypeOf (control) Is UC_TileMenu Then
                                 Select Case paginaSeleccionada.Caption.Trim.ToUpper
                                     Case "MERCADO"
+                                        AjustarParent(236, 285)
                                         CType(control, UC_TileMenu).cargaTileMenu(Me.TablaMercados, "MERCADO")
+                                        Me.TipoDatoMapa = "MERCADO"
                                     Case "SEGMENTO"
+                                        AjustarParent(470, 560)
                                         CType(control, UC_TileMenu).cargaTileMenu(Me.TablaSegmentos, "SEGMENTO")
+                                        Me.TipoDatoMapa = "SEGMENTO"
                                     Case "SUBSEGMENTO"
+                                        AjustarParent(470, 560)
                                         CType(control, UC_TileMenu).cargaTileMenu(Me.TablaSubSegmentos, "SUBSEGMENTO")
+                                        Me.TipoDatoMapa = "SUBSEGMENTO"
                                     Case "MARCA"
+                                        AjustarParent(470, 560)
                                         CType(control, UC_TileMenu).cargaTileMenu(Me.TablaMarcas, "MARCA")
+                                        Me.TipoDatoMapa = "MARCA"
                                     Case "SELECCIONAR TODO"
+                                        AjustarParent(200, 200)
                                         CType(control, UC_TileMenu).cargaTileMenu(Me.TablaTodo, "Column1")
+                                        Me.TipoDatoMapa = "TODO"
                                 End Select
                                 CType(control, UC_TileMenu).Refresh()
                             End If
@@ -140,6 +143,13 @@ Public Class UC_SelectorDatosMapa
     End Sub
 
 #Region " Private "
+
+    Private Sub AjustarParent(ByVal alto As Integer, ByVal ancho As Integer)
+        If Parent IsNot Nothing Then
+            Parent.Height = alto
+            Parent.Width = ancho
+        End If
+    End Sub
 
     ''' <summary>
     ''' One DAO instance is created on first use and shared by all loads.
@@ -211,7 +221,9 @@ Public Class UC_SelectorDatosMapa
         paginaSeleccionada = e.Page
         If paginaSeleccionada IsNot Nothing AndAlso Not String.IsNullOrEmpty(paginaSeleccionada.Caption) Then
             If paginaSeleccionada.Controls.Count > 0 Then
+                Dim anterior As Control = paginaSeleccionada.Controls(0)
                 paginaSeleccionada.Controls.RemoveAt(0)
+                anterior.Dispose()
             End If
 
             Dim tileMenu As New UC_TileMenu
