@@ -16,8 +16,8 @@ Public Class UserC_ComparativaMatriculaciones
         sql.Append("       pv.nombre                                AS PuntoVenta, " & vbCrLf)
         sql.Append("       Sum([VtasPropias])                       AS Matriculaciones, " & vbCrLf)
         sql.Append("       Sum([PotTotales])                        AS Potencial, " & vbCrLf)
-        ' A group whose potential sums to zero makes SQL Server raise a divide-by-zero error.
-        sql.Append("       Sum(VtasPropias) * 100 / Sum(PotTotales) AS MS, " & vbCrLf)
+        ' A group whose potential sums to zero gets a NULL share.
+        sql.Append("       Sum(VtasPropias) * 100 / NULLIF(Sum(PotTotales), 0) AS MS, " & vbCrLf)
         sql.Append("       Sum (ter.POB)                            AS Poblacion " & vbCrLf)
         sql.Append("INTO   #t " & vbCrLf)
         ' Doubling "]" keeps the database name inside its bracketed identifier.
@@ -41,7 +41,7 @@ Public Class UserC_ComparativaMatriculaciones
         sql.Append("       tpot.Pot_Acum as Pot, " & vbCrLf)
         ' Share is recomputed from the running totals, because percentages cannot be added: 14
         ' registrations over 200 potential gives 7.
-        sql.Append("       tmat.Mat_Acum * 100 / tpot.Pot_Acum AS MS, " & vbCrLf)
+        sql.Append("       tmat.Mat_Acum * 100 / NULLIF(tpot.Pot_Acum, 0) AS MS, " & vbCrLf)
         sql.Append("       tpob.Pob_Acum as Pob" & vbCrLf)
 
         sql.Append("FROM   (SELECT PuntoVenta, " & vbCrLf)
