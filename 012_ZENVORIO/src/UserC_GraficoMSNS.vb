@@ -73,7 +73,7 @@ Public Class UserC_GraficoMSNS
                     End If
 
                     With .Title
-                        .Visibility = True
+                        .Visibility = DevExpress.Utils.DefaultBoolean.True
                     End With
 
                     .Label.TextPattern = "Network Share"
@@ -127,10 +127,9 @@ Public Class UserC_GraficoMSNS
 
                     'Le asignamos los DataMembers
                     .ArgumentDataMember = "MS"
-                    .ArgumentScaleType = ScaleType.TimeSpan
+                    .ArgumentScaleType = ScaleType.Numerical
                     .ValueScaleType = ScaleType.Numerical
-                    ' Values(0) is NS and Values(1) is MS, so the sort key Value_1 below works on
-                    ' NS.
+                    ' Values(0) is NS and Values(1) is MS.
                     .ValueDataMembers.AddRange(New String() {"NS", "MS"})
 
                     'Le ponemos formato a cada punto
@@ -149,10 +148,10 @@ Public Class UserC_GraficoMSNS
                     PayersView.ColorEach = True
 
 
-                    ' Sort series points by values in descending order to apply colors from higher than to lower than. 
-                    .SeriesPointsSortingKey = SeriesPointKey.Value_1
-                    ' Points are ordered by the first value member, NS, highest first.
-                    .SeriesPointsSorting = SortingMode.Descending
+                    ' Sort series points by argument in ascending order so they follow the row order of the data.
+                    .SeriesPointsSortingKey = SeriesPointKey.Argument
+                    ' Points are ordered by the argument, MS, lowest first.
+                    .SeriesPointsSorting = SortingMode.Ascending
                 End With
 
                 ' Index 0 is "equilibrio" only because it is added before "MARCA". Changing the
@@ -279,7 +278,7 @@ Public Class UserC_GraficoMSNS
                         End If
 
                         With .Title
-                            .Visibility = True
+                            .Visibility = DevExpress.Utils.DefaultBoolean.True
                         End With
 
                         .Label.TextPattern = "Network Share"
@@ -328,7 +327,7 @@ Public Class UserC_GraficoMSNS
                         .ArgumentDataMember = "MS"
                         ' This mirrors the full chart's binding. MS is the argument and NS/MS are
                         ' the values.
-                        .ArgumentScaleType = ScaleType.TimeSpan
+                        .ArgumentScaleType = ScaleType.Numerical
                         .ValueScaleType = ScaleType.Numerical
                         .ValueDataMembers.AddRange(New String() {"NS", "MS"})
 
@@ -413,7 +412,7 @@ Public Class UserC_GraficoMSNS
                         chartTitle1.Indent = 0
                         chartTitle2 = chartTitle1
                     End If
-                    Me.ChartControl_Seleccion.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {chartTitle2})
+                    If sender.name <> "refreshButton" Then Me.ChartControl_Seleccion.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {chartTitle2})
                     .Legend.Visibility = DevExpress.Utils.DefaultBoolean.True
                 End With
 
@@ -445,7 +444,7 @@ Public Class UserC_GraficoMSNS
 
     Private Sub refreshButton_Click(sender As Object, e As EventArgs) Handles refreshButton.Click
         ' This reruns the whole load with the button as sender, which skips the wait text and the
-        ' full chart's title.
+        ' charts' titles.
         Me.UserC_MSNS_Load(sender, e)
     End Sub
 
