@@ -220,6 +220,7 @@ Public Class UserC_GridEficienciaPVSimulacion
     Private Sub grdEficienciaPVSimulacion_DoubleClick(sender As Object, e As EventArgs) Handles grdEficienciaPVSimulacion.DoubleClick
         Dim View As GridView = grvEficienciaPVSimulacion
 
+        If View.GetDataRow(View.FocusedRowHandle) Is Nothing Then Exit Sub
         Dim CP As String = View.GetDataRow(View.FocusedRowHandle)("Código Postal").ToString
         Dim frm As UserC_MapaEficienciaSimulacion
         frm = DirectCast(getUserControlFromTabbedView(frmAnalisisRedSimulacion.TabbedView, "Mapa"), UserC_MapaEficienciaSimulacion)
