@@ -19,7 +19,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
         strSQL.Append("       efi.Mat_tot as 'Matr. Tot'," + vbCrLf)
         strSQL.Append("       efi.Potencial as Potencial," + vbCrLf)
         strSQL.Append("       efi.Cuota_Real as 'Cuota Real'," + vbCrLf)
-        strSQL.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/efi.potencial) AS Eficiencia, " + vbCrLf)
+        strSQL.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/NULLIF(efi.potencial, 0)) AS Eficiencia, " + vbCrLf)
         strSQL.Append("       pv.Provincia as Provincia," + vbCrLf)
         strSQL.Append("       pv.Municipio as Municipio," + vbCrLf)
         strSQL.Append("       pv.CP as 'Código Postal'," + vbCrLf)
@@ -31,7 +31,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
         strSQL.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " + vbCrLf)
         strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " + frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") + "/100)  AS Potencial, " + vbCrLf)
         strSQL.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " + vbCrLf)
-        strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100  ) AS Cuota_Real " + vbCrLf)
+        strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100  ) AS Cuota_Real " + vbCrLf)
         strSQL.Append("        FROM   " + UserInfo.bbddVentas + ".dbo.PV_VENTAS_Potencial_cuotas " + vbCrLf)
         strSQL.Append("        WHERE  ID_USUARIO = '" + Replace(UserInfo.IdUser, "'", "''") + "' and Seleccion='Base' " + vbCrLf)
         If Not frmSeleccionRedSimulacion.sqlCpost = "" Then
@@ -252,6 +252,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
     Private Sub grdEficienciaPV_DoubleClick(sender As Object, e As EventArgs) Handles grdEficienciaPV.DoubleClick
         With grvEficienciaPV
 
+            If grvEficienciaPV.GetDataRow(grvEficienciaPV.FocusedRowHandle) Is Nothing Then Exit Sub
             Dim zona As Integer = grvEficienciaPV.GetDataRow(grvEficienciaPV.FocusedRowHandle)("Zona").ToString
             Dim concesion As Integer = grvEficienciaPV.GetDataRow(grvEficienciaPV.FocusedRowHandle)("Concesión").ToString
             Dim idPV As Integer = grvEficienciaPV.GetDataRow(grvEficienciaPV.FocusedRowHandle)("Punto de Venta").ToString
@@ -270,6 +271,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
 
         With grvEficienciaPVSimulacion
 
+            If grvEficienciaPVSimulacion.GetDataRow(grvEficienciaPVSimulacion.FocusedRowHandle) Is Nothing Then Exit Sub
             Dim cpost As String = grvEficienciaPVSimulacion.GetDataRow(grvEficienciaPVSimulacion.FocusedRowHandle)("Código Postal").ToString
 
             Dim mapa As UserC_MapaAnalisisCP = DirectCast(DocManagerBase.getUserControlFromTabbedView(frmAnalisisRedSimulacionCuota.TabbedView, "Análisis"), UserC_MapaAnalisisCP)
