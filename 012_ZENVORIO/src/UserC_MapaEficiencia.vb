@@ -154,7 +154,7 @@ Public Class UserC_MapaEficiencia
             dataAdapterNL1.AttributeMappings.Add(valor2)
             dataAdapterNL1.AttributeMappings.Add(valor3)
 
-            vectorItemsLayer1.ToolTipPattern = $"<b>{{{PV1.Name}}}<b>" & vbNewLine & $"Matr:{{{valor1.Name}}}  Pot:{{{valor2.Name}}}  MS:{{{valor3.Name}}}%"
+            vectorItemsLayer1.ToolTipPattern = $"<b>{{{PV1.Name}}}</b>" & vbNewLine & $"Matr:{{{valor1.Name}}}  Pot:{{{valor2.Name}}}  MS:{{{valor3.Name}}}%"
             dataAdapterNL1.Mappings.Latitude = "LATITUD"
             dataAdapterNL1.Mappings.Longitude = "LONGITUD"
             vectorItemsLayer1.Data = dataAdapterNL1
