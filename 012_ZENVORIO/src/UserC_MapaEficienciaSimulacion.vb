@@ -139,7 +139,9 @@ group by [Código Postal]
 
         ' The first band stops just below umbral, so a value equal to umbral falls in the second
         ' band. With umbral 50 the bands are 0–49.99999 and 50–100000000.
-        tramosDef.Add(New Tuple(Of Single, Single, Color)(0, umbral - 0.00001, Color.FromArgb(200, 253, 248, 170)))
+        Dim finPrimerTramo As Single = CSng(umbral - 0.00001)
+        If finPrimerTramo >= CSng(umbral) Then finPrimerTramo = singleInferior(CSng(umbral))
+        tramosDef.Add(New Tuple(Of Single, Single, Color)(0, finPrimerTramo, Color.FromArgb(200, 253, 248, 170)))
         tramosDef.Add(New Tuple(Of Single, Single, Color)(umbral, 100000000, Color.FromArgb(200, 86, 146, 6)))
 
         leyenda.Add(New ColorLegendItem() With {.Color = Color.FromArgb(200, 253, 248, 170), .Text = "CP con potencial remanente"})
@@ -155,6 +157,13 @@ group by [Código Postal]
         Return tramosDef
     End Function
 
+
+    Private Function singleInferior(ByVal valor As Single) As Single
+        If valor = 0 Then Return -Single.Epsilon
+        Dim bits As Integer = BitConverter.ToInt32(BitConverter.GetBytes(valor), 0)
+        If valor > 0 Then bits -= 1 Else bits += 1
+        Return BitConverter.ToSingle(BitConverter.GetBytes(bits), 0)
+    End Function
 
     Private Function dataTableToListaDecimal(ByVal dt As DataTable, ByVal columnaValor As String) As List(Of Decimal)
         Try
