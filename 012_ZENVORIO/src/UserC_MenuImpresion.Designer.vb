@@ -497,6 +497,7 @@ Partial Class UserC_MenuImpresion
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.Controls.Add(Me.cGeotipos2)
         Me.Controls.Add(Me.tsTodo)
         Me.Controls.Add(Me.lSeleccion)
         Me.Controls.Add(Me.lComunes)
@@ -504,7 +505,6 @@ Partial Class UserC_MenuImpresion
         Me.Controls.Add(Me.CBApaisado)
         Me.Controls.Add(Me.lNombreMenu)
         Me.Controls.Add(Me.bGenerarMenu)
-        Me.Controls.Add(Me.cGeotipos2)
         Me.Name = "UserC_MenuImpresion"
         Me.Size = New System.Drawing.Size(975, 652)
         CType(Me.CBApaisado.Properties, System.ComponentModel.ISupportInitialize).EndInit()
