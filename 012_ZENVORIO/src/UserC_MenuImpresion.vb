@@ -357,7 +357,10 @@ Public Class UserC_MenuImpresion
             ' ImpresionEventos.myimage before the link that draws it is added. The field holds one
             ' image at a time, so a later export replaces it.
             mapaEficienciaCtrl.MapCtrl.ExportToImage(ms, Imaging.ImageFormat.Png)
-            ImpresionEventos.myimage = Image.FromStream(ms)
+            ms.Position = 0
+            Using img = Image.FromStream(ms)
+                ImpresionEventos.myimage = New Bitmap(img)
+            End Using
             ms.Dispose()
             Dim mapa As New Link
             AddHandler mapa.CreateDetailArea, AddressOf ImpresionEventos.mapaEficiencia
@@ -612,7 +615,10 @@ Public Class UserC_MenuImpresion
             composite.Links.Add(pb)
             Dim ms As New IO.MemoryStream()
             mapaEficienciaCtrl.MapCtrl.ExportToImage(ms, Imaging.ImageFormat.Png)
-            ImpresionEventos.myimage = Image.FromStream(ms)
+            ms.Position = 0
+            Using img = Image.FromStream(ms)
+                ImpresionEventos.myimage = New Bitmap(img)
+            End Using
             ms.Dispose()
             Dim mapa As New Link
             AddHandler mapa.CreateDetailArea, AddressOf ImpresionEventos.mapaEficiencia
