@@ -156,7 +156,11 @@ Public Class UserC_MenuImpresionSimulacion
         ' mapaEficiencia handler through the shared myimage field, so it must be set before the
         ' preview builds the document.
         UserC_MapaEficiencia.MapCtrl.ExportToImage(memStream, System.Drawing.Imaging.ImageFormat.Png)
-        ImpresionEventos.myimage = Image.FromStream(memStream)
+        memStream.Position = 0
+        If ImpresionEventos.myimage IsNot Nothing Then ImpresionEventos.myimage.Dispose()
+        Using imagenMapa As Image = Image.FromStream(memStream)
+            ImpresionEventos.myimage = New Bitmap(imagenMapa)
+        End Using
         memStream.Dispose()
 
         Dim l13 As DevExpress.XtraPrinting.Link = New DevExpress.XtraPrinting.Link()
@@ -176,6 +180,8 @@ Public Class UserC_MenuImpresionSimulacion
         ' The preview takes the look and feel of the analysis form so it matches the rest of the
         ' application.
         composite_link.ShowRibbonPreviewDialog(frmAnalisisRedSimulacion.LookAndFeel)
+        composite_link.PrintingSystem.Dispose()
+        composite_link.Dispose()
 
     End Sub
 
