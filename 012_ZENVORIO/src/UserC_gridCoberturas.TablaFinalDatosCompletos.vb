@@ -131,7 +131,7 @@ Partial Public Class UserC_gridCoberturas
         ' Own-brand rows are selected with the sales brand name exactly as held in UserInfo,
         ' without the KIA MOTORS mapping. A row is found only if dsInicial spells the brand the
         ' same way, compared according to the table's CaseSensitive setting.
-        Dim dr_nueva_linea_01_COMPLETO() As DataRow = dsInicial.Tables(0).Select("marca = '" & Declaraciones.UserInfo.NombreMarcaVentas & "'")
+        Dim dr_nueva_linea_01_COMPLETO() As DataRow = dsInicial.Tables(0).Select("marca = '" & Declaraciones.UserInfo.NombreMarcaVentas.Replace("'", "''") & "'")
 
 
         ' If the own brand has no rows, no row is added for it, and the first row of both results
@@ -234,7 +234,7 @@ Partial Public Class UserC_gridCoberturas
                 ' List entries carry the label "KIA MOTORS", but dsInicial rows are keyed by
                 ' "KIA", so the label is mapped back before filtering. The row itself still shows
                 ' the long label.
-                Dim dr_nueva_linea_02_COMPLETO() As DataRow = dsInicial.Tables(0).Select("marca = '" & If(listaOrdenMarca(w1_COMPLETO).ToString = "KIA MOTORS", "KIA", listaOrdenMarca(w1_COMPLETO).ToString) & "'")
+                Dim dr_nueva_linea_02_COMPLETO() As DataRow = dsInicial.Tables(0).Select("marca = '" & If(listaOrdenMarca(w1_COMPLETO).ToString = "KIA MOTORS", "KIA", listaOrdenMarca(w1_COMPLETO).ToString).Replace("'", "''") & "'")
 
                 ' A competitor with no rows in dsInicial is left out entirely rather than shown as
                 ' an empty row.
