@@ -1373,8 +1373,8 @@ Partial Class UserC_gridCoberturas
         '
         'colPob20Seleccion
         '
-        Me.colPob20Seleccion.DisplayFormat.FormatString = "p"
-        Me.colPob20Seleccion.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
+        Me.colPob20Seleccion.DisplayFormat.FormatString = ""
+        Me.colPob20Seleccion.DisplayFormat.FormatType = DevExpress.Utils.FormatType.None
         Me.colPob20Seleccion.FieldName = "Pob20Seleccion"
         Me.colPob20Seleccion.Name = "colPob20Seleccion"
         Me.colPob20Seleccion.OptionsColumn.ShowCaption = False
