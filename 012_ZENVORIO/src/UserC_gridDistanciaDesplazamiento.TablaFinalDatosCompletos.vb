@@ -127,7 +127,7 @@ Partial Class UserC_gridDistanciaDesplazamiento
         Dim t1 As DataRow()
         ' This lookup uses NombreMarcaVentas exactly as given, not the KIA MOTORS form that may
         ' head the brand list.
-        t1 = dsInicial.Tables(0).Select("marca = '" & UserInfo.NombreMarcaVentas & "'")
+        t1 = dsInicial.Tables(0).Select("marca = '" & Replace(UserInfo.NombreMarcaVentas, "'", "''") & "'")
         If t1.Length > 0 Then
             dr = dtDatosCompletos.NewRow
             ' The own row shows the brand name as stored in dsInicial. Competitor rows show the
@@ -252,7 +252,7 @@ Partial Class UserC_gridDistanciaDesplazamiento
                 ' Competitors are looked up by their list name, so a brand entered as KIA MOTORS
                 ' needs source rows under that exact name. A brand with no source rows gets no
                 ' output row at all.
-                t1 = dsInicial.Tables(0).Select("marca = '" & xMarcaCorregida & "'")
+                t1 = dsInicial.Tables(0).Select("marca = '" & Replace(xMarcaCorregida, "'", "''") & "'")
                 If t1.Length > 0 Then
                     ' Each competitor gets a fresh row. dr is reused only as a variable.
                     dr = dtDatosCompletos.NewRow
