@@ -157,7 +157,7 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
         '--------------------------------------'--------------------------------------'--------------------------------------
         '--------------------------------------'--------------------------------------'--------------------------------------
 
-        Dim Datos_Marca_Seleccion() As DataRow = dsInicial.Tables(0).Select("marca = '" & UserInfo.NombreMarcaVentas & "'")
+        Dim Datos_Marca_Seleccion() As DataRow = dsInicial.Tables(0).Select("marca = '" & Replace(UserInfo.NombreMarcaVentas, "'", "''") & "'")
 
         ' The sales brand row is added only if dsInicial has data for it. It is always added
         ' before any competitor, so when present it is row 0 of both tables. The filter uses
@@ -281,7 +281,7 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
             Dim marcaAct As String = listaMarcas(k).ToString
             ' The lookup uses the name as listed, after the KIA mapping. A competitor with no rows
             ' in dsInicial gets no row in either table.
-            Dim Datos_Marca_Seleccionada() As DataRow = dsInicial.Tables(0).Select("marca = '" & marcaAct & "'")
+            Dim Datos_Marca_Seleccionada() As DataRow = dsInicial.Tables(0).Select("marca = '" & Replace(marcaAct, "'", "''") & "'")
 
             If Datos_Marca_Seleccionada.Length > 0 Then
 
