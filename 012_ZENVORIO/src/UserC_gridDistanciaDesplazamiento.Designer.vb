@@ -1379,8 +1379,6 @@ Partial Class UserC_gridDistanciaDesplazamiento
         '
         'colPob20Seleccion
         '
-        Me.colPob20Seleccion.DisplayFormat.FormatString = "p"
-        Me.colPob20Seleccion.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
         Me.colPob20Seleccion.FieldName = "Pob20Seleccion"
         Me.colPob20Seleccion.Name = "colPob20Seleccion"
         Me.colPob20Seleccion.OptionsColumn.ShowCaption = False
