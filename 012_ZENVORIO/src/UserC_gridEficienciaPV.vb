@@ -63,7 +63,7 @@ Public Class UserC_gridEficienciaPV
         numConcesionesEficienctes = dtQuery.Select("Eficiencia >= 1").Count
         numConcesionesNoEficienctes = dtQuery.Select("Eficiencia < 1").Count
 
-        singleTotalSummary(grvEficienciaPV, SummaryItemType.Count, "Nombre", "{0:n0} Concesiones")
+        singleTotalSummary(grvEficienciaPV, SummaryItemType.Count, "Nombre", "{0:n0} Puntos de Venta")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Sum, "Ventas", "{0:n0}")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Sum, "Potencial", "{0:n0}")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Custom, "Eficiencia", numConcesionesEficienctes & " / " & numConcesionesNoEficienctes)
@@ -117,7 +117,7 @@ Public Class UserC_gridEficienciaPV
         numPVeficienctes = dtQuery.Select("Eficiencia >= 1").Count
         numPVNoEficienctes = dtQuery.Select("Eficiencia < 1").Count
 
-        singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Count, "Nombre Concesión", "{0:n0} Puntos de Venta")
+        singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Count, "Nombre Concesión", "{0:n0} Concesiones")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Sum, "Ventas", "{0:n0}")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Sum, "Potencial", "{0:n0}")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Custom, "Eficiencia", numPVeficienctes & " / " & numPVNoEficienctes)
@@ -136,6 +136,7 @@ Public Class UserC_gridEficienciaPV
 
         With grvEficienciaPV
 
+            If .GetSelectedRows().Length = 0 Then Exit Sub
             Dim IdZona As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Zona").ToString)
             Dim IdConcesion As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Concesión").ToString)
             Dim IdPV As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Punto de Venta").ToString)
