@@ -19,7 +19,7 @@ Public Class UserC_gridEficienciaPVCuota
         sql.Append("       efi.Mat_tot as 'Matr. Tot'," + Chr(13) + Chr(10))
         sql.Append("       efi.Potencial as Potencial," + Chr(13) + Chr(10))
         sql.Append("       efi.Cuota_Real as 'Cuota Real'," + Chr(13) + Chr(10))
-        sql.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/efi.potencial) AS Eficiencia, " + Chr(13) + Chr(10))
+        sql.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/NULLIF(efi.potencial, 0)) AS Eficiencia, " + Chr(13) + Chr(10))
         sql.Append("       pv.Provincia as Provincia," + Chr(13) + Chr(10))
         sql.Append("       pv.Municipio as Municipio," + Chr(13) + Chr(10))
         sql.Append("       pv.CP as 'Código Postal'," + Chr(13) + Chr(10))
@@ -31,7 +31,7 @@ Public Class UserC_gridEficienciaPVCuota
         sql.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " + Chr(13) + Chr(10))
         sql.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " + frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") + "/100)  AS Potencial, " + Chr(13) + Chr(10))
         sql.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " + Chr(13) + Chr(10))
-        sql.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100  ) AS Cuota_Real " + Chr(13) + Chr(10))
+        sql.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100  ) AS Cuota_Real " + Chr(13) + Chr(10))
         sql.Append("        FROM   " + UserInfo.bbddVentas + ".dbo.PV_VENTAS_Potencial_cuotas " + Chr(13) + Chr(10))
         sql.Append("        WHERE  ID_USUARIO = '" + Replace(UserInfo.IdUser, "'", "''") + "' and Seleccion='Base' " + Chr(13) + Chr(10))
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -94,12 +94,12 @@ Public Class UserC_gridEficienciaPVCuota
         sql2.Append("       efi.Mat_tot as 'Matr. Tot'," + Chr(13) + Chr(10))
         sql2.Append("       efi.Potencial as Potencial," + Chr(13) + Chr(10))
         sql2.Append("       efi.Cuota_Real as 'Cuota Real'," + Chr(13) + Chr(10))
-        sql2.Append("       CONVERT(DECIMAL(10,2), efi.Ventas/efi.Potencial) as Eficiencia " + Chr(13) + Chr(10))
+        sql2.Append("       CONVERT(DECIMAL(10,2), efi.Ventas/NULLIF(efi.Potencial, 0)) as Eficiencia " + Chr(13) + Chr(10))
         sql2.Append("FROM   (SELECT idzona, idconcesion, " + Chr(13) + Chr(10))
         sql2.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " + Chr(13) + Chr(10))
         sql2.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " + frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") + "/100 )                    AS Potencial, " + Chr(13) + Chr(10))
         sql2.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " + Chr(13) + Chr(10))
-        sql2.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100) AS Cuota_Real " + Chr(13) + Chr(10))
+        sql2.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100) AS Cuota_Real " + Chr(13) + Chr(10))
         sql2.Append("        FROM   " + UserInfo.bbddVentas + ".dbo.PV_VENTAS_Potencial_cuotas " + Chr(13) + Chr(10))
         sql2.Append("        WHERE  ID_USUARIO = '" + Replace(UserInfo.IdUser, "'", "''") + "' and Seleccion='Base' " + Chr(13) + Chr(10))
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -122,7 +122,7 @@ Public Class UserC_gridEficienciaPVCuota
         sql2.Append("       AND cr.idzona = efi.idzona ")
         sql2.Append("       AND cr.IDCONCESION =efi.IDCONCESION ")
         sql2.Append("       AND cr.ID_RED= " & frmSeleccionRedSimulacion.id_red)
-        sql2.Append("       Order by CONVERT(DECIMAL(10, 2), efi.Ventas / efi.Potencial) desc")
+        sql2.Append("       Order by CONVERT(DECIMAL(10, 2), efi.Ventas / NULLIF(efi.Potencial, 0)) desc")
 
         myWebDs2 = PELRAVEL_Base.WebDs.MyReader(sql2.ToString, True, "YOUR_DB_PASSWORD", "Table", UserInfo.DataBase)
         Dim t2 As DataTable = myWebDs2.Tables("Table")
@@ -170,6 +170,9 @@ Public Class UserC_gridEficienciaPVCuota
 
         With grvEficienciaPV
 
+            If .GetSelectedRows().Length = 0 Then
+                Return
+            End If
             Dim id_zona As Integer = .GetDataRow(.GetSelectedRows()(0))("Zona").ToString
             Dim id_Concesion As Integer = .GetDataRow(.GetSelectedRows()(0))("Concesión").ToString
             Dim id_pv As Integer = .GetDataRow(.GetSelectedRows()(0))("Punto de Venta").ToString
