@@ -127,7 +127,8 @@ Public Class UserC_gridMSNS
     Private Sub grvRed_Updated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles grvMSNSCompleto.RowUpdated
         Dim view As GridView = sender
         Dim row As DataRow = view.GetDataRow(e.RowHandle)
-        Dim strEficiencia As Double = row("Market Share") / row("Network Share")
+        Dim strEficiencia As Double = 0
+        If row("Network Share") <> 0 Then strEficiencia = row("Market Share") / row("Network Share")
         view.SetRowCellValue(e.RowHandle, "Eficiencia", Math.Round(strEficiencia, 2).ToString)
 
         grvMSNSCompleto.BeginSort()
