@@ -10,6 +10,7 @@ Public Class frmAgrupados
   Public tipoAgrupado As String
   Public campoAgrupado As String
   Public tablaCampoAgrupado As String
+  Private checkedGrid As RepositoryItemCheckEdit
 
   Private Sub btnAgregar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAgregar.ItemClick
     If txtNombreAgrupado.Text = "" Then
@@ -253,10 +254,13 @@ Public Class frmAgrupados
 
       With Me.GridView2
         .PopulateColumns(ds1.Tables("Table"))
-        Dim checked As New RepositoryItemCheckEdit()
-        AddHandler checked.EditValueChanged, AddressOf ActualizaRegistroGrid
+        If checkedGrid Is Nothing Then
+          checkedGrid = New RepositoryItemCheckEdit()
+          AddHandler checkedGrid.EditValueChanged, AddressOf ActualizaRegistroGrid
 
-        Me.Grid1.RepositoryItems.Add(checked)
+          Me.Grid1.RepositoryItems.Add(checkedGrid)
+        End If
+        Dim checked As RepositoryItemCheckEdit = checkedGrid
 
         Dim column As DevExpress.XtraGrid.Columns.GridColumn = Me.GridView2.Columns("Check")
         column.ColumnEdit = checked
@@ -362,7 +366,7 @@ Public Class frmAgrupados
       With Me.LstAgrupados
 
         For iOffset = 0 To UBound(arr)
-          .Items.Add(arr(iOffset))
+          .SetSelected(.Items.Add(arr(iOffset)), True)
         Next
 
       End With
