@@ -3,6 +3,7 @@ Public Class frmAgrupadosMarcas
     Public tipoAgrupado As String
     Public campoAgrupado As String
     Public tablaCampoAgrupado As String
+    Private toolTipAyuda As ToolTip
 
     Private Function SqlTexto(ByVal valor As Object) As String
         Return Replace(CStr(valor), "'", "''")
@@ -161,11 +162,11 @@ Public Class frmAgrupadosMarcas
                     "' and BBDD='" & UserInfo.DataBase & "' AND PASSUSER='" & UserInfo.PassUser & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "'"
                 Try
                     WebDs.MyReader(sqlInsert, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                    lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
                 Catch ex As Exception
                     MessageBox.Show("Error borrando grupo: " & Chr(13) & Chr(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
                 End Try
 
-                lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
             Else
                 Exit Sub
             End If
@@ -178,7 +179,10 @@ Public Class frmAgrupadosMarcas
 
     Private Sub frmAgrupadosMarcas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim toolTip1 As ToolTip
-        toolTip1 = New ToolTip
+        If toolTipAyuda Is Nothing Then
+            toolTipAyuda = New ToolTip
+        End If
+        toolTip1 = toolTipAyuda
 
         'Establecemos las propiedades del tooltip.
         toolTip1.AutoPopDelay = 5000
@@ -284,10 +288,10 @@ Public Class frmAgrupadosMarcas
                 sqlInsert = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(subgrupo) & "' AND PASSUSER='" & UserInfo.PassUser & "'"
                 Try
                     WebDs.MyReader(sqlInsert, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                    lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
                 Catch ex As Exception
                     MessageBox.Show("Error borrando subgrupo: " & Chr(13) & Chr(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
                 End Try
-                lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
             Else
                 Exit Sub
             End If
