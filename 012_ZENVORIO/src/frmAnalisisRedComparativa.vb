@@ -53,9 +53,11 @@ Public Class frmAnalisisRedComparativa
 
     Private Sub añadirPestañaGomparativaMatriculaciones(ByVal Caption As String)
         DevExpress.XtraSplashScreen.SplashScreenManager.Default.SetWaitFormDescription("Generando comparativa " + vbCrLf + "de redes...")
+        Dim enActualizacion As Boolean = False
         Try
 
             TabbedView.BeginUpdate()
+            enActualizacion = True
 
             'Creamos el UserControl y lo situamos en el Form
             Dim v_comparativaMatriculaciones As PivotGrid_UserControl = New PivotGrid_UserControl() With {.Dock = DockStyle.Fill}
@@ -321,10 +323,12 @@ Public Class frmAnalisisRedComparativa
             Dim calculoMarketSharePage As DevExpress.XtraBars.Docking2010.Views.BaseDocument
             calculoMarketSharePage = TabbedView.AddDocument(v_comparativaMatriculaciones.crearPivotGridComparativaMatriculaciones(ds_comporativaMatriculaciones.Tables("Table")), Nothing)
             calculoMarketSharePage.Caption = Caption
+            enActualizacion = False
             TabbedView.EndUpdate()
             TabbedView.Controller.Activate(calculoMarketSharePage)
 
         Catch Ex As Exception
+            If enActualizacion Then TabbedView.EndUpdate()
             MessageBox.Show("Error generando pestaña de Comparativa de Redes: " & ControlChars.NewLine & Ex.Message, "Simmix", MessageBoxButtons.OK)
         End Try
     End Sub
