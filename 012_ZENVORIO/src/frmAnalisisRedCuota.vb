@@ -86,7 +86,7 @@ Public Class frmAnalisisRedCuota
         sql.Append("       pv.nombre                                AS PuntoVenta, " + vbCrLf)
         sql.Append("       Sum([VtasPropias])                       AS Matriculaciones, " + vbCrLf)
         sql.Append("       Sum([PotTotales])                        AS Potencial, " + vbCrLf)
-        sql.Append("       Sum(VtasPropias) * 100 / Sum(PotTotales) AS MS, " + vbCrLf)
+        sql.Append("       Sum(VtasPropias) * 100 / NULLIF(Sum(PotTotales), 0) AS MS, " + vbCrLf)
         sql.Append("       Sum (ter.POB)                            AS Poblacion " + vbCrLf)
         sql.Append("INTO   #t " + vbCrLf)
         ' Closing brackets are doubled so the database name stays a single bracketed identifier.
@@ -114,7 +114,7 @@ Public Class frmAnalisisRedCuota
         sql.Append("       tmat.Tiempo, " + vbCrLf)
         sql.Append("       tmat.Mat_Acum as Mat, " + vbCrLf)
         sql.Append("       tpot.Pot_Acum as Pot, " + vbCrLf)
-        sql.Append("       tmat.Mat_Acum * 100 / tpot.Pot_Acum AS MS, " + vbCrLf)
+        sql.Append("       tmat.Mat_Acum * 100 / NULLIF(tpot.Pot_Acum, 0) AS MS, " + vbCrLf)
         sql.Append("       tpob.Pob_Acum as Pob" + vbCrLf)
         sql.Append("FROM   (SELECT PuntoVenta, " + vbCrLf)
         sql.Append("               tiempo, " + vbCrLf)
