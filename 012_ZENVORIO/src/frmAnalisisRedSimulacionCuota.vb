@@ -145,6 +145,7 @@ Public Class frmAnalisisRedSimulacionCuota
         UserC_MapaAnalisisCP1.Name = "Doc_Mapa"
         UserC_MapaAnalisisCP1.Dock = DockStyle.Fill
         Dim DocmanagerMapa = TabbedView.AddDocument(UserC_MapaAnalisisCP1)
+        DocmanagerMapa.BeginUpdate()
         DocmanagerMapa.Caption = Caption
         TabbedView.Controller.Activate(DocmanagerMapa)
         Application.DoEvents()
