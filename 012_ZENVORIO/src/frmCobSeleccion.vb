@@ -105,7 +105,8 @@ Public Class frmCobSeleccion
         Try
             dtsAux = WebDs.MyReader("Select * " & _
                                     "from dbo.Carga_Cobertura_Marcas_Pv " & _
-                                    "where MARCA = '" & Replace(UserInfo.nombreGeoRedes, "'", "''") & "' ", True, "CLAVE_WEBDS", "Table", UserInfo.DataBase)
+                                    "where MARCA = '" & Replace(UserInfo.nombreGeoRedes, "'", "''") & "' " & _
+                                    "order by FECHA_CARGA desc ", True, "CLAVE_WEBDS", "Table", UserInfo.DataBase)
             If dtsAux.Tables("Table").Rows.Count > 0 Then
                 idRed = dtsAux.Tables("Table").Rows(0).Item("ID_RED").ToString()
                 marcaRed = dtsAux.Tables("Table").Rows(0).Item("MARCA").ToString()
@@ -552,7 +553,7 @@ Public Class frmCobSeleccion
             idRedSeleccionada = infoRedselected("ID_RED").ToString()
             nombreRedSeleccionada = infoRedselected("nombre").ToString()
             Cursor.Current = Cursors.WaitCursor
-            sSQL = "BEGIN TRAN "
+            sSQL = "SET XACT_ABORT ON BEGIN TRAN "
             sSQL = sSQL & "declare @marca nvarchar(50) "
             sSQL = sSQL & "declare @idRed int "
             ' The brand always comes from marcaRed, which only CalcularRed sets, never from the
@@ -751,7 +752,13 @@ Public Class frmCobSeleccion
             ' rows.
             sSQL = sSQL & " COMMIT TRAN"
             If sSQL.Length > 0 Then
-                WebDs.MyReader(sSQL, False, "CLAVE_WEBDS", "Table", UserInfo.DataBase)
+                Try
+                    WebDs.MyReader(sSQL, False, "CLAVE_WEBDS", "Table", UserInfo.DataBase)
+                Catch ex As Exception
+                    Cursor.Current = Cursors.Default
+                    MessageBox.Show("Error recalculando la red: " & vbCrLf & ex.Message, "Simmix", MessageBoxButtons.OK)
+                    Exit Sub
+                End Try
             End If
             btnMostrar.Text = "Mostrar - datos: " & nombreRedSeleccionada & " (" & fechaCarga.Day.ToString.PadLeft(2, "0") & _
                                              "/" & fechaCarga.Month.ToString.PadLeft(2, "0") & _
