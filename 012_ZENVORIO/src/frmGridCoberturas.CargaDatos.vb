@@ -219,6 +219,7 @@ Partial Public Class frmGridCoberturas
             Dim listacps As String = ""
 
             listacps = CalcularLista()
+            If listacps Is Nothing Then Exit Sub
 
             Dim strFiltro As String = ""
             Dim strTemp As String = ""
@@ -467,6 +468,7 @@ Partial Public Class frmGridCoberturas
 
         Catch ex As Exception
             MessageBox.Show("Error calculando lista de códigos postales: " & vbCrLf & ex.Message, "Simmix", MessageBoxButtons.OK)
+            listacps = Nothing
         End Try
 
         Return listacps
