@@ -14,7 +14,7 @@ Partial Public Class frmGridCoberturas
     ''' radio, porMercado, por, mmes and población, spelled exactly so. Table 0 keeps each brand's
     ''' values per band as read. Table 1 holds running totals from the 5 band outward. In table 1,
     ''' shares are fractions, and market and population are formatted text whose format depends on
-    ''' mostrarEnMillones. Row order is the network brand first, when it has data, then the
+    ''' enMillones. Row order is the network brand first, when it has data, then the
     ''' competitors in lstMarcas order.
     ''' </summary>
     Private Function ConstruirTablaFinal(dsInicial As DataSet, enMillones As Boolean) As DataSet
@@ -23,6 +23,8 @@ Partial Public Class frmGridCoberturas
         ' Each variable in this declaration gets its own new DataTable.
         Dim dt, dtPorc As New DataTable
         Dim dr, drRed As DataRow
+        ' Population format below follows the enMillones argument.
+        Dim mostrarEnMillones As Boolean = enMillones
 
         ' Raw table. It has a Marca column plus four Double columns per band, holding only the
         ' values read for that radio. Running totals are built later, in dtPorc.
