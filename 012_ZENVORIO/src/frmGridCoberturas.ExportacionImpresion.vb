@@ -134,6 +134,9 @@ Partial Public Class frmGridCoberturas
 
             compositeLink.ShowRibbonPreviewDialog(Me.LookAndFeel)
             Me.Opacity = 1
+            Dim printSys As PrintingSystemBase = compositeLink.PrintingSystem
+            compositeLink.Dispose()
+            printSys.Dispose()
 
         End Sub
 
