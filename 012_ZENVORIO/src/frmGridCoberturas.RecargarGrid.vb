@@ -471,6 +471,8 @@ Partial Class frmGridCoberturas
         GridBase.singleTotalSummary(advBandedGridView1, DevExpress.Data.SummaryItemType.Average, "PorcenPob55", "{0:p2}")
         GridBase.singleTotalSummary(advBandedGridView1, DevExpress.Data.SummaryItemType.Average, "PorcenMerc60", "{0:p2}")
         GridBase.singleTotalSummary(advBandedGridView1, DevExpress.Data.SummaryItemType.Average, "PorcenPob60", "{0:p2}")
+        GridBase.singleTotalSummary(advBandedGridView1, DevExpress.Data.SummaryItemType.Average, colPorcenMercMas60.FieldName, "{0:p2}")
+        GridBase.singleTotalSummary(advBandedGridView1, DevExpress.Data.SummaryItemType.Average, colPorcenPobMas60.FieldName, "{0:p2}")
         ' Total summaries are only drawn in the footer, so the footer has to be on for the
         ' averages to be seen. It is switched on after the summaries are registered, and again on
         ' every reload.
