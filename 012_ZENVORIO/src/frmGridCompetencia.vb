@@ -288,7 +288,7 @@ Public Class frmGridCompetencia
     End Sub
 
     Private Sub lstMunicipios_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles lstMunicipios.KeyUp
-        lstMunicipios_MouseUp(lstProvincias, Nothing)
+        lstMunicipios_MouseUp(lstMunicipios, Nothing)
     End Sub
 
     Private Sub lstMunicipios_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lstMunicipios.MouseUp
@@ -482,7 +482,9 @@ Public Class frmGridCompetencia
             ComprobarSelectores()
             Dim tabFinal As DevExpress.XtraTab.XtraTabPage = XtraTabControl1.TabPages(2)
             If tabFinal.Controls.Count > 0 Then
+                Dim anterior As Control = tabFinal.Controls(0)
                 tabFinal.Controls.RemoveAt(0)
+                anterior.Dispose()
             End If
             Dim frmMapaComp As New frmMapaCoberturas
             frmMapaComp.fromRedesCompetencia = True
@@ -505,7 +507,8 @@ Public Class frmGridCompetencia
     Private Sub btnImprimir_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnImprimir.ItemClick
         ' Only the Listado and Resumen tabs have a grid to print. Printing is disabled on the map
         ' tab when it is selected.
-        Dim compositeLink As New DevExpress.XtraPrintingLinks.CompositeLink(New DevExpress.XtraPrinting.PrintingSystem())
+        Dim sistemaImpresion As New DevExpress.XtraPrinting.PrintingSystem()
+        Dim compositeLink As New DevExpress.XtraPrintingLinks.CompositeLink(sistemaImpresion)
         Dim printableLink As New DevExpress.XtraPrinting.PrintableComponentLink()
 
         Select Case XtraTabControl1.SelectedTabPageIndex
@@ -530,6 +533,9 @@ Public Class frmGridCompetencia
         Me.Opacity = 0
         compositeLink.ShowRibbonPreviewDialog(Me.LookAndFeel)
         Me.Opacity = 1
+        printableLink.Dispose()
+        compositeLink.Dispose()
+        sistemaImpresion.Dispose()
     End Sub
 
     ''' <summary>
