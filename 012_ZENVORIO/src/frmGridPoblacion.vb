@@ -32,11 +32,15 @@ Public Class frmGridPoblacion
             ' and the grid shows nothing.
             Me.grdDatos.DataSource = ds.Tables("Pob")
             Me.grdDatos.RefreshDataSource()
+            If ds.Tables("Pob") Is Nothing Then
+                MessageBox.Show("No se encontraron datos de población.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
 
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception
-
+            Cursor.Current = Cursors.Default
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -81,6 +85,11 @@ Public Class frmGridPoblacion
             .Bottom = 60
         End With
         composLink.ShowRibbonPreviewDialog(Me.LookAndFeel)
+        Dim ps As DevExpress.XtraPrinting.PrintingSystemBase = composLink.PrintingSystem
+        SubReportLink.Dispose()
+        Link.Dispose()
+        composLink.Dispose()
+        ps.Dispose()
     End Sub
 
     Private Sub BarBtnCerrar_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarBtnCerrar.ItemClick
