@@ -257,6 +257,9 @@ Public Class frmGridResumenConcesiones
             frmProgressDialog.Close()
             Cursor.Current = Cursors.Default
         Catch ex As Exception
+            frmProgressDialog.Close()
+            Cursor.Current = Cursors.Default
+            MessageBox.Show("Error al calcular el resumen: " & ex.Message, "Resumen concesiones", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -294,6 +297,11 @@ Public Class frmGridResumenConcesiones
 
         ' The preview uses this form's skin, and printing and export happen from inside it.
         composLink.ShowRibbonPreviewDialog(LookAndFeel)
+
+        RemoveHandler composLink.CreateMarginalFooterArea, AddressOf composLink_CreateMarginalFooterArea
+        Dim ps As PrintingSystemBase = composLink.PrintingSystem
+        composLink.Dispose()
+        If ps IsNot Nothing Then ps.Dispose()
 
     End Sub
 
