@@ -169,8 +169,8 @@ Partial Public Class frmInformesDev
                 End If
             Next series
             ' Radar charts use a RadarDiagram rather than an XYDiagram, and Pie, Doughnut and
-            ' Funnel have no axes. Any other view is cast to XYDiagram, and if that cast fails the
-            ' Catch below shows the message.
+            ' Funnel have no axes. Any other view with an XYDiagram gets the axis formats; other
+            ' diagrams keep their own.
             If CmbChart.SelectedItem.ToString.StartsWith("Radar") Then
 
                 CType(ChartDev.Diagram, RadarDiagram).RotationDirection = RadarDiagramRotationDirection.Counterclockwise
@@ -178,7 +178,7 @@ Partial Public Class frmInformesDev
                 ChartDev.SeriesTemplate.LegendTextPattern = "{V:n}"
                 ChartDev.SeriesTemplate.Label.TextPattern = "{V:n}"
 
-            ElseIf Not (CmbChart.SelectedItem.ToString.StartsWith("Pie") Or CmbChart.SelectedItem.ToString.StartsWith("Doughnut") Or CmbChart.SelectedItem.ToString.StartsWith("Funnel")) Then
+            ElseIf Not (CmbChart.SelectedItem.ToString.StartsWith("Pie") Or CmbChart.SelectedItem.ToString.StartsWith("Doughnut") Or CmbChart.SelectedItem.ToString.StartsWith("Funnel")) AndAlso TypeOf ChartDev.Diagram Is XYDiagram Then
                 With CType(ChartDev.Diagram, XYDiagram)
 
                     If chkMostrarValoresPorc.Checked Then
@@ -194,7 +194,7 @@ Partial Public Class frmInformesDev
                 End With
             End If
 
-            ChartDev.SeriesTemplate.Label.TextPattern = "{V:n}"
+            If Not TypeOf ChartDev.Diagram Is XYDiagram Then ChartDev.SeriesTemplate.Label.TextPattern = "{V:n}"
 
             With ChartDev.CrosshairOptions
                 .ShowArgumentLabels = False
@@ -315,11 +315,11 @@ Partial Public Class frmInformesDev
             GenerarCubosDev.Pgrid = CType(e.Page.Controls(0), PivotGridControl)
             Try
 
-                ' Closes the customization form of every tab's grid. Any failure here, including a
-                ' tab whose first control is not a pivot grid, is swallowed.
+                ' Closes the customization form of every tab's grid. Tabs whose first control is
+                ' not a pivot grid are skipped, and any other failure here is swallowed.
                 For Each xtra As DevExpress.XtraTab.XtraTabPage In XtraTab.TabPages
-                    Dim grid = CType(xtra.Controls(0), DevExpress.XtraPivotGrid.PivotGridControl)
-                    grid.DestroyCustomization()
+                    Dim grid = If(xtra.Controls.Count > 0, TryCast(xtra.Controls(0), DevExpress.XtraPivotGrid.PivotGridControl), Nothing)
+                    If grid IsNot Nothing Then grid.DestroyCustomization()
                 Next
 
                 frmTopN_Totals.Close()
@@ -385,7 +385,8 @@ Partial Public Class frmInformesDev
     End Function
     Private Sub lblChartPreview_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblChartPreview.Click
         If ChartDev IsNot Nothing Then
-            Dim composite As New CompositeLink(New PrintingSystem())
+            Dim ps As New PrintingSystem()
+            Dim composite As New CompositeLink(ps)
             composite.Links.Add(New PrintableComponentLink() With {
                 .Component = ChartDev
             })
@@ -395,6 +396,8 @@ Partial Public Class frmInformesDev
             composite.PrintingSystem.Document.AutoFitToPagesWidth = 1
 
             composite.ShowRibbonPreviewDialog(Me.LookAndFeel)
+            composite.Dispose()
+            ps.Dispose()
 
         End If
 
@@ -527,7 +530,7 @@ Partial Public Class frmInformesDev
     End Sub
     Private Sub SplitContainerControl1_MouseUp(sender As Object, e As EventArgs) Handles SplitContainerControl1.MouseUp
         DevTab = XtraTab.SelectedTabPage
-        If DevTab.Text = "Help" Then Return
+        If DevTab Is Nothing OrElse DevTab.Text = "Help" Then Return
 
         ' The ratio is only refreshed once it exists. Dragging before graphics are toggled does
         ' not start proportional tracking.
