@@ -91,13 +91,13 @@ Partial Public Class frmInformesDev
                     pivot.OptionsPrint.PrintFilterHeaders = DefaultBoolean.False
                     pivot.OptionsPrint.PrintDataHeaders = DefaultBoolean.False
                     pivot.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
-                    pivot.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
+                    pivot.OptionsPrint.PrintRowHeaders = DefaultBoolean.False
 
                     pivot.OptionsPrint.PrintUnusedFilterFields = False
                     pivot.OptionsPrint.PrintHeadersOnEveryPage = False
 
-                    ' Totals are hidden on the live grid for the export and are shown again only
-                    ' after the export returns.
+                    ' Totals are hidden on the live grid for the export and are shown again when
+                    ' the export ends.
                     pivot.OptionsView.HideAllTotals()
 
                     ' With merging off, every exported row repeats its own field values.
@@ -123,19 +123,27 @@ Partial Public Class frmInformesDev
 
 
                     'Creamos el documento y lo exportamos
-                    If tienePercentBar() Then
+                    Try
+                        If tienePercentBar() Then
 
-                        ' The second call after the export brackets the document creation, so the
-                        ' two calls must stay paired.
-                        MostrarOcultarPercentBar()
-                        link.CreateDocument()
-                        link.ExportToXlsx(ruta, opcionesXlsx)
-                        MostrarOcultarPercentBar()
-                    Else
-                        link.CreateDocument()
-                        link.ExportToXlsx(ruta, opcionesXlsx)
-                    End If
-                    pivot.OptionsView.ShowAllTotals()
+                            ' The second call after the export brackets the document creation, so the
+                            ' two calls must stay paired.
+                            MostrarOcultarPercentBar()
+                            Try
+                                link.CreateDocument()
+                                link.ExportToXlsx(ruta, opcionesXlsx)
+                            Finally
+                                MostrarOcultarPercentBar()
+                            End Try
+                        Else
+                            link.CreateDocument()
+                            link.ExportToXlsx(ruta, opcionesXlsx)
+                        End If
+                    Finally
+                        pivot.OptionsView.ShowAllTotals()
+                        link.Dispose()
+                        printing_system.Dispose()
+                    End Try
 
                     ' The file opens in the program associated with its extension, and only if the
                     ' export actually wrote it.
@@ -186,7 +194,7 @@ Partial Public Class frmInformesDev
                     pivot.OptionsPrint.PrintFilterHeaders = DefaultBoolean.False
                     pivot.OptionsPrint.PrintDataHeaders = DefaultBoolean.False
                     pivot.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
-                    pivot.OptionsPrint.PrintColumnHeaders = DefaultBoolean.False
+                    pivot.OptionsPrint.PrintRowHeaders = DefaultBoolean.False
 
                     pivot.OptionsPrint.PrintUnusedFilterFields = False
                     pivot.OptionsPrint.PrintHeadersOnEveryPage = False
@@ -214,19 +222,27 @@ Partial Public Class frmInformesDev
                     End If
 
                     'Creamos el documento y lo exportamos
-                    If tienePercentBar() Then
+                    Try
+                        If tienePercentBar() Then
 
-                        ' The second call after the export brackets the document creation, so the
-                        ' two calls must stay paired.
-                        MostrarOcultarPercentBar()
-                        link.CreateDocument()
-                        link.ExportToXls(ruta, opcionesXls)
-                        MostrarOcultarPercentBar()
-                    Else
-                        link.CreateDocument()
-                        link.ExportToXls(ruta, opcionesXls)
-                    End If
-                    pivot.OptionsView.ShowAllTotals()
+                            ' The second call after the export brackets the document creation, so the
+                            ' two calls must stay paired.
+                            MostrarOcultarPercentBar()
+                            Try
+                                link.CreateDocument()
+                                link.ExportToXls(ruta, opcionesXls)
+                            Finally
+                                MostrarOcultarPercentBar()
+                            End Try
+                        Else
+                            link.CreateDocument()
+                            link.ExportToXls(ruta, opcionesXls)
+                        End If
+                    Finally
+                        pivot.OptionsView.ShowAllTotals()
+                        link.Dispose()
+                        printing_system.Dispose()
+                    End Try
 
                     If File.Exists(ruta) Then
                         Process.Start(ruta)
@@ -247,7 +263,7 @@ Partial Public Class frmInformesDev
 
     Private Sub chkLeyend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLeyend.CheckedChanged
         ' The legend is shown when the box is unchecked and hidden when it is checked.
-        ChartDev.Legend.Visibility = Not chkLeyend.Checked
+        ChartDev.Legend.Visibility = If(chkLeyend.Checked, DefaultBoolean.False, DefaultBoolean.True)
 
     End Sub
 
