@@ -221,7 +221,7 @@ Partial Public Class frmInformesDev
         DevTab = XtraTab.SelectedTabPage
 
         If DevTab.Text <> "Help" Then
-            Dim dlgSave As New SaveFileDialog() With {.DefaultExt = "pelravelCube",
+            Using dlgSave As New SaveFileDialog() With {.DefaultExt = "pelravelCube",
                     .Filter = "Cube files (*.pelravelCube)|*.pelravelCube",
                     .InitialDirectory = UserInfo.rutaExportacionesInformes}
             Dim Resp As DialogResult
@@ -267,6 +267,7 @@ Partial Public Class frmInformesDev
 
                 Cursor.Current = Cursors.Default
             End If
+            End Using
         End If
     End Sub
 
@@ -289,7 +290,7 @@ Partial Public Class frmInformesDev
                 FormatearPercentsInCube()
                 If siAbrirCuboConPercentBar() = True Then MostrarOcultarPercentBar()
 
-                Dim pvGridResume As New PivotGridControl
+                Dim pvGridResume As PivotGridControl = Nothing
                 DevTab = XtraTab.SelectedTabPage
 
                 If DevTab.Text <> "Help" Then
@@ -328,6 +329,7 @@ Partial Public Class frmInformesDev
             MsgBox(ex.Message)
         Finally
             Cursor.Current = Cursors.Default
+            openFileDialog1.Dispose()
         End Try
     End Sub
 
