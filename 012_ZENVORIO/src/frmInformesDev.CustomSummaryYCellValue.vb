@@ -15,8 +15,8 @@ Partial Public Class frmInformesDev
 
     Public Sub Pgrid_CustomSummaryEvent(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.PivotGridCustomSummaryEventArgs)
         Dim Gl_Lista_Campos() As String
-        ' Any exception, such as a missing column or a non-numeric value, is swallowed by the
-        ' empty Catch. The cell then keeps whatever e.CustomValue held.
+        ' Any exception, such as a missing column or a non-numeric value, is traced by the
+        ' Catch, and the cell then shows "#Error".
         Try
             'Si hubiera alg?n campo more cambiamos la cadena dentro del bucle en el vector
             ReDim Preserve Gl_Lista_Campos(0)
@@ -127,7 +127,8 @@ Partial Public Class frmInformesDev
             End Select
 
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError(ex.ToString())
+            e.CustomValue = "#Error"
         End Try
 
     End Sub
