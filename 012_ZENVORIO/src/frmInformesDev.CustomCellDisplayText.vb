@@ -68,7 +68,11 @@ Partial Public Class frmInformesDev
                 Dim totales As Double = e.GetRowGrandTotal(sender.Fields("marca"))
                 ' mmes is rescaled by the ratio of the marca total to the mmes total. Example: 500
                 ' / 1000 * 40 = 20.
-                e.DisplayText = String.Format("{0:#,0}", totales / normalizadores * e.GetCellValue(sender.Fields("mmes")))
+                If normalizadores <> 0 Then
+                    e.DisplayText = String.Format("{0:#,0}", totales / normalizadores * e.GetCellValue(sender.Fields("mmes")))
+                Else
+                    e.DisplayText = ""
+                End If
             End If
 
             If e.DataField.ToString.EndsWith("Indice") Then
@@ -108,7 +112,11 @@ Partial Public Class frmInformesDev
                 Dim sub0 As Double = e.GetRowGrandTotal(sender.Fields("mmes"))
                 Dim to0 As Double = e.GetRowGrandTotal(sender.Fields("marca"))
                 ' Actual marca minus expected marca. Example: 30 - 20 = 10.
-                e.DisplayText = String.Format("{0:#,0}", e.GetCellValue(sender.Fields("marca")) - to0 / sub0 * e.GetCellValue(sender.Fields("mmes")))
+                If sub0 <> 0 Then
+                    e.DisplayText = String.Format("{0:#,0}", e.GetCellValue(sender.Fields("marca")) - to0 / sub0 * e.GetCellValue(sender.Fields("mmes")))
+                Else
+                    e.DisplayText = ""
+                End If
             End If
 
             If e.DataField.ToString = "Gr" Then
