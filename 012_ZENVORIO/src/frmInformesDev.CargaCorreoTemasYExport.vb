@@ -145,12 +145,15 @@ Partial Public Class frmInformesDev
         ' Clears the flag that Load sets, so the rest of the program can tell this form is no
         ' longer open.
         FormsOpen.InformesDev = False
+        RemoveHandler AppDomain.CurrentDomain.UnhandledException, AddressOf GLOBALERRORHANDLER
+        RemoveHandler Application.ThreadException, AddressOf THREADERRORHANDLER
     End Sub
 
     Private Sub GLOBALERRORHANDLER(ByVal sender As Object, ByVal args As UnhandledExceptionEventArgs)
     End Sub
 
     Private Sub THREADERRORHANDLER(ByVal sender As Object, ByVal args As Threading.ThreadExceptionEventArgs)
+        MsgBox(args.Exception.Message, MsgBoxStyle.Critical, "Simmix")
     End Sub
 
     Private Sub frmInformesDev_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -283,6 +286,7 @@ Partial Public Class frmInformesDev
         If BCC <> "" Then sb.AppendFormat("bcc={0}&", BCC)
         If Body <> "" Then sb.AppendFormat("body={0}&", Body)
         Dim attach As New Net.Mail.Attachment(Attachment)
+        attach.Dispose()
         sb.Append("attach=" + Attachment.Replace("\", "/"))
         Process.Start(sb.ToString())
     End Sub
@@ -406,13 +410,18 @@ Partial Public Class frmInformesDev
                     ' the grid to its previous state.
                     If tienePercentBar() Then
                         MostrarOcultarPercentBar()
-                        printaleComponentLink.CreateDocument()
-                        printaleComponentLink.ExportToXlsx(rutaFichero, options)
-                        MostrarOcultarPercentBar()
+                        Try
+                            printaleComponentLink.CreateDocument()
+                            printaleComponentLink.ExportToXlsx(rutaFichero, options)
+                        Finally
+                            MostrarOcultarPercentBar()
+                        End Try
                     Else
                         printaleComponentLink.CreateDocument()
                         printaleComponentLink.ExportToXlsx(rutaFichero, options)
                     End If
+                    printaleComponentLink.Dispose()
+                    ps.Dispose()
                     If File.Exists(rutaFichero) Then Process.Start(rutaFichero)
                 End If
             End If
