@@ -72,15 +72,23 @@ Partial Public Class frmInformesDev
 
                     ' Bars are switched off so the cells export as numbers, then switched back on.
                     ' Toggling twice restores the grid as the user had it.
-                    If tienePercentBar() Then
-                        MostrarOcultarPercentBar()
-                        printableComponentLink1.CreateDocument()
-                        printableComponentLink1.ExportToXls(nombreABuscar, options)
-                        MostrarOcultarPercentBar()
-                    Else
-                        printableComponentLink1.CreateDocument()
-                        printableComponentLink1.ExportToXls(nombreABuscar, options)
-                    End If
+                    Try
+                        If tienePercentBar() Then
+                            MostrarOcultarPercentBar()
+                            Try
+                                printableComponentLink1.CreateDocument()
+                                printableComponentLink1.ExportToXls(nombreABuscar, options)
+                            Finally
+                                MostrarOcultarPercentBar()
+                            End Try
+                        Else
+                            printableComponentLink1.CreateDocument()
+                            printableComponentLink1.ExportToXls(nombreABuscar, options)
+                        End If
+                    Finally
+                        printableComponentLink1.Dispose()
+                        printapbilesys.Dispose()
+                    End Try
 
                     ' Opens the file with its associated application, only if the export actually
                     ' produced it.
@@ -294,7 +302,7 @@ Partial Public Class frmInformesDev
             Exit Sub
         End If
 
-        Dim pv As PivotGridControl = DevTab.Controls.Item(0)
+        Dim pv As PivotGridControl = If(DevTab.Controls.Count > 0, TryCast(DevTab.Controls.Item(0), PivotGridControl), Nothing)
         If Not pv Is Nothing Then
             For i As Integer = 0 To pv.Fields.Count - 1
                 ' Matched by FieldName here, while the multi-sheet check excludes the field by
