@@ -50,6 +50,9 @@ Partial Public Class frmInformesDev
             For i As Integer = 0 To notRow.GetVisibleValues.Count - 1
                 arrayPestañas(i) = notRow.GetVisibleValues(i)
             Next
+            Dim valoresFiltroOriginal As Object() = notRow.FilterValues.Values
+            Dim tipoFiltroOriginal As PivotFilterType = notRow.FilterValues.FilterType
+            Dim blancosFiltroOriginal As Boolean = notRow.FilterValues.ShowBlanks
 
             ' The maximum is the number of values plus one. For example, three values give UBound
             ' 2 and a maximum of 4.
@@ -217,11 +220,11 @@ Partial Public Class frmInformesDev
                 wb.Worksheets.Add()
                 wb.Worksheets(i + 1).CopyFrom(wb2.Worksheets(0))
                 ' Excel sheet names allow at most 31 characters and no "/". Names are cut to 30
-                ' characters, and "/" becomes "-".
+                ' characters, and "/" becomes "-". A name already in use gets a numbered suffix.
                 If arrayPestañas(i).ToString.Length > 30 Then
-                    wb.Worksheets(i + 1).Name = arrayPestañas(i).Substring(0, 30).ToString.Replace("/", "-")
+                    wb.Worksheets(i + 1).Name = NombreHojaLibre(wb, arrayPestañas(i).Substring(0, 30).ToString.Replace("/", "-"), i + 1)
                 Else
-                    wb.Worksheets(i + 1).Name = arrayPestañas(i).ToString.Replace("/", "-")
+                    wb.Worksheets(i + 1).Name = NombreHojaLibre(wb, arrayPestañas(i).ToString.Replace("/", "-"), i + 1)
                 End If
 
                 ' The workbook is saved after each sheet is added. The temporary file is deleted
@@ -232,6 +235,10 @@ Partial Public Class frmInformesDev
                     System.IO.File.Delete(archivoTemp)
                 End If
 
+                wb2.Dispose()
+                _PrintableComponentLink2.Dispose()
+                printingSystem2.Dispose()
+
             Next
             ' Sheet 0 is made active, so the file opens on "General".
             wb.Sheets.ActiveSheet = wb.Sheets(0)
@@ -239,18 +246,20 @@ Partial Public Class frmInformesDev
 
             PerformStep("Terminando proceso de exportación")
 
-            ' The filter values are cleared and the saved collapsed state is reloaded, so the grid
+            ' The original filter values are restored and the saved collapsed state is reloaded, so the grid
             ' no longer shows only the last value.
             grid.BeginUpdate()
-            notRow.FilterValues.Clear()
-            notRow.FilterValues.FilterType = PivotFilterType.Included
-            stream.Seek(0, SeekOrigin.Begin)
-            grid.LoadCollapsedStateFromStream(stream)
-            If System.IO.File.Exists(file) Then
-                ' Process.Start opens the file with the application associated with its extension.
-                Process.Start(file)
-            End If
-            grid.EndUpdate()
+            Try
+                notRow.FilterValues.SetValues(valoresFiltroOriginal, tipoFiltroOriginal, blancosFiltroOriginal)
+                stream.Seek(0, SeekOrigin.Begin)
+                grid.LoadCollapsedStateFromStream(stream)
+                If System.IO.File.Exists(file) Then
+                    ' Process.Start opens the file with the application associated with its extension.
+                    Process.Start(file)
+                End If
+            Finally
+                grid.EndUpdate()
+            End Try
 
             CType(frmProgressDialog, System.Windows.Forms.Form).Close()
 #End Region
@@ -288,10 +297,30 @@ Partial Public Class frmInformesDev
         If pivotGrid.GetFieldsByArea(PivotArea.DataArea).Count > 1 Then
 
             sb.Append(cellInfo.DataField)
-        Else
-            ' This requires the builder to end with a separator.
+        ElseIf sb.Length >= separatorString.Length Then
+            ' The trailing separator is removed only when the builder holds one.
             sb.Remove(sb.Length - separatorString.Length, separatorString.Length)
         End If
         Return sb.ToString
+    End Function
+
+    Private Function NombreHojaLibre(ByVal wb As IWorkbook, ByVal nombre As String, ByVal indice As Integer) As String
+        Dim candidato As String = nombre
+        Dim n As Integer = 1
+        Dim ocupado As Boolean = True
+        While ocupado
+            ocupado = False
+            For j As Integer = 0 To wb.Worksheets.Count - 1
+                If j <> indice AndAlso String.Equals(wb.Worksheets(j).Name, candidato, StringComparison.OrdinalIgnoreCase) Then
+                    ocupado = True
+                End If
+            Next
+            If ocupado Then
+                n += 1
+                Dim sufijo As String = " (" & n.ToString() & ")"
+                candidato = nombre.Substring(0, Math.Min(nombre.Length, 31 - sufijo.Length)) & sufijo
+            End If
+        End While
+        Return candidato
     End Function
 End Class
