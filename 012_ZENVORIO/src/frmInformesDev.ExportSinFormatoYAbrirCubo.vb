@@ -176,7 +176,7 @@ Partial Public Class frmInformesDev
                 ' Rows are sent to Excel in blocks of 25,000. Each block is a single array
                 ' assignment instead of one COM call per cell.
                 Dim Factor As Double = (mDT.Rows.Count + 1) / 25000
-                Dim IntFactor As Integer = CInt(Math.Truncate(Factor))
+                Dim IntFactor As Integer = mDT.Rows.Count \ 25000
                 For j As Integer = 0 To IntFactor
                     PerformStep("Traspasando valores a excel: " & (j + 1).ToString("#,0") & " de " & (IntFactor + 1).ToString("#,0") & " pasos.")
                     If j = IntFactor Then
@@ -287,6 +287,7 @@ Partial Public Class frmInformesDev
                     Exit Sub
                 End If
             Else
+                pd = New PivotFileDataSource(MyFile)
                 Text = Name
             End If
 
