@@ -104,7 +104,7 @@ Partial Public Class frmInformesDev
             If .Var_NPtas <> "" Then Info.lstInfo += (String.Format("Num.Puertas{0}{1}{2}", Chr(170), .Var_NPtas, Chr(169)))
             If .Var_Traccion <> "" Then Info.lstInfo += (String.Format("Tracción{0}{1}{2}", Chr(170), .Var_Traccion, Chr(169)))
 
-            If .Var_Fuel <> "" Then Info.lstInfo += (String.Format("{0}{1}{2}", Chr(170), .Var_Fuel, Chr(169)))
+            If .Var_Fuel <> "" Then Info.lstInfo += (String.Format("Fuel{0}{1}{2}", Chr(170), .Var_Fuel, Chr(169)))
             If .Var_Emisiones <> "" Then Info.lstInfo += (String.Format("Emisiones{0}{1}{2}", Chr(170), .Var_Emisiones, Chr(169)))
             If .Var_CC <> "" Then Info.lstInfo += (String.Format("CC{0}{1}{2}", Chr(170), .Var_CC, Chr(169)))
             If .Var_NumCil <> "" Then Info.lstInfo += (String.Format("Num.Cilindros{0}{1}{2}", Chr(170), .Var_NumCil, Chr(169)))
