@@ -47,12 +47,12 @@ Partial Public Class frmInformesDev
     ''' reach the shell intact.
     ''' </summary>
     Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" ( _
-        ByVal hwnd As Long, _
+        ByVal hwnd As IntPtr, _
         ByVal lpOperation As String, _
         ByVal lpFile As String, _
         ByVal lpParameters As String, _
         ByVal lpDirectory As String, _
-        ByVal nShowCmd As Long) As Long
+        ByVal nShowCmd As Integer) As Integer
 
     ''' <summary>
     ''' This is CR LF in percent-encoding. It gives line breaks in text carried inside a URI, where
