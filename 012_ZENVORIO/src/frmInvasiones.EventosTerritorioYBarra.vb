@@ -147,6 +147,7 @@ Partial Public Class frmInvasiones
 
 
             Dev_LstCP.BeginUpdate()
+            Try
             Dev_LstCP.Items.Clear()
             Dim ds As New DataSet
             ds = WebDs.MyReader(Consulta, True, "<WEBDS_PASSWORD>", "Table", UserInfo.DataBase)
@@ -155,7 +156,9 @@ Partial Public Class frmInvasiones
                     Dev_LstCP.Items.Add(ds.Tables("Table").Rows(NumReg).Item(0).ToString)
                 Next
             End If
-            Dev_LstCP.EndUpdate()
+            Finally
+                Dev_LstCP.EndUpdate()
+            End Try
             DesmarcarLista(Dev_LstCP)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("Error rellenando combos: " & vbNewLine & ex.Message, "Simmix", MessageBoxButtons.OK)
