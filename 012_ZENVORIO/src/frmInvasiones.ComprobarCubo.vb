@@ -45,7 +45,7 @@ Partial Public Class frmInvasiones
         Dim nombres(0) As String
         ' Index i here must match the group number set for the same letters in the Select Case
         ' below. Otherwise brands land under the wrong caption.
-        Dim grupos() As String = New String() {"{A B C D}", "{E F G H}", "{I J K L}", "{M N Ñ O}", "{P Q R S}", "{T U V W}", "{X Y Z}"}
+        Dim grupos() As String = New String() {"{A B C D}", "{E F G H}", "{I J K L}", "{M N Ñ O}", "{P Q R S}", "{T U V W}", "{X Y Z}", "{Otras}"}
         Dim marcasGrupo() As Integer = New Integer() {0, 0, 0, 0, 0, 0, 0}
 
         Try
@@ -81,7 +81,7 @@ Partial Public Class frmInvasiones
 
             End If
             ' With 15 or fewer brands (UBound below 15) each brand becomes a direct button. With
-            ' more, brands go into up to seven submenus keyed by initial letter.
+            ' more, brands go into up to eight submenus keyed by initial letter.
             If UBound(marcas) < 15 Then
                 For i = 0 To UBound(marcas)
                     Dim item_marca = New DevExpress.XtraBars.BarButtonItem
@@ -100,7 +100,7 @@ Partial Public Class frmInvasiones
 
                 ' Marks which letter groups received at least one brand, so empty groups get no
                 ' submenu.
-                Dim agrupada(6) As Boolean
+                Dim agrupada(7) As Boolean
                 agrupada(0) = False
                 agrupada(1) = False
                 agrupada(2) = False
@@ -108,13 +108,14 @@ Partial Public Class frmInvasiones
                 agrupada(4) = False
                 agrupada(5) = False
                 agrupada(6) = False
+                agrupada(7) = False
                 Dim inicial As String
                 For i = 0 To UBound(marcas)
                     ' An empty brand name makes Substring throw, which goes to the Catch and no
                     ' menu is shown.
-                    inicial = marcas(i).ToString.Substring(0, 1)
-                    ' Matching is exact and case-sensitive. An initial outside these capitals,
-                    ' such as a digit, lowercase or accented letter, leaves nombres(i) unset.
+                    inicial = marcas(i).ToString.Substring(0, 1).ToUpper.Normalize(System.Text.NormalizationForm.FormD).Substring(0, 1)
+                    ' The initial is uppercased and stripped of accents. Any other initial, such
+                    ' as a digit, goes to the last group.
                     Select Case inicial
                         Case "A", "B", "C", "D"
                             agrupada(0) = True
@@ -137,6 +138,9 @@ Partial Public Class frmInvasiones
                         Case "X", "Y", "Z"
                             agrupada(6) = True
                             nombres(i) = 6
+                        Case Else
+                            agrupada(7) = True
+                            nombres(i) = 7
 
                     End Select
 
@@ -144,7 +148,7 @@ Partial Public Class frmInvasiones
 
                 ' Submenus appear in fixed letter order. Brands inside each keep the order of
                 ' marcas, which is alphabetical when it comes from the query.
-                For i = 0 To 6
+                For i = 0 To 7
 
                     If agrupada(i) = True Then
 
