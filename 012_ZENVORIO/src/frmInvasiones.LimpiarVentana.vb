@@ -62,7 +62,8 @@ Partial Public Class frmInvasiones
             Next
             Return False
         Catch ex As Exception
-            MsgBox("", vbCritical, "Simmix")
+            MsgBox(ex.Message, vbCritical, "Simmix")
+            Return True
         End Try
     End Function
 
@@ -338,7 +339,7 @@ Partial Public Class frmInvasiones
                 BarAñoCurso.Checked = False
                 BarAñoMovil.Checked = False
             Case "Semanal"
-                If Month(CDate(dateUser.DateDataUser)) < Month(CDate(dateUser.DiaDatos)) Then
+                If Year(CDate(dateUser.DateDataUser)) * 12 + Month(CDate(dateUser.DateDataUser)) < Year(CDate(dateUser.DiaDatos)) * 12 + Month(CDate(dateUser.DiaDatos)) Then
                     TiemposMesCerrado()
                     BarMesCerrado.Checked = True
                     BarMesCurso.Checked = False
@@ -431,6 +432,7 @@ Partial Public Class frmInvasiones
             End With
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, "Simmix")
         End Try
     End Sub
 
@@ -483,6 +485,7 @@ Partial Public Class frmInvasiones
             End With
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, "Simmix")
         End Try
     End Sub
 
