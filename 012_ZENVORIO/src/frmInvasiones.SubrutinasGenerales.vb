@@ -143,7 +143,7 @@ Partial Public Class frmInvasiones
         With Me.GrpSubSegmento
             .Visible = False
             .Text = "Sub Segmento"
-            .Location = New System.Drawing.Point(136, 143)
+            .Location = New System.Drawing.Point(136, 186)
             .Size = New System.Drawing.Size(128, 224)
         End With
 
