@@ -146,7 +146,7 @@ Partial Public Class frmInvasiones
                 ' skipped.
                 If ctlList.GetType().ToString = "DevExpress.XtraEditors.ListBoxControl" Then
                     ' Dev_LstSegCC always keeps its selection.
-                    If ctlList.name <> "Dev_LstSegCC" Then
+                    If ctlList.name = item AndAlso ctlList.name <> "Dev_LstSegCC" Then
                         ctlList.UnSelectAll()
                     End If
                 End If
