@@ -215,6 +215,7 @@ Partial Public Class frmInvasiones
                                                 strWhere = strWhere & " SELECT " & strColNameReal & " FROM #datosD DATOS,SEG_ID_SEGMENTACIONES WHERE DATOS.PRICARID=SEG_ID_SEGMENTACIONES.PRICARID  and SEG_ID_SEGMENTACIONES.ID_SEG=" & Declaraciones.UserInfo.idSeg & " " & strConsulta & " group by " & strColNameDB & " order by " & strColNameDB
                                                 If Not ctr2.name = "Dev_LstSegCC" Then 'Si estoy en segcc no debe refrescarse según la lista en la que esté
                                                     ctr2.BeginUpdate()
+                                                    Try
                                                     ctr2.items.clear()
 
                                                     If ctr2.Name = "Dev_LstMercado" And (Declaraciones.UserInfo.Product = "2wm" Or Declaraciones.UserInfo.Product = "2wm_2012") Then
@@ -235,7 +236,9 @@ Partial Public Class frmInvasiones
                                                             ctr2.Items.Add(strColName)
                                                         Next
                                                     End If
-                                                    ctr2.EndUpdate()
+                                                    Finally
+                                                        ctr2.EndUpdate()
+                                                    End Try
                                                     ctr2.refresh()
                                                 End If
                                             Else
