@@ -425,8 +425,8 @@ Partial Public Class frmInvasiones
         ' lower list and the municipality filter are emptied first, so nothing stale remains under
         ' the new region choice.
         ComprobarSelectores()
-        RellenarProvincias()
         RellenarZonas()
+        RellenarProvincias()
     End Sub
 
     ''' <summary>
