@@ -96,7 +96,7 @@ Partial Public Class frmMapaSeleccion
             If My.Computer.Keyboard.CtrlKeyDown Then
                 ' no quiere comportamiento de desilucion a todos, entonces preguntar si la capa es la CAPA de busqueda de Codigos
                 If TypeName(e.Item) = "MapCustomElement" AndAlso _
-                    TryCast(e.Item, MapCustomElement).Layer.Name.Substring(0, 10) = "FINDMUNICP" Then
+                    If(TryCast(e.Item, MapCustomElement).Layer.Name, "").StartsWith("FINDMUNICP", StringComparison.Ordinal) Then
                     For Each CapaCentro As Object In MapCtrl.Layers
                         If CapaCentro.Name = TryCast(e.Item, MapCustomElement).Layer.Name Then
                             ' Exit Sub straight after Remove keeps the For Each from moving on
