@@ -232,8 +232,8 @@ Partial Public Class frmMapaSeleccion
         Me.GCPvs.Text = Declaraciones.UserInfo.nivelesRed.Nivel4 & ""
     End Sub
     Private Sub lstZonas_MouseUp(sender As Object, e As MouseEventArgs) Handles lstZonas.MouseUp
-        ' This checks only the zone list; RellenarConcesiones also needs an area manager selected.
-        If lstZonas.SelectedIndex >= 0 Then
+        ' RellenarConcesiones needs both a zone and an area manager selected.
+        If lstZonas.SelectedIndex >= 0 AndAlso lstAM.SelectedIndex >= 0 Then
             RellenarConcesiones()
         End If
     End Sub
@@ -293,7 +293,7 @@ Partial Public Class frmMapaSeleccion
                 lstConces.Items.Add(Ds.Tables("Table").Rows(i)(0) & " | " & Ds.Tables("Table").Rows(i)(1))
             Next
         End If
-        lstConces.SetSelected(0, False)
+        If lstConces.Items.Count > 0 Then lstConces.SetSelected(0, False)
 
     End Sub
     ''' <summary>
@@ -359,7 +359,7 @@ Partial Public Class frmMapaSeleccion
                 lstPv.Items.Add(Ds.Tables("Table").Rows(i)(0) & " | " & Ds.Tables("Table").Rows(i)(1))
             Next
         End If
-        lstPv.SetSelected(0, False)
+        If lstPv.Items.Count > 0 Then lstPv.SetSelected(0, False)
 
     End Sub
 
