@@ -260,7 +260,7 @@ Partial Public Class frmMapaSeleccion
             ' value to pick which layer to redraw.
             Me.mapa = "AREA MANAGER"
         Catch ex As Exception
-
+            XtraMessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub btnMostrarZonas_Click(sender As Object, e As EventArgs) Handles btnMostrarZonas.Click
@@ -377,6 +377,7 @@ Partial Public Class frmMapaSeleccion
             Cursor.Current = Cursors.Default
             Me.mapa = "CONCESION"
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub btnMostrarPv_Click(sender As Object, e As EventArgs) Handles btnMostrarPv.Click
@@ -437,6 +438,7 @@ Partial Public Class frmMapaSeleccion
             Cursor.Current = Cursors.Default
             Me.mapa = "PV"
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub btnCerrar_Click(sender As Object, e As EventArgs) Handles btnCerrar.Click
