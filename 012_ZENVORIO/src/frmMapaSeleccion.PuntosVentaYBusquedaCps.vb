@@ -150,10 +150,12 @@ Partial Public Class frmMapaSeleccion
                     "<b>CONTACTO</b>: {CONTACTO}"
 
             ' AllowHtmlText is needed for the <b> tags in the pattern. A new controller replaces
-            ' the map's controller each time the pins are shown.
-            MapCtrl.ToolTipController = New DevExpress.Utils.ToolTipController With {
-                    .AllowHtmlText = True
-            }
+            ' the map's controller only when it has none that already allows HTML text.
+            If MapCtrl.ToolTipController Is Nothing OrElse Not MapCtrl.ToolTipController.AllowHtmlText Then
+                MapCtrl.ToolTipController = New DevExpress.Utils.ToolTipController With {
+                        .AllowHtmlText = True
+                }
+            End If
             MapCtrl.Layers.Add(lrPV)
         Catch ex As Exception
             DevExpress.XtraEditors.XtraMessageBox.Show("Error al mostrar los PushPin de los " & Declaraciones.UserInfo.nivelesRed.Nivel4 & "", "SIMMIX", MessageBoxButtons.OK, MessageBoxIcon.Error)
