@@ -23,7 +23,11 @@ Public Class frmMarcasFavoritas
         If ds.Tables("Table").Rows.Count > 0 Then
 
             Dim marcas As String = ds.Tables("Table").Rows(0).Item(0).ToString
-            itemSplit = Split(ds.Tables("Table").Rows(0).Item(0).ToString().Replace("""", ""), ",")
+            If marcas.Length > 1 AndAlso marcas.StartsWith("""") AndAlso marcas.EndsWith("""") Then
+                itemSplit = Split(marcas.Substring(1, marcas.Length - 2), """,""")
+            Else
+                itemSplit = Split(marcas.Replace("""", ""), ",")
+            End If
 
             For Each marca As String In itemSplit
                 For n As Integer = 0 To lstMarcas.Items.Count - 1
