@@ -6,13 +6,17 @@ Imports PELRAVEL.MapasCore
 Imports PELRAVEL_Base
 Public Class frmPassCoberturas
     Private _HttpManager As HttpManager = HttpManager.Instance
+    Private _cierreCompletado As Boolean = False
     Private Sub frmPass_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+
+        If _cierreCompletado Then Exit Sub
 
         If XtraMessageBox.Show("¿Realmente desea cerrar el módulo de desarrollo de red?", String.Format("{0}", "Simmix"), MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then
             e.Cancel = True
             Exit Sub
         End If
 
+        e.Cancel = True
         Call CerrarAplicacion()
 
     End Sub
@@ -378,6 +382,9 @@ Public Class frmPassCoberturas
         Catch sqlEx As SqlClient.SqlException
             ' existe un error grave comprobar IdUnico
             ' aunque al cerrar aplicación explota un error al borrar datos de mapas_semaforos_de_red, tiene que poder cerrarse el menu de datos
+        Finally
+            _cierreCompletado = True
+            Me.Close()
         End Try
     End Sub
 End Class
