@@ -13,6 +13,7 @@ Public Class frmProxy
         proxyInicial.dominio = proxy.dominio
         proxyInicial.user = proxy.user
         proxyInicial.password = proxy.password
+        proxyInicial.IwebProxy = proxy.IwebProxy
 
         ChkProxy.Checked = proxy.UsarProxy
         chkProxyDefecto.Checked = proxy.UsarProxyDefecto
@@ -62,7 +63,7 @@ Public Class frmProxy
 
                         If IsNumeric(txtPort.Text) Then port = CInt(txtPort.Text)
 
-                        If .dominio = "" Then
+                        If txtDominio.Text = "" Then
 
                             .IwebProxy = New Net.WebProxy(txtUrl.Text, port)
 
@@ -151,6 +152,7 @@ Public Class frmProxy
             proxyInicial.dominio = proxy.dominio
             proxyInicial.user = proxy.user
             proxyInicial.password = proxy.password
+            proxyInicial.IwebProxy = proxy.IwebProxy
 
             SaveSetting("SIMMIX", "PROXY", "UsarProxy", CStr(CInt(ChkProxy.CheckState)))
 
@@ -165,6 +167,7 @@ Public Class frmProxy
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, Me.Text)
+            Return
 
         End Try
 
@@ -181,6 +184,7 @@ Public Class frmProxy
         proxy.dominio = proxyInicial.dominio
         proxy.user = proxyInicial.user
         proxy.password = proxyInicial.password
+        proxy.IwebProxy = proxyInicial.IwebProxy
 
         Me.Close()
 
