@@ -21,7 +21,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         Try
 
-            Sql.Append("BEGIN TRAN ")
+            Sql.Append("SET XACT_ABORT ON BEGIN TRAN ")
 
             Sql.Append("declare @marca nvarchar(50) ")
 
