@@ -264,7 +264,7 @@ Partial Public Class frmSeleccionRedSimulacion
         inSql.Append("SELECT '" & UserInfo.IdUser & "' as ID_USUARIO, 'Media selec' as seleccion, tiempo_min as Distancia, " & vbCrLf)
         inSql.Append("       CONVERT(DECIMAL(10,2),Sum(VtasPropias) / (Sum(PotTotales) * " & marketShare.ToString.Replace(",", ".") & "/100)) as Eficiencia, " & vbCrLf)
         inSql.Append("       2 as clase" & vbCrLf)
-        inSql.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf)
+        inSql.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas conces, " & vbCrLf)
         inSql.Append("       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf)
         inSql.Append("WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf)
         inSql.Append("AND conces.CP_CONCE in (" & sqlCpost & ")")
