@@ -126,7 +126,7 @@ Partial Public Class frmSeleccionRedSimulacion
         estructura.Append("Insert into [" & UserInfo.bbddVentas & "].dbo.EficienciaPV " & vbCrLf)
         estructura.Append("SELECT '" & UserInfo.IdUser & "' as ID_USUARIO, 'Base', CP_CONCE, " & vbCrLf _
                            & "       clase=CASE " & vbCrLf _
-                           & "               WHEN Sum(VtasPropias) * 1.0 / Sum(PotTotales) * 1.0 >= 1 THEN 1 " & vbCrLf _
+                           & "               WHEN Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 >= 1 THEN 1 " & vbCrLf _
                            & "               ELSE 0 " & vbCrLf _
                            & "             END " & vbCrLf _
                            & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial " & vbCrLf _
@@ -139,7 +139,7 @@ Partial Public Class frmSeleccionRedSimulacion
         estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Ventas_Por_Clase_PV WHERE ID_USUARIO='" & UserInfo.IdUser & "'" & vbCrLf)
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
         estructura.Append("SELECT '" & UserInfo.IdUser & "' as ID_USUARIO, 'Base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
-                        & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / Sum(PotTotales) * 1.0 ) as Eficiencia, " & vbCrLf _
+                        & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 ) as Eficiencia, " & vbCrLf _
                         & "       clase.clase as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
@@ -153,7 +153,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV" & vbCrLf)
         estructura.Append("SELECT '" & UserInfo.IdUser & "' as ID_USUARIO, 'Seleccion' as seleccion, tiempo_min as Distancia, " & vbCrLf _
-                        & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / Sum(PotTotales) * 1.0 ) as Eficiencia, " & vbCrLf _
+                        & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 ) as Eficiencia, " & vbCrLf _
                         & "       clase.clase as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
@@ -168,7 +168,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
         estructura.Append("SELECT '" & UserInfo.IdUser & "' as ID_USUARIO, 'Media base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
-                        & "       Sum(VtasPropias) * 1.0 / Sum(PotTotales) * 1.0  as Eficiencia, " & vbCrLf _
+                        & "       Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0  as Eficiencia, " & vbCrLf _
                         & "       2 as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
