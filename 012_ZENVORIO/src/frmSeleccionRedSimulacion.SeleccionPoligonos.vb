@@ -137,7 +137,7 @@ Partial Public Class frmSeleccionRedSimulacion
                     " administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA" &
                     " ON idr_idp.IDPROV = provincia.IDPROV " &
                     " INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV" &
-                    " WHERE idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") " &
+                    " WHERE " & If(VarTerritorio.Var_Region <> "", "idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") ", "1=1 ") &
                     " AND red.IDZONA In (" & VarTerritorio.Var_Zona & ") AND red.IDCONCESION In(" & VarTerritorio.Var_Concesion & ") " &
                     " and IdUser='" & UserInfo.IdUser & "' and " &
                     " Product='" & UserInfo.Product & "' and " &
@@ -150,7 +150,7 @@ Partial Public Class frmSeleccionRedSimulacion
                         " administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA" &
                         " ON idr_idp.IDPROV = provincia.IDPROV " &
                         " INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV " &
-                        " WHERE idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") AND red.IDZONA In (" & VarTerritorio.Var_Zona & ") " &
+                        " WHERE " & If(VarTerritorio.Var_Region <> "", "idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") AND ", "") & "red.IDZONA In (" & VarTerritorio.Var_Zona & ") " &
                         " and IdUser='" & UserInfo.IdUser & "' and " &
                         " Product='" & UserInfo.Product & "' and " &
                         " BbDd='" & UserInfo.DataBase & "' and idr_idp.ID_RED=" & id_red &
