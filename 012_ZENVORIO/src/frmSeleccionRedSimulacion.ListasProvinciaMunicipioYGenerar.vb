@@ -116,10 +116,10 @@ Partial Public Class frmSeleccionRedSimulacion
                 _select = _select & "group by cp_terr order by cp_terr"
 
 
-                Dev_LstCP.BeginUpdate()
-                Dev_LstCP.Items.Clear()
                 Dim Data As New DataSet
                 Data = PELRAVEL_Base.WebDs.MyReader(_select, True, "WEBDS_PASSWORD", "Table", UserInfo.DataBase)
+                Dev_LstCP.BeginUpdate()
+                Dev_LstCP.Items.Clear()
                 If Data.Tables("Table").Rows.Count > 0 Then
 
                     For i = 0 To Data.Tables("Table").Rows.Count - 1
@@ -225,6 +225,14 @@ Partial Public Class frmSeleccionRedSimulacion
             frmAnalisisRedComparativa.Close()
         ElseIf Me.rgOperacion.SelectedIndex = 1 Then 'SIMULACION DE LA RED
             variacionVentasMarca = CDbl(txtVentasMercado.EditValue) / CDbl(labelVentasMercadoActual.Text) 'calculamos la variacion en las ventas de marca y porcentaje
+            Dim distancia As Integer
+            Try
+                distancia = CInt(txtDistancia.Text)
+            Catch ex As Exception
+                XtraMessageBox.Show("Distancia no válida.", "Desarrollo de Red", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Cursor.Current = Cursors.Default
+                Exit Sub
+            End Try
             SplashScreenManager.ShowForm(Me, GetType(WaitForm_SetDescription.WaitForm1), True, True, False)
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 0%")
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 25%")
@@ -232,7 +240,7 @@ Partial Public Class frmSeleccionRedSimulacion
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 50%")
             calcularEficienciaPVSimulacionCuotas(strDesdeVentas, strHastaVentas, sqlCpost, id_red)
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 75%")
-            calculaPV_Simulacion(sqlCpost, CInt(txtDistancia.Text))
+            calculaPV_Simulacion(sqlCpost, distancia)
             Cursor.Current = Cursors.Default
             SplashScreenManager.CloseForm()
             frmAnalisisRedSimulacionCuota.ShowDialog()
