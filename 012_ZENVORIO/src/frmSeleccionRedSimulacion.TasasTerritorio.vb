@@ -79,8 +79,8 @@ Partial Public Class frmSeleccionRedSimulacion
         sql = sql & " round(isnull((ventas * 10000.0 / pob) ,0),2) AS [Mdo. Ref.], "
         sql = sql & " round(isnull((ventas * 10000.0 / pob) * CAST(" & variacionVentasMarca.ToString.Replace(",", ".") & " AS DOUBLE PRECISION),0),2) AS [Tasa Selecc.], "
         sql = sql & " 0 as diferencia "
-        sql = sql & "FROM   #v v, #gcp gcp, administracionOnline.dbo.geotipos g "
-        sql = sql & "WHERE gcp.GEOT = v.GEOT And g.GEOCOD = gcp.GEOT "
+        sql = sql & "FROM   #gcp gcp LEFT JOIN #v v on gcp.GEOT = v.GEOT "
+        sql = sql & "INNER JOIN administracionOnline.dbo.geotipos g on g.GEOCOD = gcp.GEOT "
 
         WebDs.MyReader(sql, False, "Pd37Gs5h", "", UserInfo.DataBase)
 
