@@ -29,7 +29,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & "         select '" & UCase(UserInfo.nombreMarca) & "' as empresa,count(*) as totalConces from [" & UserInfo.DataBase & "].dbo.concesion_redes_7 c,"
         strSQL = strSQL & "             [" & UserInfo.DataBase & "].dbo.puntosventa_redes_7 p"
         strSQL = strSQL & "         where p.id_red=" & cmbRedesNumSim.SelectedItem & " "
-        strSQL = strSQL & "         and p.ID_RED=c.ID_RED and p.IDCONCESION=c.IDCONCESION and p.cp<>0 AND p.IDZONA	= c.IDZONA	and c.OPEN_POINT=0 and p.cp in (" & sqlCpost & ")"
+        strSQL = strSQL & "         and p.ID_RED=c.ID_RED and p.IDCONCESION=c.IDCONCESION and p.cp<>0 AND p.IDZONA	= c.IDZONA	and c.OPEN_POINT=0" & If(sqlCpost <> "", " and p.cp in (" & sqlCpost & ")", "")
         strSQL = strSQL & "         UNION ALL"
         strSQL = strSQL & "         SELECT 'Otros', "
         'para calcular N/S quitar agentes (incluimos puntos de apoyo) y volver a datos de cobertura de puntosventa y concesiones
@@ -178,7 +178,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & "         select '" & UCase(UserInfo.nombreMarca) & "' as empresa,count(*) as totalConces from [" & UserInfo.DataBase & "].dbo.concesion_redes_7 c,"
         strSQL = strSQL & "             [" & UserInfo.DataBase & "].dbo.puntosventa_redes_7 p"
         strSQL = strSQL & "         where p.id_red=" & cmbRedesNum.SelectedItem & " "
-        strSQL = strSQL & "         and p.ID_RED=c.ID_RED and p.IDCONCESION=c.IDCONCESION and p.cp<>0 AND p.IDZONA	= c.IDZONA	and c.OPEN_POINT=0 and p.cp in (" & sqlCpost & ")"
+        strSQL = strSQL & "         and p.ID_RED=c.ID_RED and p.IDCONCESION=c.IDCONCESION and p.cp<>0 AND p.IDZONA	= c.IDZONA	and c.OPEN_POINT=0" & If(sqlCpost <> "", " and p.cp in (" & sqlCpost & ")", "")
         strSQL = strSQL & "         UNION ALL"
         strSQL = strSQL & "         SELECT 'Otros', "
         'para calcular N/S quitar agentes (incluimos puntos de apoyo) y volver a datos de cobertura de puntosventa y concesiones
