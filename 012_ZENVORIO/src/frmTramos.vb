@@ -7,6 +7,7 @@ Public Class frmTramos
 
     Public tipoTramo As String
     Public maxTramo As String
+    Private CheckBoxItem1 As RepositoryItemCheckEdit
 
     Private Sub InicializarGrid()
 
@@ -162,11 +163,13 @@ Public Class frmTramos
 
                 .PopulateColumns(ds.Tables("Table"))
 
-                Dim CheckBoxItem1 As New RepositoryItemCheckEdit()
+                If CheckBoxItem1 Is Nothing Then
+                    CheckBoxItem1 = New RepositoryItemCheckEdit()
 
-                AddHandler CheckBoxItem1.EditValueChanged, AddressOf ActualizaRegistroGrid
+                    AddHandler CheckBoxItem1.EditValueChanged, AddressOf ActualizaRegistroGrid
 
-                Grid.RepositoryItems.Add(CheckBoxItem1)
+                    Grid.RepositoryItems.Add(CheckBoxItem1)
+                End If
                 With .Columns("Check")
                     .ColumnEdit = CheckBoxItem1
                     .ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.ShowOnlyInEditor
