@@ -124,7 +124,7 @@ Public Class frmTramosComp
     End Sub
 
     Private Sub gvTramos_RowCellClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowCellClickEventArgs) Handles gvTramos.RowCellClick
-        If CType(gvTramos.GetRow(e.RowHandle), DataRowView).Row.Item(e.Column.FieldName) = True Then
+        If CType(gvTramos.GetRow(e.RowHandle), DataRowView).Row.Item("Check") = True Then
             gvTramos.SetFocusedRowCellValue("Check", False)
         Else
             gvTramos.SetFocusedRowCellValue("Check", True)
