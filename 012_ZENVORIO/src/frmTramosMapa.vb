@@ -1,6 +1,7 @@
 Public Class frmTramosMapa
 
     Private Sub frmTramosMapa_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        e.Cancel = True
         Me.Hide()
 
     End Sub
