@@ -49,9 +49,10 @@ Public Class frmVentas_old
 
         ' The start is day 1 and the end is day 28, so choosing the same month for both passes.
         If dIni > dFin Then
+            Cursor.Current = Cursors.Default
+            InfDetallado.Enabled = True
+            MsgBox("Compruebe que la fecha final es mayor o igual que la fecha inicial.", MsgBoxStyle.Critical, "Simmix")
             If exportConsulta.Carpeta = "" Then
-                InfDetallado.Enabled = True
-                MsgBox("Compruebe que la fecha final es mayor o igual que la fecha inicial.", MsgBoxStyle.Critical, "Simmix")
                 Exit Sub
             End If
         Else
