@@ -108,7 +108,7 @@ Public Class liderProvincial_Manager
                             Dim mapPath As DevExpress.XtraMap.MapPath = TryCast(Item, DevExpress.XtraMap.MapPath)
                             Dim top1 As Double = 0
 
-                            Double.TryParse(dr("MS_MARCA").ToString().Replace(".", ","), top1)
+                            Double.TryParse(dr("MS_MARCA").ToString().Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, top1)
                             ' Builds labels like "Name | 35,00 %".
                             Item.Attributes("Etiqueta").Value = String.Format("{0} | {1}", Item.Attributes("Nombre").Value.ToString(), String.Format("{0:P2}", top1))
 
@@ -155,7 +155,7 @@ Public Class liderProvincial_Manager
                             Dim mapPath As DevExpress.XtraMap.MapPath = TryCast(Item, DevExpress.XtraMap.MapPath)
                             Dim top1 As Double = 0
 
-                            Double.TryParse(dr("MS_MARCA").ToString().Replace(".", ","), top1)
+                            Double.TryParse(dr("MS_MARCA").ToString().Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, top1)
                             Item.Attributes("Etiqueta").Value = String.Format("{0} | {1}", Item.Attributes("Nombre").Value.ToString(), String.Format("{0:P2}", top1))
 
                             mapPath.Fill = Color.FromArgb(255, dr("Red"), dr("Green"), dr("Blue"))
@@ -198,10 +198,10 @@ Public Class liderProvincial_Manager
                         Else
 
                             Dim top1 As Double = 0
-                            ' The dot is swapped for a comma before parsing with the current
-                            ' culture. Under a comma-decimal culture "0.35" becomes "0,35", giving
-                            ' 0.35 and a title of "35,00 %". If parsing fails, top1 stays 0.
-                            Double.TryParse(dr("MS_MARCA").ToString().Replace(".", ","), top1)
+                            ' The comma is swapped for a dot before parsing with the invariant
+                            ' culture. Either "0.35" or "0,35" gives 0.35, shown under a
+                            ' comma-decimal culture as "35,00 %". If parsing fails, top1 stays 0.
+                            Double.TryParse(dr("MS_MARCA").ToString().Replace(",", "."), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, top1)
                             i.Attributes("CODPROV").Value = String.Format("{0:P2}", top1)
                         End If
 
