@@ -243,6 +243,7 @@ Public Class mapaSeleccion_DAO
             End Using
             Return tabla
         Catch ex As Exception
+            System.Diagnostics.Trace.TraceError(ex.ToString())
             Return Nothing
         End Try
     End Function
