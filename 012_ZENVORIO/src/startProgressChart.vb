@@ -31,8 +31,14 @@ Public Module startProgressChart
                     With ps01.CircleProgressBar_Target
                         .Size = New Size(_size, _size)
 
-                        .Num.Font = New Font("Arial", 40, FontStyle.Bold, GraphicsUnit.Pixel)
-                        .Unit.Font = New Font("Arial", 20, FontStyle.Bold, GraphicsUnit.Pixel)
+                        Dim numFont As New Font("Arial", 40, FontStyle.Bold, GraphicsUnit.Pixel)
+                        Dim unitFont As New Font("Arial", 20, FontStyle.Bold, GraphicsUnit.Pixel)
+                        .Num.Font = numFont
+                        .Unit.Font = unitFont
+                        AddHandler frmParent.Disposed, Sub()
+                                                           numFont.Dispose()
+                                                           unitFont.Dispose()
+                                                       End Sub
 
                         .Value = 0
                         .mostrarPorcentaje = _mostrarPorcentaje
@@ -110,6 +116,8 @@ Public Module startProgressChart
         _frmParent = frmParent
         _texto = texto
         Dim thrProgress As New System.Threading.Thread(AddressOf empezarProgressBarThread)
+        thrProgress.IsBackground = True
+        thrProgress.SetApartmentState(System.Threading.ApartmentState.STA)
         ' Reset before Start so a stop signal left from an earlier run does not end the new thread
         ' at once.
         cancelProgress.Reset()
@@ -150,8 +158,14 @@ Public Module startProgressChart
             With ps01.CircleProgressBar_Target
                 .Size = New Size(_size, _size)
 
-                .Num.Font = New Font("Arial", 20, FontStyle.Bold, GraphicsUnit.Pixel)
-                .Unit.Font = New Font("Arial", 10, FontStyle.Bold, GraphicsUnit.Pixel)
+                Dim numFont As New Font("Arial", 20, FontStyle.Bold, GraphicsUnit.Pixel)
+                Dim unitFont As New Font("Arial", 10, FontStyle.Bold, GraphicsUnit.Pixel)
+                .Num.Font = numFont
+                .Unit.Font = unitFont
+                AddHandler frm.Disposed, Sub()
+                                             numFont.Dispose()
+                                             unitFont.Dispose()
+                                         End Sub
 
                 .Value = value
                 .mostrarPorcentaje = _mostrarPorcentaje
@@ -221,8 +235,8 @@ Public Module startProgressChart
             If frm.Controls.Count > 1 Then
                 Dim txt As LabelControl = CType(frm.Controls(1), LabelControl)
                 txt.Text = texto
-                ' Uses the module-level _size, so it reflects the most recent call that set it.
-                frm.Width = _size + 25 + txt.Width
+                ' Derives the width from the label position set when the form was created.
+                frm.Width = txt.Left + 25 + txt.Width
             End If
         Catch ex As Exception
 
