@@ -70,15 +70,21 @@ namespace DevExpress.XtraPivotGrid
     /// <summary>The values a filter-area or other field keeps (Included) or drops (Excluded).</summary>
     public class PivotGridFieldFilterValues
     {
-        internal readonly List<object> Values = new List<object>();
+        readonly List<object> list = new List<object>();
         internal PivotGridField Field;
         public PivotFilterType FilterType { get; set; } = PivotFilterType.Excluded;
-        public void Add(object value) { Values.Add(value); Field?.Changed(); }
-        public void Clear() { Values.Clear(); FilterType = PivotFilterType.Excluded; Field?.Changed(); }
-        public void Remove(object value) { Values.Remove(value); Field?.Changed(); }
-        public bool Contains(object value) { return Values.Any(v => Equals(v, value) || (v != null && value != null && v.ToString() == value.ToString())); }
-        public int Count { get { return Values.Count; } }
-        internal bool HasFilter { get { return Values.Count > 0 || FilterType == PivotFilterType.Included; } }
+        public bool ShowBlanks { get; set; } = true;
+        public object[] Values { get { return list.ToArray(); } }
+        public void SetValues(object[] values, PivotFilterType filterType, bool showBlanks)
+        {
+            list.Clear(); list.AddRange(values ?? new object[0]); FilterType = filterType; ShowBlanks = showBlanks; Field?.Changed();
+        }
+        public void Add(object value) { list.Add(value); Field?.Changed(); }
+        public void Clear() { list.Clear(); FilterType = PivotFilterType.Excluded; Field?.Changed(); }
+        public void Remove(object value) { list.Remove(value); Field?.Changed(); }
+        public bool Contains(object value) { return list.Any(v => Equals(v, value) || (v != null && value != null && v.ToString() == value.ToString())); }
+        public int Count { get { return list.Count; } }
+        internal bool HasFilter { get { return list.Count > 0 || FilterType == PivotFilterType.Included; } }
         internal bool Passes(object value)
         {
             if (!HasFilter) return true;
