@@ -225,6 +225,9 @@ Partial Public Class frmRed5
             Dim mysplit As Double = GetSelectedRows(gvAsignacion)
             If mysplit <= 0 Or mysplit > 100 Then
                 XtraMessageBox.Show("El porcentaje debe estar entre 0% y 100%", "Simmix", MessageBoxButtons.OK)
+                CambioSplitOriginalAsig = True
+                gvAsignacion.CancelUpdateCurrentRow()
+                CambioSplitOriginalAsig = False
                 Exit Sub
             End If
 
