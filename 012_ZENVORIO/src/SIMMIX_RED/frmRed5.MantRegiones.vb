@@ -21,7 +21,7 @@ Partial Public Class frmRed5
             Return
         End If
         Dim IdRegion As String = Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Substring(0, InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | ") - 1)
-        Dim NombreRegion As String = Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | "), Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | "))
+        Dim NombreRegion As String = Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Substring(InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | ") + 2, Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString.Length - InStr(Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, " | ") - 2)
         If IdRegion = 0 Then
             XtraMessageBox.Show("No se pueden agregar provincias a la Región " & Dev_lstMantRegiones.Items(Dev_lstMantRegiones.SelectedIndex).ToString, "Simmix", MessageBoxButtons.OK)
             Return
