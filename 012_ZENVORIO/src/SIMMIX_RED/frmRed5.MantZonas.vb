@@ -226,6 +226,9 @@ Namespace SIMMIX_RED
                         "ULTIMA_MOD = getdate() where ID_USER = '" & IDUnico & "' "
                     dsSql6 = WebDs.MyReader(MySql6, False, "<DB_KEY>", "Table", Declaraciones.UserInfo.DataBase)
 
+                Else
+                    Cursor.Current = Cursors.Default
+                    Exit Sub
                 End If
                 RellenarAreasManager()
                 RellenarRegiones()
