@@ -521,8 +521,6 @@ Public Class frmSplitTerr
 
             Dim editor As New RepositoryItemTextEdit
 
-            gvPV.PopulateColumns(grdPV)
-
             grdPV.RepositoryItems.Add(editor)
 
             Dim columnacheck As GridColumn = gvPV.Columns("SPLIT(%)")
