@@ -155,6 +155,38 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub PublicarRed_SinRedesAun_OfreceCrearLaPrimera()
+        Inicio.Usuario()
+        ' A company of this run with no network yet.
+        Dim redUsuario As String = UserInfo.Red
+        UserInfo.Red = Datos.Unico("Empresa")
+        ' The dialog frmGuardarRed that "Crear nueva" opens, cancelled as the user does.
+        Dim abierto As Boolean = False
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim g = Application.OpenForms.OfType(Of SIMMIX_RED.frmGuardarRed)().FirstOrDefault()
+                                       If g Is Nothing OrElse Not g.Visible Then Return
+                                       respuesta.Stop()
+                                       abierto = True
+                                       g.btnCancelar.PerformClick()
+                                   End Sub
+        Dim f As SIMMIX_RED.frmRed5 = ZENVORIO.My.MyProject.Forms.frmRed5
+        Try
+            Using dialogos As New Dialogos()
+                f.Show()
+                respuesta.Start()
+                Pulsar(f.navPublicar)
+                Menus.Pulsar("Crear nueva")
+            End Using
+        Finally
+            respuesta.Dispose()
+            f.Close()
+            UserInfo.Red = redUsuario
+        End Try
+        Assert.True(abierto)
+    End Sub
+
+    <Fact>
     Public Sub EditarZona_CambiaSuNumeroYNombre()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")
