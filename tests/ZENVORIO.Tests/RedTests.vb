@@ -367,8 +367,10 @@ Public Class RedTests
         Assert.Equal(100, CInt(territorio.Rows(0)("SPLIT")))
     End Sub
 
-    <Fact>
-    Public Sub ConcesionPendiente_LocalizarYGuardar_GuardaSuPosicionYDejaDeEstarPendiente()
+    <Theory>
+    <InlineData("es-ES")>
+    <InlineData("en-US")>
+    Public Sub ConcesionPendiente_LocalizarYGuardar_GuardaSuPosicionYDejaDeEstarPendiente(nombreCultura As String)
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreConcesion As String = Datos.Unico("Concesion")
         ZonaConConcesion(idArma, Datos.Unico("Zona"), nombreConcesion, New Random().Next(10000, 52999))
@@ -386,7 +388,8 @@ Public Class RedTests
                                        m.btnActPos.PerformClick()
                                    End Sub
         Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        ' A comma-decimal culture and a dot-decimal one: "41.45" typed is the same position in both.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(nombreCultura)
         Try
             Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
                 f.Show()
