@@ -213,6 +213,29 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub EditarRegion_Aceptar_DejaUnaVezCadaProvinciaElegida()
+        RedEnMantenimiento()
+        ' A region of this run with Barcelona (8) already in it.
+        Dim idRegion As Integer = New Random().Next(1000, 99999)
+        Dim nombreRegion As String = Datos.Unico("Region")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantRegiones, nombreRegion)
+            Pulsar(f.regEditar)
+            ' Barcelona left ticked, as the user accepts the region as it was.
+            f.Dev_lstMantRegProvincias.SetSelected(f.Dev_lstMantRegProvincias.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith("Barcelona")), True)
+            f.btnMantRegAceptar.PerformClick()
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim provincias = Datos.Sql.Tabla("SELECT IDPROV FROM galvalia_2012.dbo.Idr_idp_7 WHERE IDUNICO = @p0 AND IDREGION = @p1", UserInfo.IdUnico, idRegion)
+        Assert.Equal({8}, provincias.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub InsertarConcesion_GuardarSinMapa_LaGuardaConSuPuntoDeVentaYSuCampoAdicional()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")
