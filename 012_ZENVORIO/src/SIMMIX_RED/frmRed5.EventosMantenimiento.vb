@@ -227,6 +227,7 @@ Partial Public Class frmRed5
 
             If rs.Tables("Table").Rows.Count > 0 Then
                 XtraMessageBox.Show("Ya existe el Nº:" & txtMantPVN.Text & " en la zona: " & ZoneID & " y concesion: " & ConId & ".Pruebe con otro numero", "Simmix", MessageBoxButtons.OK)
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
 
