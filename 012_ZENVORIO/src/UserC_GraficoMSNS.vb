@@ -346,9 +346,9 @@ Public Class UserC_GraficoMSNS
 
                         PayersView.ColorEach = True
 
-                        ' Sort series points by values in descending order to apply colors from higher than to lower than. 
-                        .SeriesPointsSortingKey = SeriesPointKey.Value_1
-                        .SeriesPointsSorting = SortingMode.Descending
+                        ' Sort series points by argument in ascending order so they follow the row order of the data.
+                        .SeriesPointsSortingKey = SeriesPointKey.Argument
+                        .SeriesPointsSorting = SortingMode.Ascending
 
                         'Refrescamos el diagrama
                         ChartControl_Seleccion.CrosshairEnabled = DevExpress.Utils.DefaultBoolean.False
