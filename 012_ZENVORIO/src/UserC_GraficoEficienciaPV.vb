@@ -33,7 +33,7 @@ Public Class UserC_GraficoEficienciaPV
                 .Range.ScrollingRange.SideMarginsEnabled = True
                 .Range.SideMarginsEnabled = True
                 .Title.Text = "Distancia (minutos)"
-                .Title.Visibility = True
+                .Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .Label.TextPattern = "Distancia"
                 .Label.Visible = True
                 .NumericOptions.Format = DevExpress.XtraCharts.NumericFormat.Number
@@ -46,7 +46,7 @@ Public Class UserC_GraficoEficienciaPV
                 .Range.ScrollingRange.SideMarginsEnabled = True
                 .Range.SideMarginsEnabled = True
                 .Title.Text = "Eficiencia"
-                .Title.Visibility = True
+                .Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                 .Label.TextPattern = "Eficiencia"
                 .Label.Visible = True
                 .NumericOptions.Format = DevExpress.XtraCharts.NumericFormat.Number
@@ -166,7 +166,7 @@ Public Class UserC_GraficoEficienciaPV
                 ' would stack a second title.
                 ChartControl_Completo.Titles.AddRange(New DevExpress.XtraCharts.ChartTitle() {ChartTitle})
 
-                .Legend.Visibility = True
+                .Legend.Visibility = DevExpress.Utils.DefaultBoolean.True
             End With
         Catch ex As Exception
             ' The error is shown and not rethrown, so the selection chart below is still
@@ -190,7 +190,7 @@ Public Class UserC_GraficoEficienciaPV
                     .Range.ScrollingRange.SideMarginsEnabled = True
                     .Range.SideMarginsEnabled = True
                     .Title.Text = "Distancia (minutos)"
-                    .Title.Visibility = True
+                    .Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                     .Label.TextPattern = "Distancia"
                     .Label.Visible = True
                     .NumericOptions.Format = DevExpress.XtraCharts.NumericFormat.Number
@@ -203,7 +203,7 @@ Public Class UserC_GraficoEficienciaPV
                     .Range.ScrollingRange.SideMarginsEnabled = True
                     .Range.SideMarginsEnabled = True
                     .Title.Text = "Eficiencia"
-                    .Title.Visibility = True
+                    .Title.Visibility = DevExpress.Utils.DefaultBoolean.True
                     .Label.TextPattern = "Eficiencia"
                     .Label.Visible = True
                     .NumericOptions.Format = DevExpress.XtraCharts.NumericFormat.Number
