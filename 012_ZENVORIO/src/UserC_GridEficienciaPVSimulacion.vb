@@ -208,6 +208,7 @@ Public Class UserC_GridEficienciaPVSimulacion
         Dim strConcesion As Integer
         Dim strPunto As Integer
 
+        If View.GetDataRow(View.FocusedRowHandle) Is Nothing Then Exit Sub
         strZona = CInt(View.GetDataRow(View.FocusedRowHandle)("Zona").ToString)
         strConcesion = CInt(View.GetDataRow(View.FocusedRowHandle)("Concesión").ToString)
         strPunto = CInt(View.GetDataRow(View.FocusedRowHandle)("Punto de Venta").ToString)
