@@ -233,7 +233,7 @@ Public Class UserC_MapaEficiencia
             dataAdapterNL2.AttributeMappings.Add(valor2b)
             dataAdapterNL2.AttributeMappings.Add(valor3b)
 
-            vectorItemsLayer2.ToolTipPattern = $"<b>{{{PV2.Name}}}<b>" & vbNewLine & $"Matr:{{{valor1b.Name}}}  Pot:{{{valor2b.Name}}}  MS:{{{valor3b.Name}}}%"
+            vectorItemsLayer2.ToolTipPattern = $"<b>{{{PV2.Name}}}</b>" & vbNewLine & $"Matr:{{{valor1b.Name}}}  Pot:{{{valor2b.Name}}}  MS:{{{valor3b.Name}}}%"
             dataAdapterNL2.Mappings.Latitude = "LATITUD"
             dataAdapterNL2.Mappings.Longitude = "LONGITUD"
             vectorItemsLayer2.Data = dataAdapterNL2
