@@ -44,7 +44,7 @@ Public Class UserC_GridEficienciaPVSimulacion
                   "FROM   (SELECT CP_CONCE, " & vbNewLine & _
                   "               Sum(VtasPropias)                   AS Ventas, " & vbNewLine & _
                   "               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbNewLine & _
-                  "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbNewLine & _
+                  "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbNewLine & _
                   "        FROM   " & Declaraciones.UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbNewLine & _
                   "        WHERE  ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base' " & vbNewLine)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -100,7 +100,7 @@ Public Class UserC_GridEficienciaPVSimulacion
                     "FROM   (SELECT CP_CONCE, " & vbNewLine & _
                     "               Round(Sum(VtasPropias),0)                  AS Ventas, " & vbNewLine & _
                     "               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbNewLine & _
-                    "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbNewLine & _
+                    "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbNewLine & _
                     "        FROM   " & Declaraciones.UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbNewLine & _
                     "        WHERE  ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Simulacion' " & vbNewLine)
             If frmSeleccionRedSimulacion.sqlCpost <> "" Then

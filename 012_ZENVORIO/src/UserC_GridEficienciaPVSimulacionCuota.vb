@@ -93,7 +93,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
             strSQL.Append("       efi.Mat_tot as 'Matr. Tot'," + vbCrLf)
             strSQL.Append("       efi.Potencial as Potencial," + vbCrLf)
             strSQL.Append("       efi.Cuota_Real as 'Cuota Real'," + vbCrLf)
-            strSQL.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/efi.potencial) AS Eficiencia, " + vbCrLf)
+            strSQL.Append("       CONVERT(NUMERIC(10, 2), efi.Ventas/NULLIF(efi.potencial, 0)) AS Eficiencia, " + vbCrLf)
             strSQL.Append("       pv.Provincia as Provincia," + vbCrLf)
             strSQL.Append("       pv.Municipio as Municipio," + vbCrLf)
             strSQL.Append("       pv.CP as 'Código Postal'," + vbCrLf)
@@ -105,7 +105,7 @@ Public Class UserC_GridEficienciaPVSimulacionCuota
             strSQL.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " + vbCrLf)
             strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " + frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") + "/100)  AS Potencial, " + vbCrLf)
             strSQL.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " + vbCrLf)
-            strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100  ) AS Cuota_Real " + vbCrLf)
+            strSQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100  ) AS Cuota_Real " + vbCrLf)
             strSQL.Append("        FROM   " + UserInfo.bbddVentas + ".dbo.PV_VENTAS_Potencial_cuotas " + vbCrLf)
             strSQL.Append("        WHERE  ID_USUARIO = '" + Replace(UserInfo.IdUser, "'", "''") + "' and Seleccion='Simulacion' " + vbCrLf)
             If Not frmSeleccionRedSimulacion.sqlCpost = "" Then

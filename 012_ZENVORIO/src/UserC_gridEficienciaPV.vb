@@ -30,7 +30,7 @@ Public Class UserC_gridEficienciaPV
         sb.Append("FROM   (SELECT CP_CONCE, " & vbCrLf)
         sb.Append("               Sum(VtasPropias)                   AS Ventas, " & vbCrLf)
         sb.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales))                    AS Potencial, " & vbCrLf)
-        sb.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbCrLf)
+        sb.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbCrLf)
         sb.Append("        FROM   " & UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbCrLf)
         sb.Append("        WHERE  ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -79,11 +79,11 @@ Public Class UserC_gridEficienciaPV
         sb.Append(" 		 zr.Nombre                            AS 'Nombre Zona'," & vbCrLf)
         sb.Append("       sum(efi.Ventas) as Ventas," & vbCrLf)
         sb.Append("       sum(efi.Potencial) as Potencial," & vbCrLf)
-        sb.Append("       CONVERT(DECIMAL(10,2),sum(efi.Ventas)/sum(efi.Potencial)) as Eficiencia " & vbCrLf)
+        sb.Append("       CONVERT(DECIMAL(10,2),sum(efi.Ventas)/NULLIF(sum(efi.Potencial), 0)) as Eficiencia " & vbCrLf)
         sb.Append("FROM   (SELECT CP_CONCE, " & vbCrLf)
         sb.Append("               Sum(VtasPropias)                   AS Ventas, " & vbCrLf)
         sb.Append("               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbCrLf)
-        sb.Append("               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbCrLf)
+        sb.Append("               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbCrLf)
         sb.Append("        FROM   " & UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbCrLf)
         sb.Append("        WHERE  ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -103,7 +103,7 @@ Public Class UserC_gridEficienciaPV
         sb.Append("       AND cr.IDCONCESION = pv.IDCONCESION ")
         sb.Append("       AND cr.ID_RED= " & frmSeleccionRedSimulacion.id_red)
         sb.Append("       GROUP BY cr.NOMBRE, zr.Nombre")
-        sb.Append("       Order by sum(efi.Ventas)/sum(efi.Potencial) desc")
+        sb.Append("       Order by sum(efi.Ventas)/NULLIF(sum(efi.Potencial), 0) desc")
 
         dsQuery2 = WebDs.MyReader(sb.ToString, True, "<WEBDS_PASSWORD>", "Table", UserInfo.DataBase)
         dtQuery = dsQuery2.Tables("Table")
