@@ -97,9 +97,8 @@ Partial Public Class frmGridCoberturas
         dt.Columns.Add("PorcenPobMas60", GetType(Double))
 
         ' The network brand's rows are picked with a DataTable.Select filter built from marcaRed,
-        ' which is placed between single quotes as it stands. A name that matches no row gives an
-        ' empty array.
-        Dim filasRed() As DataRow = dsInicial.Tables(0).Select("marca = '" & marcaRed & "'")
+        ' its quotes doubled. A name that matches no row gives an empty array.
+        Dim filasRed() As DataRow = dsInicial.Tables(0).Select("marca = '" & Replace(marcaRed, "'", "''") & "'")
         Dim totalFilasRed As Integer
 
         ' When the network brand has no rows, it is absent from both tables, and the first row is
@@ -258,7 +257,7 @@ Partial Public Class frmGridCoberturas
                 If marcaRed = "Kia" Then marcaRed = "KIA MOTORS"
 
                 ' Same Select filter as the network lookup, using the dataset spelling held in mc.
-                Dim filas() As DataRow = dsInicial.Tables(0).Select("marca = '" & mc & "'")
+                Dim filas() As DataRow = dsInicial.Tables(0).Select("marca = '" & Replace(mc, "'", "''") & "'")
                 Dim totalFilas As Integer
 
                 ' A competitor with no rows in the source is left out of both tables.
