@@ -398,6 +398,8 @@ Public Class UserC_MenuImpresion
 
         ' The preview takes frm's LookAndFeel so it is skinned like the analysis window.
         composite.ShowRibbonPreviewDialog(frm.LookAndFeel)
+        composite.PrintingSystem.Dispose()
+        composite.Dispose()
 
 
     End Sub
@@ -636,6 +638,8 @@ Public Class UserC_MenuImpresion
         composite.PageHeaderFooter = New PageHeaderFooter(Nothing, pageFooterArea1)
 
         composite.ShowRibbonPreviewDialog(frm.LookAndFeel)
+        composite.PrintingSystem.Dispose()
+        composite.Dispose()
 
 
     End Sub
