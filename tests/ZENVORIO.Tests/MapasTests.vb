@@ -149,6 +149,8 @@ Public Class MapasTests
             Assert.Equal(f.DockPushPin.OriginalSize.Width, f.DockPushPin.Width)
             Assert.Contains("Barcelona", Enumerable.Range(0, provincias.ItemCount).Select(Function(i) provincias.GetItemText(provincias.GetItem(i))))
             Assert.Equal(0, provincias.TopIndex)
+            ' The user's own brand starts ticked, so Aplicar draws its points of sale with the competitors'.
+            Assert.Equal(1, f.UC_PushPin1.CheckMarcaPropia.CheckedItems.Count)
             ' The user's competitor brands, listed to be checked for Aplicar.
             Dim marcas = f.UC_PushPin1.CheckMarcas
             Dim fila As Integer = Enumerable.Range(0, marcas.ItemCount).Single(Function(x) marcas.GetItemText(marcas.GetItem(x)) = marca)
