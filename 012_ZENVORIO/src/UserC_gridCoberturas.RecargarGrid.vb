@@ -404,7 +404,7 @@ Partial Class UserC_gridCoberturas
             colPob60Completo.AppearanceHeader.BorderColor = Color.Transparent
 
             ' The Mas60 block names its columns colMercMas60Completo and colPobMas60Completo
-            ' rather than with a number. It has no matching entry in the summary list below.
+            ' rather than with a number.
             gridMas60Completo.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
             gridMas60Completo.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
             gridMas60Completo.AppearanceHeader.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
@@ -460,6 +460,8 @@ Partial Class UserC_gridCoberturas
             GridBase.singleTotalSummary(advControlCompleto, DevExpress.Data.SummaryItemType.Average, "PorcenPob55Completo", "{0:p2}")
             GridBase.singleTotalSummary(advControlCompleto, DevExpress.Data.SummaryItemType.Average, "PorcenMerc60Completo", "{0:p2}")
             GridBase.singleTotalSummary(advControlCompleto, DevExpress.Data.SummaryItemType.Average, "PorcenPob60Completo", "{0:p2}")
+            GridBase.singleTotalSummary(advControlCompleto, DevExpress.Data.SummaryItemType.Average, "PorcenMercMas60Completo", "{0:p2}")
+            GridBase.singleTotalSummary(advControlCompleto, DevExpress.Data.SummaryItemType.Average, "PorcenPobMas60Completo", "{0:p2}")
             ' The summaries only appear once the footer is shown. OptionsView is cast to
             ' GridOptionsView here because ShowFooter is not on the ColumnViewOptionsView type
             ' used for the caption.
@@ -844,8 +846,6 @@ Partial Class UserC_gridCoberturas
                 colPob60Seleccion.AppearanceHeader.BorderColor = Color.Transparent
 
 
-                ' The Mas60 block here, like its Completo counterpart, has no entry in the summary
-                ' list that follows.
                 gridMas60Seleccion.AppearanceHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
                 gridMas60Seleccion.AppearanceHeader.TextOptions.HAlignment = DevExpress.Utils.HorzAlignment.Center
                 gridMas60Seleccion.AppearanceHeader.TextOptions.WordWrap = DevExpress.Utils.WordWrap.Wrap
@@ -901,6 +901,8 @@ Partial Class UserC_gridCoberturas
                 GridBase.singleTotalSummary(advControlSeleccion, DevExpress.Data.SummaryItemType.Average, "PorcenPob55Seleccion", "{0:p2}")
                 GridBase.singleTotalSummary(advControlSeleccion, DevExpress.Data.SummaryItemType.Average, "PorcenMerc60Seleccion", "{0:p2}")
                 GridBase.singleTotalSummary(advControlSeleccion, DevExpress.Data.SummaryItemType.Average, "PorcenPob60Seleccion", "{0:p2}")
+                GridBase.singleTotalSummary(advControlSeleccion, DevExpress.Data.SummaryItemType.Average, "PorcenMercMas60Seleccion", "{0:p2}")
+                GridBase.singleTotalSummary(advControlSeleccion, DevExpress.Data.SummaryItemType.Average, "PorcenPobMas60Seleccion", "{0:p2}")
                 ' Without this footer the selection averages above are not displayed.
                 CType(advControlSeleccion.OptionsView, DevExpress.XtraGrid.Views.Grid.GridOptionsView).ShowFooter = True
 

@@ -514,6 +514,8 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
             GridBase.singleTotalSummary(Me.advControlCompleto, SummaryItemType.Average, "PorcenPob55Completo", "{0:p2}")
             GridBase.singleTotalSummary(Me.advControlCompleto, SummaryItemType.Average, "PorcenMerc60Completo", "{0:p2}")
             GridBase.singleTotalSummary(Me.advControlCompleto, SummaryItemType.Average, "PorcenPob60Completo", "{0:p2}")
+            GridBase.singleTotalSummary(Me.advControlCompleto, SummaryItemType.Average, "PorcenMercMas60Completo", "{0:p2}")
+            GridBase.singleTotalSummary(Me.advControlCompleto, SummaryItemType.Average, "PorcenPobMas60Completo", "{0:p2}")
 
             ' The footer must be visible for the averages added above to appear. Without
             ' ShowFooter they stay hidden.
@@ -1000,6 +1002,8 @@ Partial Public Class UserC_gridDistanciaDesplazamiento
                 GridBase.singleTotalSummary(Me.advControlSeleccion, SummaryItemType.Average, "PorcenPob55Seleccion", "{0:p2}")
                 GridBase.singleTotalSummary(Me.advControlSeleccion, SummaryItemType.Average, "PorcenMerc60Seleccion", "{0:p2}")
                 GridBase.singleTotalSummary(Me.advControlSeleccion, SummaryItemType.Average, "PorcenPob60Seleccion", "{0:p2}")
+                GridBase.singleTotalSummary(Me.advControlSeleccion, SummaryItemType.Average, "PorcenMercMas60Seleccion", "{0:p2}")
+                GridBase.singleTotalSummary(Me.advControlSeleccion, SummaryItemType.Average, "PorcenPobMas60Seleccion", "{0:p2}")
 
                 ' ShowFooter is set after the averages are added, so the footer of the selection
                 ' grid shows all of them at once.
