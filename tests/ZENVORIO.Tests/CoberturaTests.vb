@@ -40,6 +40,23 @@ Public Class CoberturaTests
     End Sub
 
     <Fact>
+    Public Sub Abrir_PreseleccionaLaUltimaCargaDeLaMarca()
+        Inicio.Usuario()
+        ' Two loads of the brand: an older one, then the newest of all (stored after it).
+        Dim vieja As String = Datos.Unico("Red"), nueva As String = Datos.Unico("Red")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Carga_Cobertura_Marcas_Pv (MARCA, id_red, NOMBRE, FECHA_CARGA) VALUES (@p0, -1, @p1, @p2)", UserInfo.nombreGeoRedes, vieja, New Date(2000, 1, 1))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Carga_Cobertura_Marcas_Pv (MARCA, id_red, NOMBRE, FECHA_CARGA) VALUES (@p0, -2, @p1, @p2)", UserInfo.nombreGeoRedes, nueva, New Date(2099, 1, 1))
+        Try
+            Using dialogos As New Dialogos(), f As New frmCobSeleccion()
+                f.Show()
+                Assert.Contains(nueva, f.btnMostrar.Text)
+            End Using
+        Finally
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.Carga_Cobertura_Marcas_Pv WHERE NOMBRE IN (@p0, @p1)", vieja, nueva)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MostrarMapa_ColoreaCadaCodigoPostalPorSuBandaDeMinutos()
         Inicio.Usuario()
         Dim nombre As String = Datos.Unico("Red")
