@@ -106,6 +106,29 @@ Public Class SeleccionDRTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Agrupados_Editar_GuardaElAgrupadoConSuNuevoNombreYSusElementos()
+        Inicio.Usuario()
+        ' A body-type group of this run: the user renames it with "Editar".
+        Dim nombre As String = Datos.Unico("Agr"), nuevo As String = Datos.Unico("Agr")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrTramosOnline (IdUser, PassUser, Product, BbDd, Tipo, Id, Sel, Desde, Hasta, items) VALUES (@p0, @p1, @p2, @p3, 'BODYTYPE', @p4, @p5, 0, 0, @p6)",
+                      UserInfo.IdUser, UserInfo.PassUser, UserInfo.Product, UserInfo.DataBase, nombre, " WHEN bodytype in  (""COUPE"",""SUV"") THEN """ & nombre & """", """COUPE"",""SUV""")
+        Try
+            Using dialogos As New Dialogos(), f As New frmAgrupados With {.tipoAgrupado = "BODYTYPE"}
+                f.Show()
+                CType(f.Grid1.DataSource, DataSet).Tables("Table").Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("Agrupado")) = nombre)("Check") = True
+                f.txtNombreAgrupado.Text = nuevo
+                Todos(f).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Tag Is f.BtnEditar).PerformClick()
+            End Using
+            Dim sel As String = CStr(Datos.Sql.Tabla("SELECT Sel FROM administracionOnline.dbo.usrTramosOnline WHERE IdUser = @p0 AND Id = @p1", UserInfo.IdUser, nuevo).Rows(0)(0))
+            ' Its body types stay in the stored selection, under the new name.
+            Assert.Contains("(""COUPE"",""SUV"")", sel)
+            Assert.EndsWith("THEN """ & nuevo & """", sel)
+        Finally
+            Datos.Sql.Run("DELETE FROM administracionOnline.dbo.usrTramosOnline WHERE IdUser = @p0 AND Id IN (@p1, @p2)", UserInfo.IdUser, nombre, nuevo)
+        End Try
+    End Sub
+
     ''' <summary>The user clicks the item in the list.</summary>
     Private Shared Sub Elegir(lista As DevExpress.XtraEditors.ListBoxControl, valor As Object)
         lista.SetSelected(lista.Items.IndexOf(valor), True)
