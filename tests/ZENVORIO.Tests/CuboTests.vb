@@ -66,6 +66,35 @@ Public Class CuboTests
     End Sub
 
     <Fact>
+    Public Sub ExportarXlsxVariasHojas_UnaHojaPorValor_YElFiltroDelUsuarioSigue()
+        Inicio.Usuario()
+        Dim a As String = Datos.Unico("A")
+        ' Two zones that share their first 30 characters, and a third one that the user filtered out.
+        Dim z1 As String = "Zona de ventas del noroeste peninsular 1", z2 As String = "Zona de ventas del noroeste peninsular 2", z3 As String = Datos.Unico("Z")
+        Dim ruta As String = IO.Path.Combine(Carpeta(), Datos.Unico("cubo") & ".xlsx")
+        PathTemp = IO.Path.GetDirectoryName(ruta) & IO.Path.DirectorySeparatorChar
+        Using dialogos As New Dialogos(), ficheros As New Ficheros(ruta), f As New frmInformesDev()
+            f.Show()
+            Dim p = Cubo.EnPestaña(f, {New KeyValuePair(Of String, Integer)(a, 3), New KeyValuePair(Of String, Integer)(a, 4), New KeyValuePair(Of String, Integer)(a, 5)})
+            Dim t = CType(p.DataSource, DataTable)
+            t.Columns.Add("zona", GetType(String))
+            t.Rows(0)("zona") = z1 : t.Rows(1)("zona") = z2 : t.Rows(2)("zona") = z3
+            Dim zona As New DevExpress.XtraPivotGrid.PivotGridField("zona", DevExpress.XtraPivotGrid.PivotArea.FilterArea) With {.Name = "zona"}
+            p.Fields.Add(zona)
+            zona.FilterValues.Add(z3)
+            p.RefreshData()
+            Cubo.Pulsar(f, "BtnExportXlsxMultiple_ItemClick")
+
+            Assert.Equal(7, CInt(Cubo.Unidades(p, a)))
+        End Using
+
+        Using libro As New ClosedXML.Excel.XLWorkbook(ruta)
+            Assert.Equal(3, libro.Worksheets.Count)
+            Assert.Equal(2, libro.Worksheets.Select(Function(h) h.Name).Where(Function(n) n.StartsWith("Zona de ventas")).Distinct().Count())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EnviarExcel_GuardaElCuboEnXlsx()
         Inicio.Usuario()
         Dim a As String = Datos.Unico("A")
