@@ -123,12 +123,15 @@ Partial Public Class frmInformesDev
             ' Only the exact string "XLSX" exports to xlsx; any other value exports to xls.
             If formato = "XLSX" Then
                 ' The percent bar is toggled before and after the export, so it ends in the state
-                ' it started in.
+                ' it started in, also when the export fails.
                 If tienePercentBar() = True Then
                     MostrarOcultarPercentBar()
-                    _PrintableComponentLink.CreateDocument()
-                    _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
-                    MostrarOcultarPercentBar()
+                    Try
+                        _PrintableComponentLink.CreateDocument()
+                        _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
+                    Finally
+                        MostrarOcultarPercentBar()
+                    End Try
                 Else
                     _PrintableComponentLink.CreateDocument()
                     _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
@@ -136,9 +139,12 @@ Partial Public Class frmInformesDev
             Else
                 If tienePercentBar() = True Then
                     MostrarOcultarPercentBar()
-                    _PrintableComponentLink.CreateDocument()
-                    _PrintableComponentLink.ExportToXls(file, xlsOptions)
-                    MostrarOcultarPercentBar()
+                    Try
+                        _PrintableComponentLink.CreateDocument()
+                        _PrintableComponentLink.ExportToXls(file, xlsOptions)
+                    Finally
+                        MostrarOcultarPercentBar()
+                    End Try
                 Else
                     _PrintableComponentLink.CreateDocument()
                     _PrintableComponentLink.ExportToXls(file, xlsOptions)
@@ -196,9 +202,12 @@ Partial Public Class frmInformesDev
                 If formato = "XLSX" Then
                     If tienePercentBar() = True Then
                         MostrarOcultarPercentBar()
-                        _PrintableComponentLink2.CreateDocument()
-                        _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
-                        MostrarOcultarPercentBar()
+                        Try
+                            _PrintableComponentLink2.CreateDocument()
+                            _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
+                        Finally
+                            MostrarOcultarPercentBar()
+                        End Try
                     Else
                         _PrintableComponentLink2.CreateDocument()
                         _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
@@ -206,9 +215,12 @@ Partial Public Class frmInformesDev
                 Else
                     If tienePercentBar() = True Then
                         MostrarOcultarPercentBar()
-                        _PrintableComponentLink2.CreateDocument()
-                        _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
-                        MostrarOcultarPercentBar()
+                        Try
+                            _PrintableComponentLink2.CreateDocument()
+                            _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
+                        Finally
+                            MostrarOcultarPercentBar()
+                        End Try
                     Else
                         _PrintableComponentLink2.CreateDocument()
                         _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
