@@ -167,7 +167,7 @@ Partial Public Class frmMapaSeleccion
                 lstAM.Items.Add(Ds.Tables("Table").Rows(i)(0) & " | " & Ds.Tables("Table").Rows(i)(1))
             Next
         End If
-        lstAM.SetSelected(0, False)
+        If lstAM.Items.Count > 0 Then lstAM.SetSelected(0, False)
 
         ' Lower levels depend on the area manager choice, so they are emptied rather than left
         ' showing stale rows.
@@ -223,7 +223,7 @@ Partial Public Class frmMapaSeleccion
                 lstZonas.Items.Add(Ds.Tables("Table").Rows(i)(0) & " | " & Ds.Tables("Table").Rows(i)(1))
             Next
         End If
-        lstZonas.SetSelected(0, False)
+        If lstZonas.Items.Count > 0 Then lstZonas.SetSelected(0, False)
 
         lstConces.Items.Clear()
         lstPv.Items.Clear()
