@@ -138,6 +138,7 @@ Partial Public Class frmInvasiones
                 BarAñoMovil.Checked = False
                 BarMesCerrado.Checked = False
                 BarHastaHoy.Checked = False
+                BarHastaMesCerrado.Checked = False
                 cargandoFechas = False
             End If
         End If
