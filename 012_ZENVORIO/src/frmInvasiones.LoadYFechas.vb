@@ -115,7 +115,7 @@ Partial Public Class frmInvasiones
                     ' to 12.
                     If (Dev_LstAñoDesde.SelectedItems(0)).ToString = UserInfo.AñoDesdePrev Then
                         For i = 0 To 11
-                            If i + 1 >= UserInfo.MesDesdePrev Then
+                            If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then
                                 Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
@@ -174,7 +174,7 @@ Partial Public Class frmInvasiones
                 If isPrevisiones Then
                     If (Dev_LstAñoHasta.SelectedItems(0)).ToString = UserInfo.AñoDesdePrev Then
                         For i = 0 To 11
-                            If i + 1 >= UserInfo.MesDesdePrev Then
+                            If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then
                                 Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
