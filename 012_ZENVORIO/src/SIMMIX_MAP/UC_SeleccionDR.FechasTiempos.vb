@@ -24,11 +24,10 @@ Partial Public Class UC_SeleccionDR
         ' the real data bounds.
         If isPrevisiones Then
             ' In the first year, months start at MesDesdePrev. For example, MesDesdePrev 4 lists
-            ' months 4 to 12. If the first and last year are the same, this branch is taken and
-            ' MesHastaPrev is not applied.
+            ' months 4 to 12. If the first and last year are the same, they stop at MesHastaPrev.
             If Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) = UserInfo.AñoDesdePrev Then
                 For i = 0 To 11
-                    If i + 1 >= UserInfo.MesDesdePrev Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
+                    If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then Me.Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoDesde.SelectedItems(0)) < UserInfo.AñoHastaPrev Then '7.0.7
                 For i = 0 To 11
@@ -75,7 +74,7 @@ Partial Public Class UC_SeleccionDR
         If isPrevisiones Then
             If Convert.ToInt32(Me.Dev_LstAñoHasta.SelectedItems(0)) = UserInfo.AñoDesdePrev Then
                 For i = 0 To 11
-                    If i + 1 >= UserInfo.MesDesdePrev Then Me.Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
+                    If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then Me.Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
                 Next
             ElseIf Convert.ToInt32(Me.Dev_LstAñoHasta.SelectedItems(0)) < UserInfo.AñoHastaPrev Then '7.0.7
                 For i = 0 To 11
