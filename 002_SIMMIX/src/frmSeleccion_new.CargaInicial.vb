@@ -318,7 +318,7 @@ Partial Public Class frmSeleccion_new
                     If Dev_LstAñoDesde.SelectedItems(0).ToString() = UserInfo.AñoDesdePrev Then
                         ' i runs 0 to 11, so MesDesdeNumero always receives month numbers 1 to 12.
                         For i As Integer = 0 To 11
-                            If i + 1 >= UserInfo.MesDesdePrev Then
+                            If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then
                                 Dev_LstMesDesde.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
@@ -379,7 +379,7 @@ Partial Public Class frmSeleccion_new
                 If isPrevisiones Then
                     If Dev_LstAñoHasta.SelectedItems(0).ToString() = UserInfo.AñoDesdePrev Then
                         For i As Integer = 0 To 11
-                            If i + 1 >= UserInfo.MesDesdePrev Then
+                            If i + 1 >= UserInfo.MesDesdePrev AndAlso (UserInfo.AñoDesdePrev <> UserInfo.AñoHastaPrev OrElse i + 1 <= UserInfo.MesHastaPrev) Then
                                 Dev_LstMesHasta.Items.Add(MesDesdeNumero(i + 1))
                             End If
                         Next
