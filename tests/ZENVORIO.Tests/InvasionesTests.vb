@@ -127,6 +127,35 @@ Public Class InvasionesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Region_AlElegirla_ListaSusProvincias()
+        Inicio.Usuario()
+        Provincia()
+        ' A network of the user's company with a region holding Barcelona (8).
+        Dim nombre As String = Datos.Unico("R")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.Red, nombre)
+        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, @p2)", red, UserInfo.Red, nombre)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_Redes_7 (ID_RED, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, 1, 8)", red, UserInfo.Red)
+        Dim idRed As String = UserInfo.idRed
+        UserInfo.idRed = CStr(red)
+
+        Try
+            Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
+                f.Show()
+                Dim regiones = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, "Dev_LstRegiones")
+                regiones.SetSelected(regiones.FindString("01 | " & nombre), True)
+                GetType(frmInvasiones).GetMethod("Dev_LstRegiones_MouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {regiones, Nothing})
+
+                Dim provincias = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, "Dev_LstProvincia")
+                Assert.Equal({"08 | Barcelona"}, Enumerable.Range(0, provincias.ItemCount).Select(Function(i) CStr(provincias.GetItem(i))))
+                Assert.Empty(dialogos.Textos)
+            End Using
+        Finally
+            UserInfo.idRed = idRed
+        End Try
+    End Sub
+
     ''' <summary>The user's clicks on a year and a month in each of the four time lists (a year's click refills its months), then on the Pump In tile.</summary>
     Private Shared Sub PumpIn(f As frmInvasiones, añoDesde As String, mesDesde As String, añoHasta As String, mesHasta As String)
         For Each lista In {New With {.n = "Dev_LstAñoDesde", .v = añoDesde}, New With {.n = "Dev_LstMesDesde", .v = mesDesde},
