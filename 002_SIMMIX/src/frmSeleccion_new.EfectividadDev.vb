@@ -35,8 +35,8 @@ Partial Public Class frmSeleccion_new
                     sql = sql & "and BbDd = '" & EscaparComillas(UserInfo.DataBase) & "' "
                 Else
                     ' The region id is the first two characters of the list item's text. An item
-                    ' shorter than two characters throws, and the Catch below turns that into
-                    ' False.
+                    ' shorter than two characters throws, and the Catch below shows the error and
+                    ' returns True.
                     sql = "SELECT DISTINCT RIGHT('00'+cast(idr_idp.IDPROV AS varchar),2), provincia.PROVINCIA FROM idr_idp_redes_7 idr_idp INNER JOIN  administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA ON idr_idp.IDPROV = provincia.IDPROV  INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV WHERE idr_idp.IDREGION In (" & Dev_LstRegiones.SelectedItems(i).ToString.Substring(0, 2) & ")  and IdUser='" & EscaparComillas(UserInfo.IdUser) & "' and  PassUser='" & EscaparComillas(UserInfo.PassUser) & "' and  Product='" & EscaparComillas(UserInfo.Product) & "' and  BbDd='" & EscaparComillas(UserInfo.DataBase) & "' and idr_idp.ID_RED=" & UserInfo.idRed & "  and idr_idp.ID_RED=red.ID_RED  ORDER BY provincia.PROVINCIA"
                 End If
                 ds = WebDs.MyReader(sql, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -59,7 +59,8 @@ Partial Public Class frmSeleccion_new
             ' This is reached only when no id repeated across all selected regions.
             yaExiste = False
         Catch ex As Exception
-            MsgBox("", MsgBoxStyle.Critical, "Simmix")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
+            yaExiste = True
         End Try
         Return yaExiste
     End Function
