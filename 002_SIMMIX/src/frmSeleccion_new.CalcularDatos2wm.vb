@@ -187,8 +187,8 @@ Partial Public Class frmSeleccion_new
 
     ''' <summary>
     ''' Fills the two-wheeler filter lists from a single batched query. If any step throws, the
-    ''' exception is discarded and the lists already filled keep their items while the rest stay as
-    ''' they were.
+    ''' error is shown and the lists already filled keep their items while the rest stay as they
+    ''' were.
     ''' </summary>
     Private Sub CalcularDatos2wm()
         Dim SQL As String = "", ds As New DataSet
@@ -287,6 +287,7 @@ Partial Public Class frmSeleccion_new
             End With
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
         End Try
     End Sub
 
