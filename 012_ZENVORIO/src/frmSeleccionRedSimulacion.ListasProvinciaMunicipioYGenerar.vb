@@ -281,6 +281,14 @@ Partial Public Class frmSeleccionRedSimulacion
             frmAnalisisRedComparativa.Close()
         ElseIf Me.rgOperacion.SelectedIndex = 1 Then 'SIMULACION DE LA RED
             variacionVentasMarca = CDbl(txtVentasMercado.EditValue) / CDbl(labelVentasMercadoActual.Text) 'calculamos la variacion en las ventas de marca y porcentaje
+            Dim distancia As Integer
+            Try
+                distancia = CInt(txtDistancia.Text)
+            Catch ex As Exception
+                XtraMessageBox.Show("Distancia no válida.", "Desarrollo de Red", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Cursor.Current = Cursors.Default
+                Exit Sub
+            End Try
             SplashScreenManager.ShowForm(Me, GetType(WaitForm_SetDescription.WaitForm1), True, True, False)
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 0%")
             calcularTasasTerrSimulacion(strDesdeVentas, strHastaVentas, sqlCpost)
@@ -289,7 +297,7 @@ Partial Public Class frmSeleccionRedSimulacion
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 50%")
             calcularEficienciaPVSimulacionGeotipos(strDesdeVentas, strHastaVentas, sqlCpost, id_red)
             SplashScreenManager.Default.SetWaitFormDescription("Realizando simulación... 75%")
-            calculaPV_Simulacion(sqlCpost, CInt(txtDistancia.Text))
+            calculaPV_Simulacion(sqlCpost, distancia)
             Cursor.Current = Cursors.Default
             SplashScreenManager.CloseForm()
             frmAnalisisRedSimulacion.ShowDialog()
