@@ -5,6 +5,7 @@ Imports PELRAVEL_Base.WebDs
 Public Class frmTramosComp
     Public tipoTramo As String
     Public maxTramo As String
+    Private ri As DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
 
     Private Sub frmTramosComp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -218,8 +219,10 @@ Public Class frmTramosComp
                 gvTramos.PopulateColumns(dtTramos)
 
                 'generamos una repository item de tipo checkbox
-                Dim ri As New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
-                grdTramos.RepositoryItems.Add(ri)
+                If ri Is Nothing Then
+                    ri = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit
+                    grdTramos.RepositoryItems.Add(ri)
+                End If
 
                 'Formateamos la columna chek para que sólo muestre el checkbox
                 With gvTramos.Columns(strCheck)
