@@ -10,6 +10,7 @@ Imports PELRAVEL_Base
 Public Class frmTramosComp
     Public tipoTramo As String
     Public maxTramo As String
+    Private ri As RepositoryItemCheckEdit
 
     Private Sub frmTramosComp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If UserInfo.Product.Substring(0, 3) = "2wm" Then
@@ -285,8 +286,10 @@ Public Class frmTramosComp
 
                 gvTramos.PopulateColumns(dt)
 
-                Dim ri = New RepositoryItemCheckEdit
-                grdTramos.RepositoryItems.Add(ri)
+                If ri Is Nothing Then
+                    ri = New RepositoryItemCheckEdit
+                    grdTramos.RepositoryItems.Add(ri)
+                End If
                 With gvTramos.Columns(colCheck)
                     .Caption = colCheck
                     .ColumnEdit = ri
