@@ -53,7 +53,9 @@ Public Module startProgressChart
 
                         If _texto IsNot Nothing Then
                             Dim texto As LabelControl = New LabelControl() With {.Left = _size + 10, .Top = 25}
-                            texto.Font = New Font("Lucida Sans Unicode", 14, FontStyle.Regular, GraphicsUnit.Pixel)
+                            Dim textoFont As New Font("Lucida Sans Unicode", 14, FontStyle.Regular, GraphicsUnit.Pixel)
+                            texto.Font = textoFont
+                            AddHandler frmParent.Disposed, Sub() textoFont.Dispose()
                             texto.Text = _texto
                             frmParent.Controls.Add(texto)
                             .Height = _size
@@ -180,7 +182,9 @@ Public Module startProgressChart
 
                 If texto IsNot Nothing Then
                     Dim txt As LabelControl = New LabelControl() With {.Left = _size + 10, .Top = 25}
-                    txt.Font = New Font("Lucida Sans Unicode", 14, FontStyle.Regular, GraphicsUnit.Pixel)
+                    Dim txtFont As New Font("Lucida Sans Unicode", 14, FontStyle.Regular, GraphicsUnit.Pixel)
+                    txt.Font = txtFont
+                    AddHandler frm.Disposed, Sub() txtFont.Dispose()
                     txt.Text = texto
 
                     frm.Controls.Add(txt)
