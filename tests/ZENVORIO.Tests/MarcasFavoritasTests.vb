@@ -24,4 +24,25 @@ Public Class MarcasFavoritasTests
         Assert.Equal("""" & marca & """", CStr(guardadas.Rows.Cast(Of DataRow)().Single()("marcas")))
     End Sub
 
+    <Fact>
+    Public Sub Abrir_SeleccionaLaMarcaGuardadaConUnaComaEnSuNombre()
+        Inicio.Usuario()
+        Dim marca As String = Datos.Unico("Marca") & ", S.A."
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, @p1, 'M')", Datos.Unico("P"), marca)
+        Using dialogos As New Dialogos()
+            ' The user saves the brand alone, then opens the dialog again.
+            Using f As New frmMarcasFavoritas()
+                f.Show()
+                f.lstMarcas.UnSelectAll()
+                f.lstMarcas.SetSelected(f.lstMarcas.Items.IndexOf(marca), True)
+                f.barDockControlTop.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Guardar").PerformClick()
+            End Using
+            Using f As New frmMarcasFavoritas()
+                f.Show()
+                Assert.Equal({marca}, f.lstMarcas.SelectedItems.Cast(Of Object)().Select(Function(i) i.ToString()))
+            End Using
+            Assert.Empty(dialogos.Textos)
+        End Using
+    End Sub
+
 End Class
