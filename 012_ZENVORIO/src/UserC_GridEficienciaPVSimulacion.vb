@@ -44,7 +44,7 @@ Public Class UserC_GridEficienciaPVSimulacion
                   "FROM   (SELECT CP_CONCE, " & vbNewLine & _
                   "               Sum(VtasPropias)                   AS Ventas, " & vbNewLine & _
                   "               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbNewLine & _
-                  "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbNewLine & _
+                  "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbNewLine & _
                   "        FROM   " & Declaraciones.UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbNewLine & _
                   "        WHERE  ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Base' " & vbNewLine)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -100,7 +100,7 @@ Public Class UserC_GridEficienciaPVSimulacion
                     "FROM   (SELECT CP_CONCE, " & vbNewLine & _
                     "               Round(Sum(VtasPropias),0)                  AS Ventas, " & vbNewLine & _
                     "               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbNewLine & _
-                    "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbNewLine & _
+                    "               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbNewLine & _
                     "        FROM   " & Declaraciones.UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbNewLine & _
                     "        WHERE  ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and seleccion='Simulacion' " & vbNewLine)
             If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -208,6 +208,7 @@ Public Class UserC_GridEficienciaPVSimulacion
         Dim strConcesion As Integer
         Dim strPunto As Integer
 
+        If View.GetDataRow(View.FocusedRowHandle) Is Nothing Then Exit Sub
         strZona = CInt(View.GetDataRow(View.FocusedRowHandle)("Zona").ToString)
         strConcesion = CInt(View.GetDataRow(View.FocusedRowHandle)("Concesión").ToString)
         strPunto = CInt(View.GetDataRow(View.FocusedRowHandle)("Punto de Venta").ToString)
@@ -220,6 +221,7 @@ Public Class UserC_GridEficienciaPVSimulacion
     Private Sub grdEficienciaPVSimulacion_DoubleClick(sender As Object, e As EventArgs) Handles grdEficienciaPVSimulacion.DoubleClick
         Dim View As GridView = grvEficienciaPVSimulacion
 
+        If View.GetDataRow(View.FocusedRowHandle) Is Nothing Then Exit Sub
         Dim CP As String = View.GetDataRow(View.FocusedRowHandle)("Código Postal").ToString
         Dim frm As UserC_MapaEficienciaSimulacion
         frm = DirectCast(getUserControlFromTabbedView(frmAnalisisRedSimulacion.TabbedView, "Mapa"), UserC_MapaEficienciaSimulacion)

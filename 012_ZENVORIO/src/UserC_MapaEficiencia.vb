@@ -95,7 +95,7 @@ Public Class UserC_MapaEficiencia
             SQL.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " & vbCrLf)
             SQL.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " & frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") & "/100)  AS Potencial, " & vbCrLf)
             SQL.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " & vbCrLf)
-            SQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100  ) AS Cuota_Real " & vbCrLf)
+            SQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100  ) AS Cuota_Real " & vbCrLf)
             SQL.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase, " & vbCrLf)
             SQL.Append("       [galvalia_2012].[dbo].[puntosventa_Redes_7] pv, [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas cuo " & vbCrLf)
             SQL.Append("WHERE  clase.CP_CONCE = pv.CP " & vbCrLf)
@@ -154,7 +154,7 @@ Public Class UserC_MapaEficiencia
             dataAdapterNL1.AttributeMappings.Add(valor2)
             dataAdapterNL1.AttributeMappings.Add(valor3)
 
-            vectorItemsLayer1.ToolTipPattern = $"<b>{{{PV1.Name}}}<b>" & vbNewLine & $"Matr:{{{valor1.Name}}}  Pot:{{{valor2.Name}}}  MS:{{{valor3.Name}}}%"
+            vectorItemsLayer1.ToolTipPattern = $"<b>{{{PV1.Name}}}</b>" & vbNewLine & $"Matr:{{{valor1.Name}}}  Pot:{{{valor2.Name}}}  MS:{{{valor3.Name}}}%"
             dataAdapterNL1.Mappings.Latitude = "LATITUD"
             dataAdapterNL1.Mappings.Longitude = "LONGITUD"
             vectorItemsLayer1.Data = dataAdapterNL1
@@ -171,7 +171,7 @@ Public Class UserC_MapaEficiencia
             SQL.Append("               CONVERT(NUMERIC(10,0),Sum(VtasPropias))                   AS Ventas, " & vbCrLf)
             SQL.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales) * " & frmSeleccionRedSimulacion.marketShare.ToString.Replace(",", ".") & "/100)  AS Potencial, " & vbCrLf)
             SQL.Append("               CONVERT(NUMERIC(10,0),Sum(potTotales))                    AS Mat_tot, " & vbCrLf)
-            SQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales) * 100  ) AS Cuota_Real " & vbCrLf)
+            SQL.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0) * 100  ) AS Cuota_Real " & vbCrLf)
             SQL.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase, " & vbCrLf)
             SQL.Append("       [galvalia_2012].[dbo].[puntosventa_Redes_7] pv, [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas cuo " & vbCrLf)
             SQL.Append("WHERE  clase.CP_CONCE = pv.CP " & vbCrLf)
@@ -233,7 +233,7 @@ Public Class UserC_MapaEficiencia
             dataAdapterNL2.AttributeMappings.Add(valor2b)
             dataAdapterNL2.AttributeMappings.Add(valor3b)
 
-            vectorItemsLayer2.ToolTipPattern = $"<b>{{{PV2.Name}}}<b>" & vbNewLine & $"Matr:{{{valor1b.Name}}}  Pot:{{{valor2b.Name}}}  MS:{{{valor3b.Name}}}%"
+            vectorItemsLayer2.ToolTipPattern = $"<b>{{{PV2.Name}}}</b>" & vbNewLine & $"Matr:{{{valor1b.Name}}}  Pot:{{{valor2b.Name}}}  MS:{{{valor3b.Name}}}%"
             dataAdapterNL2.Mappings.Latitude = "LATITUD"
             dataAdapterNL2.Mappings.Longitude = "LONGITUD"
             vectorItemsLayer2.Data = dataAdapterNL2

@@ -357,7 +357,10 @@ Public Class UserC_MenuImpresion
             ' ImpresionEventos.myimage before the link that draws it is added. The field holds one
             ' image at a time, so a later export replaces it.
             mapaEficienciaCtrl.MapCtrl.ExportToImage(ms, Imaging.ImageFormat.Png)
-            ImpresionEventos.myimage = Image.FromStream(ms)
+            ms.Position = 0
+            Using img = Image.FromStream(ms)
+                ImpresionEventos.myimage = New Bitmap(img)
+            End Using
             ms.Dispose()
             Dim mapa As New Link
             AddHandler mapa.CreateDetailArea, AddressOf ImpresionEventos.mapaEficiencia
@@ -395,6 +398,8 @@ Public Class UserC_MenuImpresion
 
         ' The preview takes frm's LookAndFeel so it is skinned like the analysis window.
         composite.ShowRibbonPreviewDialog(frm.LookAndFeel)
+        composite.PrintingSystem.Dispose()
+        composite.Dispose()
 
 
     End Sub
@@ -612,7 +617,10 @@ Public Class UserC_MenuImpresion
             composite.Links.Add(pb)
             Dim ms As New IO.MemoryStream()
             mapaEficienciaCtrl.MapCtrl.ExportToImage(ms, Imaging.ImageFormat.Png)
-            ImpresionEventos.myimage = Image.FromStream(ms)
+            ms.Position = 0
+            Using img = Image.FromStream(ms)
+                ImpresionEventos.myimage = New Bitmap(img)
+            End Using
             ms.Dispose()
             Dim mapa As New Link
             AddHandler mapa.CreateDetailArea, AddressOf ImpresionEventos.mapaEficiencia
@@ -630,6 +638,8 @@ Public Class UserC_MenuImpresion
         composite.PageHeaderFooter = New PageHeaderFooter(Nothing, pageFooterArea1)
 
         composite.ShowRibbonPreviewDialog(frm.LookAndFeel)
+        composite.PrintingSystem.Dispose()
+        composite.Dispose()
 
 
     End Sub

@@ -30,7 +30,7 @@ Public Class UserC_gridEficienciaPV
         sb.Append("FROM   (SELECT CP_CONCE, " & vbCrLf)
         sb.Append("               Sum(VtasPropias)                   AS Ventas, " & vbCrLf)
         sb.Append("               CONVERT(NUMERIC(10,2),Sum(potTotales))                    AS Potencial, " & vbCrLf)
-        sb.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbCrLf)
+        sb.Append("               CONVERT(NUMERIC(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbCrLf)
         sb.Append("        FROM   " & UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbCrLf)
         sb.Append("        WHERE  ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -63,7 +63,7 @@ Public Class UserC_gridEficienciaPV
         numConcesionesEficienctes = dtQuery.Select("Eficiencia >= 1").Count
         numConcesionesNoEficienctes = dtQuery.Select("Eficiencia < 1").Count
 
-        singleTotalSummary(grvEficienciaPV, SummaryItemType.Count, "Nombre", "{0:n0} Concesiones")
+        singleTotalSummary(grvEficienciaPV, SummaryItemType.Count, "Nombre", "{0:n0} Puntos de Venta")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Sum, "Ventas", "{0:n0}")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Sum, "Potencial", "{0:n0}")
         singleTotalSummary(grvEficienciaPV, SummaryItemType.Custom, "Eficiencia", numConcesionesEficienctes & " / " & numConcesionesNoEficienctes)
@@ -79,11 +79,11 @@ Public Class UserC_gridEficienciaPV
         sb.Append(" 		 zr.Nombre                            AS 'Nombre Zona'," & vbCrLf)
         sb.Append("       sum(efi.Ventas) as Ventas," & vbCrLf)
         sb.Append("       sum(efi.Potencial) as Potencial," & vbCrLf)
-        sb.Append("       CONVERT(DECIMAL(10,2),sum(efi.Ventas)/sum(efi.Potencial)) as Eficiencia " & vbCrLf)
+        sb.Append("       CONVERT(DECIMAL(10,2),sum(efi.Ventas)/NULLIF(sum(efi.Potencial), 0)) as Eficiencia " & vbCrLf)
         sb.Append("FROM   (SELECT CP_CONCE, " & vbCrLf)
         sb.Append("               Sum(VtasPropias)                   AS Ventas, " & vbCrLf)
         sb.Append("               CONVERT(DECIMAL(10,2),Sum(potTotales))                    AS Potencial, " & vbCrLf)
-        sb.Append("               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / Sum(potTotales)) AS Eficiencia " & vbCrLf)
+        sb.Append("               CONVERT(DECIMAL(10,2),Sum(VtasPropias) / NULLIF(Sum(potTotales), 0)) AS Eficiencia " & vbCrLf)
         sb.Append("        FROM   " & UserInfo.bbddVentas & ".dbo.PV_VENTAS_Potencial " & vbCrLf)
         sb.Append("        WHERE  ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf)
         If frmSeleccionRedSimulacion.sqlCpost <> "" Then
@@ -103,7 +103,7 @@ Public Class UserC_gridEficienciaPV
         sb.Append("       AND cr.IDCONCESION = pv.IDCONCESION ")
         sb.Append("       AND cr.ID_RED= " & frmSeleccionRedSimulacion.id_red)
         sb.Append("       GROUP BY cr.NOMBRE, zr.Nombre")
-        sb.Append("       Order by sum(efi.Ventas)/sum(efi.Potencial) desc")
+        sb.Append("       Order by sum(efi.Ventas)/NULLIF(sum(efi.Potencial), 0) desc")
 
         dsQuery2 = WebDs.MyReader(sb.ToString, True, "<WEBDS_PASSWORD>", "Table", UserInfo.DataBase)
         dtQuery = dsQuery2.Tables("Table")
@@ -117,7 +117,7 @@ Public Class UserC_gridEficienciaPV
         numPVeficienctes = dtQuery.Select("Eficiencia >= 1").Count
         numPVNoEficienctes = dtQuery.Select("Eficiencia < 1").Count
 
-        singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Count, "Nombre Concesión", "{0:n0} Puntos de Venta")
+        singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Count, "Nombre Concesión", "{0:n0} Concesiones")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Sum, "Ventas", "{0:n0}")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Sum, "Potencial", "{0:n0}")
         singleTotalSummary(grvEficienciaConcesion, SummaryItemType.Custom, "Eficiencia", numPVeficienctes & " / " & numPVNoEficienctes)
@@ -136,6 +136,7 @@ Public Class UserC_gridEficienciaPV
 
         With grvEficienciaPV
 
+            If .GetSelectedRows().Length = 0 Then Exit Sub
             Dim IdZona As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Zona").ToString)
             Dim IdConcesion As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Concesión").ToString)
             Dim IdPV As Integer = CInt(.GetDataRow(.GetSelectedRows(0))("Punto de Venta").ToString)

@@ -155,6 +155,38 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub PublicarRed_SinRedesAun_OfreceCrearLaPrimera()
+        Inicio.Usuario()
+        ' A company of this run with no network yet.
+        Dim redUsuario As String = UserInfo.Red
+        UserInfo.Red = Datos.Unico("Empresa")
+        ' The dialog frmGuardarRed that "Crear nueva" opens, cancelled as the user does.
+        Dim abierto As Boolean = False
+        Dim respuesta As New Timer With {.Interval = 200}
+        AddHandler respuesta.Tick, Sub()
+                                       Dim g = Application.OpenForms.OfType(Of SIMMIX_RED.frmGuardarRed)().FirstOrDefault()
+                                       If g Is Nothing OrElse Not g.Visible Then Return
+                                       respuesta.Stop()
+                                       abierto = True
+                                       g.btnCancelar.PerformClick()
+                                   End Sub
+        Dim f As SIMMIX_RED.frmRed5 = ZENVORIO.My.MyProject.Forms.frmRed5
+        Try
+            Using dialogos As New Dialogos()
+                f.Show()
+                respuesta.Start()
+                Pulsar(f.navPublicar)
+                Menus.Pulsar("Crear nueva")
+            End Using
+        Finally
+            respuesta.Dispose()
+            f.Close()
+            UserInfo.Red = redUsuario
+        End Try
+        Assert.True(abierto)
+    End Sub
+
+    <Fact>
     Public Sub EditarZona_CambiaSuNumeroYNombre()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreZona As String = Datos.Unico("Zona")
@@ -178,6 +210,29 @@ Public Class RedTests
         Assert.Equal(1, zonas.Rows.Count)
         Assert.Equal(6, CInt(zonas.Rows(0)("IDZONA")))
         Assert.Equal(nuevoNombre, CStr(zonas.Rows(0)("NOMBRE")))
+    End Sub
+
+    <Fact>
+    Public Sub EditarRegion_Aceptar_DejaUnaVezCadaProvinciaElegida()
+        RedEnMantenimiento()
+        ' A region of this run with Barcelona (8) already in it.
+        Dim idRegion As Integer = New Random().Next(1000, 99999)
+        Dim nombreRegion As String = Datos.Unico("Region")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantRegiones, nombreRegion)
+            Pulsar(f.regEditar)
+            ' Barcelona left ticked, as the user accepts the region as it was.
+            f.Dev_lstMantRegProvincias.SetSelected(f.Dev_lstMantRegProvincias.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString().EndsWith("Barcelona")), True)
+            f.btnMantRegAceptar.PerformClick()
+            Assert.Empty(dialogos.Textos)
+        End Using
+
+        Dim provincias = Datos.Sql.Tabla("SELECT IDPROV FROM galvalia_2012.dbo.Idr_idp_7 WHERE IDUNICO = @p0 AND IDREGION = @p1", UserInfo.IdUnico, idRegion)
+        Assert.Equal({8}, provincias.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0))).ToArray())
     End Sub
 
     <Fact>
@@ -335,8 +390,10 @@ Public Class RedTests
         Assert.Equal(100, CInt(territorio.Rows(0)("SPLIT")))
     End Sub
 
-    <Fact>
-    Public Sub ConcesionPendiente_LocalizarYGuardar_GuardaSuPosicionYDejaDeEstarPendiente()
+    <Theory>
+    <InlineData("es-ES")>
+    <InlineData("en-US")>
+    Public Sub ConcesionPendiente_LocalizarYGuardar_GuardaSuPosicionYDejaDeEstarPendiente(nombreCultura As String)
         Dim idArma As Integer = RedEnMantenimiento()
         Dim nombreConcesion As String = Datos.Unico("Concesion")
         ZonaConConcesion(idArma, Datos.Unico("Zona"), nombreConcesion, New Random().Next(10000, 52999))
@@ -354,7 +411,8 @@ Public Class RedTests
                                        m.btnActPos.PerformClick()
                                    End Sub
         Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        ' A comma-decimal culture and a dot-decimal one: "41.45" typed is the same position in both.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(nombreCultura)
         Try
             Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
                 f.Show()
