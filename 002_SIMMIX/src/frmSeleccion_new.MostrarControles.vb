@@ -311,17 +311,10 @@ Partial Public Class frmSeleccion_new
             End If
             da.Tables("Table").Rows(0).Item(0).ToString()
 
-            ' The stored value is a list of quoted names, "A","B", split between its quotes, so a
-            ' name may hold a comma; any other value has its double quotes removed and is split on
-            ' commas. Names must match list items exactly; names not in the list are ignored. Exit
+            ' The stored value is split into its brands as 012's frmMarcasFavoritas reads what it
+            ' saves. Names must match list items exactly; names not in the list are ignored. Exit
             ' For selects only the first matching item.
-            Dim guardadas As String = da.Tables("Table").Rows(0).Item(0).ToString
-            Dim marcas As String()
-            If guardadas.Length > 1 AndAlso guardadas.StartsWith("""") AndAlso guardadas.EndsWith("""") Then
-                marcas = Split(guardadas.Substring(1, guardadas.Length - 2), """,""")
-            Else
-                marcas = Split(guardadas.Replace("""", ""), ",")
-            End If
+            Dim marcas As String() = ZENVORIO.frmMarcasFavoritas.SepararMarcas(da.Tables("Table").Rows(0).Item(0).ToString)
             For Each it As String In marcas
                 For i = 0 To Dev_LstMarca.Items.Count - 1
                     If Dev_LstMarca.Items(i).ToString = it Then

@@ -551,15 +551,9 @@ Partial Public Class frmInvasiones
                 CargarMarcas()
             End If
             ds.Tables("Table").Rows(0)(0).ToString()
-            ' Only the first column of the first row is read. A value stored as "A","B" (as
-            ' frmMarcasFavoritas saves it) is split between its quoted names, which may hold a
-            ' comma; any other value has its double quotes stripped and is split on commas.
-            Dim guardadas As String = ds.Tables("Table").Rows(0)(0).ToString()
-            If guardadas.Length > 1 AndAlso guardadas.StartsWith("""") AndAlso guardadas.EndsWith("""") Then
-                marcas = Split(guardadas.Substring(1, guardadas.Length - 2), """,""")
-            Else
-                marcas = Split(guardadas.Replace("""", ""), ",")
-            End If
+            ' Only the first column of the first row is read, split into its brands as
+            ' frmMarcasFavoritas reads what it saves.
+            marcas = frmMarcasFavoritas.SepararMarcas(ds.Tables("Table").Rows(0)(0).ToString())
 
             For Each marca As String In marcas
                 For i As Integer = 0 To Me.Dev_LstMarca.Items.Count - 1

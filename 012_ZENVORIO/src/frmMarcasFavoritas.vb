@@ -23,11 +23,7 @@ Public Class frmMarcasFavoritas
         If ds.Tables("Table").Rows.Count > 0 Then
 
             Dim marcas As String = ds.Tables("Table").Rows(0).Item(0).ToString
-            If marcas.Length > 1 AndAlso marcas.StartsWith("""") AndAlso marcas.EndsWith("""") Then
-                itemSplit = Split(marcas.Substring(1, marcas.Length - 2), """,""")
-            Else
-                itemSplit = Split(marcas.Replace("""", ""), ",")
-            End If
+            itemSplit = SepararMarcas(marcas)
 
             For Each marca As String In itemSplit
                 For n As Integer = 0 To lstMarcas.Items.Count - 1
@@ -39,6 +35,18 @@ Public Class frmMarcasFavoritas
             Next
         End If
     End Sub
+
+    ''' <summary>
+    ''' The brands of a stored favourites value. A value stored as "A","B" (as this form saves it) is split
+    ''' between its quoted names, which may hold a comma; any other value has its double quotes stripped and
+    ''' is split on commas.
+    ''' </summary>
+    Public Shared Function SepararMarcas(ByVal guardadas As String) As String()
+        If guardadas.Length > 1 AndAlso guardadas.StartsWith("""") AndAlso guardadas.EndsWith("""") Then
+            Return Split(guardadas.Substring(1, guardadas.Length - 2), """,""")
+        End If
+        Return Split(guardadas.Replace("""", ""), ",")
+    End Function
 
     Private Sub CargarMarcas()
         lstMarcas.Items.Clear()

@@ -150,15 +150,9 @@ Partial Public Class UC_SeleccionDR
 
             Dim marcas As String = dt.Rows(0)(0).ToString
 
-            ' A value stored as "A","B" (as frmMarcasFavoritas saves it) is split between its quoted
-            ' names, which may hold a comma; any other value has its double quotes stripped and is
-            ' split on commas. Each piece must equal an item's text exactly to be selected.
-            Dim s As Object
-            If marcas.Length > 1 AndAlso marcas.StartsWith("""") AndAlso marcas.EndsWith("""") Then
-                s = Split(marcas.Substring(1, marcas.Length - 2), """,""")
-            Else
-                s = Split(marcas.Replace("""", String.Empty), ",")
-            End If
+            ' The value is split into its brands as frmMarcasFavoritas reads what it saves. Each
+            ' piece must equal an item's text exactly to be selected.
+            Dim s As Object = frmMarcasFavoritas.SepararMarcas(marcas)
             For Each Str As String In s
                 For i As Integer = 0 To Dev_LstMarca.Items.Count - 1
                     If Dev_LstMarca.Items(i).ToString = Str Then
