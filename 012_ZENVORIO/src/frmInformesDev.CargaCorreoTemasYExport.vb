@@ -408,18 +408,10 @@ Partial Public Class frmInformesDev
                     ' When the percent bar is present, it is toggled once before the document is
                     ' built and once after the export. This leaves it out of the file and returns
                     ' the grid to its previous state.
-                    If tienePercentBar() Then
-                        MostrarOcultarPercentBar()
-                        Try
-                            printaleComponentLink.CreateDocument()
-                            printaleComponentLink.ExportToXlsx(rutaFichero, options)
-                        Finally
-                            MostrarOcultarPercentBar()
-                        End Try
-                    Else
-                        printaleComponentLink.CreateDocument()
-                        printaleComponentLink.ExportToXlsx(rutaFichero, options)
-                    End If
+                    ExportarConPercentBarOculta(Sub()
+                                                    printaleComponentLink.CreateDocument()
+                                                    printaleComponentLink.ExportToXlsx(rutaFichero, options)
+                                                End Sub)
                     printaleComponentLink.Dispose()
                     ps.Dispose()
                     If File.Exists(rutaFichero) Then Process.Start(rutaFichero)

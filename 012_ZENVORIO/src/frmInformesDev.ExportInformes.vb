@@ -73,18 +73,10 @@ Partial Public Class frmInformesDev
                     ' Bars are switched off so the cells export as numbers, then switched back on.
                     ' Toggling twice restores the grid as the user had it.
                     Try
-                        If tienePercentBar() Then
-                            MostrarOcultarPercentBar()
-                            Try
-                                printableComponentLink1.CreateDocument()
-                                printableComponentLink1.ExportToXls(nombreABuscar, options)
-                            Finally
-                                MostrarOcultarPercentBar()
-                            End Try
-                        Else
-                            printableComponentLink1.CreateDocument()
-                            printableComponentLink1.ExportToXls(nombreABuscar, options)
-                        End If
+                        ExportarConPercentBarOculta(Sub()
+                                                        printableComponentLink1.CreateDocument()
+                                                        printableComponentLink1.ExportToXls(nombreABuscar, options)
+                                                    End Sub)
                     Finally
                         printableComponentLink1.Dispose()
                         printapbilesys.Dispose()
@@ -374,6 +366,24 @@ Partial Public Class frmInformesDev
 
         Return tienePercentBar
     End Function
+
+    ''' <summary>
+    ''' Runs an export with the percent bars switched off, so that their cells export as numbers, and switches
+    ''' them back on afterwards, also when the export fails. Without bars the export just runs. The update that
+    ''' tienePercentBar leaves open when it returns True is ended by the first MostrarOcultarPercentBar.
+    ''' </summary>
+    Private Sub ExportarConPercentBarOculta(ByVal exportar As Action)
+        If tienePercentBar() Then
+            MostrarOcultarPercentBar()
+            Try
+                exportar()
+            Finally
+                MostrarOcultarPercentBar()
+            End Try
+        Else
+            exportar()
+        End If
+    End Sub
 
     Public Sub MostrarOcultarPercentBar()
         DevTab = Me.XtraTab.SelectedTabPage

@@ -124,21 +124,10 @@ Partial Public Class frmInformesDev
 
                     'Creamos el documento y lo exportamos
                     Try
-                        If tienePercentBar() Then
-
-                            ' The second call after the export brackets the document creation, so the
-                            ' two calls must stay paired.
-                            MostrarOcultarPercentBar()
-                            Try
-                                link.CreateDocument()
-                                link.ExportToXlsx(ruta, opcionesXlsx)
-                            Finally
-                                MostrarOcultarPercentBar()
-                            End Try
-                        Else
-                            link.CreateDocument()
-                            link.ExportToXlsx(ruta, opcionesXlsx)
-                        End If
+                        ExportarConPercentBarOculta(Sub()
+                                                        link.CreateDocument()
+                                                        link.ExportToXlsx(ruta, opcionesXlsx)
+                                                    End Sub)
                     Finally
                         pivot.OptionsView.ShowAllTotals()
                         link.Dispose()
@@ -223,21 +212,10 @@ Partial Public Class frmInformesDev
 
                     'Creamos el documento y lo exportamos
                     Try
-                        If tienePercentBar() Then
-
-                            ' The second call after the export brackets the document creation, so the
-                            ' two calls must stay paired.
-                            MostrarOcultarPercentBar()
-                            Try
-                                link.CreateDocument()
-                                link.ExportToXls(ruta, opcionesXls)
-                            Finally
-                                MostrarOcultarPercentBar()
-                            End Try
-                        Else
-                            link.CreateDocument()
-                            link.ExportToXls(ruta, opcionesXls)
-                        End If
+                        ExportarConPercentBarOculta(Sub()
+                                                        link.CreateDocument()
+                                                        link.ExportToXls(ruta, opcionesXls)
+                                                    End Sub)
                     Finally
                         pivot.OptionsView.ShowAllTotals()
                         link.Dispose()

@@ -124,31 +124,15 @@ Partial Public Class frmInformesDev
             If formato = "XLSX" Then
                 ' The percent bar is toggled before and after the export, so it ends in the state
                 ' it started in, also when the export fails.
-                If tienePercentBar() = True Then
-                    MostrarOcultarPercentBar()
-                    Try
-                        _PrintableComponentLink.CreateDocument()
-                        _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
-                    Finally
-                        MostrarOcultarPercentBar()
-                    End Try
-                Else
-                    _PrintableComponentLink.CreateDocument()
-                    _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
-                End If
+                ExportarConPercentBarOculta(Sub()
+                                                _PrintableComponentLink.CreateDocument()
+                                                _PrintableComponentLink.ExportToXlsx(file, xlsxOptions)
+                                            End Sub)
             Else
-                If tienePercentBar() = True Then
-                    MostrarOcultarPercentBar()
-                    Try
-                        _PrintableComponentLink.CreateDocument()
-                        _PrintableComponentLink.ExportToXls(file, xlsOptions)
-                    Finally
-                        MostrarOcultarPercentBar()
-                    End Try
-                Else
-                    _PrintableComponentLink.CreateDocument()
-                    _PrintableComponentLink.ExportToXls(file, xlsOptions)
-                End If
+                ExportarConPercentBarOculta(Sub()
+                                                _PrintableComponentLink.CreateDocument()
+                                                _PrintableComponentLink.ExportToXls(file, xlsOptions)
+                                            End Sub)
             End If
             Dim wb As IWorkbook = ExcelHelper.descargarplantilla(file, True)
             ' The sheet is renamed and saved before any per-value sheets are appended.
@@ -200,31 +184,15 @@ Partial Public Class frmInformesDev
                 ' formato "XLSX" gives PathTemp & "temp 2.XLSX".
                 Dim archivoTemp As String = String.Format("{0}temp{1}.{2}", PathTemp, Str(i), formato)
                 If formato = "XLSX" Then
-                    If tienePercentBar() = True Then
-                        MostrarOcultarPercentBar()
-                        Try
-                            _PrintableComponentLink2.CreateDocument()
-                            _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
-                        Finally
-                            MostrarOcultarPercentBar()
-                        End Try
-                    Else
-                        _PrintableComponentLink2.CreateDocument()
-                        _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
-                    End If
+                    ExportarConPercentBarOculta(Sub()
+                                                    _PrintableComponentLink2.CreateDocument()
+                                                    _PrintableComponentLink2.ExportToXlsx(archivoTemp, xlsxOptions)
+                                                End Sub)
                 Else
-                    If tienePercentBar() = True Then
-                        MostrarOcultarPercentBar()
-                        Try
-                            _PrintableComponentLink2.CreateDocument()
-                            _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
-                        Finally
-                            MostrarOcultarPercentBar()
-                        End Try
-                    Else
-                        _PrintableComponentLink2.CreateDocument()
-                        _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
-                    End If
+                    ExportarConPercentBarOculta(Sub()
+                                                    _PrintableComponentLink2.CreateDocument()
+                                                    _PrintableComponentLink2.ExportToXls(archivoTemp, xlsOptions)
+                                                End Sub)
                 End If
 
                 Dim wb2 As IWorkbook = ExcelHelper.descargarplantilla(archivoTemp, True)
