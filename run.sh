@@ -29,8 +29,8 @@ case "${1:-}" in
     vigilancia="--blame-hang --blame-hang-timeout 2m --blame-hang-dump-type none"
     for proyecto in tests/*/*.vbproj tests/*/*.csproj; do
       dotnet test "$proyecto" --no-build $vigilancia > "$registro" 2>&1; rc=$?
-      # Under Mono a test host can end abruptly while a screen's background work runs (012 ends the program from its
-      # unhandled-exception handler), or hang or crash (libgdiplus' "corrupted double-linked list") when 012's map screens
+      # Under Mono a test host can end abruptly while a screen's background work runs (ZENVORIO ends the program from its
+      # unhandled-exception handler), or hang or crash (libgdiplus' "corrupted double-linked list") when ZENVORIO's map screens
       # paint their progress window from a second thread (startProgressChart): a project whose host crashed, and only
       # that, is run again, four times at most.
       for vez in 1 2 3 4; do
@@ -48,7 +48,7 @@ case "${1:-}" in
     services || exit 1
     dotnet build SIMMIX.sln -v q >/dev/null || exit 1
     mkdir -p "d:/Temp"
-    if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1600x1000x24" mono 010_APPLauncher/src/bin/Debug/APP_Launcher.exe "$@"
-    else exec mono 010_APPLauncher/src/bin/Debug/APP_Launcher.exe "$@"; fi ;;
+    if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1600x1000x24" mono APP_Launcher/bin/Debug/APP_Launcher.exe "$@"
+    else exec mono APP_Launcher/bin/Debug/APP_Launcher.exe "$@"; fi ;;
   *) echo "usage: bash run.sh test|start|services"; exit 2 ;;
 esac

@@ -27,7 +27,7 @@ End Namespace
 
 Namespace PELRAVEL_Base.Framework
 
-    ''' <summary>The user's connection (006 declares a variable of it; nothing reads it).</summary>
+    ''' <summary>The user's connection (NorraNix declares a variable of it; nothing reads it).</summary>
     Public Class UserConnection
     End Class
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Points of sale of a brand's network in GEO_REDES, for the route GeoRedes/GeoRedesDesarrolloRed/getPushPinPuntosPorGeoRedes:
-''' no part holds its server code, so it is written from what its client (003's MapaManager.mostrarOcultarPushPin)
+''' no part holds its server code, so it is written from what its client (PELRAVELMapasCore's MapaManager.mostrarOcultarPushPin)
 ''' does with the answer: one pin a row, named NOMBRE and placed at LATITUD / LONGITUD.
 ''' </summary>
 Public Class GeoRedesDAO

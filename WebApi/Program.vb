@@ -1,6 +1,6 @@
 ' The web API host: serves the routes that the clients call through PELRAVEL_Base.HttpManager, by calling
-' the managers of the server-side parts (001_WM, 004_GALVALIA, 007_DalroVan, 008_Instalador,
-' 009_AdministracionOnLine). The contract (POST of the request as JSON, answer as the JSON of the result or
+' the managers of the server-side parts (WM, GALVALIA, DalroVan, Instalador,
+' AdministracionOnLine). The contract (POST of the request as JSON, answer as the JSON of the result or
 ' the raw bytes of a file) is written at the top of PELRAVEL_Base/HttpManager.vb.
 Imports System.IO
 Imports System.Net

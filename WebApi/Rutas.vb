@@ -10,7 +10,7 @@ Imports Instalador
 ''' </summary>
 Public Module Rutas
 
-    ' 2WM is the 2wm_2012 product of the GALVALIA network code, which 001's RedesManager serves for any database.
+    ' 2WM is the 2wm_2012 product of the GALVALIA network code, which WM's RedesManager serves for any database.
     Private Const BBDD_2WM As String = "2wm_2012"
 
     Private ReadOnly Tabla As New Dictionary(Of String, Func(Of JToken, Object))(StringComparer.OrdinalIgnoreCase) From {

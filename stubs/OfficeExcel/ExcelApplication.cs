@@ -1,4 +1,4 @@
-// Stand-in for the "Excel.Application" COM object (Microsoft Excel's automation model) as 012
+// Stand-in for the "Excel.Application" COM object (Microsoft Excel's automation model) as ZENVORIO
 // frmInformesDev.ExportSinFormato4 reaches it through CreateObject and late binding: a workbook's
 // worksheets keep the values written to their cells (ws.Cells(r, c).Resize(rows, cols) = array).
 using System;

@@ -1,5 +1,5 @@
 // Stand-in for the "WScript.Shell" COM object (Windows Script Host's WshShell) as
-// 010 InstalacionManager.crearAccesoDirecto reaches it through Interaction.CreateObject and late
+// APP_Launcher InstalacionManager.crearAccesoDirecto reaches it through Interaction.CreateObject and late
 // binding: CreateShortcut(path) gives a shortcut whose Save writes a Shell Link (.lnk) file there.
 using System;
 using System.IO;

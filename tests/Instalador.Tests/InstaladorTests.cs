@@ -66,7 +66,7 @@ namespace Instalador.Tests
         [Fact]
         public void RecuperarInstalacionActual_LeeLaVersionDelEjecutableQueElLanzadorInstalo()
         {
-            // The launcher (010) saves the install folder without a closing separator and runs <folder>\<producto>.exe.
+            // The launcher (APP_Launcher) saves the install folder without a closing separator and runs <folder>\<producto>.exe.
             string producto = Producto();
             string carpeta = Path.Combine(Path.GetTempPath(), producto);
             Directory.CreateDirectory(carpeta);

@@ -1,4 +1,4 @@
-''' <summary>The user state the clients pass around as JSON: SIMMIX_Model.Clone and the UserInformation 012 receives from 002.</summary>
+''' <summary>The user state the clients pass around as JSON: SIMMIX_Model.Clone and the UserInformation ZENVORIO receives from SIMMIX.</summary>
 Public Class ModelosTests
 
     <Fact>

@@ -1,7 +1,7 @@
 ''' <summary>SqlBase as the parts' DAOs use it, against the SQL Server stand-in (bash run.sh services).</summary>
 Public Class SqlBaseTests
 
-    ''' <summary>A DAO built as 001/004/009 build theirs: the coded (never called) servers, pointed here by the settings.</summary>
+    ''' <summary>A DAO built as WM/GALVALIA/AdministracionOnLine build theirs: the coded (never called) servers, pointed here by the settings.</summary>
     Private Class DaoPrueba
         Inherits SqlBase
 

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' The screens share 002's global state (UserInfo, default form instances): one test at a time.
+' The screens share SIMMIX's global state (UserInfo, default form instances): one test at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>The rows each test inserts, written straight to the SQL Server stand-in (bash run.sh services).</summary>

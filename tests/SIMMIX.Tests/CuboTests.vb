@@ -80,7 +80,7 @@ End Class
 
 ''' <summary>
 ''' The population report of frmSeleccion_new (btnPob): a brand's registrations in the user's province against the
-''' province's population (territorio_7), per 10,000 inhabitants, in 012's frmGridPoblacion.
+''' province's population (territorio_7), per 10,000 inhabitants, in ZENVORIO's frmGridPoblacion.
 ''' </summary>
 Public Class PoblacionTests
 
@@ -199,7 +199,7 @@ End Class
 
 ''' <summary>
 ''' The modified-network reports of frmSeleccion_new (PopInformeRedModificada): the period's registrations in the official
-''' VALVIVIA network, by the statements of administracionOnline.dbo.Valvivia_sql_PRISMA (001 RedesDAO.getRedModificada_Valvivia);
+''' VALVIVIA network, by the statements of administracionOnline.dbo.Valvivia_sql_PRISMA (WM RedesDAO.getRedModificada_Valvivia);
 ''' postcode 28189's registrations stay out of the total, the Renting ones or the others are added back.
 ''' </summary>
 Public Class RedModificadaTests

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The main view of frmPass_new behind the login: its tiles and buttons open their screens. The session is the state the
-''' login leaves, set up as 012's ObjetoDeInicioParaDesarrollo builds it (the workstation check is not passed).
+''' login leaves, set up as ZENVORIO's ObjetoDeInicioParaDesarrollo builds it (the workstation check is not passed).
 ''' </summary>
 Public Class PantallasTests
     Implements IDisposable
@@ -47,7 +47,7 @@ Public Class PantallasTests
 
         Dim menu As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "frmPassCoberturas")
         Assert.True(menu IsNot Nothing, String.Join(" | ", mensajes))
-        ' 012's InicioDll read the user from the JSON strings it was handed.
+        ' ZENVORIO's InicioDll read the user from the JSON strings it was handed.
         Dim usuario012 As Object = menu.GetType().Assembly.GetType("ZENVORIO.Declaraciones").GetField("UserInfo").GetValue(Nothing)
         Assert.Equal(usuario, CType(usuario012, NorraNix.UserInformation).IdUser)
         Assert.Equal("galvalia_2012", CType(usuario012, NorraNix.UserInformation).DataBase)

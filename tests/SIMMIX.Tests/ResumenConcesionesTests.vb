@@ -1,5 +1,5 @@
 ''' <summary>
-''' The dealer summary of frmSeleccion_new (Ventas, "Resumen de Concesiones"): 012's frmGridResumenConcesiones over the
+''' The dealer summary of frmSeleccion_new (Ventas, "Resumen de Concesiones"): ZENVORIO's frmGridResumenConcesiones over the
 ''' months chosen, each dealer's sales inside its own territory.
 ''' </summary>
 Public Class ResumenConcesionesTests

@@ -1,4 +1,4 @@
-''' <summary>InformesSIMMIX/getDataTableFromSimmixModel: the cube of a SIMMIX_Model as 012 builds it.</summary>
+''' <summary>InformesSIMMIX/getDataTableFromSimmixModel: the cube of a SIMMIX_Model as ZENVORIO builds it.</summary>
 Public Class InformesSIMMIXTests
 
     Private ReadOnly informes As InformesSIMMIX_Manager = InformesSIMMIX_Manager.Instance

@@ -1,4 +1,4 @@
-''' <summary>SegmentacionManager (held by 012's network simulation screen): has a segmentation changed since a date.</summary>
+''' <summary>SegmentacionManager (held by ZENVORIO's network simulation screen): has a segmentation changed since a date.</summary>
 Public Class SegmentacionTests
 
     <Fact>

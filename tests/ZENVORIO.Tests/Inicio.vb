@@ -1,4 +1,4 @@
-''' <summary>The user state every test starts from: the plug-in start with 012's development object.</summary>
+''' <summary>The user state every test starts from: the plug-in start with ZENVORIO's development object.</summary>
 Friend Module Inicio
 
     Private iniciado As Boolean

@@ -1,4 +1,4 @@
-// Stands in for DevExpress: namespaces that the C# part 011 names in its using directives but whose
+// Stands in for DevExpress: namespaces that the C# part DevExpressBase names in its using directives but whose
 // members it does not call (C# needs each namespace to hold a type: these hold one internal marker each),
 // and the paper size the print links are given (DevExpress.Drawing.Printing).
 namespace DevExpress.Utils.Drawing { internal static class NamespaceMarker { } }
