@@ -1,7 +1,7 @@
 -- Schema of the DALROVAN database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
 -- Tables and columns as the program's queries read and write them.
 
--- fleet (parque) filter lists and the fleet itself (007 Filtros_Simmix_DAO, Parque_DAO)
+-- fleet (parque) filter lists and the fleet itself (DalroVan Filtros_Simmix_DAO, Parque_DAO)
 CREATE TABLE dbo.Filtros_Simmix (
     Filtro nvarchar(50) NOT NULL,
     Items nvarchar(255) NULL

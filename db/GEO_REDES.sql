@@ -20,7 +20,7 @@ CREATE TABLE dbo.[REDES] (
     [PV] nvarchar(255) NULL
 );
 
--- each brand's dealers and agents by province (012 frmSeleccionRedSimulacion: MS/NS "con Agentes")
+-- each brand's dealers and agents by province (ZENVORIO frmSeleccionRedSimulacion: MS/NS "con Agentes")
 CREATE TABLE dbo.[REDES_AGENTES] (
     [MARCA] nvarchar(255) NULL, [Producto] nvarchar(255) NULL, [IDProvincia] int NULL, [Concesiones_Num] int NULL, [Agentes_Num] int NULL
 );

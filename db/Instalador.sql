@@ -1,7 +1,7 @@
 -- Schema of the Instalador database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
 -- Tables and columns as the program's queries read and write them.
 
--- versions and files of each product (008 VersionesDAO, FicherosDAO)
+-- versions and files of each product (Instalador VersionesDAO, FicherosDAO)
 CREATE TABLE dbo.VERSIONES (
     APP nvarchar(100) NOT NULL PRIMARY KEY,
     VERSION nvarchar(50) NULL,

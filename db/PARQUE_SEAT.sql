@@ -1,6 +1,6 @@
 -- Schema of the PARQUE_SEAT database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
--- A brand's fleet database PARQUE_<MarcaUsuario>; SEAT is the user brand of 012's development start.
+-- A brand's fleet database PARQUE_<MarcaUsuario>; SEAT is the user brand of ZENVORIO's development start.
 -- Tables and columns as the program's queries read them.
 
--- 002 frmPass_new: the newest fleet year, for users with fleet access
+-- SIMMIX frmPass_new: the newest fleet year, for users with fleet access
 CREATE TABLE dbo.PARQUE_FINAL (AAPRQ int NULL);

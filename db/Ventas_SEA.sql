@@ -1,12 +1,12 @@
 -- Schema of the Ventas_SEA database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
--- A brand's sales database Ventas_<CodMarca> (UserInfo.bbddVentas / nombreBbDd); SEA is the brand of 012's
+-- A brand's sales database Ventas_<CodMarca> (UserInfo.bbddVentas / nombreBbDd); SEA is the brand of ZENVORIO's
 -- development start (ObjetoDeInicioParaDesarrollo). Tables and columns as the program's queries read and write them;
 -- the working tables in the order of the INSERT ... SELECT that fills them.
 
--- the brand's sales period (002 frmPass_new, 012 InicioDll.GetDateUser)
+-- the brand's sales period (SIMMIX frmPass_new, ZENVORIO InicioDll.GetDateUser)
 CREATE TABLE dbo.Marcas (MARCA nvarchar(100) NULL, FECHADESDE datetime NULL, FECHAHASTA datetime NULL, ULTIMAACTUALIZACION datetime NULL);
 
--- each sale, with the territory's and the selling dealer's zone and concession (012 frmGridResumenConcesiones,
+-- each sale, with the territory's and the selling dealer's zone and concession (ZENVORIO frmGridResumenConcesiones,
 -- frmSeleccionRedSimulacion)
 CREATE TABLE dbo.[Asignacion_Ventas] (
     [fecha] datetime NULL,
@@ -22,13 +22,13 @@ CREATE TABLE dbo.[Asignacion_Ventas] (
     [ID_ZONA_VENTA] nvarchar(50) NULL,
     [ID_CONCES_VENTA_COMP] nvarchar(50) NULL,
     [CONCES_VENTA] nvarchar(255) NULL,
-    -- the invasions' sales cubes (012 PopulateRecordsetVentas: Pump In / Pump Out) read these too
+    -- the invasions' sales cubes (ZENVORIO PopulateRecordsetVentas: Pump In / Pump Out) read these too
     [region_territ] nvarchar(255) NULL, [conc_territ] nvarchar(255) NULL, [pricarid] nvarchar(255) NULL, [bastidor] nvarchar(50) NULL,
     [region_venta] nvarchar(255) NULL, [zona_venta] nvarchar(255) NULL, [conc_venta] nvarchar(255) NULL, [propio] int NULL,
     [id_prov_venta] int NULL, [prov_venta] nvarchar(255) NULL, [nmuni_venta] nvarchar(255) NULL, [mmesa] int NULL
 );
 
--- the network simulation's working tables (012 frmSeleccionRedSimulacion), by user
+-- the network simulation's working tables (ZENVORIO frmSeleccionRedSimulacion), by user
 CREATE TABLE dbo.[Cobertura] (
     [ID_USUARIO] nvarchar(255) NULL, [seleccion] nvarchar(50) NULL, [Marca] nvarchar(255) NULL, [Radio] int NULL,
     [Población] float NULL, [por] float NULL, [mmes] float NULL, [porMercado] float NULL
@@ -100,7 +100,7 @@ GO
 
 -- the user's own point of sale (puntosventa_Redes_dr_tmp) nearest to a postal code by driving time (RUTAS_CP from the
 -- point of sale's postal code to it, in minutes): its postal code, and that time; NULL when no route reaches it
--- (012 frmSeleccionRedSimulacion, the network's efficiency by travel time)
+-- (ZENVORIO frmSeleccionRedSimulacion, the network's efficiency by travel time)
 CREATE FUNCTION dbo.Cppuntoventamascercano (@IdUsuario nvarchar(255), @cp int)
 RETURNS nvarchar(10)
 AS

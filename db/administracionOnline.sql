@@ -1,7 +1,7 @@
 -- Schema of the administracionOnline database (T-SQL), loaded by the SQL Server stand-in (stubs/SqlServer) at start.
 -- Tables and columns as the program's queries read and write them.
 
--- Users and their permissions (009 UsuarioDAO.comprobarLogin, 002/012 login screens)
+-- Users and their permissions (AdministracionOnLine UsuarioDAO.comprobarLogin, SIMMIX/ZENVORIO login screens)
 CREATE TABLE dbo.NewPermisos (
     IdUser nvarchar(50) NOT NULL,
     PassUser nvarchar(50) NOT NULL,
@@ -102,7 +102,7 @@ CREATE TABLE dbo.VERSIONES (
     ACT_OBLIGATORIA bit NULL
 );
 
--- outgoing mail settings (002 frmRecordarContraseña.MandarMail): the local SMTP server
+-- outgoing mail settings (SIMMIX frmRecordarContraseña.MandarMail): the local SMTP server
 CREATE TABLE dbo.EmailSender (
     SERVER nvarchar(255) NULL,
     EMAIL nvarchar(255) NULL,
@@ -115,8 +115,8 @@ CREATE TABLE dbo.EmailSender (
 INSERT INTO dbo.EmailSender (SERVER, EMAIL, NAME, USUARIO, PASSWORD, TIEMPO, AUTHENTICATION)
 VALUES ('127.0.0.1', 'simmix@localhost', 'SIMMIX', '', '', 5, 0);
 
--- maps of the user's data (009 UsrDatosMapasDAO)
--- in the order of 001 InformesSIMMIX_DAO.crearUsrDatosMapas's INSERT ... SELECT (by position)
+-- maps of the user's data (AdministracionOnLine UsrDatosMapasDAO)
+-- in the order of WM InformesSIMMIX_DAO.crearUsrDatosMapas's INSERT ... SELECT (by position)
 CREATE TABLE dbo.usrDatosMapas (
     PRODUCTO nvarchar(50) NULL,
     IDUNICO nvarchar(100) NULL,
@@ -145,7 +145,7 @@ CREATE TABLE dbo.ProvinciasDefaultOnline (
     LATITUD float NULL
 );
 
--- statistics of each report query (002/012 frmSeleccion_new, 009 estadisticasDAO)
+-- statistics of each report query (SIMMIX/ZENVORIO frmSeleccion_new, AdministracionOnLine estadisticasDAO)
 CREATE TABLE dbo.estadisticasOnline (
     IdUser nvarchar(50) NULL,
     Password nvarchar(50) NULL,
@@ -284,7 +284,7 @@ CREATE TABLE dbo.[marcasFotosOnlineNEW_HD] (
     [product] nvarchar(255) NULL
 );
 
--- 012 frmSeleccionRedSimulacion: a brand's default regions and channels
+-- ZENVORIO frmSeleccionRedSimulacion: a brand's default regions and channels
 CREATE TABLE dbo.[OPCIONES_DESARROLLO_RED] (
     [empresa] nvarchar(255) NULL,
     [REGION_DEF] nvarchar(max) NULL,
@@ -677,7 +677,7 @@ CREATE TABLE dbo.[usrMercadosOnline] (
     [posmercado] nvarchar(255) NULL
 );
 
--- in the order of 002 frmOpciones's INSERT ... VALUES and of the login's UNION ALL with usrdefcanales
+-- in the order of SIMMIX frmOpciones's INSERT ... VALUES and of the login's UNION ALL with usrdefcanales
 CREATE TABLE dbo.[usrOpcionesOnline] (
     [IdUser] nvarchar(255) NULL,
     [PassUser] nvarchar(255) NULL,
@@ -687,7 +687,7 @@ CREATE TABLE dbo.[usrOpcionesOnline] (
     [VALOR] nvarchar(255) NULL
 );
 
--- a company's channel definitions (002 frmPass_new reads them as DEFCANALES options)
+-- a company's channel definitions (SIMMIX frmPass_new reads them as DEFCANALES options)
 CREATE TABLE dbo.[usrdefcanales] (
     [EMPRESA] nvarchar(255) NULL,
     [DEFINICION] nvarchar(max) NULL
@@ -786,9 +786,9 @@ CREATE TABLE dbo.[DiasLaborables] (
     [LABORABLE] int NULL
 );
 
--- 001 RedesDAO.getRedModificada_Valvivia: the statements of the modified Valvivia network report, in order.
+-- WM RedesDAO.getRedModificada_Valvivia: the statements of the modified Valvivia network report, in order.
 CREATE TABLE dbo.Valvivia_sql_PRISMA (Orden int NULL, Sql_string nvarchar(max) NULL);
--- Its rows: 001 RedesDAO's GET_RED_VALVIVIA_MODIFICADA, one row a numbered step, then the modified base kept as #tempF.
+-- Its rows: WM RedesDAO's GET_RED_VALVIVIA_MODIFICADA, one row a numbered step, then the modified base kept as #tempF.
 INSERT INTO dbo.Valvivia_sql_PRISMA (Orden, Sql_string) VALUES (1, '--\\nas.example\Volume_1\PROYECTOS\Valvivia\16 Documentación técnica\Informe EntregasShare (informe personalizado SIMMIX y EntregasShare Diario automatico)\PASOS INFORME PERSONALIZADO.docx           
 
 --1.- Extraemos la red oficial Valvivia de la base de datos del SIMMIX VN (sólo tenemos en cuenta Península y Baleares)            
@@ -1261,6 +1261,6 @@ INSERT INTO dbo.Valvivia_sql_PRISMA (Orden, Sql_string) VALUES (28, 'select * in
 -- the provinces of each autonomous community (step 23 of the statements above)
 CREATE TABLE dbo.ComunidadesAutonomas_Global (NProv nvarchar(100) NULL, NComunidad nvarchar(100) NULL);
 
--- driving routes between postcodes, in minutes (012 coverage and network simulation)
+-- driving routes between postcodes, in minutes (ZENVORIO coverage and network simulation)
 CREATE TABLE dbo.RUTAS_CP (CP_START int NULL, CP_END int NULL, LATITUD_START float NULL, LONGITUD_START float NULL,
     LATITUD_END float NULL, LONGITUD_END float NULL, TIEMPO float NULL);

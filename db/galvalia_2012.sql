@@ -120,7 +120,7 @@ CREATE TABLE dbo.Geom_Region_Redes_7 (IdRed int NULL, IdRegion int NULL, geom ge
 
 -- further tables, with the columns the queries name
 
--- coverage by driving time of a brand's sales points (012 frmCobSeleccion loads a network's, frmGridCoberturas reads
+-- coverage by driving time of a brand's sales points (ZENVORIO frmCobSeleccion loads a network's, frmGridCoberturas reads
 -- them with the other brands' through SELECT * ... UNION ALL SELECT *: both tables have the same columns in this order)
 CREATE TABLE dbo.[Carga_Cobertura_Marcas_Pv] (
     [MARCA] nvarchar(255) NULL,
@@ -195,7 +195,7 @@ CREATE TABLE dbo.[SEG] (
     [ID_SEG] int NULL
 );
 
--- a new segmentation's ID_SEG is read back with @@IDENTITY (002 frmSegmentacionNew)
+-- a new segmentation's ID_SEG is read back with @@IDENTITY (SIMMIX frmSegmentacionNew)
 CREATE TABLE dbo.[Segmentaciones] (
     [ID_SEG] int IDENTITY(1,1) NOT NULL,
     [NOMBRE] nvarchar(255) NULL,
@@ -261,7 +261,7 @@ CREATE TABLE dbo.[SUBSEG_SEGMENTACIONES] (
     [NOMBRE] nvarchar(255) NULL
 );
 
--- concessions and sales points still to be placed on the map (012 frmPtes2, frmMapaConcesion)
+-- concessions and sales points still to be placed on the map (ZENVORIO frmPtes2, frmMapaConcesion)
 CREATE TABLE dbo.[concesiones_Ptes_7] (
     [IDUNICO] nvarchar(255) NULL,
     [EMPRESA] nvarchar(100) NULL,
@@ -279,13 +279,13 @@ CREATE TABLE dbo.[puntosventa_Ptes_7] (
     [IDPV] int NULL
 );
 
--- the official segmentation of a company: 001 SegmentacionDAO reads SEG_ID as the second column of SELECT *
+-- the official segmentation of a company: WM SegmentacionDAO reads SEG_ID as the second column of SELECT *
 CREATE TABLE dbo.[SegmentacionOficial_Empresa] (
     [empresa] nvarchar(255) NULL,
     [SEG_ID] int NULL
 );
 
--- 001 InformesSIMMIX_DAO and 002/012 Funciones (cubes of a SIMMIX_Model): registrations by version (PRICARID), date and
+-- WM InformesSIMMIX_DAO and SIMMIX/ZENVORIO Funciones (cubes of a SIMMIX_Model): registrations by version (PRICARID), date and
 -- territory (idprov, nmuni, cpost), channel (CANALES, SUBCANAL, TIPO_DATO) and the measures the cube queries weigh by
 -- mmes; mmesa holds the year before. The builders swap one table name for another (matrix -> matrix_s, _sm, _sp, _m,
 -- _p; the last year's _a, _as, _asm, _asp, _am, _ap), so every one of them has the same columns.
@@ -350,19 +350,19 @@ CREATE TABLE dbo.matrix_asp (
     clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL, edad_vn int NULL, preciom float NULL,
     promom float NULL, emision float NULL, vintrscom float NULL, equipam float NULL);
 
--- 002 Funciones.ConstruirMSelectB (daily increment report): the year before's registrations (MATRAA) by version, date,
+-- SIMMIX Funciones.ConstruirMSelectB (daily increment report): the year before's registrations (MATRAA) by version, date,
 -- territory and channel, with the columns of the matrix tables that its dimensions and filters name
 CREATE TABLE dbo.Incremento_Calculado (
     PRICARID nvarchar(255) NULL, fecha datetime NULL, MATRAA float NULL, IDPROV int NULL, nmuni nvarchar(255) NULL,
     cpost int NULL, CANALES nvarchar(255) NULL, SUBCANAL nvarchar(255) NULL, TIPO_DATO nvarchar(255) NULL, bastidor nvarchar(50) NULL,
     clsmat int NULL, pfpj nvarchar(50) NULL, servicio int NULL, edad_usado int NULL);
 
--- the sales brand of a user (002 frmPass_new by NewPermisos.MarcasVentas, 012 InicioDll by the network's company):
+-- the sales brand of a user (SIMMIX frmPass_new by NewPermisos.MarcasVentas, ZENVORIO InicioDll by the network's company):
 -- CodMarca names the sales database Ventas_<CodMarca>
 CREATE TABLE dbo.Ventas_Codificacion_Marcas (CodMarca nvarchar(50) NULL, NombreMarca nvarchar(255) NULL, Empresa nvarchar(100) NULL,
     GeoRedesMarca nvarchar(100) NULL);
 GO
 
--- the default provinces, which 012's simulation result (UserC_GridEficienciaPVSimulacionCuota) reads in the user's
+-- the default provinces, which ZENVORIO's simulation result (UserC_GridEficienciaPVSimulacionCuota) reads in the user's
 -- database: the same rows as administracionOnline's table
 CREATE VIEW dbo.ProvinciasDefaultOnline AS SELECT * FROM administracionOnline.dbo.ProvinciasDefaultOnline;
