@@ -144,12 +144,12 @@ Public Class TerritorioManager
 
     End Function
 
-    Public Sub insertProvinciaDiccionario(ByVal oldMunicipio As String, ByVal municipio As String)
-        territorioDAO.insertProvinciaDiccionario(oldMunicipio, municipio)
+    Public Sub insertProvinciaDiccionario(ByVal oldProvincia As String, ByVal provincia As String)
+        territorioDAO.insertProvinciaDiccionario(oldProvincia, provincia)
     End Sub
 
-    Public Sub insertMunicipioDiccionario(ByVal oldProvincia As String, ByVal provincia As String)
-        territorioDAO.insertMunicipioDiccionario(oldProvincia, provincia)
+    Public Sub insertMunicipioDiccionario(ByVal oldMunicipio As String, ByVal municipio As String)
+        territorioDAO.insertMunicipioDiccionario(oldMunicipio, municipio)
     End Sub
 
     Public Function getProvMuniCpost(provincia As String, municipio As String, cpost As String) As DataTable
