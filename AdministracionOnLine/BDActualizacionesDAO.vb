@@ -165,9 +165,7 @@ Friend Class BDActualizacionesDAO
             noLockString = ""
         End If
 
-        Dim valor As String = getDataRow(SELECT_UPDATING.Replace("@withnolock", noLockString), {"BbDd"}, {BbDd}).ItemArray(0).ToString
-
-        Return valor
+        Return getDataRow(SELECT_UPDATING.Replace("@withnolock", noLockString), {"BbDd"}, {BbDd}).ItemArray(0).ToString
 
     End Function
 
@@ -179,9 +177,7 @@ Friend Class BDActualizacionesDAO
             noLockString = ""
         End If
 
-        Dim valor As String = getDataRow(SELECT_UPDATING_PRV.Replace("@withnolock", noLockString), {"BbDd"}, {BbDd}).ItemArray(0).ToString
-
-        Return valor
+        Return getDataRow(SELECT_UPDATING_PRV.Replace("@withnolock", noLockString), {"BbDd"}, {BbDd}).ItemArray(0).ToString
 
     End Function
 

@@ -82,8 +82,7 @@ Partial Friend Class BDActualizacionesVentasDAO
     Friend Function InsertarRegistroVentas(venta As ClassVenta, fichero As String) As Integer
         ' File_ID is read from the first returned row. CInt throws if it is DBNull. The processing
         ' time is sent as local time text with milliseconds.
-        Dim id As Integer = CInt(getDataRow(INSERT_REGISTRO_VENTA, {"fechaProcesamiento", "bbdd", "tipoVenta", "fichero"}, {Date.Now.ToString("yyyy-MM-dd HH:mm:ss.fff"), venta.Bbdd, venta.TipoVenta.ToString, fichero}, "Table", False, Nothing)("File_ID"))
-        Return id
+        Return CInt(getDataRow(INSERT_REGISTRO_VENTA, {"fechaProcesamiento", "bbdd", "tipoVenta", "fichero"}, {Date.Now.ToString("yyyy-MM-dd HH:mm:ss.fff"), venta.Bbdd, venta.TipoVenta.ToString, fichero}, "Table", False, Nothing)("File_ID"))
     End Function
 
     Friend Function hayDatosMes(producto As String, tipoVenta As String, año As String, mes As String) As Boolean
@@ -103,8 +102,7 @@ Partial Friend Class BDActualizacionesVentasDAO
         ' FechaDesde must hold at least six characters as yyyyMM, for example "20240315" gives año
         ' "2024" and mes "03". A shorter value makes Substring throw, so CrearTablaFechasVentas
         ' must fill it first.
-        Dim id As Integer = executeNonQuery(UPDATE_REGISTRO_VENTA, {"añoVenta", "mesVenta", "File_ID"}, {venta.FechaDesde.Substring(0, 4), venta.FechaDesde.Substring(4, 2), venta.FileID.ToString}, Nothing)
-        Return id
+        Return executeNonQuery(UPDATE_REGISTRO_VENTA, {"añoVenta", "mesVenta", "File_ID"}, {venta.FechaDesde.Substring(0, 4), venta.FechaDesde.Substring(4, 2), venta.FileID.ToString}, Nothing)
     End Function
 
     Friend Function BorrarRegistrosVacios(venta As ClassVenta) As Integer

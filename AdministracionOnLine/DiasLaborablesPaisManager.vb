@@ -173,17 +173,13 @@ Public Class DiasLaborablesPaisManager
     Public Function getDiaDePrimerLunesDespuesLaborablesPasadosSuperenLaborablesRestantes(ByVal fecha As String, Optional ByVal pais As String = "ES") As Integer
 
 
-        Dim laborablesVirtualesPasados As Integer = diaslaborablesDAO.getDiaDePrimerLunesDespuesLaborablesPasadosSuperenLaborablesRestantes(fecha, pais)
-
-        Return laborablesVirtualesPasados
+        Return diaslaborablesDAO.getDiaDePrimerLunesDespuesLaborablesPasadosSuperenLaborablesRestantes(fecha, pais)
 
     End Function
 
     Public Function getDiaDePrimerLunesTrasDia14(ByVal fecha As String, Optional ByVal pais As String = "ES") As Integer
 
-        Dim laborablesVirtualesPasados As Integer = diaslaborablesDAO.getDiaDePrimerLunesTrasDia14(fecha, pais)
-
-        Return laborablesVirtualesPasados
+        Return diaslaborablesDAO.getDiaDePrimerLunesTrasDia14(fecha, pais)
 
     End Function
 
@@ -222,9 +218,7 @@ Public Class DiasLaborablesPaisManager
 
         Try
 
-            Dim diaLaborable = diaslaborablesDAO.GetPrimerDiaLaborableEnMes(fecha, pais)
-
-            Return diaLaborable
+            Return diaslaborablesDAO.GetPrimerDiaLaborableEnMes(fecha, pais)
 
         Catch ex As Exception
 
@@ -244,9 +238,7 @@ Public Class DiasLaborablesPaisManager
 
             Dim fechaConvertida As Date = Date.ParseExact(fecha, "yyyyMMdd", Globalization.CultureInfo.CurrentCulture, DateTimeStyles.None)
 
-            Dim ultimoDiaDelMes As Date = New DateTime(fechaConvertida.Year, fechaConvertida.Month, DateTime.DaysInMonth(fechaConvertida.Year, fechaConvertida.Month))
-
-            Return ultimoDiaDelMes
+            Return New DateTime(fechaConvertida.Year, fechaConvertida.Month, DateTime.DaysInMonth(fechaConvertida.Year, fechaConvertida.Month))
 
         Catch ex As Exception
 
@@ -403,9 +395,7 @@ Public Class DiasLaborablesPaisManager
                     laborablesVirtualesPasados = 1
                 End If
 
-                Dim diaMesAnterior As String = getDiaMesAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesVirtualesPasados, "ES")
-
-                Return diaMesAnterior
+                Return getDiaMesAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesVirtualesPasados, "ES")
 
 
             Else
@@ -413,9 +403,7 @@ Public Class DiasLaborablesPaisManager
 
                 ' Example: if last month had 21 working days and 5 remain now, the result is last
                 ' month's 16th working day.
-                Dim diasMesAnterior As String = getDiaMesAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
-
-                Return diasMesAnterior
+                Return getDiaMesAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
 
 
             End If
@@ -462,17 +450,13 @@ Public Class DiasLaborablesPaisManager
                     laborablesVirtualesPasados = 1
                 End If
 
-                Dim diaMesAnterior As String = getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesVirtualesPasados, "ES")
-
-                Return diaMesAnterior
+                Return getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesVirtualesPasados, "ES")
 
             Else
 
                 ' Example: if that month last year had 20 working days and 3 remain now, the 17th
                 ' working day is looked up.
-                Dim diasMesAnterior As String = getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
-
-                Return diasMesAnterior
+                Return getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(fecha, laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
 
             End If
 
@@ -516,15 +500,11 @@ Public Class DiasLaborablesPaisManager
                     laborablesVirtualesPasados = 1
                 End If
 
-                Dim diaMesAnterior As String = getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(FechasHelper.fechaAñoAnterior(fecha), laborablesVirtualesPasados, "ES")
-
-                Return diaMesAnterior
+                Return getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(FechasHelper.fechaAñoAnterior(fecha), laborablesVirtualesPasados, "ES")
 
             Else
 
-                Dim diasMesAnterior As String = getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(FechasHelper.fechaAñoAnterior(fecha), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
-
-                Return diasMesAnterior
+                Return getDiaAnioAnteriorDesdeLaborableFechaActualFechaEntera(FechasHelper.fechaAñoAnterior(fecha), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
 
             End If
 
@@ -570,15 +550,11 @@ Public Class DiasLaborablesPaisManager
                     laborablesVirtualesPasados = 1
                 End If
 
-                Dim diaMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesVirtualesPasados, "ES")
-
-                Return diaMesAnterior
+                Return getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesVirtualesPasados, "ES")
 
             Else
 
-                Dim diasMesAnterior As String = getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
-
-                Return diasMesAnterior
+                Return getDiarDesdeLaborableFechaActualFechaEntera(New DateTime(Integer.Parse(anio), Integer.Parse(mes), diaDestino).ToString("yyyyMMdd"), laborablesTotalesMesAnterior - laborablesVirtualesRestantes, "ES")
 
             End If
 

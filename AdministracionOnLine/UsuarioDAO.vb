@@ -67,8 +67,7 @@ Public Class UsuarioDAO
     End Function
     Friend Function getColoresRadio() As DataTable
         Try
-            Dim dt As DataTable = Me.getDataTable(COLORES_RADIO)
-            Return dt
+            Return Me.getDataTable(COLORES_RADIO)
         Catch ex As Exception
             Throw
         End Try

@@ -4,8 +4,7 @@ Public Class UsrModelosEmpresaDAO
     Private Const MODELOS As String = " select * from administracionOnline.dbo.usrDefModelosEmpresa where empresa = @empresa "
     Public Function getModelosEmpresa(empresa As String) As DataTable
         Try
-            Dim dt As DataTable = getDataTable(MODELOS, {"empresa"}, {empresa})
-            Return dt
+            Return getDataTable(MODELOS, {"empresa"}, {empresa})
         Catch ex As Exception
             Throw
         End Try

@@ -24,8 +24,7 @@ Public Class MatrixManager
     ''' </summary>
     Public Overridable ReadOnly Property BBDDsParaActualizarPrecios() As List(Of String)
         Get
-            Dim lista As New List(Of String)
-            Return lista
+            Return New List(Of String)
         End Get
     End Property
 
