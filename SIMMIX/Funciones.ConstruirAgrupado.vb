@@ -46,7 +46,6 @@ Partial Module Funciones
         Dim Else_Terr As String = "ELSE  " & "'" & Chr(158) & " RESTO" & "'" & " END "
         Dim CASO_Terr As String = ", agtr=CASE "
         Dim VariableTerr As String = ""
-        Dim Computed As String = ""
         Dim i As Integer
         If UserInfo.idRed <> "0" Then
             If ContieneDatosRed() Then
@@ -95,8 +94,7 @@ Partial Module Funciones
             terr = terr & "WHEN " & VariableTerr & "=" & "'" & Replace(agrListTerritorio(i), "'", "''") & "'" & " THEN " & "'" & Replace(agrListTerritorio(i), "'", "''") & "' "
         Next
 
-        Computed = CASO_Terr & terr & Else_Terr
-        Return Computed
+        Return CASO_Terr & terr & Else_Terr
     End Function
     Private Function ConstruirWhereEficiencia()
 

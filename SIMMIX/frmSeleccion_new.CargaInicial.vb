@@ -15,8 +15,7 @@ Partial Public Class frmSeleccion_new
     ''' The returned handle must be passed to CloseProgressPanel or the overlay stays over obj.
     ''' </summary>
     Private Function ShowProgressPanel(obj as Control) As DevExpress.XtraSplashScreen.IOverlaySplashScreenHandle
-        Dim splashHandle As DevExpress.XtraSplashScreen.IOverlaySplashScreenHandle = DevExpress.XtraSplashScreen.SplashScreenManager.ShowOverlayForm(obj, New DevExpress.XtraSplashScreen.OverlayWindowOptions(True, True, Drawing.Color.DarkGray, Nothing, 0.3, Nothing, Nothing, "Office 2019 Colorful", Nothing, 100, New Drawing.Size(64, 64)))
-        Return splashHandle
+        Return DevExpress.XtraSplashScreen.SplashScreenManager.ShowOverlayForm(obj, New DevExpress.XtraSplashScreen.OverlayWindowOptions(True, True, Drawing.Color.DarkGray, Nothing, 0.3, Nothing, Nothing, "Office 2019 Colorful", Nothing, 100, New Drawing.Size(64, 64)))
     End Function
 
     Private Sub CloseProgressPanel(ByVal handle As DevExpress.XtraSplashScreen.IOverlaySplashScreenHandle)

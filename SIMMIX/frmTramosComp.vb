@@ -387,7 +387,6 @@ Public Class frmTramosComp
         Return sql
     End Function
     Private Function GenerarIdTramo(ByVal aIni As Integer, ByVal aFin As Integer) As String
-        Dim id As String
         Dim tam As Integer = 3
         Select Case tipoTramo
             Case "EDAD USADO"
@@ -407,12 +406,10 @@ Public Class frmTramosComp
         sFin = aFin.ToString
         sFin = Format(CDbl(sFin), "##,###")
         sFin = sFin.PadLeft(tam, "0")
-        id = "{" & sIni & " - " & sFin & "}"
-        Return id
+        Return "{" & sIni & " - " & sFin & "}"
     End Function
 
     Private Function GenerarSelectTramo(ByVal aIni As Int64, ByVal aFin As Int64) As String
-        Dim sql As String
         Dim texto As String = ""
         Select Case tipoTramo
             Case "CC", "SEGCC"
@@ -446,8 +443,7 @@ Public Class frmTramosComp
 
         End Select
         Dim id As String = GenerarIdTramo(aIni, aFin)
-        sql = " WHEN " & texto & ">=" & aIni & " and " & texto & "<=" & aFin & " THEN " & ControlChars.Quote & id & ControlChars.Quote & " "
-        Return sql
+        Return " WHEN " & texto & ">=" & aIni & " and " & texto & "<=" & aFin & " THEN " & ControlChars.Quote & id & ControlChars.Quote & " "
     End Function
 
     Private Sub ComprobarTramos(ByRef msjError As String)
