@@ -373,7 +373,7 @@ Public Class frmExportacionConsultas
                 ' Delete then insert keeps a single RUTAEXPORTCADENA row per user, product and
                 ' database, which RellenarRutaExportacionesCadena reads back.
                 WebDs.MyReader("DELETE FROM administracionOnline.dbo.usrOpcionesOnline WHERE Iduser='" & TextoSql(Declaraciones.UserInfo.IdUser) & "' and passuser='" & TextoSql(Declaraciones.UserInfo.PassUser) & "' and product='" & TextoSql(Declaraciones.UserInfo.Product) & "' and bbdd='" & TextoSql(Declaraciones.UserInfo.DataBase) & "' and Tipo='RUTAEXPORTCADENA'", False, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
-                WebDs.MyReader("INSERT INTO administracionOnline.dbo.usrOpcionesOnline VALUES ('" & TextoSql(Declaraciones.UserInfo.IdUser) & "','" & TextoSql(Declaraciones.UserInfo.PassUser) & "','" & TextoSql(Declaraciones.UserInfo.Product) & "','" & TextoSql(Declaraciones.UserInfo.DataBase) & "','RUTAEXPORTCADENA','" & TextoSql(folderBrowser.SelectedPath.ToString) & "\') ", False, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
+                WebDs.MyReader("INSERT INTO administracionOnline.dbo.usrOpcionesOnline VALUES ('" & TextoSql(Declaraciones.UserInfo.IdUser) & "','" & TextoSql(Declaraciones.UserInfo.PassUser) & "','" & TextoSql(Declaraciones.UserInfo.Product) & "','" & TextoSql(Declaraciones.UserInfo.DataBase) & "','RUTAEXPORTCADENA','" & TextoSql(folderBrowser.SelectedPath) & "\') ", False, "YOUR_WEBDS_KEY", "Table", Declaraciones.UserInfo.DataBase)
                 ' A backslash is appended so folder and file names can be concatenated onto the
                 ' route directly.
                 lblRuta.Text = folderBrowser.SelectedPath & "\"

@@ -693,7 +693,7 @@ Public Class frmOpciones
                       SqlTexto(UserInfo.PassUser) & "','" & _
                       SqlTexto(UserInfo.Product) & "','" & _
                       SqlTexto(UserInfo.DataBase) & "','RUTAEXPORTCADENA','" & _
-                       SqlTexto(dfd.SelectedPath.ToString) & "\') ", False, "<WEBDS_KEY>", "Table", UserInfo.DataBase)
+                       SqlTexto(dfd.SelectedPath) & "\') ", False, "<WEBDS_KEY>", "Table", UserInfo.DataBase)
                 lblRuta.Text = dfd.SelectedPath & "\"
                 UserInfo.rutaExportacionesCadena = dfd.SelectedPath & "\"
             End If

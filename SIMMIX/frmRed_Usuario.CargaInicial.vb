@@ -155,7 +155,7 @@ Partial Public Class frmRed_Usuario
                 frmPass_new.Pb2.PerformStep()
                 Application.DoEvents()
 
-                lblNombreEmpresa.Text = CType(DsRed.Tables(0).Rows(0).Item("EMPRESA").ToString & " - " & DsRed.Tables(0).Rows(0).Item("NOMBRE").ToString, String)
+                lblNombreEmpresa.Text = DsRed.Tables(0).Rows(0).Item("EMPRESA").ToString & " - " & DsRed.Tables(0).Rows(0).Item("NOMBRE").ToString
                 Dev_DockTab.Visible = True
                 LimpiarGrids()
 

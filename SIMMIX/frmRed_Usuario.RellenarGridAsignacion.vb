@@ -23,7 +23,7 @@ Partial Public Class frmRed_Usuario
         ' Only the provinces listed for this user, product and database come back. The join on
         ' IDPROV below then drops network rows in any other province. Single quotes are doubled so
         ' each value stays inside its SQL literal.
-        sqlInsert &= " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & CStr(UserInfo.IdUser).Replace("'", "''") & "' and PassUser='" & CStr(UserInfo.PassUser).Replace("'", "''") & "' and Product='" & CStr(UserInfo.Product).Replace("'", "''") & "' and BbDd='" & CStr(UserInfo.DataBase).Replace("'", "''") & "') provincia "
+        sqlInsert &= " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & UserInfo.IdUser.Replace("'", "''") & "' and PassUser='" & UserInfo.PassUser.Replace("'", "''") & "' and Product='" & UserInfo.Product.Replace("'", "''") & "' and BbDd='" & UserInfo.DataBase.Replace("'", "''") & "') provincia "
 
         ' desdeListMunicipiosAsig selects the sqlWhereAsigOrMantAll fragment instead of
         ' sqlWhereAsigOrMant.
@@ -42,7 +42,7 @@ Partial Public Class frmRed_Usuario
         sqlInsert &= " AND concesion.ID_RED = red.ID_RED AND concesion.EMPRESA = red.EMPRESA AND concesion.IDARMA = red.IDARMA AND zona.IDZONA = red.IDZONA AND concesion.IDCONCESION = red.IDCONCESION "
         sqlInsert &= " AND PUNTOSVENTA.EMPRESA = RED.EMPRESA AND PUNTOSVENTA.ID_RED = RED.ID_RED AND PUNTOSVENTA.IDARMA = RED.IDARMA AND PUNTOSVENTA.IDZONA = RED.IDZONA AND PUNTOSVENTA.IDCONCESION = RED.IDCONCESION AND PUNTOSVENTA.IDPV = RED.IDPV "
         sqlInsert &= " AND red.IDPROV = provincia.IDPROV "
-        sqlInsert &= " AND arma.ID_RED ='" & CStr(UserInfo.idRed).Replace("'", "''") & "' AND arma.EMPRESA ='" & CStr(UserInfo.Red).Replace("'", "''") & "'"
+        sqlInsert &= " AND arma.ID_RED ='" & UserInfo.idRed.Replace("'", "''") & "' AND arma.EMPRESA ='" & UserInfo.Red.Replace("'", "''") & "'"
         ' Sorting by every level keeps equal values in adjacent rows, which cell merging needs
         ' before it can join them into one cell.
         sqlInsert &= " ORDER BY arma.NOMBRE,zona.NOMBRE,concesion.NOMBRE,puntosventa.NOMBRE,provincia.PROVINCIA,RIGHT('0'+CAST(red.CPOST AS VARCHAR),5),red.NMUNI"
@@ -255,7 +255,7 @@ Partial Public Class frmRed_Usuario
         Dim longMaxDigitosIdZona As Integer = 0
         ' This finds the longest IDZONA in the chosen area so every zone id can be padded to the
         ' same width. When the area has no zones, MAX returns NULL and a width of 2 is used.
-        sqlInsert = "SELECT max(len(IDZONA)) FROM zona_redes_7 WHERE EMPRESA='" & CStr(UserInfo.Red).Replace("'", "''") & "' AND ID_RED='" & CStr(UserInfo.idRed).Replace("'", "''") & "' and IDARMA='" & IdArma_aux.Replace("'", "''") & "'"
+        sqlInsert = "SELECT max(len(IDZONA)) FROM zona_redes_7 WHERE EMPRESA='" & UserInfo.Red.Replace("'", "''") & "' AND ID_RED='" & UserInfo.idRed.Replace("'", "''") & "' and IDARMA='" & IdArma_aux.Replace("'", "''") & "'"
 
         Dim ds As New DataSet
         ds = MyReader(sqlInsert, True, "<WEBDS_KEY>", "Table", UserInfo.DataBase)
@@ -278,7 +278,7 @@ Partial Public Class frmRed_Usuario
         Next
         ' Padding uses RIGHT over zeros plus the id. For IDZONA 7 and width 3, '000'+'7' is
         ' '0007', which becomes '007'.
-        sqlInsert = "SELECT RIGHT('" & longMaxDigitosRelativo & "'+cast(IDZONA AS varchar)," & longMaxDigitosIdZona & "),NOMBRE FROM zona_redes_7 WHERE EMPRESA='" & CStr(UserInfo.Red).Replace("'", "''") & "' " & " AND ID_RED='" & CStr(UserInfo.idRed).Replace("'", "''") & "' " & " and IDARMA='" & IdArma_aux.Replace("'", "''") & "' ORDER BY IDZONA"
+        sqlInsert = "SELECT RIGHT('" & longMaxDigitosRelativo & "'+cast(IDZONA AS varchar)," & longMaxDigitosIdZona & "),NOMBRE FROM zona_redes_7 WHERE EMPRESA='" & UserInfo.Red.Replace("'", "''") & "' " & " AND ID_RED='" & UserInfo.idRed.Replace("'", "''") & "' " & " and IDARMA='" & IdArma_aux.Replace("'", "''") & "' ORDER BY IDZONA"
 
         ds.Tables.Clear()
         ds = MyReader(sqlInsert, True, "<WEBDS_KEY>", "Table", UserInfo.DataBase)

@@ -293,10 +293,10 @@ Partial Public Class frmSeleccion_new
                     ' The placeholders written by the export are replaced with the current user's
                     ' details. This lets a file exported by one user be imported under another
                     ' login.
-                    valor = valor.Replace("[IDUSER]", CStr(UserInfo.IdUser & ""))
-                    valor = valor.Replace("[PASSUSER]", CStr(UserInfo.PassUser & ""))
-                    valor = valor.Replace("[PRODUCT]", CStr(UserInfo.Product & ""))
-                    valor = valor.Replace("[BBDD]", CStr(UserInfo.DataBase & ""))
+                    valor = valor.Replace("[IDUSER]", UserInfo.IdUser & "")
+                    valor = valor.Replace("[PASSUSER]", UserInfo.PassUser & "")
+                    valor = valor.Replace("[PRODUCT]", UserInfo.Product & "")
+                    valor = valor.Replace("[BBDD]", UserInfo.DataBase & "")
                     ' Values were unescaped by the parser, so they must be escaped again before
                     ' being rebuilt into SQL.
                     partes.Add("'" & EscaparSql(valor) & "'")
