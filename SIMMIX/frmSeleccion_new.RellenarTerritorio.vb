@@ -342,27 +342,27 @@ Partial Public Class frmSeleccion_new
         End If
 
         Dim sel = ""
-        Dim fro = ""
+        Dim strWhere = ""
         Dev_LstMunicipio.Items.Clear()
         Dev_LstCP.Items.Clear()
 
         sel = "SELECT distinct red.NMUNI FROM idr_idp_redes_7 idr_idp INNER JOIN red_redes_7 red ON idr_idp.IDPROV = red.IDPROV "
-        fro = $"WHERE idr_idp.IDPROV In ({VarTerritorio.Var_Provincia}) AND red.NMUNI LIKE '{Dev_txtFiltro.Text.Replace("'", "''")}%' "
+        strWhere = $"WHERE idr_idp.IDPROV In ({VarTerritorio.Var_Provincia}) AND red.NMUNI LIKE '{Dev_txtFiltro.Text.Replace("'", "''")}%' "
 
         If VarTerritorio.Var_Region <> "" Then
-            fro += $"AND idr_idp.IDREGION In ({VarTerritorio.Var_Region}) "
+            strWhere += $"AND idr_idp.IDREGION In ({VarTerritorio.Var_Region}) "
         End If
 
         If VarTerritorio.Var_Zona <> "" Then
-            fro += $"AND red.IDZONA In ({VarTerritorio.Var_Zona}) "
+            strWhere += $"AND red.IDZONA In ({VarTerritorio.Var_Zona}) "
         End If
         If VarTerritorio.Var_Concesion <> "" Then
-            fro += $"AND red.IDCONCESION In ({VarTerritorio.Var_Concesion}) "
+            strWhere += $"AND red.IDCONCESION In ({VarTerritorio.Var_Concesion}) "
         End If
-        fro += $" AND red.EMPRESA ='{UserInfo.Red}' AND red.ID_RED ={UserInfo.idRed} AND red.EMPRESA=idr_idp.EMPRESA " &
+        strWhere += $" AND red.EMPRESA ='{UserInfo.Red}' AND red.ID_RED ={UserInfo.idRed} AND red.EMPRESA=idr_idp.EMPRESA " &
                " AND red.ID_RED=idr_idp.ID_RED "
 
-        sel = String.Format("{0}{1}ORDER BY red.nmuni", sel, fro)
+        sel = String.Format("{0}{1}ORDER BY red.nmuni", sel, strWhere)
 
         Dim myds = New DataSet
         myds = WebDs.MyReader(sel, True, "YOUR_WEBDS_PASSWORD", "Table", UserInfo.DataBase)
