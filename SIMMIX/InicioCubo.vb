@@ -178,7 +178,7 @@ Public Class InicioCubo
         Me.Vertical.Controls.Clear()
         Me.Medidas_Ex.Controls.Clear()
     End Sub
-    Private Sub frmPruebas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub InicioCubo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         MyVFHMConstructor(Horizontal, "Horizontal", 299, 93, 349, 73)
         MyVFHMConstructor(Vertical, "Vertical", 167, 12, 126, 300)

@@ -19,7 +19,7 @@ Public Class frmTopN_Totals
     ''' Runs only for the selected report tab, and never for the "Help" tab. The first control of
     ''' that tab page must be the pivot grid, since it is cast directly.
     ''' </summary>
-    Private Sub frmTopNvalues_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTopN_Totals_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DevTab = frmInformesDev.XtraTab.SelectedTabPage
         If DevTab.Text <> "Help" Then
             Grid = CType(DevTab.Controls.Item(0), DevExpress.XtraPivotGrid.PivotGridControl)
