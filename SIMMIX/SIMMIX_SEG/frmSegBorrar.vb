@@ -173,7 +173,7 @@ Public Class frmSegBorrar
         Select Case e.Column.ColumnHandle
             ' Handle 0 is the Check column, so a click anywhere else does not toggle the tick.
             Case 0
-                If CType(grvRedes.GetRow(CType(e, RowClickEventArgs).RowHandle), DataRowView).Row(e.Column.FieldName) = True Then
+                If CType(grvRedes.GetRow(e.RowHandle), DataRowView).Row(e.Column.FieldName) = True Then
                     grvRedes.SetFocusedRowCellValue(e.Column.FieldName, False)
                 Else
                     grvRedes.SetFocusedRowCellValue(e.Column.FieldName, True)
