@@ -161,7 +161,7 @@ Partial Module Funciones
         If IsDate(Fecha) Then
             ' With FirstDayOfWeek 1 (Sunday), Weekday returns 1 for Sunday and 7 for Saturday.
             ' Values that are not dates leave the result at its default of False.
-            If Weekday(CDate(Fecha), 1) = 1 Or Weekday(CDate(Fecha), 1) = 7 Then
+            If Weekday(CDate(Fecha), vbSunday) = vbSunday Or Weekday(CDate(Fecha), vbSunday) = vbSaturday Then
 
                 es_Fin_de_Semana = True
             Else
