@@ -84,7 +84,7 @@ Partial Public Class frmSeleccion_new
         ' filter summary afterwards.
         ultimaConsulta = ""
         Dim BackColor_Gr(2) As System.Drawing.Color
-        BackColor_Gr(0) = System.Drawing.Color.FromArgb(CType(CType(72, Byte), Integer), CType(CType(125, Byte), Integer), CType(CType(187, Byte), Integer))
+        BackColor_Gr(0) = System.Drawing.Color.FromArgb(72, 125, 187)
         BackColor_Gr(1) = System.Drawing.Color.White
         BackColor_Gr(2) = System.Drawing.Color.Red
 
@@ -143,7 +143,7 @@ Partial Public Class frmSeleccion_new
     Public Sub BarTotalTerritorio_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarTotalTerritorio.ItemClick
         ultimaConsulta = ""
         Dim BackColor_Gr(2) As System.Drawing.Color
-        BackColor_Gr(0) = System.Drawing.Color.FromArgb(CType(CType(72, Byte), Integer), CType(CType(125, Byte), Integer), CType(CType(187, Byte), Integer))
+        BackColor_Gr(0) = System.Drawing.Color.FromArgb(72, 125, 187)
         BackColor_Gr(1) = System.Drawing.Color.White
         BackColor_Gr(2) = System.Drawing.Color.Red
 
