@@ -195,7 +195,7 @@ Partial Public Class frmRed5
         Dim x As Integer
 
         For x = 0 To Dev_lstAsigProvincias.SelectedItems.Count - 1
-            varSeparador = Dev_lstAsigProvincias.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstAsigProvincias.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstAsigProvincias.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstAsigProvincias.SelectedItems(x).ToString, " | ") - 1)
             varAsigProvincia = varSeparador & "," & varAsigProvincia
         Next
 
@@ -254,7 +254,7 @@ Partial Public Class frmRed5
         Dim x As Integer
 
         For x = 0 To Dev_lstMantRegiones.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantRegiones.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantRegiones.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantRegiones.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantRegiones.SelectedItems(x).ToString, " | ") - 1)
             varMantReg = varSeparador & "," & varMantReg
         Next
 
@@ -267,7 +267,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantAM.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantAM.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantAM.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantAM.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantAM.SelectedItems(x).ToString, " | ") - 1)
             varMantAM = varSeparador & "," & varMantAM
         Next
 
@@ -277,7 +277,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantZonas.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantZonas.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantZonas.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantZonas.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantZonas.SelectedItems(x).ToString, " | ") - 1)
             varMantZona = varSeparador & "," & varMantZona
         Next
 
@@ -287,7 +287,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantConcesiones.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantConcesiones.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantConcesiones.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantConcesiones.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantConcesiones.SelectedItems(x).ToString, " | ") - 1)
             varMantConcesion = varSeparador & "," & varMantConcesion
         Next
 
@@ -297,7 +297,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantPV.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantPV.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantPV.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantPV.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantPV.SelectedItems(x).ToString, " | ") - 1)
             varMantPV = varSeparador & "," & varMantPV
         Next
 
@@ -307,7 +307,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantProvincias.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantProvincias.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantProvincias.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantProvincias.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantProvincias.SelectedItems(x).ToString, " | ") - 1)
             varMantProvincia = varSeparador & "," & varMantProvincia
         Next
 
@@ -335,7 +335,7 @@ Partial Public Class frmRed5
         Dim x As Integer
 
         For x = 0 To Dev_lstMantAM.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantAM.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantAM.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantAM.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantAM.SelectedItems(x).ToString, " | ") - 1)
             varMantAM = varSeparador & "," & varMantAM
         Next
 
@@ -345,7 +345,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantZonas.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantZonas.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantZonas.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantZonas.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantZonas.SelectedItems(x).ToString, " | ") - 1)
             varMantZona = varSeparador & "," & varMantZona
         Next
 
@@ -355,7 +355,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantConcesiones.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantConcesiones.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantConcesiones.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantConcesiones.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantConcesiones.SelectedItems(x).ToString, " | ") - 1)
             varMantConcesion = varSeparador & "," & varMantConcesion
         Next
 
@@ -365,7 +365,7 @@ Partial Public Class frmRed5
         End If
 
         For x = 0 To Dev_lstMantPV.SelectedItems.Count - 1
-            varSeparador = Dev_lstMantPV.SelectedItems(x).ToString.Substring(0, CType(InStr(Dev_lstMantPV.SelectedItems(x).ToString, " | "), Integer) - 1)
+            varSeparador = Dev_lstMantPV.SelectedItems(x).ToString.Substring(0, InStr(Dev_lstMantPV.SelectedItems(x).ToString, " | ") - 1)
             varMantPV = varSeparador & "," & varMantPV
         Next
 
