@@ -24,9 +24,9 @@ Partial Public Class frmRed5
         End If
         'Esta opcion es para mostrar el panel
         If e.Link.Item.Tag.ToString() = "Mostrar Split" Then
-            Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+            Select Case Dev_DockTab.SelectedTabPage.Name
                 Case Else
-                    If CType(Dev_DockTab.SelectedTabPage, Control).Name = "Dev_Asignacion" Then pvSplitTerr2_ItemClick(sender, Nothing)
+                    If Dev_DockTab.SelectedTabPage.Name = "Dev_Asignacion" Then pvSplitTerr2_ItemClick(sender, Nothing)
                     Exit Sub
             End Select
         End If
@@ -104,7 +104,7 @@ Partial Public Class frmRed5
                 Dim DatosCobertura As New DataView
                 Dim bAplicarSelect As Boolean = False
 
-                If CType(Dev_DockTab.SelectedTabPage, Control).Name = "Dev_Mantenimiento" Then
+                If Dev_DockTab.SelectedTabPage.Name = "Dev_Mantenimiento" Then
                     If gvMantenimiento.GetSelectedRows.Length > 0 Then
                         ComprobarSeleccionGrid(gvMantenimiento, tmpIds.IdNivel1, tmpIds.IdNivel2, tmpIds.IdNivel3, tmpIds.IdNivel4)
                     Else
@@ -159,7 +159,7 @@ Partial Public Class frmRed5
                 Dev_lstAsigCPs.Items.Clear()
                 txtAsigFiltro.Text = ""
 
-                Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+                Select Case Dev_DockTab.SelectedTabPage.Name
                     Case "Dev_Mantenimiento"
                         HabilitarControles(constTabMANTENIMIENTO, True)
                     Case "Dev_Asignacion"
@@ -209,7 +209,7 @@ Partial Public Class frmRed5
                 txtAsigFiltro.Text = ""
 
 
-                Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+                Select Case Dev_DockTab.SelectedTabPage.Name
                     Case "Dev_Mantenimiento"
                         HabilitarControles(constTabMANTENIMIENTO, True)
                     Case "Dev_Asignacion"
@@ -255,7 +255,7 @@ Partial Public Class frmRed5
                 Dev_lstAsigCPs.Items.Clear()
                 txtAsigFiltro.Text = ""
 
-                Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+                Select Case Dev_DockTab.SelectedTabPage.Name
                     Case "Dev_Mantenimiento"
                         HabilitarControles(constTabMANTENIMIENTO, True)
                     Case "Dev_Asignacion"
@@ -300,7 +300,7 @@ Partial Public Class frmRed5
                 Dev_lstAsigCPs.Items.Clear()
                 txtAsigFiltro.Text = ""
 
-                Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+                Select Case Dev_DockTab.SelectedTabPage.Name
                     Case "Dev_Mantenimiento"
                         HabilitarControles(constTabMANTENIMIENTO, True)
                     Case "Dev_Asignacion"

@@ -9,7 +9,7 @@ Partial Public Class frmRed5
         If (XtraMessageBox.Show("¿Está seguro de querer incluir el territorio seleccionado en el 'Territorio sin asignar'?", "Borrar territorio", MessageBoxButtons.YesNo) = DialogResult.Yes) Then
             Dim Sql As String = ""
 
-            Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+            Select Case Dev_DockTab.SelectedTabPage.Name
                 Case "Dev_Mantenimiento"
 
                     ComprobarSeleccionMantenimiento()

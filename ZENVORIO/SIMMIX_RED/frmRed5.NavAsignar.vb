@@ -19,7 +19,7 @@ Partial Public Class frmRed5
 
     Private Sub navAsignar_ItemClick(sender As Object, e As DevExpress.XtraBars.Navigation.NavElementEventArgs) Handles navAsignar.ElementClick
         ' The active tab decides which grid must have rows. Any other tab skips the check.
-        Select Case CType(Dev_DockTab.SelectedTabPage, Control).Name
+        Select Case Dev_DockTab.SelectedTabPage.Name
             Case "Dev_Mantenimiento"
                 ' Only an empty grid stops the menu here. Any row count of one or more lets it
                 ' through.
