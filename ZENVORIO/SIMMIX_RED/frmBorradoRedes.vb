@@ -236,12 +236,12 @@ Public Class frmBorradoRedes
     Private Sub EliminarRedes(ByVal lista As List(Of String))
         Dim query As String = ""
         Try
-            Dim alguaOficial As Boolean = False
+            Dim algunaOficial As Boolean = False
             For i As Integer = 0 To lista.Count - 1
                 ' CInt throws on a non-numeric id. Because the batch runs only after the loop,
                 ' nothing is deleted in that case.
                 If ZENVORIO.Funciones.esRedOficial(CInt(lista(i).ToString)) Then
-                    alguaOficial = True
+                    algunaOficial = True
                 Else
                     ' Each network's user links are deleted before its Redes_7 row.
                     query += "Delete from Redes_Usuarios where ID_RED = " & lista(i).ToString & " "
@@ -250,7 +250,7 @@ Public Class frmBorradoRedes
             Next
             ' When every selected network is official, no query is sent.
             If query.Length > 0 Then WebDs.MyReader(query, False, "<WEBDS_PASSWORD>", "Table", UserInfo.DataBase)
-            If alguaOficial Then
+            If algunaOficial Then
                 XtraMessageBox.Show("No se puede borrar redes oficiales", "Simmix", MessageBoxButtons.OK)
                 Cursor.Current = Cursors.Default
             End If

@@ -160,8 +160,8 @@ Partial Public Class frmRed5
                                 Dim strErr As String = ""
                                 For Each tipo In arrTipo
                                     dsRedesIgual = _WM_manager.getRedesIgualSubempresa(UserInfo.DataBase, idRed, UserInfo.Red.Trim, Me.SubEmpresa.Trim, tipo)
-                                    For ikea As Integer = 0 To dsRedesIgual.Tables(0).Rows.Count - 1
-                                        strErr += " * La red " + dsRedesIgual.Tables(0).Rows(ikea)("NOMBRE").ToString + " ya tiene tipo " + tipo + vbCrLf
+                                    For i As Integer = 0 To dsRedesIgual.Tables(0).Rows.Count - 1
+                                        strErr += " * La red " + dsRedesIgual.Tables(0).Rows(i)("NOMBRE").ToString + " ya tiene tipo " + tipo + vbCrLf
                                     Next
                                 Next
                                 If strErr <> "" Then
@@ -308,8 +308,8 @@ Partial Public Class frmRed5
                                 Dim strErr As String = ""
                                 For Each tipo In arrTipo
                                     dsRedesIgual = _WM_manager.getRedesIgualSubempresa(UserInfo.DataBase, idRed, UserInfo.Red.Trim, Me.SubEmpresa.Trim, tipo)
-                                    For ikea As Integer = 0 To dsRedesIgual.Tables(0).Rows.Count - 1
-                                        strErr += " * La red " + dsRedesIgual.Tables(0).Rows(ikea)("NOMBRE").ToString + " ya tiene tipo " + tipo + vbCrLf
+                                    For i As Integer = 0 To dsRedesIgual.Tables(0).Rows.Count - 1
+                                        strErr += " * La red " + dsRedesIgual.Tables(0).Rows(i)("NOMBRE").ToString + " ya tiene tipo " + tipo + vbCrLf
                                     Next
                                 Next
                                 If strErr <> "" Then

@@ -103,7 +103,7 @@ Partial Public Class frmRed5
                     "AND r.IDUNICO=p.IDUNICO AND r.EMPRESA=p.EMPRESA AND r.IDARMA=p.IDARMA AND r.IDZONA=p.IDZONA AND r.IDCONCESION=p.IDCONCESION AND r.IDPV=p.IDPV " &
                     "AND r.IDPROV=" & IDPROV & " AND r.NMUNI='" & NMUNI & "' AND r.CPOST=" & CPOST &
                     " AND R.SPLIT>0 "
-                Dim InfTooptIp As String = PROVINCIA & vbTab & NMUNI & vbTab & CPOST
+                Dim InfoToolTip As String = PROVINCIA & vbTab & NMUNI & vbTab & CPOST
 
                 ds = MyReader(miSelect, True, , "Inf", UserInfo.DataBase)
                 With ds
@@ -118,7 +118,7 @@ Partial Public Class frmRed5
                             End With
                         Next
                         sb.AppendLine("")
-                        tipController.ShowHint(sb.ToString, InfTooptIp)
+                        tipController.ShowHint(sb.ToString, InfoToolTip)
                     End If
                 End With
             Catch ex As Exception
@@ -160,7 +160,7 @@ Partial Public Class frmRed5
                     "AND r.IDUNICO=p.IDUNICO AND r.EMPRESA=p.EMPRESA AND r.IDARMA=p.IDARMA AND r.IDZONA=p.IDZONA AND r.IDCONCESION=p.IDCONCESION AND r.IDPV=p.IDPV " &
                     "AND r.IDPROV=" & IDPROV & " AND r.NMUNI='" & NMUNI & "' AND r.CPOST=" & CPOST &
                     " AND R.SPLIT>0 "
-                Dim InfTooptIp As String = PROVINCIA & vbTab & NMUNI & vbTab & CPOST
+                Dim InfoToolTip As String = PROVINCIA & vbTab & NMUNI & vbTab & CPOST
 
                 ds = MyReader(miSelect, True, , "Inf", UserInfo.DataBase)
                 With ds
@@ -175,7 +175,7 @@ Partial Public Class frmRed5
                             End With
                         Next
                         sb.AppendLine("")
-                        tipController.ShowHint(sb.ToString, InfTooptIp)
+                        tipController.ShowHint(sb.ToString, InfoToolTip)
                     End If
                 End With
             Catch ex As Exception
