@@ -176,7 +176,7 @@ Partial Public Class UC_SeleccionDR
 
             ' Deep copy of UserInfo made by a JSON round trip, so setting idRed on the copy leaves
             ' the shared UserInfo untouched until the server accepts the change.
-            Dim newUserInfo = CType(PELRAVEL_Base.JsonHelper.JsonConvertDeserializeObject(CType(PELRAVEL_Base.JsonHelper.JsonConvertSerializeObject(Of UserInformation)(UserInfo), String), GetType(UserInformation)), UserInformation)
+            Dim newUserInfo = CType(PELRAVEL_Base.JsonHelper.JsonConvertDeserializeObject(PELRAVEL_Base.JsonHelper.JsonConvertSerializeObject(Of UserInformation)(UserInfo), GetType(UserInformation)), UserInformation)
             newUserInfo.idRed = IdRed
 
             Dim nombreRed = m_fetchData.userInfoCambioDeRed(newUserInfo)
