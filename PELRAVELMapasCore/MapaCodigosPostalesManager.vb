@@ -81,11 +81,11 @@ Public Class MapaCodigosPostalesManager
 
 
             If colorize IsNot Nothing Then
-                CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
+                _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(colorize.ColorSet)
             Else
                 ' Without colorize the colorizer is cleared, whereas concessions get a
                 ' DefaultColorizer.
-                CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = Nothing
+                _CapaActual.VectorItemsLayer.Colorizer = Nothing
             End If
 
         End If

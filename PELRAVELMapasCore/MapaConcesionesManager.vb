@@ -58,11 +58,11 @@ Public Class MapaConcesionesManager
 
         _CapaActual = New CapaConcesiones(Data)
         If colorize IsNot Nothing Then
-            CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New CustomColorizer(colorize.ColorSet)
+            _CapaActual.VectorItemsLayer.Colorizer = New CustomColorizer(colorize.ColorSet)
         Else
             ' Without colorize the layer still gets a DefaultColorizer; the factory clears it
             ' afterwards in BOUNDARY mode.
-            CType(_CapaActual.VectorItemsLayer, VectorItemsLayerBase).Colorizer = New DefaultColorizer()
+            _CapaActual.VectorItemsLayer.Colorizer = New DefaultColorizer()
         End If
 
     End Sub
