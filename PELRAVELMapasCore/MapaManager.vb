@@ -65,8 +65,6 @@ Public Class MapaManager
 
       If (String.IsNullOrEmpty(nombreCapa)) OrElse VectorItemsLayer.Name = nombreCapa Then
 
-        Dim capaName As String = VectorItemsLayer.Name
-
         quitarMapa(mapCtrl, mm)
 
         ' Keys are collected and removed after the loop because removing entries from a Dictionary
@@ -1144,11 +1142,9 @@ Public Class MapaManager
   End Function
 
   Private Function CrearArrayObjetos(BbDd As String, IdRed As Integer, InProvincias As String, Optional Marca As String = "") As ArrayList
-    Dim obj As AdministracionOnLine.DatosMapaRequest = New AdministracionOnLine.DatosMapaRequest
     ' Items are positional: BbDd, IdRed, provinces, brand, with "" when no brand is given.
     ' Reordering them changes what each endpoint receives.
-    Dim arrobj As ArrayList = New ArrayList From {BbDd, IdRed, InProvincias, Marca}
-    Return arrobj
+    Return New ArrayList From {BbDd, IdRed, InProvincias, Marca}
   End Function
 
   ''' <summary>
