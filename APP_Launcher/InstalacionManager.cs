@@ -215,9 +215,9 @@ namespace APP_Launcher
                         list.Add(o_entornoInstalacion.Clone());
                         
                         // comprueba hash
-                        var strA = Conversions.ToString(FicherosManager.GetMD5HashFromFile(o_entornoInstalacion.pathLocalPathDestinoyFichero));
+                        var hashDescargado = Conversions.ToString(FicherosManager.GetMD5HashFromFile(o_entornoInstalacion.pathLocalPathDestinoyFichero));
 
-                        if (strA != o_entornoInstalacion.hashMD5)
+                        if (hashDescargado != o_entornoInstalacion.hashMD5)
                         {
                             foreach (var entornoInstalacionModel in list)
                             {
