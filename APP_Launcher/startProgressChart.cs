@@ -143,7 +143,7 @@ namespace APP_Launcher
                 // Mientras tanto el progress chart queda animado permanentemente entre 0 a 100% relod de porcentaje
                 while (!cancelProgress.WaitOne(0, false))
                 {
-                    for (int i = 0, loopTo = 100; i <= loopTo; i++)
+                    for (int i = 0; i <= 100; i++)
                     {
                         UserControl1_Instance.CircleProgressBar_Target.Value = i;
                         System.Threading.Thread.Sleep(10);
