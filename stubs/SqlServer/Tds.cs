@@ -156,8 +156,7 @@ sealed class TdsConnection
 
     static int SkipAllHeaders(byte[] d)
     {
-        int total = BitConverter.ToInt32(d, 0);
-        return total;
+        return BitConverter.ToInt32(d, 0);
     }
 
     byte[] Batch(byte[] d)

@@ -498,8 +498,7 @@ namespace DevExpress.XtraPivotGrid
             s = expression ?? ""; p = 0;
             try
             {
-                var v = Or();
-                return v;
+                return Or();
             }
             catch (DivideByZeroException) { return null; }
             catch (Exception) { return null; }
