@@ -6,7 +6,7 @@ Imports DevExpress.XtraEditors.ButtonsPanelControl
 
 ''' <summary>
 ''' Panel with nine fixed range rows (From, To, colour, record count). Rows are 1-based; only rows 1
-''' to r are enabled, and the enabled state of tbD2..tbD9 is what the add and remove buttons use to
+''' to numTramos are enabled, and the enabled state of tbD2..tbD9 is what the add and remove buttons use to
 ''' find the last row.
 ''' </summary>
 Public Class UC_EdTramosMapa
@@ -31,8 +31,8 @@ Public Class UC_EdTramosMapa
             End If
             obj_DatosYPaletas.DtDatos = dtDatos
             ' Must be set before Inicializar, because Inicializar computes ranges for the current
-            ' r.
-            r = 1 'reinicio el tramo
+            ' numTramos.
+            numTramos = 1 'reinicio el tramo
             Inicializar()
             Return Me
         Catch ex As Exception
@@ -51,7 +51,7 @@ Public Class UC_EdTramosMapa
             If InstanciaCreada Then
                 Return Me
             End If
-            r = 1 'tramos actuales
+            numTramos = 1 'tramos actuales
             obj_DatosYPaletas = _obj_InicioTramos
             RellenarPaletas()
             RellenarInfo(tramoDesde, tramoHasta, colorArray, numReg, labels)
@@ -181,8 +181,8 @@ Public Class UC_EdTramosMapa
         sbRemove.Enabled = True
         sbAdd.Enabled = True
         Inicializado = True
-        ' Uses the field r, not a fixed 1.
-        CalculoTramos(r)
+        ' Uses the field numTramos, not a fixed 1.
+        CalculoTramos(numTramos)
     End Sub
 
     Private Sub rgPaletas_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rgPaletas.SelectedIndexChanged
@@ -190,7 +190,7 @@ Public Class UC_EdTramosMapa
         If Not Inicializado Then
             Inicializar()
         End If
-        ColorUltimo(r)
+        ColorUltimo(numTramos)
     End Sub
 
     ''' <summary>
@@ -227,23 +227,23 @@ Public Class UC_EdTramosMapa
     End Sub
 
     ''' <summary>
-    ''' Row r uses palette entry r - 1. PaletaActual must already be set, which cargarControl does
+    ''' Row tramo uses palette entry tramo - 1. PaletaActual must already be set, which cargarControl does
     ''' through btnPaleta_Click.
     ''' </summary>
-    Private Sub ColorUltimo(r As Integer)
-        colorArray(r).Color = PaletaActual(r - 1).Color
+    Private Sub ColorUltimo(tramo As Integer)
+        colorArray(tramo).Color = PaletaActual(tramo - 1).Color
     End Sub
 
     ''' <summary>
     ''' Appends five items in a fixed order: From boxes, To boxes, count labels, colour pickers,
-    ''' then r. Readers depend on this position order.
+    ''' then numTramos. Readers depend on this position order.
     ''' </summary>
     Private Function Rellenar_ArrTramos(ByRef ArrTramos As ArrayList) As ArrayList
         ArrTramos.Add(tramoDesde)
         ArrTramos.Add(tramoHasta)
         ArrTramos.Add(numReg)
         ArrTramos.Add(colorArray)
-        ArrTramos.Add(r)
+        ArrTramos.Add(numTramos)
 
         Return ArrTramos
     End Function
@@ -346,7 +346,7 @@ Public Class UC_EdTramosMapa
     ''' Takes column 0 of DtDatos, skips DBNull cells, and converts each value to Decimal.
     ''' Non-numeric cells throw.
     ''' </summary>
-    Private Sub CalculoTramos(r As Integer)
+    Private Sub CalculoTramos(numTramos As Integer)
         If obj_DatosYPaletas.DtDatos Is Nothing Then Exit Sub
         Dim numVals As Integer = obj_DatosYPaletas.DtDatos.Rows.Count
         Dim lstMedidas As New List(Of Decimal)
@@ -354,7 +354,7 @@ Public Class UC_EdTramosMapa
             If Not IsDBNull(obj_DatosYPaletas.DtDatos.Rows(i).Item(0)) Then lstMedidas.Add(obj_DatosYPaletas.DtDatos.Rows(i).Item(0))
         Next
         Dim manager As New TramosManager
-        Dim Lista As List(Of TramosModel) = manager.calcularTramosIguales(lstMedidas, r)
+        Dim Lista As List(Of TramosModel) = manager.calcularTramosIguales(lstMedidas, numTramos)
         Dim t As Integer = Lista.Count
         ' Fills only as many rows as the calculation returns. Later rows keep their text, and the
         ' result must not exceed nine ranges.
@@ -375,67 +375,67 @@ Public Class UC_EdTramosMapa
             tbD2.Enabled = True
             tbH2.Enabled = True
             cp2.Enabled = True
-            r = 2
+            numTramos = 2
             ' Colours the new row from the current palette before the recalculation fills in its
             ' bounds.
-            ColorUltimo(r)
-            CalculoTramos(r)
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD3.Enabled Then
             Ltramo3.Enabled = True
             tbD3.Enabled = True
             tbH3.Enabled = True
             cp3.Enabled = True
-            r = 3
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 3
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD4.Enabled Then
             Ltramo4.Enabled = True
             tbD4.Enabled = True
             tbH4.Enabled = True
             cp4.Enabled = True
-            r = 4
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 4
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD5.Enabled Then
             Ltramo5.Enabled = True
             tbD5.Enabled = True
             tbH5.Enabled = True
             cp5.Enabled = True
-            r = 5
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 5
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD6.Enabled Then
             Ltramo6.Enabled = True
             tbD6.Enabled = True
             tbH6.Enabled = True
             cp6.Enabled = True
-            r = 6
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 6
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD7.Enabled Then
             Ltramo7.Enabled = True
             tbD7.Enabled = True
             tbH7.Enabled = True
             cp7.Enabled = True
-            r = 7
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 7
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD8.Enabled Then
             Ltramo8.Enabled = True
             tbD8.Enabled = True
             tbH8.Enabled = True
             cp8.Enabled = True
-            r = 8
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 8
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf Not tbD9.Enabled Then
             Ltramo9.Enabled = True
             tbD9.Enabled = True
             tbH9.Enabled = True
             cp9.Enabled = True
-            r = 9
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 9
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         End If
     End Sub
 
@@ -452,9 +452,9 @@ Public Class UC_EdTramosMapa
             tbH9.Text = Nothing
             cp9.Enabled = False
             LNreg9.Text = "0"
-            r = 8
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 8
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD8.Enabled = True Then
             Ltramo8.Enabled = False
             tbD8.Enabled = False
@@ -463,9 +463,9 @@ Public Class UC_EdTramosMapa
             tbH8.Text = Nothing
             cp8.Enabled = False
             LNreg8.Text = "0"
-            r = 7
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 7
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD7.Enabled = True Then
             Ltramo7.Enabled = False
             tbD7.Enabled = False
@@ -474,9 +474,9 @@ Public Class UC_EdTramosMapa
             tbH7.Text = Nothing
             cp7.Enabled = False
             LNreg7.Text = "0"
-            r = 6
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 6
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD6.Enabled = True Then
             Ltramo6.Enabled = False
             tbD6.Enabled = False
@@ -485,9 +485,9 @@ Public Class UC_EdTramosMapa
             tbH6.Text = Nothing
             cp6.Enabled = False
             LNreg6.Text = "0"
-            r = 5
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 5
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD5.Enabled = True Then
             Ltramo5.Enabled = False
             tbD5.Enabled = False
@@ -496,9 +496,9 @@ Public Class UC_EdTramosMapa
             tbH5.Text = Nothing
             cp5.Enabled = False
             LNreg5.Text = "0"
-            r = 4
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 4
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD4.Enabled = True Then
             Ltramo4.Enabled = False
             tbD4.Enabled = False
@@ -507,9 +507,9 @@ Public Class UC_EdTramosMapa
             tbH4.Text = Nothing
             cp4.Enabled = False
             LNreg4.Text = "0"
-            r = 3
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 3
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD3.Enabled = True Then
             Ltramo3.Enabled = False
             tbD3.Enabled = False
@@ -518,9 +518,9 @@ Public Class UC_EdTramosMapa
             tbH3.Text = Nothing
             cp3.Enabled = False
             LNreg3.Text = "0"
-            r = 2
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 2
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         ElseIf tbD2.Enabled = True Then
             Ltramo2.Enabled = False
             tbD2.Enabled = False
@@ -529,9 +529,9 @@ Public Class UC_EdTramosMapa
             tbH2.Text = Nothing
             cp2.Enabled = False
             LNreg2.Text = "0"
-            r = 1
-            ColorUltimo(r)
-            CalculoTramos(r)
+            numTramos = 1
+            ColorUltimo(numTramos)
+            CalculoTramos(numTramos)
         End If
     End Sub
 
@@ -550,7 +550,7 @@ Public Class UC_EdTramosMapa
             If Not Inicializado Then
                 Inicializar()
             End If
-            ColorUltimo(r)
+            ColorUltimo(numTramos)
         Catch ex As Exception
 
         End Try
@@ -582,7 +582,7 @@ Public Class UC_EdTramosMapa
             If Not Inicializado Then
                 Inicializar()
             End If
-            ColorUltimo(r)
+            ColorUltimo(numTramos)
         Catch ex As Exception
 
         End Try
@@ -614,7 +614,7 @@ Public Class UC_EdTramosMapa
 
     ''' <summary>
     ''' Expects columns "Desde", "Hasta" and "Color", with Color in a form ColorTranslator.FromHtml
-    ''' accepts. Rows after the ninth are ignored. The enabled state and r are not changed, and rows
+    ''' accepts. Rows after the ninth are ignored. The enabled state and numTramos are not changed, and rows
     ''' not present in dt keep their old values.
     ''' </summary>
     Public Sub construirTramosDesdeDataTable(dt As DataTable)
@@ -729,7 +729,7 @@ Public Class UC_EdTramosMapa
     ''' <summary>
     ''' Number of active ranges, from 1 to 9.
     ''' </summary>
-    Private r As Integer = 1
+    Private numTramos As Integer = 1
     Private Inicializado As Boolean = False
     Private PaletaActual As List(Of Paleta_Model)
     ''' <summary>
