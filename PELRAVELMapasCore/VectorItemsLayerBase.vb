@@ -194,7 +194,7 @@ Public MustInherit Class VectorItemsLayerBase
 
         ' Optional sign, one digit, optional point and digits, then E or X, an optional 10, an
         ' optional ^ or *, and a signed exponent.
-        Dim br As String = "^[+|-]?\d\.?\d{0,}[E|e|X|x](10)?[\^\*]?[+|-]?\d+$"
+        Dim sciPattern As String = "^[+|-]?\d\.?\d{0,}[E|e|X|x](10)?[\^\*]?[+|-]?\d+$"
         Dim res As String = stringToReplace
 
         ' The check is case-sensitive, so text containing only a lowercase e is returned
@@ -203,7 +203,7 @@ Public MustInherit Class VectorItemsLayerBase
             ' Only whole space-separated tokens are rewritten. A number joined to a comma or
             ' parenthesis does not match the anchored pattern.
             Dim listNumericStrings() As String = stringToReplace.Split(New Char() {" "c})
-            For Each str As String In listNumericStrings.Where(Function(w) System.Text.RegularExpressions.Regex.IsMatch(w, br, System.Text.RegularExpressions.RegexOptions.IgnoreCase))
+            For Each str As String In listNumericStrings.Where(Function(w) System.Text.RegularExpressions.Regex.IsMatch(w, sciPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                 ' ToString uses the current culture, so a comma separator is turned back into a
                 ' point. Replace changes every occurrence of the token.
                 res = res.Replace(str, Decimal.Parse(str, NumberStyles.Float, CultureInfo.InvariantCulture).ToString().Replace(",", "."))
