@@ -48,9 +48,9 @@ Public Class PantallasTests
         Dim menu As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "frmPassCoberturas")
         Assert.True(menu IsNot Nothing, String.Join(" | ", mensajes))
         ' ZENVORIO's InicioDll read the user from the JSON strings it was handed.
-        Dim usuario012 As Object = menu.GetType().Assembly.GetType("ZENVORIO.Declaraciones").GetField("UserInfo").GetValue(Nothing)
-        Assert.Equal(usuario, CType(usuario012, NorraNix.UserInformation).IdUser)
-        Assert.Equal("galvalia_2012", CType(usuario012, NorraNix.UserInformation).DataBase)
+        Dim usuarioZENVORIO As Object = menu.GetType().Assembly.GetType("ZENVORIO.Declaraciones").GetField("UserInfo").GetValue(Nothing)
+        Assert.Equal(usuario, CType(usuarioZENVORIO, NorraNix.UserInformation).IdUser)
+        Assert.Equal("galvalia_2012", CType(usuarioZENVORIO, NorraNix.UserInformation).DataBase)
     End Sub
 
 End Class
