@@ -356,7 +356,7 @@ Partial Public Class frmSeleccionRedSimulacion
         End If
         If Dev_LstProvincia.SelectedItems.Count = 0 Then
             For i = 0 To Dev_LstProvincia.Items.Count - 1
-                VarTerritorio.Var_Provincia &= Dev_LstProvincia.Items(i).ToString.ToString.Substring(0, InStr(Dev_LstProvincia.Items(i).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Provincia &= Dev_LstProvincia.Items(i).ToString.Substring(0, InStr(Dev_LstProvincia.Items(i).ToString, " | ") - 1) & ","
             Next
             If VarTerritorio.Var_Provincia <> "" Then VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia.Remove(VarTerritorio.Var_Provincia.Length - 1, 1).Trim
         End If

@@ -35,7 +35,7 @@ Partial Public Class frmSeleccionRedSimulacion
                 ' Each region item must read "code | name". InStr is 1-based, so its result minus
                 ' 1 is the code length. Example: "01 | A" gives InStr 3 and code "01". An item
                 ' without " | " makes InStr return 0, and Substring then throws on a length of -1.
-                VarTerritorio.Var_Region = VarTerritorio.Var_Region & Dev_LstRegiones.SelectedItems(x).ToString.ToString.Substring(0, InStr(Dev_LstRegiones.SelectedItems(x).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Region = VarTerritorio.Var_Region & Dev_LstRegiones.SelectedItems(x).ToString.Substring(0, InStr(Dev_LstRegiones.SelectedItems(x).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Region_Consulta = VarTerritorio.Var_Region_Consulta & "'" & Dev_LstRegiones.SelectedItems(x).ToString & "',"
             Next
             ' Count > 0 guarantees at least one entry, so the string ends in a comma that is
@@ -47,7 +47,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         If Dev_LstZonas.SelectedItems.Count > 0 And GrpZonas.Enabled = True Then
             For x = 0 To Dev_LstZonas.SelectedItems.Count - 1
-                VarTerritorio.Var_Zona = VarTerritorio.Var_Zona & Dev_LstZonas.SelectedItems(x).ToString.ToString.Substring(0, InStr(Dev_LstZonas.SelectedItems(x).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Zona = VarTerritorio.Var_Zona & Dev_LstZonas.SelectedItems(x).ToString.Substring(0, InStr(Dev_LstZonas.SelectedItems(x).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Zona_Consulta = VarTerritorio.Var_Zona_Consulta & "'" & Dev_LstZonas.SelectedItems(x).ToString & "',"
             Next
             VarTerritorio.Var_Zona = VarTerritorio.Var_Zona.Remove(VarTerritorio.Var_Zona.Length - 1, 1).Trim
@@ -57,7 +57,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         If Dev_LstConcesiones.SelectedItems.Count > 0 And GrpConcesiones.Enabled = True Then
             For x = 0 To Dev_LstConcesiones.SelectedItems.Count - 1
-                VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion & Dev_LstConcesiones.SelectedItems(x).ToString.ToString.Substring(0, InStr(Dev_LstConcesiones.SelectedItems(x).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion & Dev_LstConcesiones.SelectedItems(x).ToString.Substring(0, InStr(Dev_LstConcesiones.SelectedItems(x).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Concesion_Consulta = VarTerritorio.Var_Concesion_Consulta & "'" & Dev_LstConcesiones.SelectedItems(x).ToString & "',"
             Next
             VarTerritorio.Var_Concesion = VarTerritorio.Var_Concesion.Remove(VarTerritorio.Var_Concesion.Length - 1, 1).Trim
@@ -68,7 +68,7 @@ Partial Public Class frmSeleccionRedSimulacion
         ' Unlike the other lists, points of sale are read whether or not their group is enabled.
         If Dev_LstPtosVenta.SelectedItems.Count > 0 Then
             For x = 0 To Dev_LstPtosVenta.SelectedItems.Count - 1
-                VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta & Dev_LstPtosVenta.SelectedItems(x).ToString.ToString.Substring(0, InStr(Dev_LstPtosVenta.SelectedItems(x).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta & Dev_LstPtosVenta.SelectedItems(x).ToString.Substring(0, InStr(Dev_LstPtosVenta.SelectedItems(x).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_PtosVenta_Consulta = VarTerritorio.Var_PtosVenta_Consulta & "'" & Dev_LstPtosVenta.SelectedItems(x).ToString & "',"
             Next
             VarTerritorio.Var_PtosVenta = VarTerritorio.Var_PtosVenta.Remove(VarTerritorio.Var_PtosVenta.Length - 1, 1).Trim
@@ -78,7 +78,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
         If Dev_LstProvincia.SelectedItems.Count > 0 And GrpProvincia.Enabled = True Then
             For x = 0 To Dev_LstProvincia.SelectedItems.Count - 1
-                VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia & Dev_LstProvincia.SelectedItems(x).ToString.ToString.Substring(0, InStr(Dev_LstProvincia.SelectedItems(x).ToString.ToString, " | ") - 1) & ","
+                VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia & Dev_LstProvincia.SelectedItems(x).ToString.Substring(0, InStr(Dev_LstProvincia.SelectedItems(x).ToString, " | ") - 1) & ","
                 VarTerritorio.Var_Provincia_Consulta = VarTerritorio.Var_Provincia_Consulta & "'" & Dev_LstProvincia.SelectedItems(x).ToString & "',"
             Next
             VarTerritorio.Var_Provincia = VarTerritorio.Var_Provincia.Remove(VarTerritorio.Var_Provincia.Length - 1, 1).Trim
@@ -90,7 +90,7 @@ Partial Public Class frmSeleccionRedSimulacion
             For x = 0 To Dev_LstMunicipio.SelectedItems.Count - 1
                 ' Municipalities have no code part. The whole trimmed text is quoted, and single
                 ' quotes are doubled for the SQL literal, so A'B becomes 'A''B'.
-                VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio & "'" & Replace(Dev_LstMunicipio.SelectedItems(x).ToString.ToString.Trim, "'", "''") & "',"
+                VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio & "'" & Replace(Dev_LstMunicipio.SelectedItems(x).ToString.Trim, "'", "''") & "',"
             Next
             VarTerritorio.Var_Municipio = VarTerritorio.Var_Municipio.Remove(VarTerritorio.Var_Municipio.Length - 1, 1)
             strFiltro &= "Municipios:" & VarTerritorio.Var_Municipio & "."
@@ -99,7 +99,7 @@ Partial Public Class frmSeleccionRedSimulacion
         If Dev_LstCP.SelectedItems.Count > 0 And GrpCP.Enabled = True Then
             For x = 0 To Dev_LstCP.SelectedItems.Count - 1
                 ' Postcodes are quoted whole after trimming, with no code split.
-                VarTerritorio.Var_Cp = VarTerritorio.Var_Cp & "'" & Dev_LstCP.SelectedItems(x).ToString.ToString.Trim & "',"
+                VarTerritorio.Var_Cp = VarTerritorio.Var_Cp & "'" & Dev_LstCP.SelectedItems(x).ToString.Trim & "',"
             Next
             VarTerritorio.Var_Cp = VarTerritorio.Var_Cp.Remove(VarTerritorio.Var_Cp.Length - 1, 1)
             strFiltro &= "Cps:" & VarTerritorio.Var_Cp & "."
