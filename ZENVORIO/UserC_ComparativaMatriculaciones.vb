@@ -21,10 +21,10 @@ Public Class UserC_ComparativaMatriculaciones
         sql.Append("       Sum (ter.POB)                            AS Poblacion " & vbCrLf)
         sql.Append("INTO   #t " & vbCrLf)
         ' Doubling "]" keeps the database name inside its bracketed identifier.
-        sql.Append("FROM   [" & Replace(CStr(Declaraciones.UserInfo.bbddVentas), "]", "]]") & "].[dbo].[PV_Ventas_potencial_cuotas] cuo, " & vbCrLf)
+        sql.Append("FROM   [" & Replace(Declaraciones.UserInfo.bbddVentas, "]", "]]") & "].[dbo].[PV_Ventas_potencial_cuotas] cuo, " & vbCrLf)
         sql.Append("       [administracionOnline].[dbo].[territorio_7] ter, " & vbCrLf)
         sql.Append("       [galvalia_2012].dbo.puntosventa_Redes_7 pv " & vbCrLf)
-        sql.Append("WHERE  ID_USUARIO = '" & Replace(CStr(Declaraciones.UserInfo.IdUser), "'", "''") & "' " & vbCrLf)
+        sql.Append("WHERE  ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' " & vbCrLf)
         sql.Append("       AND seleccion = 'Base' " & vbCrLf)
         ' Left-pads the postcode to five digits to match CPOST, e.g. 8001 becomes '08001'.
         sql.Append("       AND RIGHT('00000' + Cast(cuo.CODPOS AS VARCHAR(5)), 5) = ter.CPOST " & vbCrLf)

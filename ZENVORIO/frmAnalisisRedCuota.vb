@@ -90,11 +90,11 @@ Public Class frmAnalisisRedCuota
         sql.Append("       Sum (ter.POB)                            AS Poblacion " + vbCrLf)
         sql.Append("INTO   #t " + vbCrLf)
         ' Closing brackets are doubled so the database name stays a single bracketed identifier.
-        sql.Append("FROM   [" + Replace(CStr(Declaraciones.UserInfo.bbddVentas), "]", "]]") + "].[dbo].[PV_Ventas_potencial_cuotas] cuo, " + vbCrLf)
+        sql.Append("FROM   [" + Replace(Declaraciones.UserInfo.bbddVentas, "]", "]]") + "].[dbo].[PV_Ventas_potencial_cuotas] cuo, " + vbCrLf)
         sql.Append("       [administracionOnline].[dbo].[territorio_7] ter, " + vbCrLf)
         sql.Append("       [galvalia_2012].dbo.puntosventa_Redes_7 pv " + vbCrLf)
         ' Single quotes are doubled so the user id stays inside the string literal.
-        sql.Append("WHERE  ID_USUARIO = '" + Replace(CStr(Declaraciones.UserInfo.IdUser), "'", "''") + "' " + vbCrLf)
+        sql.Append("WHERE  ID_USUARIO = '" + Replace(Declaraciones.UserInfo.IdUser, "'", "''") + "' " + vbCrLf)
         sql.Append("       AND seleccion = 'Base' " + vbCrLf)
         ' The postcode is left-padded to five digits to match ter.CPOST, e.g. 8001 becomes
         ' '08001'.

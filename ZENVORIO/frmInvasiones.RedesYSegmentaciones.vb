@@ -16,9 +16,9 @@ Partial Public Class frmInvasiones
         If UserInfo.AdminRed Then
             ' Network admins also get rows with VISIBLE = 0; quotes are doubled so the company
             ' value stays inside the SQL literal.
-            SQL = "Select * from redes_7 where EMPRESA = '" & CStr(UserInfo.Red).Replace("'", "''") & "' order by carpeta, nombre "
+            SQL = "Select * from redes_7 where EMPRESA = '" & UserInfo.Red.Replace("'", "''") & "' order by carpeta, nombre "
         Else
-            SQL = "Select * from redes_7 where EMPRESA = '" & CStr(UserInfo.Red).Replace("'", "''") & "' and VISIBLE = 1 order by carpeta, nombre "
+            SQL = "Select * from redes_7 where EMPRESA = '" & UserInfo.Red.Replace("'", "''") & "' and VISIBLE = 1 order by carpeta, nombre "
         End If
         Dim Ds As DataSet = New DataSet
         Ds = PELRAVEL_Base.WebDs.MyReader(SQL, True, "PLACEHOLDER_KEY", "Table", UserInfo.DataBase)
@@ -74,7 +74,7 @@ Partial Public Class frmInvasiones
         ' this user in Segmentaciones_Usuarios.
         Dim SQL As String = "SELECT a.* FROM " _
                           & "(Select ID_SEG,CARPETA,NOMBRE from Segmentaciones STR*VISIBLE*STR) a, " _
-                          & "(SELECT * FROM [dbo].[Segmentaciones_Usuarios] where ID_USER='" & CStr(UserInfo.IdUnico).Replace("'", "''") & "') b " _
+                          & "(SELECT * FROM [dbo].[Segmentaciones_Usuarios] where ID_USER='" & UserInfo.IdUnico.Replace("'", "''") & "') b " _
                           & "where a.ID_SEG = b.ID_SEG ORDER BY CARPETA,ID_SEG"
         If UserInfo.AdminSeg = True Then
             SQL = SQL.Replace("STR*VISIBLE*STR", "")

@@ -22,7 +22,7 @@ Partial Public Class frmSeleccionRedSimulacion
     Private Sub calculaPV_Simulacion(ByVal sqlCpost As String, ByVal distancia As Integer)
         Dim strSql As New System.Text.StringBuilder
         ' Single quotes are doubled so the user id can sit inside the SQL string literals below.
-        Dim idUsuario As String = Replace(CStr(UserInfo.IdUser), "'", "''")
+        Dim idUsuario As String = Replace(UserInfo.IdUser, "'", "''")
         ' Val reads only the leading numeric part and gives 0 for empty text. Invariant formatting
         ' keeps a period as the decimal mark inside the SQL.
         Dim eficiencia As String = Val(Me.txtEficiencia.Text).ToString(Globalization.CultureInfo.InvariantCulture)
