@@ -517,12 +517,10 @@ Public Class PivotGrid_UserControl
     Private Function getCuotaProvincial(o_liderProvincialMarcas As LiderProvincialMarcas_Model) As DataTable
         Try
 
-            Dim dt As DataTable = _HttpManager.GetDataTable(
+            Return _HttpManager.GetDataTable(
                 "AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getCuotaProvincialNew",
                     o_liderProvincialMarcas,
                        True)
-
-            Return dt
         Catch ex As Exception
             Return Nothing
         End Try
@@ -530,12 +528,10 @@ Public Class PivotGrid_UserControl
 
     Private Function getCuotaConcesión(o_liderProvincialMarcas As LiderProvincialMarcas_Model) As DataTable
         Try
-            Dim dt As DataTable = _HttpManager.GetDataTable(
+            Return _HttpManager.GetDataTable(
                 "AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getCuotaConcesion",
                     o_liderProvincialMarcas,
                        True)
-
-            Return dt
         Catch ex As Exception
             Return Nothing
         End Try
@@ -543,12 +539,10 @@ Public Class PivotGrid_UserControl
 
     Private Function getCuotaPuntoVenta(o_liderProvincialMarcas As LiderProvincialMarcas_Model) As DataTable
         Try
-            Dim dt As DataTable = _HttpManager.GetDataTable(
+            Return _HttpManager.GetDataTable(
                 "AdministracionOnLine/Mapas/SIMMIX/DesarrolloRed/getCuotaPuntoVenta",
                     o_liderProvincialMarcas,
                        True)
-
-            Return dt
         Catch ex As Exception
             Return Nothing
         End Try

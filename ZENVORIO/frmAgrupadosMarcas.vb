@@ -115,11 +115,9 @@ Public Class frmAgrupadosMarcas
     Private Function GenerarSQLGrupoMarca()
         ' Recorremos las marcas que tenemos seleccionadas
         Dim txt1 As String
-        Dim txt2 As String
         Dim jj As Integer
 
         txt1 = ""
-        txt2 = ""
 
         For jj = 0 To lstMarcas.SelectedItems.Count - 1
             txt1 = txt1 & Chr(34) & lstMarcas.Items(lstMarcas.SelectedIndices(jj)).ToString & Chr(34) & ","
@@ -127,24 +125,20 @@ Public Class frmAgrupadosMarcas
         txt1 = txt1.Substring(0, txt1.Length - 1)
         txt1 = " (" & txt1 & ") "
         txt1 = " WHEN marca in " & txt1 & "THEN " & Chr(34) & lstSubGrupo.Items(lstSubGrupo.SelectedIndex).ToString & Chr(34)
-        txt2 = txt1
-        Return txt2
+        Return txt1
     End Function
 
     Private Function GenerarItemsGrupoMarca()
         ' Recorremos las marcas que tenemos seleccionadas, monntado un String de controles LisBox....
         Dim txt1 As String
-        Dim txt2 As String
         Dim jj As Integer
         txt1 = ""
-        txt2 = ""
         For jj = 0 To lstMarcas.SelectedItems.Count - 1
             txt1 = txt1 & Chr(34) & lstMarcas.Items(lstMarcas.SelectedIndices(jj)).ToString & Chr(34) & ","
         Next
         txt1 = txt1.Substring(0, txt1.Length - 1)
 
-        txt2 = txt1
-        Return txt2
+        Return txt1
     End Function
 
     Private Sub btnDeleteGrupo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDeleteGrupo.Click

@@ -86,7 +86,6 @@ Public Class frmMarcasFavoritas
     End Sub
 
     Private Function GenerarItemsMarcas()
-        Dim MapPushpinItems As String = ""
         Dim Filtro As String = ""
         Dim indice As Integer = 0
 
@@ -95,8 +94,7 @@ Public Class frmMarcasFavoritas
         Next
 
         Filtro = Filtro.Substring(0, Filtro.Length - 1)
-        MapPushpinItems = Filtro
-        Return MapPushpinItems
+        Return Filtro
 
     End Function
 

@@ -125,18 +125,13 @@ Partial Public Class frmSeleccionRedSimulacion
     End Sub
     ''' <summary> Obtiene la fecha del primer día del mes a partir de fecha especificada. </summary>
     Public Shared Function PrimerDiaDelMes(ByVal dtmFecha As Date) As Date
-        Dim PrimerDiaDelMesFunc As Date
-        PrimerDiaDelMesFunc = DateSerial(Year(dtmFecha), Month(dtmFecha), 1)
-        Return PrimerDiaDelMesFunc
+        Return DateSerial(Year(dtmFecha), Month(dtmFecha), 1)
     End Function
     Public Shared Function UltimoDiaDelMes(ByVal dtmFecha As Date) As Date
-        Dim UltimoDiaDelMesFunc As Date
         ' Day 0 of the next month rolls back to the last day of this month, and month 13 rolls
         ' into January of the next year. For example, 15 Feb 2024 gives DateSerial(2024, 3, 0) =
         ' 29 Feb 2024.
-        UltimoDiaDelMesFunc = DateSerial(Year(dtmFecha), Month(dtmFecha) + 1, 0)
-
-        Return UltimoDiaDelMesFunc
+        Return DateSerial(Year(dtmFecha), Month(dtmFecha) + 1, 0)
     End Function
 
     Private Sub cargarValoresMercado()

@@ -313,7 +313,6 @@ Public Class frmTramosComp
     End Function
 
     Private Function GenerarIdTramo(ByVal aIni As Integer, ByVal aFin As Integer) As String
-        Dim Tramo As String 'sin formatear
         Dim lDesde As String 'formateado y con ceros añadidos por la izquierda
         Dim lHasta As String 'formateado y con ceros añadidos por la izquierda
         Dim longGeneral As Integer = 3
@@ -335,13 +334,10 @@ Public Class frmTramosComp
         lHasta = Format(CDbl(lHasta), "##,###")
         lHasta = lHasta.PadLeft(longGeneral, "0"c)
 
-        Tramo = "{" & lDesde & " - " & lHasta & "}"
-
-        Return Tramo
+        Return "{" & lDesde & " - " & lHasta & "}"
     End Function
 
     Private Function GenerarSelectTramo(ByVal aIni As Long, ByVal aFin As Long) As String
-        Dim selectTramo As String
         Dim campoTramo As String = ""
 
         Select Case tipoTramo
@@ -364,8 +360,7 @@ Public Class frmTramosComp
         End Select
 
 
-        selectTramo = " WHEN " & campoTramo & ">=" & aIni & " and " & campoTramo & "<=" & aFin & " THEN " & Chr(34) & GenerarIdTramo(aIni, aFin) & Chr(34) & " "
-        Return selectTramo
+        Return " WHEN " & campoTramo & ">=" & aIni & " and " & campoTramo & "<=" & aFin & " THEN " & Chr(34) & GenerarIdTramo(aIni, aFin) & Chr(34) & " "
     End Function
 
     Private Sub ComprobarTramos(ByRef msjError As String)

@@ -254,10 +254,7 @@ Public Class mapaSeleccion_DAO
                 PUSHPIN_PUNTOS_VENTA_ID_RED.Replace("@Id_Red", literalSql(idRed))
 
             ' The table goes back to the caller without being disposed, so the caller owns it.
-            Dim tabla As DataTable =
-                MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
-
-            Return tabla
+            Return MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -268,10 +265,7 @@ Public Class mapaSeleccion_DAO
             Dim SOURCE_STRING_INSERT As String =
                 PUSHPIN_PUNTOS_VENTA_IDUNICO.Replace("@IdUnico", literalSql(idUnico))
 
-            Dim tabla As DataTable =
-                MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
-
-            Return tabla
+            Return MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
         Catch ex As Exception
             Return Nothing
         End Try
