@@ -250,11 +250,11 @@ Public Class mapaSeleccion_DAO
 
     Friend Function getPushPinPuntosVentaIdRed(BbDd As String, idRed As String) As DataTable
         Try
-            Dim SOURCE_STRING_INSERT As String =
+            Dim SOURCE_STRING As String =
                 PUSHPIN_PUNTOS_VENTA_ID_RED.Replace("@Id_Red", literalSql(idRed))
 
             ' The table goes back to the caller without being disposed, so the caller owns it.
-            Return MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
+            Return MyReader(SOURCE_STRING, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -262,10 +262,10 @@ Public Class mapaSeleccion_DAO
 
     Friend Function getPushPinPuntosVentaIdUnico(BbDd As String, idUnico As String) As DataTable
         Try
-            Dim SOURCE_STRING_INSERT As String =
+            Dim SOURCE_STRING As String =
                 PUSHPIN_PUNTOS_VENTA_IDUNICO.Replace("@IdUnico", literalSql(idUnico))
 
-            Return MyReader(SOURCE_STRING_INSERT, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
+            Return MyReader(SOURCE_STRING, True, "YOUR_SERVICE_KEY", "Table", BbDd).Tables(0)
         Catch ex As Exception
             Return Nothing
         End Try
