@@ -231,7 +231,7 @@ Partial Public Class InicioCubo
 
             OrdenarExpanders_Medidas()
 
-        ElseIf CType(MyBtnTemp, Nevron.UI.WinForm.Controls.NButton).Parent.Parent.Name = "Medidas" Then
+        ElseIf MyBtnTemp.Parent.Parent.Name = "Medidas" Then
 
             MyNexpander = Medidas_Ex
 
@@ -735,7 +735,7 @@ Partial Public Class InicioCubo
 
         ' The height is set from the count before the add. E.g. adding a 3rd button (2 present)
         ' puts it at Y 68, ending at 88, in a group 90 high.
-        CType(MyExp, Nevron.UI.WinForm.Controls.NExpander).Height = ((CType(MyExp, Nevron.UI.WinForm.Controls.NExpander).Controls.Count) * 20) + 28 + 22
+        MyExp.Height = ((MyExp.Controls.Count) * 20) + 28 + 22
         MyExp.Controls.Add(MyBtn)
 
 

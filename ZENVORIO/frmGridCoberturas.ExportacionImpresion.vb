@@ -29,11 +29,11 @@ Partial Public Class frmGridCoberturas
             ' origin, and Near and Far alignment keeps them on opposite sides.
             If mostrarEnMillones Then
                 Dim brick As PageInfoBrick = e.Graph.DrawPageInfo(PageInfo.None, "(*) Los valores de población se muestran en millones", Color.Black, New RectangleF(0, 0, 400, 50), BorderSide.None)
-                TryCast(brick, TextBrick).Font = New Font("Arial", 8, FontStyle.Bold)
+                brick.Font = New Font("Arial", 8, FontStyle.Bold)
                 brick.Alignment = BrickAlignment.Near
             End If
             Dim brick2 As PageInfoBrick = e.Graph.DrawPageInfo(PageInfo.None, "SIMMIX" & Chr(174), Color.Black, New RectangleF(0, 0, 75, 50), BorderSide.None)
-            TryCast(brick2, TextBrick).Font = New Font("Arial", 8, FontStyle.Bold)
+            brick2.Font = New Font("Arial", 8, FontStyle.Bold)
             brick2.Alignment = BrickAlignment.Far
         End Sub
         Private Sub linkGrid1Report_CreateDetailArea(ByVal sender As Object, ByVal e As CreateAreaEventArgs)
