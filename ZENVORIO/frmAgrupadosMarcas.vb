@@ -143,7 +143,7 @@ Public Class frmAgrupadosMarcas
 
     Private Sub btnDeleteGrupo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDeleteGrupo.Click
         Dim grupo As String
-        Dim sqlInsert As String
+        Dim sqlDelete As String
 
         If lstGrupo.SelectedItems.Count = 0 Then
             MsgBox("Debe seleccionar un grupo", MsgBoxStyle.Exclamation, "Simmix")
@@ -152,10 +152,10 @@ Public Class frmAgrupadosMarcas
             If MessageBox.Show("Si borra el grupo, los subgrupos que contiene seran eliminados..., " & Chr(13) & Chr(10) & "¿está seguro que quiere borrar el grupo?", "Simmix", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 grupo = lstGrupo.SelectedItem.ToString
 
-                sqlInsert = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & _
+                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & _
                     "' and BBDD='" & UserInfo.DataBase & "' AND PASSUSER='" & UserInfo.PassUser & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "'"
                 Try
-                    WebDs.MyReader(sqlInsert, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                    WebDs.MyReader(sqlDelete, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
                 Catch ex As Exception
                     MessageBox.Show("Error borrando grupo: " & Chr(13) & Chr(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
@@ -264,7 +264,7 @@ Public Class frmAgrupadosMarcas
     Private Sub btnDeleteSubGrupo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDeleteSubGrupo.Click
         Dim grupo As String
         Dim subgrupo As String
-        Dim sqlInsert As String
+        Dim sqlDelete As String
 
         If lstGrupo.SelectedItems.Count = 0 Then
             MsgBox("Debe seleccionar un grupo", MsgBoxStyle.Exclamation, "Simmix")
@@ -279,9 +279,9 @@ Public Class frmAgrupadosMarcas
             End If
 
             If MessageBox.Show("¿está seguro que quiere borrar el subgrupo?", "Simmix", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                sqlInsert = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(subgrupo) & "' AND PASSUSER='" & UserInfo.PassUser & "'"
+                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(subgrupo) & "' AND PASSUSER='" & UserInfo.PassUser & "'"
                 Try
-                    WebDs.MyReader(sqlInsert, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                    WebDs.MyReader(sqlDelete, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
                 Catch ex As Exception
                     MessageBox.Show("Error borrando subgrupo: " & Chr(13) & Chr(10) & ex.Message, "Simmix", MessageBoxButtons.OK)
