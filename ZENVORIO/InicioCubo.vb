@@ -821,7 +821,7 @@ Partial Public Class InicioCubo
 #End Region
 
 
-    Private Sub frmPruebas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub InicioCubo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The four cube areas are built on Load at fixed positions. MoverDimension,
         ' OrdenarExpanders and any drop rely on them existing first.

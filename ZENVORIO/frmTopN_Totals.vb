@@ -15,7 +15,7 @@ Public Class frmTopN_Totals
     ''' </summary>
     Private chkCrossGroupBulding As Boolean = False
 
-    Private Sub frmTopNvalues_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTopN_Totals_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         DevTab = frmInformesDev.XtraTab.SelectedTabPage
         ' On the Help tab no pivot is read and no rows are built. Grid stays the empty control
         ' created with this form, and the designer layout is shown as is.
