@@ -326,7 +326,7 @@ Partial Public Class frmInformesDev
 
 
             gridControl.OptionsFilterPopup.ShowOnlyAvailableItems = True
-            gridControl.OptionsBehavior.BestFitMode = CType(1, PivotGridBestFitMode)
+            gridControl.OptionsBehavior.BestFitMode = PivotGridBestFitMode.FieldValue
             gridControl.BestFitColumnArea()
             gridControl.BestFitRowArea()
             gridControl.Refresh()

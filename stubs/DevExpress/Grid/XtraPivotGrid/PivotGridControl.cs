@@ -68,7 +68,7 @@ namespace DevExpress.XtraPivotGrid
         public bool UseAsyncMode { get; set; }
     }
 
-    [Flags] public enum PivotGridBestFitMode { Default = 0, None = 1, FieldValue = 2, FieldHeader = 4, Cell = 8 }
+    [Flags] public enum PivotGridBestFitMode { None = 0, FieldValue = 1, FieldHeader = 2, Cell = 4, Default = FieldValue | FieldHeader | Cell }
 
     public class PivotGridOptionsCustomization
     {
