@@ -16,14 +16,14 @@ Public Class frmAgrupados
         End If
 
         Try
-            Dim sqlC = "SELECT * FROM administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' AND ID='" & Replace(txtNombreAgrupado.Text, "'", "''") & "'"
+            Dim sqlC = "SELECT * FROM administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' AND ID='" & Replace(txtNombreAgrupado.Text, "'", "''") & "'"
             Dim dsC As New DataSet : dsC = WebDs.MyReader(sqlC, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
             If dsC.Tables("Table").Rows.Count > 0 Then
                 XtraMessageBox.Show("El nombre del agrupado ya existe","Simmix", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End If
 
-            WebDs.MyReader("INSERT INTO administracionOnline.dbo.usrTramosOnline VALUES ('" & UserInfo.IdUser & "','" & UserInfo.PassUser & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & tipoAgrupado & "','" & Replace(txtNombreAgrupado.Text, "'", "''") & "', '" & GenerarSelectAgrupado() & "',0,0,'" & Replace(GenerarItemsAgrupado(), "'", "''") & "')", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+            WebDs.MyReader("INSERT INTO administracionOnline.dbo.usrTramosOnline VALUES ('" & Replace(UserInfo.IdUser, "'", "''") & "','" & Replace(UserInfo.PassUser, "'", "''") & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & tipoAgrupado & "','" & Replace(txtNombreAgrupado.Text, "'", "''") & "', '" & GenerarSelectAgrupado() & "',0,0,'" & Replace(GenerarItemsAgrupado(), "'", "''") & "')", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
 
             txtNombreAgrupado.Text = ""
             RellenarList()
@@ -117,7 +117,7 @@ final:
 
                     For i = 0 To .RowCount - 1
                         If .GetRow(i).Row("Check") = True Then
-                            WebDs.MyReader("DELETE FROM administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "' and tipo='" & tipoAgrupado & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' AND ID='" & Replace(Convert.ToString(.GetRowCellValue(i, "Agrupado")), "'", "''") & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                            WebDs.MyReader("DELETE FROM administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' and tipo='" & tipoAgrupado & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' AND ID='" & Replace(Convert.ToString(.GetRowCellValue(i, "Agrupado")), "'", "''") & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                             .DeleteRow(i)
                             Exit For
                         End If
@@ -162,7 +162,7 @@ final:
 
         Dim txt As String = ""
         Try
-            Dim sql As String = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
+            Dim sql As String = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
             Dim i As Integer
             Dim listaSels() As String
             Dim ds As New DataSet : ds = WebDs.MyReader(sql, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -228,7 +228,7 @@ final:
         Dim colCheck As DevExpress.XtraGrid.Columns.GridColumn
 
         Try
-            txtSql = "Select convert(bit,0) as [Check], id as Agrupado,items as Items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
+            txtSql = "Select convert(bit,0) as [Check], id as Agrupado,items as Items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
 
             Dim ds As New DataSet : ds = WebDs.MyReader(txtSql, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
             With Me.GridView2
@@ -297,7 +297,7 @@ final:
                 Case "MERCADOS" : tabla = "trMercadosAg"
             End Select
 
-            Dim sqlC As String = "Select sel from administracionOnline.dbo.usrTramosOnline where  iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "'"
+            Dim sqlC As String = "Select sel from administracionOnline.dbo.usrTramosOnline where  iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "'"
 
             Dim dsC As New DataSet : dsC = WebDs.MyReader(sqlC, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
             If dsC.Tables("Table").Rows.Count = 0 Then
@@ -330,7 +330,7 @@ final:
         Dim txt As String = ""
 
         Try
-            Dim sql As String = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "'  and passuser='" & UserInfo.PassUser & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' and Id='" & Replace(IdAgr, "'", "''") & "'"
+            Dim sql As String = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "'  and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' and Id='" & Replace(IdAgr, "'", "''") & "'"
             Dim i As Integer
             Dim listaSels() As String
             Dim ds As New DataSet : ds = WebDs.MyReader(sql, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -385,7 +385,7 @@ final:
                 For i As Integer = 0 To .RowCount - 1
                     If .GetRow(i).Row("Check") = True Then
                         CargarAgrupado(.GetRowCellValue(i, "Agrupado"))
-                        WebDs.MyReader("UPDATE administracionOnline.dbo.usrTramosOnline SET Id='" & Replace(txtNombreAgrupado.Text, "'", "''") & "',Sel='" & GenerarSelectAgrupado() & "' WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND Id='" & Replace(Convert.ToString(.GetRowCellValue(i, "Agrupado")), "'", "''") & "' AND PASSUSER='" & UserInfo.PassUser & "' and tipo='" & tipoAgrupado & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                        WebDs.MyReader("UPDATE administracionOnline.dbo.usrTramosOnline SET Id='" & Replace(txtNombreAgrupado.Text, "'", "''") & "',Sel='" & GenerarSelectAgrupado() & "' WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND Id='" & Replace(Convert.ToString(.GetRowCellValue(i, "Agrupado")), "'", "''") & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and tipo='" & tipoAgrupado & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     End If
                 Next
 

@@ -40,7 +40,7 @@ Partial Public Class frmRed_Usuario
             strComando = strComando + " concesion.IDCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Id & "],concesion.CODCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Cod & "],concesion.NOMBRE  AS [" + Declaraciones.UserInfo.nivelesRed.Nivel3 & "],"
             strComando = strComando + " PUNTOSVENTA.IDPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Id & "],PUNTOSVENTA.CODPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Cod & "],PUNTOSVENTA.NOMBRE  AS [" & Declaraciones.UserInfo.nivelesRed.Nivel4 & "],red.IDPROV,provincia.PROVINCIA AS PROVINCIA,RIGHT('0'+CAST(red.CPOST AS VARCHAR),5) AS CP,red.NMUNI AS MUNICIPIO,RED.SPLIT AS [SPLIT(%)] "
             strComando = strComando & " FROM Arma_redes_7 Arma ,zona_redes_7 zona ,concesion_redes_7 concesion,puntosventa_redes_7 puntosventa,red_redes_7 red,"
-            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Declaraciones.UserInfo.IdUser & "' and PassUser='" & Declaraciones.UserInfo.PassUser & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
+            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and PassUser='" & Replace(Declaraciones.UserInfo.PassUser, "'", "''") & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
             strComando = strComando & " WHERE arma.ID_RED = zona.ID_RED AND arma.EMPRESA = zona.EMPRESA AND arma.IDARMA = zona.IDARMA "
             strComando = strComando & " AND zona.ID_RED = concesion.ID_RED AND concesion.EMPRESA = zona.EMPRESA AND zona.IDARMA = concesion.IDARMA AND zona.IDZONA = concesion.IDZONA "
             strComando = strComando & " AND concesion.ID_RED = red.ID_RED AND concesion.EMPRESA = red.EMPRESA AND concesion.IDARMA = red.IDARMA AND zona.IDZONA = red.IDZONA AND concesion.IDCONCESION = red.IDCONCESION "
@@ -69,7 +69,7 @@ Partial Public Class frmRed_Usuario
             strComando = strComando + " concesion.IDCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Id & "],concesion.CODCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Cod & "],concesion.NOMBRE  AS [" + Declaraciones.UserInfo.nivelesRed.Nivel3 & "],"
             strComando = strComando + " PUNTOSVENTA.IDPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Id & "],PUNTOSVENTA.CODPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Cod & "],PUNTOSVENTA.NOMBRE  AS [" & Declaraciones.UserInfo.nivelesRed.Nivel4 & "],red.IDPROV,provincia.PROVINCIA AS PROVINCIA,RIGHT('0'+CAST(red.CPOST AS VARCHAR),5) AS CP,red.NMUNI AS MUNICIPIO,RED.SPLIT AS [SPLIT(%)] "
             strComando = strComando & " FROM Arma_redes_7 Arma ,zona_redes_7 zona ,concesion_redes_7 concesion,puntosventa_redes_7 puntosventa,red_redes_7 red,region_redes_7 region,idr_idp_redes_7 Idr_Idp,"
-            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Declaraciones.UserInfo.IdUser & "' and PassUser='" & Declaraciones.UserInfo.PassUser & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
+            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and PassUser='" & Replace(Declaraciones.UserInfo.PassUser, "'", "''") & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
             strComando = strComando & " WHERE arma.ID_RED = zona.ID_RED AND arma.EMPRESA = zona.EMPRESA AND arma.IDARMA = zona.IDARMA "
             strComando = strComando & " AND zona.ID_RED = concesion.ID_RED AND concesion.EMPRESA = zona.EMPRESA AND zona.IDARMA = concesion.IDARMA AND zona.IDZONA = concesion.IDZONA "
             strComando = strComando & " AND concesion.ID_RED = red.ID_RED AND concesion.EMPRESA = red.EMPRESA AND concesion.IDARMA = red.IDARMA AND zona.IDZONA = red.IDZONA AND concesion.IDCONCESION = red.IDCONCESION "
@@ -101,7 +101,7 @@ Partial Public Class frmRed_Usuario
             strComando = strComando + " concesion.IDCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Id & "],concesion.CODCONCESION as [" + Declaraciones.UserInfo.nivelesRed.Nivel3_Cod & "],concesion.NOMBRE  AS [" + Declaraciones.UserInfo.nivelesRed.Nivel3 & "],"
             strComando = strComando + " PUNTOSVENTA.IDPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Id & "],PUNTOSVENTA.CODPV as [" & Declaraciones.UserInfo.nivelesRed.Nivel4_Cod & "],PUNTOSVENTA.NOMBRE  AS [" & Declaraciones.UserInfo.nivelesRed.Nivel4 & "],red.IDPROV,provincia.PROVINCIA AS PROVINCIA,RIGHT('0'+CAST(red.CPOST AS VARCHAR),5) AS CP,red.NMUNI AS MUNICIPIO,RED.SPLIT AS [SPLIT(%)] "
             strComando = strComando & " FROM Arma_redes_7 Arma ,zona_redes_7 zona ,concesion_redes_7 concesion,puntosventa_redes_7 puntosventa,red_redes_7 red,region_redes_7 region,idr_idp_redes_7 Idr_Idp,"
-            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Declaraciones.UserInfo.IdUser & "' and PassUser='" & Declaraciones.UserInfo.PassUser & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
+            strComando = strComando & " (select * from administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA where IdUser='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and PassUser='" & Replace(Declaraciones.UserInfo.PassUser, "'", "''") & "' and Product='" & Declaraciones.UserInfo.Product & "' and BbDd='" & Declaraciones.UserInfo.DataBase & "') provincia"
             strComando = strComando & " WHERE arma.ID_RED = zona.ID_RED AND arma.EMPRESA = zona.EMPRESA AND arma.IDARMA = zona.IDARMA "
             strComando = strComando & " AND zona.ID_RED = concesion.ID_RED AND concesion.EMPRESA = zona.EMPRESA AND zona.IDARMA = concesion.IDARMA AND zona.IDZONA = concesion.IDZONA "
             strComando = strComando & " AND concesion.ID_RED = red.ID_RED AND concesion.EMPRESA = red.EMPRESA AND concesion.IDARMA = red.IDARMA AND zona.IDZONA = red.IDZONA AND concesion.IDCONCESION = red.IDCONCESION "
@@ -136,7 +136,7 @@ Partial Public Class frmRed_Usuario
             strCommando = strCommando + " WHERE "
             strCommando = strCommando + " IDR_IDP.IDREGION =" + CodigoFiltro
 
-            strCommando = strCommando + " and IdUser='" + Declaraciones.UserInfo.IdUser + "' and  PassUser='" + Declaraciones.UserInfo.PassUser + "' and  Product='" + Declaraciones.UserInfo.Product + "' and  BbDd='" + Declaraciones.UserInfo.DataBase & "'"
+            strCommando = strCommando + " and IdUser='" + Replace(Declaraciones.UserInfo.IdUser, "'", "''") + "' and  PassUser='" + Replace(Declaraciones.UserInfo.PassUser, "'", "''") + "' and  Product='" + Declaraciones.UserInfo.Product + "' and  BbDd='" + Declaraciones.UserInfo.DataBase & "'"
             strCommando = strCommando + " AND IDR_IDP.EMPRESA='" & Declaraciones.UserInfo.Red & "' "
             strCommando = strCommando + " AND IDR_IDP.ID_RED=" & Declaraciones.UserInfo.idRed & " "
             strCommando = strCommando + " ORDER BY PROVINCIA.PROVINCIA"
@@ -230,7 +230,7 @@ Partial Public Class frmRed_Usuario
         Dim myDs As New DataSet
         Dim strCommando As String
         strCommando = "SELECT RIGHT('0'+cast(IDPROV AS varchar),2),PROVINCIA FROM administracionOnline.dbo.usrProvinciasOnline " & _
-                      " WHERE IdUser='" & Declaraciones.UserInfo.IdUser & "' and  PassUser='" & Declaraciones.UserInfo.PassUser & "' and  Product='" & Declaraciones.UserInfo.Product & "' and  BbDd='" & Declaraciones.UserInfo.DataBase & "'" & _
+                      " WHERE IdUser='" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and  PassUser='" & Replace(Declaraciones.UserInfo.PassUser, "'", "''") & "' and  Product='" & Declaraciones.UserInfo.Product & "' and  BbDd='" & Declaraciones.UserInfo.DataBase & "'" & _
                       " ORDER BY PROVINCIA "
 
         myDs = WebDs.MyReader(strCommando, True, "YOUR_SERVICE_KEY", "Table", Declaraciones.UserInfo.DataBase)

@@ -460,7 +460,7 @@ Public Class PivotGrid_UserControl
                                                 WHERE  product = 'galvalia_2012') CAN
                                       where
                                       sim.codpos='" & Replace(cP, "'", "''") & "'  and sim.cp_venta=RIGHT('00000' + Ltrim(Rtrim(mat.CPOST)),5)
-                                      AND sim.ID_USUARIO = '" & Declaraciones.UserInfo.IdUser & "' and mmes<>0
+                                      AND sim.ID_USUARIO = '" & Replace(Declaraciones.UserInfo.IdUser, "'", "''") & "' and mmes<>0
 									  and mat.PRICARID=dat.PRICARID
                                       and can.CANALES = mat.CANALES
                                       and red.nmuni=mat.nmuni and red.cpost=mat.cpost

@@ -20,7 +20,7 @@ Public Class frmAgrupados
 
     Try
       Dim sSQL As String = "SELECT * FROM administracionOnline.dbo.usrTramosOnline where " & _
-      "iduser='" & UserInfo.IdUser & "' " & _
+      "iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
       " and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "'" & _
       " AND ID='" & txtNombreAgrupado.Text.Replace("'", "''") & "'"
 
@@ -32,7 +32,7 @@ Public Class frmAgrupados
         Exit Sub
       End If
 
-      MyReader("INSERT INTO administracionOnline.dbo.usrTramosOnline VALUES ('" & UserInfo.IdUser & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & tipoAgrupado & "','" & txtNombreAgrupado.Text.Replace("'", "''") & "', '" & GenerarSelectAgrupado().Replace("'", "''") & "',0,0,'" & GenerarItemsAgrupado().Replace("'", "''") & "')", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+      MyReader("INSERT INTO administracionOnline.dbo.usrTramosOnline VALUES ('" & Replace(UserInfo.IdUser, "'", "''") & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & tipoAgrupado & "','" & txtNombreAgrupado.Text.Replace("'", "''") & "', '" & GenerarSelectAgrupado().Replace("'", "''") & "',0,0,'" & GenerarItemsAgrupado().Replace("'", "''") & "')", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
       txtNombreAgrupado.Text = ""
       RellenarList()
       RellenarGrid()
@@ -123,7 +123,7 @@ Public Class frmAgrupados
 
           For a As Integer = 0 To .RowCount - 1
             If CType(.GetRow(a), DataRowView).Row("Check") = True Then
-              MyReader("DELETE FROM administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "' " & " and tipo='" & tipoAgrupado & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' " & "AND ID='" & Convert.ToString(.GetRowCellValue(a, "Agrupado")).Replace("'", "''") & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+              MyReader("DELETE FROM administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & " and tipo='" & tipoAgrupado & "' and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' " & "AND ID='" & Convert.ToString(.GetRowCellValue(a, "Agrupado")).Replace("'", "''") & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
               .DeleteRow(a)
               Exit For
             End If
@@ -175,7 +175,7 @@ Public Class frmAgrupados
     Dim bolEncontrado As Boolean
 
     Try
-      sSQL = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "' " & _
+      sSQL = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
              " and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
 
       Dim arr() As String
@@ -245,8 +245,8 @@ Public Class frmAgrupados
     Dim sSQL As String
     Dim dtDatosGrid As New DataTable
     Try
-      sSQL = "Select convert(bit,0) as [Check], id as Agrupado,items as Items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "' " & _
-              " and passuser='" & UserInfo.PassUser & "' " & _
+      sSQL = "Select convert(bit,0) as [Check], id as Agrupado,items as Items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
+              " and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' " & _
               " and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "' order by id"
 
       Dim ds1 As New DataSet
@@ -310,8 +310,8 @@ Public Class frmAgrupados
           campo = "trSubSegmentosAg"
       End Select
 
-      Dim sSQL As String = "Select sel from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "' " & _
-             " and passuser='" & UserInfo.PassUser & "' " & _
+      Dim sSQL As String = "Select sel from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
+             " and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' " & _
              " and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "'"
 
       ds1 = New DataSet
@@ -340,8 +340,8 @@ Public Class frmAgrupados
     Dim stradepurar1 As String = ""
 
     Try
-      sSQL = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & UserInfo.IdUser & "' " & _
-             " and passuser='" & UserInfo.PassUser & "' " & _
+      sSQL = "Select id,items from administracionOnline.dbo.usrTramosOnline where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
+             " and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' " & _
              " and product='" & UserInfo.Product & "' and bbdd='" & UserInfo.DataBase & "' and tipo='" & tipoAgrupado & "'" & _
              " and Id='" & Replace(IdAgr, "'", "''") & "'"
 
@@ -401,8 +401,8 @@ Public Class frmAgrupados
         For a As Integer = 0 To .RowCount - 1
           If CType(.GetRow(a), DataRowView).Row("Check") = True Then
             CargarAgrupado(.GetRowCellValue(a, "Agrupado"))
-            MyReader("UPDATE administracionOnline.dbo.usrTramosOnline SET Id='" & txtNombreAgrupado.Text.Replace("'", "''") & "',Sel='" & GenerarSelectAgrupado().Replace("'", "''") & "' WHERE IDUSER='" & UserInfo.IdUser & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' " & _
-                     "AND Id='" & Convert.ToString(.GetRowCellValue(a, "Agrupado")).Replace("'", "''") & "' AND PASSUSER='" & UserInfo.PassUser & "' and tipo='" & tipoAgrupado & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
+            MyReader("UPDATE administracionOnline.dbo.usrTramosOnline SET Id='" & txtNombreAgrupado.Text.Replace("'", "''") & "',Sel='" & GenerarSelectAgrupado().Replace("'", "''") & "' WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' " & _
+                     "AND Id='" & Convert.ToString(.GetRowCellValue(a, "Agrupado")).Replace("'", "''") & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and tipo='" & tipoAgrupado & "'", False, "YOUR_WEBDS_KEY", "Table", UserInfo.DataBase)
           End If
         Next
 

@@ -363,7 +363,7 @@ Partial Public Class frmSegmentacionNew
                     'Insertamos la nueva segmentación en la tabla de segmentaciones
                     SQL = ""
                     SQL = "Insert into Segmentaciones (EMPRESA,CARPETA,NOMBRE,CREATE_USER,CREATE_DATE,VISIBLE) "
-                    SQL = SQL & "values ('" & UserInfo.Empresa & "','" & Replace(nombreCarpeta, "'", "''") & "','" & Replace(nombreSeg, "'", "''") & "','" & UserInfo.IdUser & "',getdate(),convert(bit, " & Convert.ToInt32(visibleRed) & ")) "
+                    SQL = SQL & "values ('" & UserInfo.Empresa & "','" & Replace(nombreCarpeta, "'", "''") & "','" & Replace(nombreSeg, "'", "''") & "','" & Replace(UserInfo.IdUser, "'", "''") & "',getdate(),convert(bit, " & Convert.ToInt32(visibleRed) & ")) "
 
                     'Recuperamos el nuevo ID_SEG
                     SQL = SQL & "Select @@IDENTITY "

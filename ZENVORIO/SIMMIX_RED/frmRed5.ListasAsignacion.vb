@@ -72,8 +72,8 @@ Partial Public Class frmRed5
         Dim varQuery As String
         varQuery = "SELECT RIGHT('0'+cast(IDPROV AS varchar),2),PROVINCIA " & _
                    "FROM administracionOnline.dbo.usrProvinciasOnline " & _
-                   " WHERE IdUser='" & UserInfo.IdUser & "' " & _
-                   " and  PassUser='" & UserInfo.PassUser & "' " & _
+                   " WHERE IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
+                   " and  PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' " & _
                    " and  Product='" & UserInfo.Product & "' " & _
                    " and  BbDd='" & UserInfo.DataBase & "' ORDER BY PROVINCIA "
 

@@ -62,4 +62,25 @@ Public Class GruposMarcasTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Agrupados_Agregar_ConUnApostrofeEnLaContrasena_GuardaElAgrupado()
+        ' A password with an apostrophe goes into the screen's SQL text with its quote doubled.
+        UserInfo = Sesion.Nueva(Datos.Unico("A"), "Cla'ue.2024")
+        Dim nombre As String = Datos.Unico("Agr")
+        Dim frm As New frmAgrupados With {.tipoAgrupado = "BODYTYPE"}
+        Try
+            Dim mensajes = Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    frm.txtNombreAgrupado.Text = nombre
+                    Dialogos.Pulsar(frm.BtnAgregar)
+                End Sub)
+
+            Assert.True(mensajes.Count = 0, String.Join(" | ", mensajes))
+            Assert.Equal(1, Datos.Sql.Tabla("SELECT * FROM administracionOnline.dbo.usrTramosOnline WHERE IdUser = @p0 AND PassUser = @p1 AND Id = @p2", UserInfo.IdUser, UserInfo.PassUser, nombre).Rows.Count)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
 End Class
