@@ -685,11 +685,11 @@ Partial Public Class InicioCubo
                 ' lands in the wrong group or the index is out of range.
                 MyExp = Me.Dimensiones.Controls(Grupo)
             Case Panel.CuboHorizontal
-                MyExp = Me.Vertical
+                MyExp = Me.Horizontal
             Case Panel.CuboFiltros
                 MyExp = Me.Filtros
             Case Panel.CuboVertical
-                MyExp = Me.Horizontal
+                MyExp = Me.Vertical
             Case Panel.CuboMedidas
                 MyExp = Me.Medidas_Ex
             Case Panel.SelectorMedidas

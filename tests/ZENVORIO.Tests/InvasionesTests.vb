@@ -156,6 +156,23 @@ Public Class InvasionesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Cubo_UnaDimensionDelCuboVertical_VaALaListaVertical()
+        ' The cube's layout strings are shared by every cube: put back as they were.
+        Dim antes() As String = {VarCubo.VarCuboV, VarCubo.VarCuboH, VarCubo.VarCuboF, VarCubo.VarCuboM}
+        Try
+            Using f As New frmInvasiones()
+                f.IC.CrearItemDentroGrupo(InicioCubo.Panel.CuboVertical, 0, 1, 0, "Marca")
+                f.IC.CrearItemDentroGrupo(InicioCubo.Panel.CuboHorizontal, 0, 2, 0, "Provincia")
+                f.ComprobarCubo()
+            End Using
+            Assert.Equal("'Marca'", VarCubo.VarCuboV)
+            Assert.Equal("'Provincia'", VarCubo.VarCuboH)
+        Finally
+            VarCubo.VarCuboV = antes(0) : VarCubo.VarCuboH = antes(1) : VarCubo.VarCuboF = antes(2) : VarCubo.VarCuboM = antes(3)
+        End Try
+    End Sub
+
     ''' <summary>The user's clicks on a year and a month in each of the four time lists (a year's click refills its months), then on the Pump In tile.</summary>
     Private Shared Sub PumpIn(f As frmInvasiones, añoDesde As String, mesDesde As String, añoHasta As String, mesHasta As String)
         For Each lista In {New With {.n = "Dev_LstAñoDesde", .v = añoDesde}, New With {.n = "Dev_LstMesDesde", .v = mesDesde},
