@@ -254,7 +254,7 @@ Public Class RedesDAO
 
     Public Function getConcesionesOLD(ByVal dataBase As String, ByVal idred As Integer) As List(Of Concesion)
         Try
-            Dim dt As DataTable = getDataTable(CONCESIONES_POR_RED.Replace("[SchemaDataBase]", String.Format("[{0}]", dataBase)),
+            Dim dt As DataTable = getDataTable(CONCESIONES_POR_RED_OLD.Replace("[SchemaDataBase]", String.Format("[{0}]", dataBase)),
                                                New String() {"ID_RED"}, New String() {CStr(idred)})
             If (dt.Rows.Count = 0) Then
                 Return Nothing
@@ -285,7 +285,7 @@ Public Class RedesDAO
     End Function
     Public Function getPuntosVentaOLD(ByVal dataBase As String, ByVal idred As Integer) As List(Of PuntoVenta)
         Try
-            Dim dt As DataTable = getDataTable(PUNTOS_VENTA_POR_RED.Replace("[SchemaDataBase]", String.Format("[{0}]", dataBase)),
+            Dim dt As DataTable = getDataTable(PUNTOS_VENTA_POR_RED_OLD.Replace("[SchemaDataBase]", String.Format("[{0}]", dataBase)),
                                                New String() {"ID_RED"}, New String() {CStr(idred)})
             If (dt.Rows.Count = 0) Then
                 Return Nothing

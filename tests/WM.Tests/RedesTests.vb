@@ -82,4 +82,15 @@ Public Class RedesTests
         Assert.Equal(1, Datos.Sql.getDataTable("SELECT NOMBRE FROM galvalia_2012.dbo.Zona_Redes_7 WHERE ID_RED = @r AND IDARMA = 1", {"r"}, {idRed}).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub ConcesionesYPuntosVentaOLD_NoLeenLasTablasActuales()
+        ' A network saved only in the current (_7) tables has no dealerships or points of sale in the old ones.
+        Dim idRed As Integer = New Random().Next(1000000, 9000000)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, 'E', 1, 1, 1, 'Actual')", idRed)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, 'E', 1, 1, 1, 1, 'PV actual')", idRed)
+
+        Assert.Null(redes.getConcesionesOLD("galvalia_2012", idRed))
+        Assert.Null(redes.getPuntosVentaOLD("galvalia_2012", idRed))
+    End Sub
+
 End Class
