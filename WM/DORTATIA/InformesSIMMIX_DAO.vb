@@ -1801,8 +1801,8 @@ construirSelect:
                     SelectT = SelectT & "SELECT * " & _
                             "INTO #Provincia " & _
                             "FROM administracionOnline.dbo.usrProvinciasOnline " & _
-                            "WHERE IdUser = '" & o_simmix.UserInfo.IdUser & "' " & _
-                            "      AND PassUser = '" & o_simmix.UserInfo.PassUser & "' " & _
+                            "WHERE IdUser = '" & Replace(o_simmix.UserInfo.IdUser, "'", "''") & "' " & _
+                            "      AND PassUser = '" & Replace(o_simmix.UserInfo.PassUser, "'", "''") & "' " & _
                             "      AND Bbdd = '" & o_simmix.UserInfo.DataBase & "' " & _
                             "      AND Product = '" & o_simmix.UserInfo.Product & "'  "
 
@@ -1980,8 +1980,8 @@ construirSelect:
                     SelectT = SelectT & " into #tempT "
                     SelectT = SelectT & "from " & o_simmix.UserInfo.tablaTerritorio & " terr, administracionOnline.dbo.usrProvinciasOnline p "
                     SelectT = SelectT & "where terr.idprov = p.idprov "
-                    SelectT = SelectT & "and IdUser='" & o_simmix.UserInfo.IdUser & "' "
-                    SelectT = SelectT & "and PassUser='" & o_simmix.UserInfo.PassUser & "' "
+                    SelectT = SelectT & "and IdUser='" & Replace(o_simmix.UserInfo.IdUser, "'", "''") & "' "
+                    SelectT = SelectT & "and PassUser='" & Replace(o_simmix.UserInfo.PassUser, "'", "''") & "' "
                     SelectT = SelectT & "and Product='" & o_simmix.UserInfo.Product & "' "
                     SelectT = SelectT & "and BbDd='" & o_simmix.UserInfo.DataBase & "' "
                 End If

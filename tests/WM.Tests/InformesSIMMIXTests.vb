@@ -71,4 +71,28 @@ Public Class InformesSIMMIXTests
         Assert.Equal("matrix_s", m.UserInfo.tableQuery)
     End Sub
 
+    <Fact>
+    Public Sub CuboPorProvinciaDeUnaRed_UsuarioConApostrofoEnLaClave()
+        Dim p As String() = Nothing
+        Dim idSeg As Integer = Segmentacion(p)
+        Dim idRed As Integer = New Random().Next(1000000, 9000000), empresa As String = Datos.Unico("E"), usuario As String = Datos.Unico("u")
+        For Each sql As String In {"Idr_idp_Redes_7 (ID_RED, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, 1, 27)", "Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, 'Noroeste')",
+                                   "Arma_Redes_7 (ID_RED, EMPRESA, IDARMA, NOMBRE) VALUES (@p0, @p1, 1, 'Norte')", "Zona_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, 1, 1, 'Galicia')",
+                                   "Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, @p1, 1, 1, 1, 'Lugo Motor')",
+                                   "PuntosVenta_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, @p1, 1, 1, 1, 1, 'PV Lugo')",
+                                   "Red_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, IDPROV, NMUNI, CPOST, SPLIT) VALUES (@p0, @p1, 1, 1, 1, 1, 27, 'Lugo', 27001, 100)"}
+            Datos.Sql.Run("INSERT INTO galvalia_2012.dbo." & sql, idRed, empresa)
+        Next
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrProvinciasOnline (idprov, provincia, IdUser, passUser, Bbdd, Product) VALUES ('27', 'Lugo', @p0, 'o''clave', 'galvalia_2012', 'galvalia_2012')", usuario)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_as (PRICARID, fecha, mmes, mmesa, idprov, nmuni, cpost) VALUES (@p0, '20230301', 6, 0, 27, 'Lugo', 27001)", p(0))
+        Dim m As SIMMIX_Model = Modelo(idSeg, "'Matricul.'", New Date(2023, 1, 1))
+        m.Cubo = New ModelCubo("", "'Marca','Provincia'", "", "'Matricul.'")
+        m.Territorio = New ModelTerritorio("1", "", "", "", "", "", "", "", "", "", "", "", "", "")
+        m.UserInfo.IdUser = usuario : m.UserInfo.PassUser = "o'clave" : m.UserInfo.idRed = idRed.ToString() : m.UserInfo.Red = empresa : m.UserInfo.redes = True
+
+        Dim dt As DataTable = informes.getDataTableFromSimmixModel(m)
+
+        Assert.Equal(New String() {"Seat=6"}, PorMarca(dt, "mmes"))
+    End Sub
+
 End Class
