@@ -65,6 +65,8 @@ Namespace PELRAVEL_Base
         Private Function Convertir(valor As Object, tipo As Type) As Object
             Dim destino As Type = If(Nullable.GetUnderlyingType(tipo), tipo)
             If destino.IsInstanceOfType(valor) OrElse destino Is GetType(Object) Then Return valor
+            ' An empty text (the old tables' '' as IDARMA) fills a number with its default, as the rows' mapping expects.
+            If destino.IsValueType AndAlso TypeOf valor Is String AndAlso CStr(valor) = "" Then Return Activator.CreateInstance(destino)
             Return Convert.ChangeType(valor, destino)
         End Function
 

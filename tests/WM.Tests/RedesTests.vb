@@ -83,14 +83,17 @@ Public Class RedesTests
     End Sub
 
     <Fact>
-    Public Sub ConcesionesYPuntosVentaOLD_NoLeenLasTablasActuales()
-        ' A network saved only in the current (_7) tables has no dealerships or points of sale in the old ones.
+    Public Sub ConcesionesYPuntosVentaOLD_LeenLasTablasAntiguasYNoLasActuales()
+        ' A network with one dealership and one point of sale in the old tables, and others in the current (_7) ones.
         Dim idRed As Integer = New Random().Next(1000000, 9000000)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, 'E', 1, 1, 1, 'Actual')", idRed)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, EMPRESA, IDARMA, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, 'E', 1, 1, 1, 1, 'PV actual')", idRed)
 
-        Assert.Null(redes.getConcesionesOLD("galvalia_2012", idRed))
-        Assert.Null(redes.getPuntosVentaOLD("galvalia_2012", idRed))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Concesion_Redes (ID_RED, EMPRESA, IDZONA, IDCONCESION, NOMBRE) VALUES (@p0, 'E', 1, 2, 'Antigua')", idRed)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes (ID_RED, EMPRESA, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, 'E', 1, 2, 2, 'PV antiguo')", idRed)
+
+        Assert.Equal("Antigua", redes.getConcesionesOLD("galvalia_2012", idRed).Single().Nombre)
+        Assert.Equal("PV antiguo", redes.getPuntosVentaOLD("galvalia_2012", idRed).Single().Nombre)
     End Sub
 
 End Class
