@@ -210,11 +210,11 @@ Public Class InicioCubo
             Case Panel.SelectorDimensiones
                 MyExp = Me.Dimensiones.Controls(Grupo)
             Case Panel.CuboVertical
-                MyExp = Me.Horizontal
+                MyExp = Me.Vertical
             Case Panel.CuboFiltros
                 MyExp = Me.Filtros
             Case Panel.CuboHorizontal
-                MyExp = Me.Vertical
+                MyExp = Me.Horizontal
             Case Panel.CuboMedidas
                 MyExp = Me.Medidas_Ex
             Case Panel.SelectorMedidas

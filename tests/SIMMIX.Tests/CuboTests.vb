@@ -76,6 +76,19 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CrearItemDentroGrupo_EnElCuboVertical_LoPoneEnVertical()
+        Dim cubo As New InicioCubo()
+        Try
+            cubo.CrearItemDentroGrupo(InicioCubo.Panel.CuboVertical, 0, 1, 1, "Marca")
+
+            Assert.Equal("Marca", cubo.Vertical.Controls.Cast(Of Control)().Single().Name)
+            Assert.Empty(cubo.Horizontal.Controls)
+        Finally
+            cubo.Dispose()
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>
