@@ -284,9 +284,9 @@ Partial Public Class frmSeleccion_new
                 End If
             Loop
             FileClose(NumeroFichero)
-            ' Existing queries are removed only after the whole file parsed; the new rows are
-            ' inserted next.
-            Dim dsn As DataSet = WebDs.MyReader("DELETE from administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER='" & EscaparSql(UserInfo.IdUser) & "' and PASSUSER='" & EscaparSql(UserInfo.PassUser) & "' and Product='" & EscaparSql(UserInfo.Product) & "' and BbDd='" & EscaparSql(UserInfo.DataBase) & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+            ' Existing queries are removed only after the whole file parsed, and in one batch and
+            ' transaction with the new rows: an insert that fails undoes the removal.
+            Dim Lote As String = "SET XACT_ABORT ON" & vbCrLf & "BEGIN TRAN" & vbCrLf & "DELETE from administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER='" & EscaparSql(UserInfo.IdUser) & "' and PASSUSER='" & EscaparSql(UserInfo.PassUser) & "' and Product='" & EscaparSql(UserInfo.Product) & "' and BbDd='" & EscaparSql(UserInfo.DataBase) & "'"
             For Each valores As List(Of String) In consultas
                 Dim partes As New List(Of String)
                 For Each valor As String In valores
@@ -302,9 +302,10 @@ Partial Public Class frmSeleccion_new
                     partes.Add("'" & EscaparSql(valor) & "'")
                 Next
                 Linea = "INSERT INTO administracionOnline.dbo.usrconsultasOnline_7 VALUES(" & String.Join(",", partes) & ");"
-                dsn = WebDs.MyReader(Linea, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                Lote = Lote & vbCrLf & Linea
                 Application.DoEvents()
             Next
+            WebDs.MyReader(Lote & vbCrLf & "COMMIT", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
         Catch ex As Exception
             XtraMessageBox.Show("Error Importando Consultas", "Simmix", MessageBoxButtons.OK, MessageBoxIcon.Error)
             FileClose(NumeroFichero)

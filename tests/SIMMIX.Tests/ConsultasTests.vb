@@ -57,4 +57,26 @@ Public Class ConsultasTests
         frm.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub Importar_UnFicheroConUnValorDeMenos_ConservaLasConsultasGuardadas()
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.usrconsultasOnline_7 (IDUSER, PASSUSER, PRODUCT, BBDD, CARPETA, NOMBRE) VALUES (@p0, 'Clave.2024', 'galvalia', 'galvalia_2012', 'Mensuales', 'Primer semestre')", UserInfo.IdUser)
+        ' An exported row (the four placeholders and 50 values) with one value fewer.
+        Dim fichero As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(fichero, "INSERT INTO administracionOnline.dbo.usrconsultasOnline_7 VALUES('[IDUSER]','[PASSUSER]','[PRODUCT]','[BBDD]','Anuales','Todo'" & String.Concat(Enumerable.Repeat(",''", 47)) & ");" & vbCrLf)
+        Try
+            seleccion.txtRuta.Text = fichero
+            Dim mensajes = Dialogos.Durante(
+                Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(seleccion.btnImportar, New Object() {EventArgs.Empty}),
+                respuesta:=DialogResult.Yes)
+
+            Assert.Contains(mensajes, Function(m) m.Contains("Error Importando Consultas"))
+            Assert.Equal(1, Datos.Sql.Tabla("SELECT NOMBRE FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales'", UserInfo.IdUser).Rows.Count)
+        Finally
+            ' The stand-in keeps the failed batch's transaction open (SET XACT_ABORT ON rolls nothing back there) until
+            ' its connection is reset or closed: closing the pooled connections lets the next writes through.
+            Data.SqlClient.SqlConnection.ClearAllPools()
+            IO.File.Delete(fichero)
+        End Try
+    End Sub
+
 End Class
