@@ -13,7 +13,7 @@ sealed class Session : IDisposable
     string _loginDatabase = "master";
     public string CurrentDatabase { get; private set; } = "master";
     public int DateFirst { get; private set; } = 7;
-    bool _noCount;
+    bool _noCount, _xactAbort;
     public long? LastIdentity { get; private set; }
     public long LastRowCount { get; private set; }
     public bool InTransaction { get; private set; }
@@ -58,7 +58,7 @@ sealed class Session : IDisposable
         }
         foreach (var t in temps) Exec("DROP TABLE temp." + Translator.Q(t));
         CurrentDatabase = _loginDatabase;
-        DateFirst = 7; _noCount = false; LastIdentity = null;
+        DateFirst = 7; _noCount = false; _xactAbort = false; LastIdentity = null;
         _cursors.Clear(); FetchStatus = -1;
     }
 
@@ -140,6 +140,8 @@ sealed class Session : IDisposable
             Console.Error.WriteLine(e);
             WriteError(8114, "Error converting data type: " + e.Message); failed = true;
         }
+        // with SET XACT_ABORT ON an error that ends the batch rolls back its open transaction, as in SQL Server
+        if (failed && _xactAbort && InTransaction) w.EnvChangeBytes(10, Array.Empty<byte>(), BitConverter.GetBytes(RollbackTransaction()));
         foreach (var tv in _tableVars) { try { Exec("DROP TABLE IF EXISTS " + tv); } catch (SqliteException) { } }
         _tableVars.Clear();
         if (inProc)
@@ -286,6 +288,7 @@ sealed class Session : IDisposable
                 break;
             case PredicateSetStatement ps:
                 if ((ps.Options & SetOptions.NoCount) != 0) _noCount = ps.IsOn;
+                if ((ps.Options & SetOptions.XactAbort) != 0) _xactAbort = ps.IsOn;
                 break;
             case SetCommandStatement sc:
                 foreach (var c in sc.Commands)

@@ -72,9 +72,6 @@ Public Class ConsultasTests
             Assert.Contains(mensajes, Function(m) m.Contains("Error Importando Consultas"))
             Assert.Equal(1, Datos.Sql.Tabla("SELECT NOMBRE FROM administracionOnline.dbo.usrconsultasOnline_7 WHERE IDUSER = @p0 AND CARPETA = 'Mensuales'", UserInfo.IdUser).Rows.Count)
         Finally
-            ' The stand-in keeps the failed batch's transaction open (SET XACT_ABORT ON rolls nothing back there) until
-            ' its connection is reset or closed: closing the pooled connections lets the next writes through.
-            Data.SqlClient.SqlConnection.ClearAllPools()
             IO.File.Delete(fichero)
         End Try
     End Sub
