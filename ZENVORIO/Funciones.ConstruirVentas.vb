@@ -65,7 +65,7 @@ Partial Module Funciones
                      "INNER JOIN region_redes_7 region ON idr_idp.IDREGION = region.IDREGION " &
                      " AND idr_idp.EMPRESA = region.EMPRESA AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & "  AND idr_idp.ID_RED = region.ID_RED) " &
                      "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia ON idr_idp.IDPROV = provincia.IDPROV " &
-                     " AND provincia.IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and provincia.PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "'  AND provincia.Bbdd='" & UserInfo.DataBase & "' AND provincia.Product='" & UserInfo.Product & "' AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & ")  " &
+                     " AND provincia.IdUser='" & EscaparSql(UserInfo.IdUser) & "' and provincia.PassUser='" & EscaparSql(UserInfo.PassUser) & "'  AND provincia.Bbdd='" & UserInfo.DataBase & "' AND provincia.Product='" & UserInfo.Product & "' AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & ")  " &
                      "INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV " &
                      " AND red.EMPRESA='" & UserInfo.Red & "' AND red.ID_RED=" & UserInfo.idRed & ") " &
                      "INNER JOIN  zona_redes_7 zona ON red.IDZONA = zona.IDZONA " &
@@ -154,8 +154,8 @@ Partial Module Funciones
                     SelectT = SelectT & " into #tempT "
                     SelectT = SelectT & "from administracionOnline.dbo.territorio_7 terr, administracionOnline.dbo.usrProvinciasOnline p "
                     SelectT = SelectT & "where terr.idprov = p.idprov "
-                    SelectT = SelectT & "and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' "
-                    SelectT = SelectT & "and PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' "
+                    SelectT = SelectT & "and IdUser='" & EscaparSql(UserInfo.IdUser) & "' "
+                    SelectT = SelectT & "and PassUser='" & EscaparSql(UserInfo.PassUser) & "' "
                     SelectT = SelectT & "and Product='" & UserInfo.Product & "' "
                     SelectT = SelectT & "and BbDd='" & UserInfo.DataBase & "' "
                 End If
@@ -169,7 +169,7 @@ Partial Module Funciones
                      "INNER JOIN region_redes_7 region ON idr_idp.IDREGION = region.IDREGION " &
                      " AND idr_idp.EMPRESA = region.EMPRESA AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & "  AND idr_idp.ID_RED = region.ID_RED) " &
                      "INNER JOIN  administracionOnline.dbo.usrProvinciasOnline as provincia ON idr_idp.IDPROV = provincia.IDPROV " &
-                     " AND provincia.IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and provincia.PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "'  AND provincia.Bbdd='" & UserInfo.DataBase & "' AND provincia.Product='" & UserInfo.Product & "' AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & ")  " &
+                     " AND provincia.IdUser='" & EscaparSql(UserInfo.IdUser) & "' and provincia.PassUser='" & EscaparSql(UserInfo.PassUser) & "'  AND provincia.Bbdd='" & UserInfo.DataBase & "' AND provincia.Product='" & UserInfo.Product & "' AND idr_idp.EMPRESA='" & UserInfo.Red & "' AND idr_idp.ID_RED=" & UserInfo.idRed & ")  " &
                      "INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV " &
                      " AND red.EMPRESA='" & UserInfo.Red & "' AND red.ID_RED=" & UserInfo.idRed & ") " &
                      "INNER JOIN  zona_redes_7 zona ON red.IDZONA = zona.IDZONA " &
@@ -253,8 +253,8 @@ Partial Module Funciones
                     SelectT = SelectT & " into #tempT "
                     SelectT = SelectT & "from administracionOnline.dbo.territorio_7 terr, administracionOnline.dbo.usrProvinciasOnline p "
                     SelectT = SelectT & "where terr.idprov = p.idprov "
-                    SelectT = SelectT & "and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' "
-                    SelectT = SelectT & "and PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' "
+                    SelectT = SelectT & "and IdUser='" & EscaparSql(UserInfo.IdUser) & "' "
+                    SelectT = SelectT & "and PassUser='" & EscaparSql(UserInfo.PassUser) & "' "
                     SelectT = SelectT & "and Product='" & UserInfo.Product & "' "
                     SelectT = SelectT & "and BbDd='" & UserInfo.DataBase & "' "
                 End If

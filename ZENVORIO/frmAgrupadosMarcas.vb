@@ -48,8 +48,8 @@ Public Class frmAgrupadosMarcas
             'Comprobamos que el nombre del grupo no coincida con el de alguna dimension existente
             vSQL = "SELECT dimmed FROM administracionOnline.dbo.usrGrpdimsmedsOnline u, administracionOnline.dbo.dimsmeds d WHERE u.dom = d.dom " & _
                 " AND u.iddimmed = d.iddimmed " & _
-                " AND IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
-                " AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and " & _
+                " AND IDUSER='" & SqlTexto(UserInfo.IdUser) & "' " & _
+                " AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and " & _
                 " PRODUCT='" & UserInfo.Product & "' and " & _
                 " BBDD='" & UserInfo.DataBase & "' " & _
                 " AND dimmed='" & SqlTexto(grupoMarcas) & "' " & _
@@ -62,18 +62,18 @@ Public Class frmAgrupadosMarcas
             End If
 
             ' Si ya existe algún grupo con el mismo nombre preguntamos si lo queremos sobrreescribir
-            consulta = "Select * from administracionOnline.dbo.usrGruposmarcasOnline WHERE NOMBREGRUPO='" & SqlTexto(grupoMarcas) & "' AND NOMBRESUBGRUPO='" & SqlTexto(subGrupoMarcas) & "' AND IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
+            consulta = "Select * from administracionOnline.dbo.usrGruposmarcasOnline WHERE NOMBREGRUPO='" & SqlTexto(grupoMarcas) & "' AND NOMBRESUBGRUPO='" & SqlTexto(subGrupoMarcas) & "' AND IDUSER='" & SqlTexto(UserInfo.IdUser) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
             rowB.Tables.Clear()
             rowB = WebDs.MyReader(consulta, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
             If rowB.Tables("Table").Rows.Count > 0 Then
                 If MessageBox.Show("Ya existe una subgrupo con ese nombre en el mismo grupo, " & Chr(13) & Chr(10) & "¿está seguro que quiere actualizar el subgrupo?", "Simmix", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                    WebDs.MyReader("DELETE FROM administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' AND NOMBREGRUPO='" & SqlTexto(grupoMarcas) & "' AND NOMBRESUBGRUPO='" & SqlTexto(subGrupoMarcas) & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+                    WebDs.MyReader("DELETE FROM administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' AND NOMBREGRUPO='" & SqlTexto(grupoMarcas) & "' AND NOMBRESUBGRUPO='" & SqlTexto(subGrupoMarcas) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                 Else
                     Exit Sub
                 End If
             End If
 
-            WebDs.MyReader("insert into administracionOnline.dbo.usrGruposmarcasOnline values ('" & Replace(UserInfo.IdUser, "'", "''") & "','" & Replace(UserInfo.PassUser, "'", "''") & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & SqlTexto(grupoMarcas) & "','" & SqlTexto(subGrupoMarcas) & "','" & SqlTexto(GenerarSQLGrupoMarca()) & "','" & SqlTexto(GenerarItemsGrupoMarca()) & "')", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
+            WebDs.MyReader("insert into administracionOnline.dbo.usrGruposmarcasOnline values ('" & SqlTexto(UserInfo.IdUser) & "','" & SqlTexto(UserInfo.PassUser) & "','" & UserInfo.Product & "','" & UserInfo.DataBase & "','" & SqlTexto(grupoMarcas) & "','" & SqlTexto(subGrupoMarcas) & "','" & SqlTexto(GenerarSQLGrupoMarca()) & "','" & SqlTexto(GenerarItemsGrupoMarca()) & "')", False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
 
             MsgBox("Grupo de marcas grabado correctamente", MsgBoxStyle.Information, "Simmix")
 
@@ -97,7 +97,7 @@ Public Class frmAgrupadosMarcas
 
         grupoConsulta = ""
         ' Primero cogemos la consulta como texto, y despues le cambiamos lqs comillas dobles (EXCEL se come las simples) por comillas simples
-        vSQL = "Select * from administracionOnline.dbo.usrGruposmarcasOnline WHERE NOMBREGRUPO=" & grupo & "AND IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
+        vSQL = "Select * from administracionOnline.dbo.usrGruposmarcasOnline WHERE NOMBREGRUPO=" & grupo & "AND IDUSER='" & SqlTexto(UserInfo.IdUser) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
         rowB = WebDs.MyReader(vSQL, True, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
         If rowB.Tables("Table").Rows.Count > 0 Then
             For jj = 0 To rowB.Tables("Table").Rows.Count - 1
@@ -152,8 +152,8 @@ Public Class frmAgrupadosMarcas
             If MessageBox.Show("Si borra el grupo, los subgrupos que contiene seran eliminados..., " & Chr(13) & Chr(10) & "¿está seguro que quiere borrar el grupo?", "Simmix", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 grupo = lstGrupo.SelectedItem.ToString
 
-                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & _
-                    "' and BBDD='" & UserInfo.DataBase & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "'"
+                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & UserInfo.Product & _
+                    "' and BBDD='" & UserInfo.DataBase & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "'"
                 Try
                     WebDs.MyReader(sqlDelete, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     lstGrupo.Items.RemoveAt(lstGrupo.SelectedIndex)
@@ -207,8 +207,8 @@ Public Class frmAgrupadosMarcas
         lstMarcas.Items.Clear()
 
         consulta = "select nombregrupo from administracionOnline.dbo.usrGruposmarcasOnline" & _
-            " where IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "'" & _
-            " AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and" & _
+            " where IDUSER='" & SqlTexto(UserInfo.IdUser) & "'" & _
+            " AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and" & _
             " PRODUCT='" & UserInfo.Product & "' and" & _
             " BBDD='" & UserInfo.DataBase & "'" & _
             " group by nombregrupo" & _
@@ -241,7 +241,7 @@ Public Class frmAgrupadosMarcas
         lstSubGrupo.Items.Clear()
         If lstGrupo.SelectedIndex <> -1 Then
             consulta = "SELECT NOMBRESUBGRUPO from administracionOnline.dbo.usrGruposmarcasOnline" & _
-                " where IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' order by NOMBRESUBGRUPO"
+                " where IDUSER='" & SqlTexto(UserInfo.IdUser) & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' order by NOMBRESUBGRUPO"
 
             Try
                 Dim rowB As New DataSet
@@ -279,7 +279,7 @@ Public Class frmAgrupadosMarcas
             End If
 
             If MessageBox.Show("¿está seguro que quiere borrar el subgrupo?", "Simmix", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(subgrupo) & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "'"
+                sqlDelete = "DELETE from administracionOnline.dbo.usrGruposmarcasOnline WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(grupo) & "' AND NOMBRESUBGRUPO ='" & SqlTexto(subgrupo) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "'"
                 Try
                     WebDs.MyReader(sqlDelete, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
                     lstSubGrupo.Items.RemoveAt(lstSubGrupo.SelectedIndex)
@@ -329,9 +329,9 @@ Public Class frmAgrupadosMarcas
             CargarMarcas()
             consulta = "SELECT items" & _
                 " from administracionOnline.dbo.usrGruposmarcasOnline" & _
-                " where IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.Items(lstGrupo.SelectedIndex).ToString) & _
+                " where IDUSER='" & SqlTexto(UserInfo.IdUser) & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.Items(lstGrupo.SelectedIndex).ToString) & _
                 "' AND NOMBRESUBGRUPO='" & SqlTexto(lstSubGrupo.Items(lstSubGrupo.SelectedIndex).ToString) & _
-                "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
+                "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "' and PRODUCT='" & UserInfo.Product & "' and BBDD='" & UserInfo.DataBase & "'"
 
             Try
                 Dim rowB As New DataSet
@@ -385,8 +385,8 @@ Public Class frmAgrupadosMarcas
                 If txtSubGrupo.Text = "" Then
                     MsgBox("Debe escribir un nombre de grupo", MsgBoxStyle.Exclamation, "Simmix")
                 Else
-                    consulta = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBRESUBGRUPO='" & SqlTexto(txtSubGrupo.Text) & "' WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & _
-                        "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "'" & _
+                    consulta = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBRESUBGRUPO='" & SqlTexto(txtSubGrupo.Text) & "' WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & UserInfo.Product & _
+                        "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem.ToString) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "'" & _
                         " AND NOMBRESUBGRUPO='" & SqlTexto(lstSubGrupo.SelectedItem.ToString) & "'"
                     Try
                         WebDs.MyReader(consulta, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)
@@ -410,8 +410,8 @@ Public Class frmAgrupadosMarcas
                 MsgBox("Debe escribir un nombre de grupo", MsgBoxStyle.Exclamation, "Simmix")
                 Exit Sub
             End If
-            consulta = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBREGRUPO='" & SqlTexto(txtGrupo.Text) & "' WHERE IDUSER='" & Replace(UserInfo.IdUser, "'", "''") & "' and PRODUCT='" & UserInfo.Product & _
-            "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem) & "' AND PASSUSER='" & Replace(UserInfo.PassUser, "'", "''") & "'"
+            consulta = "UPDATE administracionOnline.dbo.usrGruposmarcasOnline SET NOMBREGRUPO='" & SqlTexto(txtGrupo.Text) & "' WHERE IDUSER='" & SqlTexto(UserInfo.IdUser) & "' and PRODUCT='" & UserInfo.Product & _
+            "' and BBDD='" & UserInfo.DataBase & "' AND NOMBREGRUPO='" & SqlTexto(lstGrupo.SelectedItem) & "' AND PASSUSER='" & SqlTexto(UserInfo.PassUser) & "'"
 
             Try
                 WebDs.MyReader(consulta, False, "WEBDS_KEY_PLACEHOLDER", "Table", UserInfo.DataBase)

@@ -15,7 +15,7 @@ Partial Public Class frmSeleccionRedSimulacion
             calculaCobertutas(UserInfo.nombreGeoRedes, id_red, cmbRedes.EditValue)
             strSql.Append("DECLARE @totpoblacion INT ")
             strSql.Append("DECLARE @mercado int ")
-            strSql.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Cobertura where ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' ")
+            strSql.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Cobertura where ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' ")
             ' tengo que coger los datos de las marcas tanto de las geo redes como las del propio
             strSql.Append("select * ")
             strSql.Append("into #datosCob ")
@@ -30,7 +30,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSql.Append("Select marca ")
             strSql.Append("into #Marcas ")
             strSql.Append("FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] ")
-            strSql.Append("WHERE  IdUser = '" & Replace(UserInfo.IdUser, "'", "''") & "' ")
+            strSql.Append("WHERE  IdUser = '" & TextoSql(UserInfo.IdUser) & "' ")
             Dim cadenaKIA As String
             Select Case UserInfo.NombreMarcaVentas
                 Case Is = "KIA MOTORS"
@@ -67,7 +67,7 @@ Partial Public Class frmSeleccionRedSimulacion
                 strSql.Append("GROUP  BY marca, ")
                 strSql.Append("cp_end) a ")
                 strSql.Append("INSERT INTO [" & UserInfo.bbddVentas & "].dbo.Cobertura ")
-                strSql.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'seleccion' as seleccion, upper(t1.marca), ")
+                strSql.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'seleccion' as seleccion, upper(t1.marca), ")
                 strSql.Append("t1.radio, ")
                 strSql.Append("Sum(t1.población)                         AS población, ")
                 strSql.Append("Sum(t1.población) * 100.0 / @totpoblacion AS por, ")
@@ -194,7 +194,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSql.Append(" GROUP  BY marca, ")
             strSql.Append("cp_end) a ")
             strSql.Append("INSERT INTO [" & UserInfo.bbddVentas & "].dbo.Cobertura ")
-            strSql.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base' as seleccion, upper(t1.marca), ")
+            strSql.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base' as seleccion, upper(t1.marca), ")
             strSql.Append("t1.radio, ")
             strSql.Append("Sum(t1.población)                         AS población, ")
             strSql.Append("Sum(t1.población) * 100.0 / @totpoblacion AS por, ")

@@ -23,7 +23,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSQL = strSQL & "     sum(Concesiones_Num) "
         End If
         strSQL = strSQL & "         as totalConces FROM GEO_REDES.[dbo].[REDES_AGENTES] r,"
-        strSQL = strSQL & "             (SELECT * FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "') c"
+        strSQL = strSQL & "             (SELECT * FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "') c"
         strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA=c.marca and r.IDProvincia  in (" & sqlIdprov & ") group by r.marca"
         strSQL = strSQL & "         UNION ALL"
         strSQL = strSQL & "         select '" & UCase(UserInfo.nombreMarca) & "' as empresa,count(*) as totalConces from [" & UserInfo.DataBase & "].dbo.concesion_redes_7 c,"
@@ -39,7 +39,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSQL = strSQL & "     sum(Concesiones_Num) "
         End If
         strSQL = strSQL & "          as totalConces FROM GEO_REDES.[dbo].[REDES_AGENTES] r"
-        strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' UNION select '" & UCase(UserInfo.nombreMarca) & "') "
+        strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "' UNION select '" & UCase(UserInfo.nombreMarca) & "') "
         strSQL = strSQL & "             and r.IDProvincia  in (" & sqlIdprov & ")"
         strSQL = strSQL & "     ) c"
         strSQL = strSQL & "     group by marca"
@@ -59,7 +59,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & " 		idr_idp.ID_RED = region.ID_RED) "
         strSQL = strSQL & " 		INNER JOIN administracionOnline.dbo.usrProvinciasOnline AS provincia "
         strSQL = strSQL & " 		ON idr_idp.IDPROV = provincia.IDPROV AND"
-        strSQL = strSQL & " 		provincia.IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' AND"
+        strSQL = strSQL & " 		provincia.IdUser='" & TextoSql(UserInfo.IdUser) & "' AND"
         strSQL = strSQL & " 		provincia.Bbdd='" & UserInfo.DataBase & "' AND"
         strSQL = strSQL & " 		provincia.Product='" & UserInfo.DataBase & "' AND"
         strSQL = strSQL & " 		idr_idp.ID_RED=" & cmbRedesNumSim.SelectedItem & ") "
@@ -144,7 +144,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & " "
         strSQL = strSQL & " insert into #b_seleccion "
         strSQL = strSQL & " select 'Otros', SUM(mmes) from #b_seleccion "
-        strSQL = strSQL & " where MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "'  UNION select '" & UCase(UserInfo.nombreMarca) & "')"
+        strSQL = strSQL & " where MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "'  UNION select '" & UCase(UserInfo.nombreMarca) & "')"
         strSQL = strSQL & " "
         strSQL = strSQL & " delete from #b_seleccion where marca not in (select marca from #NS_seleccion)"
         strSQL = strSQL & " "
@@ -152,9 +152,9 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & " into #MS_seleccion"
         strSQL = strSQL & " from #b_seleccion a,(select sum(mmes) as totalMmes from #b_seleccion) b"
         strSQL = strSQL & " "
-        strSQL = strSQL & " delete from [" & UserInfo.bbddVentas & "].dbo.EficienciaRed where ID_USUARIO ='" & Replace(UserInfo.IdUser, "'", "''") & "' "
+        strSQL = strSQL & " delete from [" & UserInfo.bbddVentas & "].dbo.EficienciaRed where ID_USUARIO ='" & TextoSql(UserInfo.IdUser) & "' "
         strSQL = strSQL & " insert into [" & UserInfo.bbddVentas & "].dbo.EficienciaRed "
-        strSQL = strSQL & " select '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, 'seleccion', NS.marca,ROUND(MS.MS,2) AS MS,ROUND(ns.ns,2) AS NS,  eficiencia=case when NS.NS<>0 then MS.MS / NS.NS else 0 end  "
+        strSQL = strSQL & " select '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, 'seleccion', NS.marca,ROUND(MS.MS,2) AS MS,ROUND(ns.ns,2) AS NS,  eficiencia=case when NS.NS<>0 then MS.MS / NS.NS else 0 end  "
         strSQL = strSQL & " from #NS_seleccion NS,#MS_seleccion MS"
         strSQL = strSQL & " WHERE MS.marca=NS.marca "
 
@@ -172,7 +172,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSQL = strSQL & "     sum(Concesiones_Num) "
         End If
         strSQL = strSQL & "         as totalConces FROM GEO_REDES.[dbo].[REDES_AGENTES] r,"
-        strSQL = strSQL & "             (SELECT * FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "') c"
+        strSQL = strSQL & "             (SELECT * FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "') c"
         strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA=c.marca and r.IDProvincia  in (" & sqlIdprov & ") group by r.marca"
         strSQL = strSQL & "         UNION ALL"
         strSQL = strSQL & "         select '" & UCase(UserInfo.nombreMarca) & "' as empresa,count(*) as totalConces from [" & UserInfo.DataBase & "].dbo.concesion_redes_7 c,"
@@ -188,7 +188,7 @@ Partial Public Class frmSeleccionRedSimulacion
             strSQL = strSQL & "     sum(Concesiones_Num) "
         End If
         strSQL = strSQL & "          as totalConces FROM GEO_REDES.[dbo].[REDES_AGENTES] r"
-        strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' UNION select '" & UCase(UserInfo.nombreMarca) & "') "
+        strSQL = strSQL & "             where Producto='" & UserInfo.DataBase & "' and r.MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "' UNION select '" & UCase(UserInfo.nombreMarca) & "') "
         strSQL = strSQL & "             and r.IDProvincia  in (" & sqlIdprov & ")"
         strSQL = strSQL & "     ) c"
         strSQL = strSQL & "     group by marca"
@@ -208,7 +208,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & " 		idr_idp.ID_RED = region.ID_RED) "
         strSQL = strSQL & " 		INNER JOIN administracionOnline.dbo.usrProvinciasOnline AS provincia "
         strSQL = strSQL & " 		ON idr_idp.IDPROV = provincia.IDPROV AND"
-        strSQL = strSQL & " 		provincia.IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' AND"
+        strSQL = strSQL & " 		provincia.IdUser='" & TextoSql(UserInfo.IdUser) & "' AND"
         strSQL = strSQL & " 		provincia.Bbdd='" & UserInfo.DataBase & "' AND"
         strSQL = strSQL & " 		provincia.Product='" & UserInfo.DataBase & "' AND"
         strSQL = strSQL & " 		idr_idp.ID_RED=" & cmbRedesNum.SelectedItem & ") "
@@ -292,7 +292,7 @@ Partial Public Class frmSeleccionRedSimulacion
         strSQL = strSQL & " "
         strSQL = strSQL & " insert into #b_completo "
         strSQL = strSQL & " select 'Otros', SUM(mmes) from #b_completo "
-        strSQL = strSQL & " where MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "'  UNION select '" & UCase(UserInfo.nombreMarca) & "')"
+        strSQL = strSQL & " where MARCA not in (SELECT marca FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] where IdUser='" & TextoSql(UserInfo.IdUser) & "'  UNION select '" & UCase(UserInfo.nombreMarca) & "')"
         strSQL = strSQL & " "
         strSQL = strSQL & " delete from #b_completo where marca not in (select marca from #NS_completo)"
         strSQL = strSQL & " "
@@ -305,7 +305,7 @@ Partial Public Class frmSeleccionRedSimulacion
         'esta tabla almacena los datos de m/s y n/s de los agentes y empresas que no son de competencia frente a las de competencia
 
         strSQL = strSQL & " insert into [" & UserInfo.bbddVentas & "].dbo.EficienciaRed "
-        strSQL = strSQL & " select '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, 'completo', NS.marca,ROUND(MS.MS,2) AS MS,ROUND(ns.ns,2) AS NS,  eficiencia=case when NS.NS<>0 then MS.MS / NS.NS else 0 end  "
+        strSQL = strSQL & " select '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, 'completo', NS.marca,ROUND(MS.MS,2) AS MS,ROUND(ns.ns,2) AS NS,  eficiencia=case when NS.NS<>0 then MS.MS / NS.NS else 0 end  "
         strSQL = strSQL & " from #NS_completo NS,#MS_completo MS"
         strSQL = strSQL & " WHERE MS.marca=NS.marca"
 

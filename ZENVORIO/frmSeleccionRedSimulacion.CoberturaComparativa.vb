@@ -21,7 +21,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sqlCoberturas = "DECLARE @totpoblacion INT "
             sqlCoberturas += "DECLARE @mercado int "
             If SqlCpostWhere.Length > 0 Then sqlCoberturas += SqlCpostWhere
-            sqlCoberturas = sqlCoberturas & "DELETE FROM [" + UserInfo.bbddVentas + "].dbo.Cobertura where ID_USUARIO='" + Replace(UserInfo.IdUser, "'", "''") + "' "
+            sqlCoberturas = sqlCoberturas & "DELETE FROM [" + UserInfo.bbddVentas + "].dbo.Cobertura where ID_USUARIO='" + TextoSql(UserInfo.IdUser) + "' "
 
             sqlCoberturas = sqlCoberturas & "select * "
             sqlCoberturas = sqlCoberturas & "into #datosCob "
@@ -36,7 +36,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sqlCoberturas = sqlCoberturas & "Select marca "
             sqlCoberturas = sqlCoberturas & "into #Marcas "
             sqlCoberturas = sqlCoberturas & "FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] "
-            sqlCoberturas = sqlCoberturas & "WHERE  IdUser = '" & Replace(UserInfo.IdUser, "'", "''") & "' "
+            sqlCoberturas = sqlCoberturas & "WHERE  IdUser = '" & TextoSql(UserInfo.IdUser) & "' "
             Dim sqlInsertMarca As String
             Select Case UserInfo.NombreMarcaVentas
                 Case "KIA MOTORS"
@@ -58,7 +58,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sqlCoberturas = sqlCoberturas & "cp_end) a "
 
             sqlCoberturas = sqlCoberturas & "INSERT INTO [" + UserInfo.bbddVentas + "].dbo.Cobertura "
-            sqlCoberturas = sqlCoberturas & "SELECT '" + Replace(UserInfo.IdUser, "'", "''") + "' as ID_USUARIO, 'Base' as seleccion, upper(t1.marca), "
+            sqlCoberturas = sqlCoberturas & "SELECT '" + TextoSql(UserInfo.IdUser) + "' as ID_USUARIO, 'Base' as seleccion, upper(t1.marca), "
             sqlCoberturas = sqlCoberturas & "t1.radio, "
             sqlCoberturas = sqlCoberturas & "Sum(t1.población)                         AS población, "
             sqlCoberturas = sqlCoberturas & "Sum(t1.población) * 100.0 / @totpoblacion AS por, "
@@ -186,7 +186,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sqlCoberturas = sqlCoberturas & "cp_end) a "
 
             sqlCoberturas = sqlCoberturas & "INSERT INTO [" + UserInfo.bbddVentas + "].dbo.Cobertura "
-            sqlCoberturas = sqlCoberturas & "SELECT '" + Replace(UserInfo.IdUser, "'", "''") + "' as ID_USUARIO, 'seleccion' as seleccion, upper(t1.marca), "
+            sqlCoberturas = sqlCoberturas & "SELECT '" + TextoSql(UserInfo.IdUser) + "' as ID_USUARIO, 'seleccion' as seleccion, upper(t1.marca), "
             sqlCoberturas = sqlCoberturas & "t1.radio, "
             sqlCoberturas = sqlCoberturas & "Sum(t1.población)                         AS población, "
             sqlCoberturas = sqlCoberturas & "Sum(t1.población) * 100.0 / @totpoblacion AS por, "

@@ -16,7 +16,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sSQL.Append("DECLARE @totpoblacion INT ")
             sSQL.Append("DECLARE @mercado int ")
 
-            sSQL.Append("DELETE FROM [" + UserInfo.bbddVentas + "].dbo.Cobertura where ID_USUARIO='" + Replace(UserInfo.IdUser, "'", "''") + "' ")
+            sSQL.Append("DELETE FROM [" + UserInfo.bbddVentas + "].dbo.Cobertura where ID_USUARIO='" + TextoSql(UserInfo.IdUser) + "' ")
 
             sSQL.Append("select * ")
             sSQL.Append("into #datosCob ")
@@ -31,7 +31,7 @@ Partial Public Class frmSeleccionRedSimulacion
             sSQL.Append("Select marca ")
             sSQL.Append("into #Marcas ")
             sSQL.Append("FROM administracionOnline.[dbo].[usrMarcasCompetenciaOnline] ")
-            sSQL.Append("WHERE  IdUser = '" + Replace(UserInfo.IdUser, "'", "''") + "' ")
+            sSQL.Append("WHERE  IdUser = '" + TextoSql(UserInfo.IdUser) + "' ")
 
 
             Dim marcaMercado As String
@@ -64,7 +64,7 @@ Partial Public Class frmSeleccionRedSimulacion
                 sSQL.Append("GROUP  BY marca, ")
                 sSQL.Append("cp_end) a ")
                 sSQL.Append("INSERT INTO [" + UserInfo.bbddVentas + "].dbo.Cobertura ")
-                sSQL.Append("SELECT '" + Replace(UserInfo.IdUser, "'", "''") + "' as ID_USUARIO, 'seleccion' as seleccion, t1.marca, ")
+                sSQL.Append("SELECT '" + TextoSql(UserInfo.IdUser) + "' as ID_USUARIO, 'seleccion' as seleccion, t1.marca, ")
                 sSQL.Append("t1.radio, ")
                 sSQL.Append("Sum(t1.población)                         AS población, ")
                 sSQL.Append("Sum(t1.población) * 100.0 / @totpoblacion AS por, ")
@@ -208,7 +208,7 @@ Partial Public Class frmSeleccionRedSimulacion
 
             sSQL.Append("cp_end) a ")
             sSQL.Append("INSERT INTO [" + UserInfo.bbddVentas + "].dbo.Cobertura ")
-            sSQL.Append("SELECT '" + Replace(UserInfo.IdUser, "'", "''") + "' as ID_USUARIO, 'Base' as seleccion, t1.marca, ")
+            sSQL.Append("SELECT '" + TextoSql(UserInfo.IdUser) + "' as ID_USUARIO, 'Base' as seleccion, t1.marca, ")
             sSQL.Append("t1.radio, ")
             sSQL.Append("Sum(t1.población)                         AS población, ")
             sSQL.Append("Sum(t1.población) * 100.0 / @totpoblacion AS por, ")

@@ -11,9 +11,9 @@ Partial Public Class frmSeleccionRedSimulacion
 
         Dim msReader As DataSet
 
-        msReader = MyReader("Select MS from [" & UserInfo.bbddVentas & "].[dbo].[EficienciaRed] where marca='" & UserInfo.MarcaUsuario & "' and ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='seleccion'", True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
+        msReader = MyReader("Select MS from [" & UserInfo.bbddVentas & "].[dbo].[EficienciaRed] where marca='" & UserInfo.MarcaUsuario & "' and ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' and Seleccion='seleccion'", True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
         If msReader.Tables(0).Rows.Count = 0 Then
-            msReader = MyReader("Select MS from [" & UserInfo.bbddVentas & "].[dbo].[EficienciaRed] where marca='" & UserInfo.MarcaUsuario & "' and ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='completo'", True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
+            msReader = MyReader("Select MS from [" & UserInfo.bbddVentas & "].[dbo].[EficienciaRed] where marca='" & UserInfo.MarcaUsuario & "' and ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' and Seleccion='completo'", True, "YOUR_SERVICE_KEY", "Table", UserInfo.DataBase)
         End If
         marketShare = msReader.Tables(0).Rows(0).Item(0)
 
@@ -26,9 +26,9 @@ Partial Public Class frmSeleccionRedSimulacion
 
 
         ' Tabla con los Puntos de Venta por concesion
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' " & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' " & vbCrLf)
         sb.Append("INSERT INTO [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] " & vbCrLf)
-        sb.Append("SELECT DISTINCT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, " & vbCrLf)
+        sb.Append("SELECT DISTINCT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, " & vbCrLf)
         sb.Append("                * " & vbCrLf)
         sb.Append("FROM   (SELECT pv.* " & vbCrLf)
         sb.Append("        FROM   [" & UserInfo.DataBase & "].[dbo].[puntosventa_Redes_7] pv, " & vbCrLf)
@@ -50,17 +50,17 @@ Partial Public Class frmSeleccionRedSimulacion
 
         ' Categorizamos los tiempos de desplazamiento
         sb.Append("SELECT pot.cpost                                                          AS CODPOS, " & vbCrLf)
-        sb.Append("       [" & UserInfo.bbddVentas & "].dbo.Cppuntoventamascercano('" & Replace(UserInfo.IdUser, "'", "''") & "', pot.CPOST)     CP_CONCE, " & vbCrLf)
-        sb.Append("       [" & UserInfo.bbddVentas & "].dbo.Tiempopuntoventamascercano('" & Replace(UserInfo.IdUser, "'", "''") & "', pot.CPOST) tiempo " & vbCrLf)
+        sb.Append("       [" & UserInfo.bbddVentas & "].dbo.Cppuntoventamascercano('" & TextoSql(UserInfo.IdUser) & "', pot.CPOST)     CP_CONCE, " & vbCrLf)
+        sb.Append("       [" & UserInfo.bbddVentas & "].dbo.Tiempopuntoventamascercano('" & TextoSql(UserInfo.IdUser) & "', pot.CPOST) tiempo " & vbCrLf)
         sb.Append("INTO   #DISTANCIA_PUNTO_VENTA " & vbCrLf)
         sb.Append("FROM   (SELECT DISTINCT CPOST " & vbCrLf)
         sb.Append("        FROM   [galvalia_2012].dbo.red_redes_7 " & vbCrLf)
         sb.Append("        WHERE  ID_RED = " & id_red & ") pot, #t terr" & vbCrLf)
         sb.Append("WHERE  terr.CPOST = pot.CPOST " & vbCrLf)
 
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         sb.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos   " & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, 'Base', CODPOS, " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, 'Base', CODPOS, " & vbCrLf)
         sb.Append("       CP_CONCE, " & vbCrLf)
         sb.Append("       tiempo = CASE " & vbCrLf)
         sb.Append("                  WHEN tiempo >= 0 " & vbCrLf)
@@ -94,9 +94,9 @@ Partial Public Class frmSeleccionRedSimulacion
 
         ' Esta tabla tambien contiene el potencial de cada CP con el total de VENTAS del MERCADO (de los canales que se filtren), 
         ' y la cuota pv/marca también filtrando por marca
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial_cuotas WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial_cuotas WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         sb.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial_cuotas " & vbCrLf)
-        sb.Append("SELECT distinct  '" & Replace(UserInfo.IdUser, "'", "''") & "', " & vbCrLf)
+        sb.Append("SELECT distinct  '" & TextoSql(UserInfo.IdUser) & "', " & vbCrLf)
         sb.Append("       case when tie.tiempo is null then 100 else tie.tiempo end, " & vbCrLf)
         sb.Append("       tot.nmuni, " & vbCrLf)
         sb.Append("       tot.CPOST, " & vbCrLf)
@@ -182,7 +182,7 @@ Partial Public Class frmSeleccionRedSimulacion
         sb.Append("       LEFT JOIN (SELECT * " & vbCrLf)
         sb.Append("                  FROM   [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos " & vbCrLf)
         sb.Append("                  WHERE  seleccion = 'Base' " & vbCrLf)
-        sb.Append("                         AND ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "') tie " & vbCrLf)
+        sb.Append("                         AND ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "') tie " & vbCrLf)
         sb.Append("              ON tot.CPOST = tie.CODPOS where tot.total>0")
 
         ' Aqui calculamos las distancias de CADA CENTROIDE de cada municipio con respecto a los PV y CPvsPV
@@ -191,9 +191,9 @@ Partial Public Class frmSeleccionRedSimulacion
         ' Obtener las VENTAS_PROPIAS del PV en cada tiempo (Contribución)
         '   1.-El potencial total por Codigo Postal y nuestra VENTA_PROPIA en cada uno de esos CPs.
         ' La ultima tabla es la que contiene con claridad el concepto de EFICIENCIA....
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         sb.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas " & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "', 'Base', " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "', 'Base', " & vbCrLf)
         sb.Append("       pot.tiempo_min, " & vbCrLf)
         sb.Append("       pv.idzona, " & vbCrLf)
         sb.Append("       pv.idconcesion, " & vbCrLf)
@@ -210,7 +210,7 @@ Partial Public Class frmSeleccionRedSimulacion
         sb.Append("       AND red.empresa = '" & UserInfo.Empresa & "' " & vbCrLf)
         sb.Append("       AND red.CPOST = pot.CODPOS " & vbCrLf)
         sb.Append("       AND red.NMUNI = pot.nmuni " & vbCrLf)
-        sb.Append("       AND pot.ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' " & vbCrLf)
+        sb.Append("       AND pot.ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "' " & vbCrLf)
         sb.Append("       AND red.IDZONA = pv.IDZONA " & vbCrLf)
         sb.Append("       AND red.IDCONCESION = pv.IDCONCESION " & vbCrLf)
         sb.Append("       AND red.IDPV = pv.IDPV " & vbCrLf)
@@ -225,26 +225,26 @@ Partial Public Class frmSeleccionRedSimulacion
         sb.Append("          pot.nmuni ")
 
         '--Calculamos la Eficiencia 
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.EficienciaPV WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.EficienciaPV WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         sb.Append("Insert into [" & UserInfo.bbddVentas & "].dbo.EficienciaPV " & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base', CP_CONCE, " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base', CP_CONCE, " & vbCrLf)
         sb.Append("       clase=CASE " & vbCrLf)
         sb.Append("               WHEN  Sum(VtasPropias) >= (Sum(PotTotales) * " & marketShare.ToString.Replace(",", ".") & "/100) THEN 1 " & vbCrLf)
         sb.Append("               ELSE 0 " & vbCrLf)
         sb.Append("             END " & vbCrLf)
         sb.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas " & vbCrLf)
-        sb.Append("where ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf)
+        sb.Append("where ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' and Seleccion='Base' " & vbCrLf)
         sb.Append("GROUP  BY CP_CONCE " & vbCrLf)
 
-        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Ventas_Por_Clase_PV WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        sb.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Ventas_Por_Clase_PV WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         sb.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base' as seleccion, tiempo_min as Distancia, " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base' as seleccion, tiempo_min as Distancia, " & vbCrLf)
         sb.Append("       CONVERT(DECIMAL(10,2),Sum(VtasPropias) / (Sum(PotTotales) * " & marketShare.ToString.Replace(",", ".") & "/100)) as Eficiencia, " & vbCrLf)
         sb.Append("       clase.clase as clase" & vbCrLf)
         sb.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas conces, " & vbCrLf)
         sb.Append("       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf)
         sb.Append("WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf)
-        sb.Append("        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
+        sb.Append("        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
         sb.Append("        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf)
         sb.Append("GROUP  BY tiempo_min, " & vbCrLf)
         sb.Append("          clase " & vbCrLf)
@@ -252,14 +252,14 @@ Partial Public Class frmSeleccionRedSimulacion
         sb.Append("          tiempo_min ")
 
         sb.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV" & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Seleccion' as seleccion, tiempo_min as Distancia, " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Seleccion' as seleccion, tiempo_min as Distancia, " & vbCrLf)
         sb.Append("       CONVERT(DECIMAL(10,2),Sum(VtasPropias) / (Sum(PotTotales) * " & marketShare.ToString.Replace(",", ".") & "/100)) as Eficiencia, " & vbCrLf)
         sb.Append("       clase.clase as clase" & vbCrLf)
         sb.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas conces, " & vbCrLf)
         sb.Append("       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf)
         sb.Append("WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf)
         sb.Append("AND conces.CP_CONCE in (" & sqlCpost & ")")
-        sb.Append("        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
+        sb.Append("        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
         sb.Append("        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf)
         sb.Append("GROUP  BY tiempo_min, " & vbCrLf)
         sb.Append("          clase " & vbCrLf)
@@ -268,13 +268,13 @@ Partial Public Class frmSeleccionRedSimulacion
 
         'Insert media base
         sb.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
-        sb.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Media base' as seleccion, tiempo_min as Distancia, " & vbCrLf)
+        sb.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Media base' as seleccion, tiempo_min as Distancia, " & vbCrLf)
         sb.Append("       Sum(VtasPropias) * 1.0 / (Sum(PotTotales) * " & marketShare.ToString.Replace(",", ".") & "/100)  as Eficiencia, " & vbCrLf)
         sb.Append("       2 as clase" & vbCrLf)
         sb.Append("FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial_cuotas conces, " & vbCrLf)
         sb.Append("       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf)
         sb.Append("WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf)
-        sb.Append("        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
+        sb.Append("        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
         sb.Append("        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf)
         sb.Append("GROUP  BY tiempo_min " & vbCrLf)
         sb.Append("ORDER  BY clase, " & vbCrLf)

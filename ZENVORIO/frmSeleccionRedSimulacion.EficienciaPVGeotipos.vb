@@ -8,11 +8,11 @@ Partial Public Class frmSeleccionRedSimulacion
         Dim estructura As New System.Text.StringBuilder
 
         'Borro tabla temporal de puntos de venta del usuario
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' " & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' " & vbCrLf)
 
         'Select de los PV y la subconsulta
         estructura.Append("INSERT INTO [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] " & vbCrLf)
-        estructura.Append("SELECT DISTINCT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, " & vbCrLf &
+        estructura.Append("SELECT DISTINCT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, " & vbCrLf &
                           "                * " & vbCrLf)
         estructura.Append("FROM   (SELECT pv.* " & vbCrLf)
         estructura.Append("        FROM   [" & UserInfo.DataBase & "].[dbo].[puntosventa_Redes_7] pv, " & vbCrLf &
@@ -38,16 +38,16 @@ Partial Public Class frmSeleccionRedSimulacion
                           "                                      PARTITION BY cp " & vbCrLf &
                           "                                      ORDER BY IDZONA, IDCONCESION, IDZONA) AS [ItemNumber] " & vbCrLf &
                           "                           FROM   [" & UserInfo.bbddVentas & "].[dbo].[puntosventa_Redes_dr_tmp] " & vbCrLf &
-                          "                           WHERE  ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "') a " & vbCrLf &
+                          "                           WHERE  ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "') a " & vbCrLf &
                           "                   WHERE  ItemNumber > 1) dup " & vbCrLf &
                           "               ON orig.IDZONA = dup.IDZONA " & vbCrLf &
                           "                  AND orig.IDCONCESION = dup.IDCONCESION " & vbCrLf &
                           "                  AND orig.IDPV = dup.IDPV " & vbCrLf &
-                          "                  AND orig.ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "' ")
+                          "                  AND orig.ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "' ")
 
         estructura.Append("SELECT pot.CODPOS, " & vbCrLf &
-                          "       [" & UserInfo.bbddVentas & "].dbo.Cppuntoventamascercano('" & Replace(UserInfo.IdUser, "'", "''") & "', pot.CODPOS)     CP_CONCE, " & vbCrLf &
-                          "       [" & UserInfo.bbddVentas & "].dbo.Tiempopuntoventamascercano('" & Replace(UserInfo.IdUser, "'", "''") & "', pot.CODPOS) tiempo " & vbCrLf &
+                          "       [" & UserInfo.bbddVentas & "].dbo.Cppuntoventamascercano('" & TextoSql(UserInfo.IdUser) & "', pot.CODPOS)     CP_CONCE, " & vbCrLf &
+                          "       [" & UserInfo.bbddVentas & "].dbo.Tiempopuntoventamascercano('" & TextoSql(UserInfo.IdUser) & "', pot.CODPOS) tiempo " & vbCrLf &
                           "INTO   #DISTANCIA_PUNTO_VENTA " & vbCrLf &
                           "FROM   [" & UserInfo.bbddVentas & "].[dbo].[PotencialCp] pot " & vbCrLf &
                           "       CROSS APPLY (SELECT TOP 1 terr.CPOST, " & vbCrLf &
@@ -57,9 +57,9 @@ Partial Public Class frmSeleccionRedSimulacion
                           "                    WHERE  terr.CPOST = pot.CODPOS " & vbCrLf &
                           "                           AND terr.IDPROV NOT IN ( '07', '35', '38' )) terr2 " & vbCrLf)
 
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         estructura.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos   " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, 'Base', CODPOS, " & vbCrLf &
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, 'Base', CODPOS, " & vbCrLf &
                           "       CP_CONCE, " & vbCrLf &
                           "       tiempo = CASE " & vbCrLf &
                           "                  WHEN tiempo >= 0 " & vbCrLf &
@@ -89,9 +89,9 @@ Partial Public Class frmSeleccionRedSimulacion
                           "FROM   #DISTANCIA_PUNTO_VENTA " & vbCrLf &
                           "where tiempo Is Not null And CP_CONCE Is Not null " & vbCrLf)
 
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         estructura.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.CP_Ventas_potencial " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, tiempo_min, " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, tiempo_min, " & vbCrLf _
                           & "       CODPOS, " & vbCrLf _
                           & "       Sum(VtasPropias) AS VtasPropias, " & vbCrLf _
                           & "       Sum(PotTotales)  AS PotTotales " & vbCrLf _
@@ -99,7 +99,7 @@ Partial Public Class frmSeleccionRedSimulacion
                           & "               [" & UserInfo.bbddVentas & "].dbo.Ventaspropias(CODPOS," & strDesde & "," & strHasta & ") AS VtasPropias, " & vbCrLf _
                           & "               Isnull([" & UserInfo.bbddVentas & "].dbo.Getpotencialcp(CODPOS), 0) AS PotTotales, " & vbCrLf _
                           & "               tiempo  tiempo_min " & vbCrLf _
-                          & "        FROM  [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos where seleccion='Base' and ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "') v " & vbCrLf _
+                          & "        FROM  [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos where seleccion='Base' and ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "') v " & vbCrLf _
                           & "WHERE  potTotales <> 0 " & vbCrLf _
                           & "GROUP  BY CODPOS, " & vbCrLf _
                           & "          tiempo_min " & vbCrLf)
@@ -107,9 +107,9 @@ Partial Public Class frmSeleccionRedSimulacion
 
         'Calculo de clases
 
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         estructura.Append("INSERT INTO   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base', " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base', " & vbCrLf _
                           & "       tiempo_min, " & vbCrLf _
                           & "       CP_CONCE, " & vbCrLf _
                           & "       CODPOS, " & vbCrLf _
@@ -119,32 +119,32 @@ Partial Public Class frmSeleccionRedSimulacion
                           & "               [" & UserInfo.bbddVentas & "].dbo.Ventaspropias(CODPOS, " & strDesde & "," & strHasta & ") AS VtasPropias, " & vbCrLf _
                           & "               Isnull([" & UserInfo.bbddVentas & "].dbo.Getpotencialcp(CODPOS), 0) AS PotTotales, " & vbCrLf _
                           & "               tiempo                                           tiempo_min " & vbCrLf _
-                          & "        FROM   [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos where seleccion='Base' and ID_USUARIO = '" & Replace(UserInfo.IdUser, "'", "''") & "') v " & vbCrLf)
+                          & "        FROM   [" & UserInfo.bbddVentas & "].dbo.DistanciaPV_Tramos where seleccion='Base' and ID_USUARIO = '" & TextoSql(UserInfo.IdUser) & "') v " & vbCrLf)
 
 
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.EficienciaPV WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.EficienciaPV WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         estructura.Append("Insert into [" & UserInfo.bbddVentas & "].dbo.EficienciaPV " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base', CP_CONCE, " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base', CP_CONCE, " & vbCrLf _
                            & "       clase=CASE " & vbCrLf _
                            & "               WHEN Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 >= 1 THEN 1 " & vbCrLf _
                            & "               ELSE 0 " & vbCrLf _
                            & "             END " & vbCrLf _
                            & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial " & vbCrLf _
-                           & "where ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' and Seleccion='Base' " & vbCrLf _
+                           & "where ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' and Seleccion='Base' " & vbCrLf _
                            & "GROUP  BY CP_CONCE " & vbCrLf)
 
 
 
         'Calculando por CLASE
-        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Ventas_Por_Clase_PV WHERE ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'" & vbCrLf)
+        estructura.Append("DELETE FROM [" & UserInfo.bbddVentas & "].dbo.Ventas_Por_Clase_PV WHERE ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'" & vbCrLf)
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
                         & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 ) as Eficiencia, " & vbCrLf _
                         & "       clase.clase as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
                         & "WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf _
-                        & "        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
+                        & "        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf)
         estructura.Append("        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf _
                           & "GROUP  BY tiempo_min, " & vbCrLf _
                           & "          clase " & vbCrLf _
@@ -152,14 +152,14 @@ Partial Public Class frmSeleccionRedSimulacion
                           & "          tiempo_min ")
 
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV" & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Seleccion' as seleccion, tiempo_min as Distancia, " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Seleccion' as seleccion, tiempo_min as Distancia, " & vbCrLf _
                         & "       CONVERT(DECIMAL(10,2),Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0 ) as Eficiencia, " & vbCrLf _
                         & "       clase.clase as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
                         & "WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf)
         estructura.Append("AND conces.CP_CONCE in (" + sqlCpost + ")")
-        estructura.Append("        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf _
+        estructura.Append("        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf _
                           & "        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf _
                           & "GROUP  BY tiempo_min, " & vbCrLf _
                           & "          clase " & vbCrLf _
@@ -167,13 +167,13 @@ Partial Public Class frmSeleccionRedSimulacion
                           & "          tiempo_min ")
 
         estructura.Append("INSERT into [" & UserInfo.bbddVentas & "].dbo.VENTAS_POR_CLASE_PV " & vbCrLf)
-        estructura.Append("SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' as ID_USUARIO, 'Media base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
+        estructura.Append("SELECT '" & TextoSql(UserInfo.IdUser) & "' as ID_USUARIO, 'Media base' as seleccion, tiempo_min as Distancia, " & vbCrLf _
                         & "       Sum(VtasPropias) * 1.0 / NULLIF(Sum(PotTotales), 0) * 1.0  as Eficiencia, " & vbCrLf _
                         & "       2 as clase" & vbCrLf _
                         & "FROM   [" & UserInfo.bbddVentas & "].dbo.PV_Ventas_potencial conces, " & vbCrLf _
                         & "       [" & UserInfo.bbddVentas & "].dbo.EficienciaPV clase " & vbCrLf _
                         & "WHERE  conces.CP_CONCE = clase.CP_CONCE " & vbCrLf _
-                        & "        AND conces.ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf _
+                        & "        AND conces.ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' AND conces.ID_USUARIO=clase.ID_USUARIO " & vbCrLf _
                         & "        AND conces.Seleccion='Base' AND conces.Seleccion=clase.Seleccion " & vbCrLf _
                         & "GROUP  BY tiempo_min " & vbCrLf _
                         & "ORDER  BY clase, " & vbCrLf _

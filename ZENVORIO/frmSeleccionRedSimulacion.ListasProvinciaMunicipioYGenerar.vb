@@ -28,15 +28,15 @@ Partial Public Class frmSeleccionRedSimulacion
 
                 If id_red = "0" Then
                     _select = "select nmuni from administracionOnline.dbo.territorio_7 t, administracionOnline.dbo.usrProvinciasOnline p where t.idprov=p.idprov and t.idprov in(" & VarTerritorio.Var_Provincia & ")  and tipo <> 'B' " & _
-                                " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
+                                " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
                     _select = _select & "group by nmuni order by nmuni"
                 ElseIf VarTerritorio.Var_Zona = "" Then
                     _select = "select nmuni from administracionOnline.dbo.territorio_7 t, administracionOnline.dbo.usrProvinciasOnline p where t.idprov=p.idprov and t.idprov in(" & VarTerritorio.Var_Provincia & ")  and tipo <> 'B' " & _
-                                " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
+                                " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
                     _select = _select & "group by nmuni order by nmuni"
                 Else
                     _select = "select t.nmuni from red_redes_7 red,(select nmuni from administracionOnline.dbo.territorio_7 t, administracionOnline.dbo.usrProvinciasOnline p where t.idprov=p.idprov and t.idprov in(" & VarTerritorio.Var_Provincia & ")  and tipo <> 'B' " & _
-                                " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "' group by nmuni ) t where red.NMUNI=t.nmuni and red.ID_RED=" & id_red & " and red.IDZONA in (" & VarTerritorio.Var_Zona & ") "
+                                " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "' group by nmuni ) t where red.NMUNI=t.nmuni and red.ID_RED=" & id_red & " and red.IDZONA in (" & VarTerritorio.Var_Zona & ") "
                     If VarTerritorio.Var_Concesion <> "" Then _select = _select & " and red.IDCONCESION in (" & VarTerritorio.Var_Concesion & ") "
                     _select = _select & " group by t.nmuni order by t.nmuni"
                 End If
@@ -112,7 +112,7 @@ Partial Public Class frmSeleccionRedSimulacion
                 Call ComprobarSelectores()
                 Dim _select As String = "select RIGHT('00000'+cast(cp_terr AS varchar),5) as CPOST from administracionOnline.dbo.territorio_7 t, administracionOnline.dbo.usrProvinciasOnline p " & _
                     " where t.idprov=p.idprov and p.idprov in(" & VarTerritorio.Var_Provincia & ")  and nmuni in(" & VarTerritorio.Var_Municipio & ") " & _
-                                " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
+                                " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'"
                 _select = _select & "group by cp_terr order by cp_terr"
 
 
@@ -319,7 +319,7 @@ Partial Public Class frmSeleccionRedSimulacion
                                              " INNER JOIN  administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA" & _
                                              " ON idr_idp.IDPROV = provincia.IDPROV" & _
                                              "  WHERE idr_idp.IDREGION in(" & regionesIDDefectoMarca & ") " & _
-                                             " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" & _
+                                             " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and  Product='" & UserInfo.Product & "' and  BbDd='" & UserInfo.DataBase & "'" & _
                                              " and idr_idp.ID_RED=" & id_red & _
                                              "  ORDER BY provincia.PROVINCIA;"
 

@@ -125,7 +125,7 @@ Partial Public Class frmSeleccionRedSimulacion
             ' Province codes are padded to two digits: IDPROV 8 gives "08", and 28 stays "28".
             strSQL = "Select DISTINCT RIGHT('00'+cast(IDPROV AS varchar),2), PROVINCIA "
             strSQL = strSQL & "from administracionOnline.dbo.usrProvinciasOnline "
-            strSQL = strSQL & "where IdUser = '" & Replace(UserInfo.IdUser, "'", "''") & "' "
+            strSQL = strSQL & "where IdUser = '" & TextoSql(UserInfo.IdUser) & "' "
             strSQL = strSQL & "and Product = '" & UserInfo.Product & "' "
             strSQL = strSQL & "and BbDd = '" & UserInfo.DataBase & "' "
 
@@ -139,7 +139,7 @@ Partial Public Class frmSeleccionRedSimulacion
                     " INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV" &
                     " WHERE " & If(VarTerritorio.Var_Region <> "", "idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") ", "1=1 ") &
                     " AND red.IDZONA In (" & VarTerritorio.Var_Zona & ") AND red.IDCONCESION In(" & VarTerritorio.Var_Concesion & ") " &
-                    " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and " &
+                    " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and " &
                     " Product='" & UserInfo.Product & "' and " &
                     " BbDd='" & UserInfo.DataBase & "' and idr_idp.ID_RED=" & id_red &
                     " " & " and idr_idp.ID_RED=red.ID_RED " &
@@ -151,7 +151,7 @@ Partial Public Class frmSeleccionRedSimulacion
                         " ON idr_idp.IDPROV = provincia.IDPROV " &
                         " INNER JOIN red_redes_7 red ON provincia.IDPROV = red.IDPROV " &
                         " WHERE " & If(VarTerritorio.Var_Region <> "", "idr_idp.IDREGION In (" & VarTerritorio.Var_Region & ") AND ", "") & "red.IDZONA In (" & VarTerritorio.Var_Zona & ") " &
-                        " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and " &
+                        " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and " &
                         " Product='" & UserInfo.Product & "' and " &
                         " BbDd='" & UserInfo.DataBase & "' and idr_idp.ID_RED=" & id_red &
                         " " & " and idr_idp.ID_RED=red.ID_RED " &
@@ -166,7 +166,7 @@ Partial Public Class frmSeleccionRedSimulacion
                         " order by provincia"
             Else
                 strSQL = "Select RIGHT('00'+cast(IdProv AS varchar),2),provincia from administracionOnline.dbo.usrProvinciasOnline " &
-                        " where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "' and " &
+                        " where iduser='" & TextoSql(UserInfo.IdUser) & "' and " &
                         " Product='" & UserInfo.Product & "' and " &
                         " BbDd='" & UserInfo.DataBase & "'" &
                         " order by provincia"
@@ -178,7 +178,7 @@ Partial Public Class frmSeleccionRedSimulacion
                        " administracionOnline.dbo.usrProvinciasOnline AS PROVINCIA" &
                        " ON idr_idp.IDPROV = provincia.IDPROV " &
                        " WHERE idr_idp.IDREGION in(" & VarTerritorio.Var_Region & ") " &
-                       " and IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' and " &
+                       " and IdUser='" & TextoSql(UserInfo.IdUser) & "' and " &
                        " Product='" & UserInfo.Product & "' and " &
                        " BbDd='" & UserInfo.DataBase & "' and idr_idp.ID_RED=" & id_red & " " &
                        " ORDER BY provincia.PROVINCIA;"

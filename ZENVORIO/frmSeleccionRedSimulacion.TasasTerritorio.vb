@@ -38,10 +38,10 @@ Partial Public Class frmSeleccionRedSimulacion
         sql = sql & "LEFT JOIN administracionOnline.dbo.geotipos g "
         sql = sql & "on gcp.GEOT=g.GEOCOD "
 
-        sql = sql & "delete from [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos where  ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "'"
+        sql = sql & "delete from [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos where  ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "'"
 
         sql = sql & " insert into [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos"
-        sql = sql & " select '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, nac.descripcion_nivel3 as Geotipo, "
+        sql = sql & " select '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, nac.descripcion_nivel3 as Geotipo, "
         sql = sql & " nac.ventas as [Ventas Mdo. Ref.], isnull([Ventas Selec.],0) as [Ventas Selec.],"
         sql = sql & " nac.poblacion as [Pob. Mdo. Ref.],isnull([Pob.Selec.],0) as [Pob.Selec.],"
         sql = sql & " round(nac.tasacompra,2) as [Tasa Mdo. Ref.],round(cast(isnull([Tasa Selec.],0) as float),2) AS [Tasa Selec.], "
@@ -67,11 +67,11 @@ Partial Public Class frmSeleccionRedSimulacion
         sql = sql & " AND CP_VENTA in (" & sqlCpost & ") AND mmes>0"
         sql = sql & "group by  v.GEOT "
 
-        sql = sql & "delete from [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos where  ID_USUARIO='" & Replace(UserInfo.IdUser, "'", "''") & "' "
+        sql = sql & "delete from [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos where  ID_USUARIO='" & TextoSql(UserInfo.IdUser) & "' "
 
         sql = sql & " insert into [" & UserInfo.bbddVentas & "].dbo.TasasGeotipos "
 
-        sql = sql & "SELECT '" & Replace(UserInfo.IdUser, "'", "''") & "' AS ID_USUARIO, G.NIVEL3 as Geotipo, "
+        sql = sql & "SELECT '" & TextoSql(UserInfo.IdUser) & "' AS ID_USUARIO, G.NIVEL3 as Geotipo, "
         sql = sql & "isnull(ventas,0) as [Ventas Mdo. Ref.], "
         sql = sql & "isnull(ventas * CAST(" & variacionVentasMarca.ToString.Replace(",", ".") & " AS DOUBLE PRECISION),0) as [Ventas Selec.], "
         sql = sql & " gcp.POB as [Pob.Selec.], "

@@ -72,8 +72,8 @@ Partial Public Class frmRed5
         Dim varQuery As String
         varQuery = "SELECT RIGHT('0'+cast(IDPROV AS varchar),2),PROVINCIA " & _
                    "FROM administracionOnline.dbo.usrProvinciasOnline " & _
-                   " WHERE IdUser='" & Replace(UserInfo.IdUser, "'", "''") & "' " & _
-                   " and  PassUser='" & Replace(UserInfo.PassUser, "'", "''") & "' " & _
+                   " WHERE IdUser='" & EscaparSql(UserInfo.IdUser) & "' " & _
+                   " and  PassUser='" & EscaparSql(UserInfo.PassUser) & "' " & _
                    " and  Product='" & UserInfo.Product & "' " & _
                    " and  BbDd='" & UserInfo.DataBase & "' ORDER BY PROVINCIA "
 

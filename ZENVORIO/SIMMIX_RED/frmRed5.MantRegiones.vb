@@ -159,9 +159,9 @@ Partial Public Class frmRed5
 
         Dim Cadena As String
         If IdRegion = "" Then
-            Cadena = "Select RIGHT('0'+cast(IdProv AS varchar),2) as IdProv,provincia from administracionOnline.dbo.usrProvinciasOnline  where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' and Product='" & UserInfo.Product & "' and BbDd='" & UserInfo.DataBase & "' order by provincia"
+            Cadena = "Select RIGHT('0'+cast(IdProv AS varchar),2) as IdProv,provincia from administracionOnline.dbo.usrProvinciasOnline  where iduser='" & EscaparSql(UserInfo.IdUser) & "'  and passuser='" & EscaparSql(UserInfo.PassUser) & "' and Product='" & UserInfo.Product & "' and BbDd='" & UserInfo.DataBase & "' order by provincia"
         Else
-            Cadena = "SELECT PROVINCIA.IdProv, PROVINCIA.NPROV FROM (Select RIGHT('0'+cast(IdProv AS varchar),2) as IdProv,provincia as NPROV from administracionOnline.dbo.usrProvinciasOnline  where iduser='" & Replace(UserInfo.IdUser, "'", "''") & "'  and passuser='" & Replace(UserInfo.PassUser, "'", "''") & "' and Product='" & UserInfo.Product & "' and BbDd='" & UserInfo.DataBase & "') PROVINCIA " & " INNER JOIN idr_idp_7 idr_idp ON PROVINCIA.IDPROV=IDR_IDP.IDPROV WHERE  IDR_IDP.IDREGION =" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'  ORDER BY PROVINCIA.NPROV"
+            Cadena = "SELECT PROVINCIA.IdProv, PROVINCIA.NPROV FROM (Select RIGHT('0'+cast(IdProv AS varchar),2) as IdProv,provincia as NPROV from administracionOnline.dbo.usrProvinciasOnline  where iduser='" & EscaparSql(UserInfo.IdUser) & "'  and passuser='" & EscaparSql(UserInfo.PassUser) & "' and Product='" & UserInfo.Product & "' and BbDd='" & UserInfo.DataBase & "') PROVINCIA " & " INNER JOIN idr_idp_7 idr_idp ON PROVINCIA.IDPROV=IDR_IDP.IDPROV WHERE  IDR_IDP.IDREGION =" & IdRegion & " AND EMPRESA='" & UserInfo.Red & "' AND IDUNICO='" & UserInfo.IdUnico & "'  ORDER BY PROVINCIA.NPROV"
 
         End If
         Dev_lstMantRegProvincias.SelectionMode = SelectionMode.MultiSimple
