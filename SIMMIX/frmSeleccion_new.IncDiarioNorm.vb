@@ -19,8 +19,6 @@ Partial Public Class frmSeleccion_new
 
 
     Private Sub BarBtnIncDiarioNorm_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarBtnIncDiarioNorm.ItemClick
-        ' The progress panel is closed only at the end of a full run; the early exits below leave
-        ' it open.
         Dim progressHandle = ShowProgressPanel(Me)
         Cursor.Current = Cursors.WaitCursor
         informe = ""
@@ -30,6 +28,7 @@ Partial Public Class frmSeleccion_new
         If (UserInfo.OpcionAdvertencias = True AndAlso frmPass_new.MostrarAdvertencias(20) = True) Then
             BarBtnIncDiarioNorm.Enabled = True
             Cursor.Current = Cursors.Default
+            CloseProgressPanel(progressHandle)
             Exit Sub
         End If
 
@@ -40,7 +39,7 @@ Partial Public Class frmSeleccion_new
         If ComprobarRegiones() = True Then
             ' Overlapping regions are allowed only after confirmation; No (the default button)
             ' aborts and re-enables the button.
-            If XtraMessageBox.Show("Se han seleccionado regiones que contienen provincias comunes, lo que puede provocar que aparezcan datos duplicados en el cubo, ¿está seguro que quiere continuar?", "Comprobar Regiones", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = DialogResult.No Then BarBtnIncDiarioNorm.Enabled = True : Exit Sub
+            If XtraMessageBox.Show("Se han seleccionado regiones que contienen provincias comunes, lo que puede provocar que aparezcan datos duplicados en el cubo, ¿está seguro que quiere continuar?", "Comprobar Regiones", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2) = DialogResult.No Then BarBtnIncDiarioNorm.Enabled = True : CloseProgressPanel(progressHandle) : Exit Sub
         End If
 
         ' Grouping strings are cleared so the checks below rebuild them for this run only.
@@ -61,18 +60,21 @@ Partial Public Class frmSeleccion_new
             If (exportConsulta.Carpeta = "") Then
                 MsgBox("No se puede calcular la proyección con dimensiones de Geotipos.", MsgBoxStyle.Information, "Simmix")
                 BarBtnIncDiarioNorm.Enabled = True
+                CloseProgressPanel(progressHandle)
                 Exit Sub
             End If
         ElseIf VarCubo.VarCuboF.Contains("Habitat") Or VarCubo.VarCuboH.Contains("Habitat") Or VarCubo.VarCuboV.Contains("Habitat") Then
             If (exportConsulta.Carpeta = "") Then
                 MsgBox("No se puede calcular la proyección con la dimensión habitat.", MsgBoxStyle.Information, "Simmix")
                 BarBtnIncDiarioNorm.Enabled = True
+                CloseProgressPanel(progressHandle)
                 Exit Sub
             End If
         ElseIf is_AlgunaDefinicionAño() Then
             If (exportConsulta.Carpeta = "") Then
                 MsgBox("No se puede calcular la proyección con alguna definición de año de usuario.", MsgBoxStyle.Information, "Simmix")
                 BarBtnIncDiarioNorm.Enabled = True
+                CloseProgressPanel(progressHandle)
                 Exit Sub
             End If
         Else
@@ -85,6 +87,7 @@ Partial Public Class frmSeleccion_new
                 If (exportConsulta.Carpeta = "") Then
                     MsgBox("Tiene que haber al menos una dimensión en 'Vertical' u 'Horizontal'. No se tienen en cuenta las dimensiones relacionadas con Tiempos", MsgBoxStyle.Information, "Simmix")
                     BarBtnIncDiarioNorm.Enabled = True
+                    CloseProgressPanel(progressHandle)
                     Exit Sub
                 End If
             Else
@@ -118,6 +121,7 @@ Partial Public Class frmSeleccion_new
                 If (Dev_LstAñoDesde.SelectedItems.Count = 0) Or (Dev_LstAñoHasta.SelectedItems.Count = 0) Or (Dev_LstMesDesde.SelectedItems.Count = 0) Or (Dev_LstMesHasta.SelectedItems.Count = 0) Then
                     If (exportConsulta.Carpeta = "") Then
                         MsgBox("Falta alguna selección de tiempo", MsgBoxStyle.Critical, "Simmix") : BarBtnIncDiarioNorm.Enabled = True
+                        CloseProgressPanel(progressHandle)
                         Exit Sub
                     End If
                 Else
@@ -163,6 +167,7 @@ Partial Public Class frmSeleccion_new
                         ' a dot because the culture may format 1.5 as "1,5".
                         WebDs.MyReader("Insert into administracionOnline.dbo.estadisticasOnline values ('" & Replace(UserInfo.IdUser, "'", "''") & "','','" & Replace(UserInfo.Product, "'", "''") & "','" & Replace(UserInfo.DataBase, "'", "''") & "',getdate(),getdate(),'" & Replace(Funciones.sqlcubo, "'", "''") & "','" & Replace(VarCubo.VarCuboV, "'", "''") & "','" & Replace(VarCubo.VarCuboH, "'", "''") & "','" & Replace(VarCubo.VarCuboF, "'", "''") & "','" & Replace(VarCubo.VarCuboM, "'", "''") & "','" & Replace(Inicio.strString, "'", "''") & "','" & Replace(final.strString, "'", "''") & "','" & Replace(UserInfo.tableQuery, "'", "''") & "'," & UserInfo.NumReg & "," & Replace(estadisticas.ExecutionTime / 1000, ",", ".") & "," & Replace((estadisticas.ConnectionTime - estadisticas.NetworkServerTime) / 1000, ",", ".") & "," & Replace(estadisticas.ConnectionTime / 1000, ",", ".") & "," & Replace(UserInfo.LastQueryTime, ",", ".") & "," & Replace(estadisticas.BytesReceived / 1024, ",", ".") & ")", False, "PASSWORD_PLACEHOLDER", "Table", UserInfo.DataBase)
 
+                        CloseProgressPanel(progressHandle)
                         Exit Sub
                     End If
 

@@ -208,6 +208,31 @@ Public Class IncrementoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub IncrementoDiario_ConLaBaseActualizandose_QuitaElPanelDeProgreso()
+        Informe.Usuario("DA")
+        Dim producto As String = Datos.Unico("P")
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dialogos.Durante(
+                Sub()
+                    frm.Show()
+                    ' The warnings are on and the user's database is being updated (estadoBD): the run stops at once.
+                    UserInfo.OpcionAdvertencias = True
+                    UserInfo.Product = producto
+                    Datos.Sql.Run("INSERT INTO administracionOnline.dbo.estadoBD (PRODUCT, BBDD, Actualizando) VALUES (@p0, 'galvalia_2012', 'SI')", producto)
+                    Dialogos.Pulsar(frm.BarBtnIncDiarioNorm)
+                End Sub)
+
+            ' The progress panel laid over the form at the start is gone with the run.
+            Assert.DoesNotContain(frm.Controls.OfType(Of Panel)(), Function(p) p.Controls.OfType(Of ProgressBar)().Any())
+        Finally
+            frm.Dispose()
+            UserInfo.OpcionAdvertencias = False
+            Datos.Sql.Run("DELETE FROM administracionOnline.dbo.estadoBD WHERE PRODUCT = @p0", producto)
+        End Try
+    End Sub
+
 End Class
 
 ''' <summary>
