@@ -209,8 +209,9 @@ Partial Public Class UC_SeleccionDR
                                             End Select
 
                                             SbSqll.Clear()
+                                            SbSqll.Append("select * into #datosD from datos ")
                                             SbSqll.Append(UserInfo.strUpdateModelos)
-                                            SbSqll.AppendFormat("SELECT {0} FROM DATOS, SEG_ID_SEGMENTACIONES WHERE DATOS.PRICARID=SEG_ID_SEGMENTACIONES.PRICARID  and SEG_ID_SEGMENTACIONES.ID_SEG={1} {2} group by {3} order by {3}", itemSel, UserInfo.idSeg, sqlFrom, strUltimaCap)
+                                            SbSqll.AppendFormat("SELECT {0} FROM #datosD DATOS, SEG_ID_SEGMENTACIONES WHERE DATOS.PRICARID=SEG_ID_SEGMENTACIONES.PRICARID  and SEG_ID_SEGMENTACIONES.ID_SEG={1} {2} group by {3} order by {3}", itemSel, UserInfo.idSeg, sqlFrom, strUltimaCap)
 
                                             If Not lClick.name = "Dev_LstSegCC" Then
                                                 lClick.BeginUpdate()
@@ -219,8 +220,9 @@ Partial Public Class UC_SeleccionDR
 
                                                 If lClick.Name = "Dev_LstMercado" And (UserInfo.Product = "2wm" Or UserInfo.Product = "2wm_2012") Then
                                                     SbSqll.Clear()
+                                                    SbSqll.Append("select * into #datosD from datos ")
                                                     SbSqll.Append(UserInfo.strUpdateModelos)
-                                                    SbSqll.AppendFormat(" SELECT DISTINCT s.mercado FROM datos d, administracionOnline.dbo.usrMercadosOnline m,[{0}].dbo.SEG_ID_SEGMENTACIONES s WHERE M.iduser='{1}' AND M.passuser='{2}' AND M.Product='{3}' AND M.BbDd='{4}' and s.ID_SEG={5} and s.mercado=m.mercado and s.pricarid=d.pricarid {6} ORDER BY 1", UserInfo.Product, Replace(UserInfo.IdUser, "'", "''"), Replace(UserInfo.PassUser, "'", "''"), Replace(UserInfo.Product, "'", "''"), Replace(UserInfo.DataBase, "'", "''"), UserInfo.idSeg, sqlFrom)
+                                                    SbSqll.AppendFormat(" SELECT DISTINCT s.mercado FROM #datosD d, administracionOnline.dbo.usrMercadosOnline m,[{0}].dbo.SEG_ID_SEGMENTACIONES s WHERE M.iduser='{1}' AND M.passuser='{2}' AND M.Product='{3}' AND M.BbDd='{4}' and s.ID_SEG={5} and s.mercado=m.mercado and s.pricarid=d.pricarid {6} ORDER BY 1", UserInfo.Product, Replace(UserInfo.IdUser, "'", "''"), Replace(UserInfo.PassUser, "'", "''"), Replace(UserInfo.Product, "'", "''"), Replace(UserInfo.DataBase, "'", "''"), UserInfo.idSeg, sqlFrom)
                                                 End If
 
                                                 Dim ds As DataSet

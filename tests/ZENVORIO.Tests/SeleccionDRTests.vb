@@ -129,6 +129,36 @@ Public Class SeleccionDRTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Marca_ConModelosRenombradosDeLaEmpresa_RellenaLosModelosConSuNuevoNombre()
+        Inicio.Usuario()
+        ' A brand of this run with one model, and the company's rename of that model (the batch ComprobarModelosUsuario builds at login).
+        Dim marca As String = Datos.Unico("Marca"), p As String = Datos.Unico("P")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.DATOS (PRICARID, marca, MODELO) VALUES (@p0, @p1, 'Viejo')", p, marca)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.SEG_ID_SEGMENTACIONES (PRICARID, ID_SEG, MERCADO, SEG, SUBSEG) VALUES (@p0, @p1, 'Turismos', 'C', 'C1')", p, UserInfo.idSeg)
+        Dim modelosUsuario As String = UserInfo.strUpdateModelos
+        UserInfo.strUpdateModelos = "UPDATE #datosD SET modelo='Nuevo' WHERE marca = '" & marca & "' AND modelo = 'Viejo' "
+        Try
+            Using dialogos As New Dialogos(), f As SIMMIX_MAP.frmMapas = ZENVORIO.Tests.Cubo.Predeterminado(Of SIMMIX_MAP.frmMapas)()
+                f.Show()
+                Pulsar(f.NavVN)
+                Application.DoEvents()
+                Dim uc = f.UC_SeleccionDR1
+                ' The user clicks the brands' group to load them, then picks the brand.
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(uc.GrpMarca, {EventArgs.Empty})
+                Elegir(uc.Dev_LstMarca, marca)
+                Application.DoEvents()
+                Assert.DoesNotContain(dialogos.Textos, Function(t) t.StartsWith("Error rellenando combos"))
+                Assert.Equal({"Nuevo"}, uc.Dev_LstModelo.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray())
+                f.Close()
+            End Using
+        Finally
+            UserInfo.strUpdateModelos = modelosUsuario
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.SEG_ID_SEGMENTACIONES WHERE PRICARID = @p0", p)
+            Datos.Sql.Run("DELETE FROM galvalia_2012.dbo.DATOS WHERE PRICARID = @p0", p)
+        End Try
+    End Sub
+
     ''' <summary>The user clicks the item in the list.</summary>
     Private Shared Sub Elegir(lista As DevExpress.XtraEditors.ListBoxControl, valor As Object)
         lista.SetSelected(lista.Items.IndexOf(valor), True)
