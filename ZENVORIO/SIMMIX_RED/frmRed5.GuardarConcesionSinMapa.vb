@@ -105,7 +105,7 @@ Partial Public Class frmRed5
             ' Grabar campos adicionales
             GrabarCamposAdicionales(constCONCESION, GC_Concesiones, UserInfo.Red, UserInfo.IdUnico, Id_Am, Id_Zona, txtMantConcesN.Text, "")
 
-            IdCon = Concesion
+            IdCon = txtMantConcesN.Text.Trim
         End If
 
         Dim Fecha As DateTime = Now

@@ -335,6 +335,38 @@ Public Class RedTests
     End Sub
 
     <Fact>
+    Public Sub EditarConcesion_GuardarSinMapaConOtroNumero_GuardaLaPosicionDeSuCodigoPostal()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim nombreZona As String = Datos.Unico("Zona")
+        Dim nombreConcesion As String = Datos.Unico("Concesion")
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        ZonaConConcesion(idArma, nombreZona, nombreConcesion, cp)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, LATITUD, LONGITUD, PROVINCIA) VALUES ('8', 'Municipio', @p0, 41.5, 2.25, 'Barcelona')", cp)
+
+        ' A user without MapPoint maps: the position is taken from the postal code.
+        Dim mapasUsuario As Boolean = UserInfo.mapasMappoint
+        UserInfo.mapasMappoint = False
+        Try
+            Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+                f.Show()
+                Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+                Clic(f.Dev_lstMantZonas, nombreZona)
+                Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+                Pulsar(f.concEditar2)
+                f.txtMantConcesN.Text = "14"
+                f.btnMantConcesGuardarSinMapa.PerformClick()
+                Assert.Empty(dialogos.Textos)
+            End Using
+        Finally
+            UserInfo.mapasMappoint = mapasUsuario
+        End Try
+
+        Dim concesion = Datos.Sql.Tabla("SELECT IDCONCESION, LATITUD, LONGITUD FROM galvalia_2012.dbo.Concesion_7 WHERE IDUNICO = @p0 AND IDARMA = @p1", UserInfo.IdUnico, idArma)
+        Assert.Equal(1, concesion.Rows.Count)
+        Assert.Equal({14.0, 41.5, 2.25}, concesion.Rows(0).ItemArray.Select(Function(v) CDbl(v)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Asignar_UnCodigoPostalAOtroPuntoDeVenta_LePasaSuTerritorio()
         Dim idArma As Integer = RedEnMantenimiento()
         Dim destino As String = Datos.Unico("PV")
