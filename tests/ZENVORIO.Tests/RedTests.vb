@@ -507,4 +507,28 @@ Public Class RedTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Region_MostrarSplit_DejaCadaCodigoPostalConSuAreaManager()
+        Dim idArma As Integer = RedEnMantenimiento()
+        Dim cp As Integer = New Random().Next(10000, 52999)
+        ' A second area manager whose zone, dealership and point of sale have the same ids (5, 12, 12).
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma + 1, Datos.Unico("AM"))
+        ZonaConConcesion(idArma, Datos.Unico("Zona"), Datos.Unico("Concesion"), cp)
+        ZonaConConcesion(idArma + 1, Datos.Unico("Zona"), Datos.Unico("Concesion"), cp + 1)
+        ' A region of this run with Barcelona (8) in it.
+        Dim idRegion As Integer = New Random().Next(1000, 99999)
+        Dim nombreRegion As String = Datos.Unico("Region")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+
+        Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
+            f.Show()
+            Clic(f.Dev_lstMantRegiones, nombreRegion)
+            Pulsar(f.pvMostrarsplit2)
+            Assert.Empty(dialogos.Textos)
+            Dim areasManager = Enumerable.Range(0, f.gvMantenimiento.RowCount).Where(Function(i) CStr(f.gvMantenimiento.GetRowCellValue(i, "CP")) = cp.ToString()).Select(Function(i) CInt(f.gvMantenimiento.GetRowCellValue(i, UserInfo.nivelesRed.Nivel1_Id))).ToArray()
+            Assert.Equal({idArma}, areasManager)
+        End Using
+    End Sub
+
 End Class
