@@ -72,6 +72,7 @@ Partial Public Class frmInvasiones
             If Dev_LstRegiones.SelectedItems.Count = 0 Then
                 Return False
             End If
+            Return True
         Catch ex As Exception
             MsgBox("", vbCritical, "Simmix")
         End Try

@@ -157,6 +157,28 @@ Public Class InvasionesTests
     End Sub
 
     <Fact>
+    Public Sub Region_Elegida_ComprobarRegionesSeleccionDiceQueHay()
+        Inicio.Usuario()
+        Dim nombre As String = Datos.Unico("R")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.Red, nombre)
+        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, @p2)", red, UserInfo.Red, nombre)
+        Dim idRed As String = UserInfo.idRed
+        UserInfo.idRed = CStr(red)
+
+        Try
+            Using dialogos As New Dialogos(), f As frmInvasiones = ZENVORIO.Tests.Cubo.Predeterminado(Of frmInvasiones)()
+                f.Show()
+                Dim regiones = Inicio.Control(Of DevExpress.XtraEditors.ListBoxControl)(f, "Dev_LstRegiones")
+                regiones.SetSelected(regiones.FindString("01 | " & nombre), True)
+                Assert.True(CBool(GetType(frmInvasiones).GetMethod("ComprobarRegionesSeleccion", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)))
+            End Using
+        Finally
+            UserInfo.idRed = idRed
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Cubo_UnaDimensionDelCuboVertical_VaALaListaVertical()
         ' The cube's layout strings are shared by every cube: put back as they were.
         Dim antes() As String = {VarCubo.VarCuboV, VarCubo.VarCuboH, VarCubo.VarCuboF, VarCubo.VarCuboM}
