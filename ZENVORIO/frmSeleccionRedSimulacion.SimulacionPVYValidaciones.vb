@@ -74,10 +74,9 @@ Partial Public Class frmSeleccionRedSimulacion
         strSql.Append("             @codpos, " & vbCrLf)
         strSql.Append("             CP_START, " & vbCrLf)
         strSql.Append("             potencia = CASE " & vbCrLf)
-        ' The CASE branches are tested in order, so a row that meets this first test gets 0 even
-        ' when the next branch would give a positive value. This test uses its own fixed factors,
-        ' not the entered market share and efficiency.
-        strSql.Append("                          WHEN ( Sum(pot_orig.PotTotales) * 6.49 / 100 * clase.eficiencia * 80 / 100 ) - Sum(pot_orig.VtasPropias) < 0 THEN 0 " & vbCrLf)
+        ' The CASE branches are tested in order: a row whose gap from the entered market share and
+        ' efficiency is negative gets 0.
+        strSql.Append("                          WHEN ( Sum(pot_orig.PotTotales) * " & marketShare.ToString.Replace(",", ".") & " / 100 * clase.eficiencia * " & eficiencia & " / 100 ) - Sum(pot_orig.VtasPropias) < 0 THEN 0 " & vbCrLf)
         ' A zero variacionVentasMarca leaves the gap unscaled. Otherwise the positive gap is
         ' multiplied by it, so the gap of 30 with 1.1 becomes 33.
         If variacionVentasMarca = 0 Then
