@@ -160,7 +160,7 @@ Partial Module Funciones
         End If
 
         If is_canales_o_subcanales() Or is_AgrupadoSubCanales() Then
-            FromM = FromM & ",(select distinct CANAL as CANALES from administracionOnline.dbo.CANAL_SUBCANAL where product='" & UserInfo.Product & "') CAN "
+            FromM = FromM & ",(select CANAL as CANALES,SUBCANAL,DESGSUBCANAL,RENTING from administracionOnline.dbo.CANAL_SUBCANAL where product='" & UserInfo.Product & "') CAN "
         End If
 
         tempAñoMes = 0
@@ -271,9 +271,7 @@ Partial Module Funciones
         WhereM = "where fecha between '" & VarConsultas.FechaDesdeFormat2 & "' AND DATEADD (hh, 5,'" & FechaHastaFinMes & "') AND  fecha<=" & "DATEADD (hh, 5,'" & dateUser.DateDataUserFormat2 & "') AND "
 
         If is_canales_o_subcanales() Or is_AgrupadoSubCanales() Then
-            'NO PUEDO PONER NADA DE RENTING CANALES||SUBCANALES EN MATRIZ_P
-            'LO PONGO EN EL MERGE DESPUÉS
-            WhereM = WhereM & " CAN.CANALES=STR*TABLAMATRIX*STR.CANALES AND "
+            WhereM = WhereM & " CAN.CANALES=STR*TABLAMATRIX*STR.CANALES AND CAN.DESGSUBCANAL=STR*TABLAMATRIX*STR.SUBCANAL AND CAN.RENTING =STR*TABLAMATRIX*STR.TIPO_DATO AND "
             If Not canalesIncluidos Then
                 If UserInfo.UsarCanalesMarca AndAlso UserInfo.CanalesMarca.Length > 0 Then
                     SelectM = SelectM & UserInfo.CanalesMarca & " as canales,"

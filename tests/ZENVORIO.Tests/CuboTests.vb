@@ -149,6 +149,30 @@ Public Class CuboTests
         Assert.False(IO.File.Exists(ruta))
     End Sub
 
+    <Fact>
+    Public Sub Matriculaciones_PorSubCanales_SumaLasDeCadaSubcanal()
+        Inicio.Usuario()
+        Dim canal As String = Datos.Unico("C"), subcanal As String = Datos.Unico("S")
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.CANAL_SUBCANAL (canal, RENTING, subcanal, product, DESGSUBCANAL) VALUES (@p0, 'EMPRESA', @p1, @p2, @p1)", canal, subcanal, UserInfo.Product)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_sm (PRICARID, fecha, mmes, CANALES, SUBCANAL, TIPO_DATO) VALUES ('P1', '20110310', 3, @p0, @p1, 'EMPRESA')", canal, subcanal)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_sm (PRICARID, fecha, mmes, CANALES, SUBCANAL, TIPO_DATO) VALUES ('P1', '20110320', 4, @p0, @p1, 'EMPRESA')", canal, subcanal)
+        Dim antes() As String = {VarCubo.VarCuboV, VarCubo.VarCuboH, VarCubo.VarCuboF, VarCubo.VarCuboM}
+        Dim desde As String = VarConsultas.FechaDesdeFormat2, hasta As Date = VarConsultas.FechaHastaFormat, ultimo As String = dateUser.DateDataUserFormat2
+        Try
+            ' The user puts SubCanales in the rows and Matricul. in the measures of a cube of March 2011.
+            VarCubo.VarCuboV = "'SubCanales'" : VarCubo.VarCuboH = "" : VarCubo.VarCuboF = "" : VarCubo.VarCuboM = "'Matricul.'"
+            VarConsultas.FechaDesdeFormat2 = "20110301" : VarConsultas.FechaHastaFormat = New Date(2011, 3, 1) : dateUser.DateDataUserFormat2 = "20111231"
+            Dim partes() As Object = {Split(VarCubo.VarCuboV, ","), "", "", "", ""}
+            GetType(Funciones).GetMethod("ConstruirM", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Invoke(Nothing, partes)
+
+            Dim filas = PELRAVEL_Base.WebDs.MyReader("SELECT subcanal, SUM(mmes) AS mmes FROM (" & CStr(partes(1)) & ") M GROUP BY subcanal", True, "", "Table", UserInfo.DataBase).Tables("Table").Rows.Cast(Of DataRow)()
+            Assert.Equal(7, CInt(filas.Single(Function(r) CStr(r("subcanal")) = subcanal)("mmes")))
+        Finally
+            VarCubo.VarCuboV = antes(0) : VarCubo.VarCuboH = antes(1) : VarCubo.VarCuboF = antes(2) : VarCubo.VarCuboM = antes(3)
+            VarConsultas.FechaDesdeFormat2 = desde : VarConsultas.FechaHastaFormat = hasta : dateUser.DateDataUserFormat2 = ultimo
+        End Try
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
