@@ -173,6 +173,26 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AgrupadoDeProvincias_ConUnEjeDelCuboSinPoner_AgrupaSinRed()
+        Inicio.Usuario()
+        Dim provincia As String = Datos.Unico("P")
+        Dim antes() As String = {VarCubo.VarCuboV, VarCubo.VarCuboH, VarCubo.VarCuboF, VarTerritorio.Var_Region, VarTerritorio.Var_Zona, VarTerritorio.Var_Concesion, VarTerritorio.Var_PtosVenta, UserInfo.idRed, agrTerritorio}
+        Dim lista As Object = agrListTerritorio
+        Try
+            ' A user with a network groups provinces with no network filter; only the rows of the cube are set yet.
+            VarCubo.VarCuboV = "'Provincia'" : VarCubo.VarCuboH = Nothing : VarCubo.VarCuboF = Nothing
+            VarTerritorio.Var_Region = "" : VarTerritorio.Var_Zona = "" : VarTerritorio.Var_Concesion = "" : VarTerritorio.Var_PtosVenta = ""
+            UserInfo.idRed = "1" : agrTerritorio = "nprov" : agrListTerritorio = New String() {provincia}
+
+            Assert.Contains("WHEN terr.provincia='" & provincia & "'", GenerarCubos.ConstruirAgrupado())
+        Finally
+            VarCubo.VarCuboV = antes(0) : VarCubo.VarCuboH = antes(1) : VarCubo.VarCuboF = antes(2)
+            VarTerritorio.Var_Region = antes(3) : VarTerritorio.Var_Zona = antes(4) : VarTerritorio.Var_Concesion = antes(5) : VarTerritorio.Var_PtosVenta = antes(6)
+            UserInfo.idRed = antes(7) : agrTerritorio = antes(8) : agrListTerritorio = lista
+        End Try
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
