@@ -81,7 +81,8 @@ Public Class UserC_ComparativaMatriculaciones
         sql.Append("ORDER  BY tmat.PuntoVenta, " & vbCrLf)
         sql.Append("          tmat.tiempo ")
 
-        PELRAVEL_Base.WebDs.MyReader(sql.ToString, True, "<WEBDS_PASSWORD>", "Table", Declaraciones.UserInfo.DataBase)
+        ds = PELRAVEL_Base.WebDs.MyReader(sql.ToString, True, "<WEBDS_PASSWORD>", "Table", Declaraciones.UserInfo.DataBase)
+        Me.Controls.Add(CType(ct, PivotGrid_UserControl).crearPivotGridDistanciaDesplazamiento(ds.Tables("Table")))
 
     End Sub
 End Class

@@ -193,6 +193,32 @@ Public Class CuboTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ComparativaMatriculaciones_AlCargar_MuestraLasAcumuladasPorPuntoDeVentaYTiempo()
+        Inicio.Usuario()
+        Dim red As Integer = New Random().Next(500000, 900000), punto As String = Datos.Unico("PV"), muni As String = Datos.Unico("M")
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, 1, 2, 3, @p1)", red, punto)
+        Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, POB) VALUES ('8', @p0, 8001, 100)", muni)
+        For Each t In {New With {.min = 5, .vtas = 10}, New With {.min = 10, .vtas = 4}}
+            Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.PV_Ventas_potencial_cuotas (ID_USUARIO, Seleccion, tiempo_min, idzona, idconcesion, idpv, nmuni, CODPOS, VtasPropias, PotTotales) VALUES (@p0, 'Base', @p1, 1, 2, 3, @p2, 8001, @p3, 100)", UserInfo.IdUser, t.min, muni, t.vtas)
+        Next
+        Dim seleccion = Cubo.Predeterminado(Of frmSeleccionRedSimulacion)()
+        Dim antes As Integer = seleccion.id_red
+        seleccion.id_red = red
+        Try
+            Using f As New Form(), c As New UserC_ComparativaMatriculaciones()
+                f.Controls.Add(c)
+                f.Show()
+                Dim p = c.Controls.OfType(Of PivotGrid_UserControl)().Single().getPivotGrid()
+                Dim filas = CType(p.DataSource, DataTable).Rows.Cast(Of DataRow)().Where(Function(r) CStr(r("PuntoVenta")) = punto).ToList()
+                ' 10 registrations within 5 minutes, then 4 more within 10: 14 within 10 minutes.
+                Assert.Equal({10, 14}, filas.OrderBy(Function(r) CInt(r("Tiempo"))).Select(Function(r) CInt(r("Mat"))).ToArray())
+            End Using
+        Finally
+            seleccion.id_red = antes
+        End Try
+    End Sub
+
     ''' <summary>A folder of the test's own for the file dialogs to open in (Mono's dialogs list the whole folder).</summary>
     Private Shared Function Carpeta() As String
         Dim ruta As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Datos.Unico("cubos"))).FullName
