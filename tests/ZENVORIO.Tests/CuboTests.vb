@@ -197,10 +197,10 @@ Public Class CuboTests
     Public Sub ComparativaMatriculaciones_AlCargar_MuestraLasAcumuladasPorPuntoDeVentaYTiempo()
         Inicio.Usuario()
         Dim red As Integer = New Random().Next(500000, 900000), punto As String = Datos.Unico("PV"), muni As String = Datos.Unico("M")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, 1, 2, 3, @p1)", red, punto)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.PuntosVenta_Redes_7 (ID_RED, IDZONA, IDCONCESION, IDPV, NOMBRE) VALUES (@p0, @p0, @p0, @p0, @p1)", red, punto)
         Datos.Sql.Run("INSERT INTO administracionOnline.dbo.territorio_7 (IDPROV, NMUNI, CPOST, POB) VALUES ('8', @p0, 8001, 100)", muni)
         For Each t In {New With {.min = 5, .vtas = 10}, New With {.min = 10, .vtas = 4}}
-            Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.PV_Ventas_potencial_cuotas (ID_USUARIO, Seleccion, tiempo_min, idzona, idconcesion, idpv, nmuni, CODPOS, VtasPropias, PotTotales) VALUES (@p0, 'Base', @p1, 1, 2, 3, @p2, 8001, @p3, 100)", UserInfo.IdUser, t.min, muni, t.vtas)
+            Datos.Sql.Run("INSERT INTO Ventas_SEA.dbo.PV_Ventas_potencial_cuotas (ID_USUARIO, Seleccion, tiempo_min, idzona, idconcesion, idpv, nmuni, CODPOS, VtasPropias, PotTotales) VALUES (@p0, 'Base', @p1, @p4, @p4, @p4, @p2, 8001, @p3, 100)", UserInfo.IdUser, t.min, muni, t.vtas, red)
         Next
         Dim seleccion = Cubo.Predeterminado(Of frmSeleccionRedSimulacion)()
         Dim antes As Integer = seleccion.id_red
