@@ -158,7 +158,10 @@ Public Class CuboTests
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.matrix_sm (PRICARID, fecha, mmes, CANALES, SUBCANAL, TIPO_DATO) VALUES ('P1', '20110320', 4, @p0, @p1, 'EMPRESA')", canal, subcanal)
         Dim antes() As String = {VarCubo.VarCuboV, VarCubo.VarCuboH, VarCubo.VarCuboF, VarCubo.VarCuboM}
         Dim desde As String = VarConsultas.FechaDesdeFormat2, hasta As Date = VarConsultas.FechaHastaFormat, ultimo As String = dateUser.DateDataUserFormat2
+        Dim territorio As NorraNix.VariablesTerritorio = VarTerritorio, canales As NorraNix.VariablesCanales = VarCanales
         Try
+            ' No territory or channel filter (another screen's selection may be left in them).
+            VarTerritorio = New NorraNix.VariablesTerritorio : VarCanales = New NorraNix.VariablesCanales
             ' The user puts SubCanales in the rows and Matricul. in the measures of a cube of March 2011.
             VarCubo.VarCuboV = "'SubCanales'" : VarCubo.VarCuboH = "" : VarCubo.VarCuboF = "" : VarCubo.VarCuboM = "'Matricul.'"
             VarConsultas.FechaDesdeFormat2 = "20110301" : VarConsultas.FechaHastaFormat = New Date(2011, 3, 1) : dateUser.DateDataUserFormat2 = "20111231"
@@ -170,6 +173,7 @@ Public Class CuboTests
         Finally
             VarCubo.VarCuboV = antes(0) : VarCubo.VarCuboH = antes(1) : VarCubo.VarCuboF = antes(2) : VarCubo.VarCuboM = antes(3)
             VarConsultas.FechaDesdeFormat2 = desde : VarConsultas.FechaHastaFormat = hasta : dateUser.DateDataUserFormat2 = ultimo
+            VarTerritorio = territorio : VarCanales = canales
         End Try
     End Sub
 
