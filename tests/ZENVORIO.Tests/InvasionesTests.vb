@@ -133,9 +133,7 @@ Public Class InvasionesTests
         Provincia()
         ' A network of the user's company with a region holding Barcelona (8).
         Dim nombre As String = Datos.Unico("R")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.Red, nombre)
-        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, @p2)", red, UserInfo.Red, nombre)
+        Dim red As Integer = RedConRegion(nombre)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_Redes_7 (ID_RED, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, 1, 8)", red, UserInfo.Red)
         Dim idRed As String = UserInfo.idRed
         UserInfo.idRed = CStr(red)
@@ -160,9 +158,7 @@ Public Class InvasionesTests
     Public Sub Region_Elegida_ComprobarRegionesSeleccionDiceQueHay()
         Inicio.Usuario()
         Dim nombre As String = Datos.Unico("R")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.Red, nombre)
-        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, @p2)", red, UserInfo.Red, nombre)
+        Dim red As Integer = RedConRegion(nombre)
         Dim idRed As String = UserInfo.idRed
         UserInfo.idRed = CStr(red)
 
@@ -194,6 +190,14 @@ Public Class InvasionesTests
             VarCubo.VarCuboV = antes(0) : VarCubo.VarCuboH = antes(1) : VarCubo.VarCuboF = antes(2) : VarCubo.VarCuboM = antes(3)
         End Try
     End Sub
+
+    ''' <summary>A network of the user's company with region 01, both under the given name; the network's id is returned.</summary>
+    Private Shared Function RedConRegion(nombre As String) As Integer
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Redes_7 (EMPRESA, NOMBRE) VALUES (@p0, @p1)", UserInfo.Red, nombre)
+        Dim red As Integer = CInt(Datos.Sql.Tabla("SELECT ID_RED FROM galvalia_2012.dbo.Redes_7 WHERE NOMBRE = @p0", nombre).Rows(0)(0))
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_Redes_7 (ID_RED, EMPRESA, IDREGION, NOMBRE) VALUES (@p0, @p1, 1, @p2)", red, UserInfo.Red, nombre)
+        Return red
+    End Function
 
     ''' <summary>The user's clicks on a year and a month in each of the four time lists (a year's click refills its months), then on the Pump In tile.</summary>
     Private Shared Sub PumpIn(f As frmInvasiones, añoDesde As String, mesDesde As String, añoHasta As String, mesHasta As String)

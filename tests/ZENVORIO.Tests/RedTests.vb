@@ -41,6 +41,14 @@ Public Class RedTests
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Red_7 (IDUNICO, EMPRESA, IDZONA, IDCONCESION, IDPROV, NMUNI, CPOST, IDPV, SPLIT, IDARMA) VALUES (@p0, @p1, 5, 12, 8, 'Municipio', @p2, 12, 100, @p3)", UserInfo.IdUnico, UserInfo.Red, cp, idArma)
     End Sub
 
+    ''' <summary>A region of this run with Barcelona (8) in it; its id is returned.</summary>
+    Private Shared Function Region(nombreRegion As String) As Integer
+        Dim idRegion As Integer = New Random().Next(1000, 99999)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
+        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+        Return idRegion
+    End Function
+
     <Fact>
     Public Sub SplitTerritorio_ClicEnLaProvincia_LlenaLaRejillaConSusPuntosDeVentaYLaColumnaCheck()
         Dim idArma As Integer = RedEnMantenimiento()
@@ -216,10 +224,8 @@ Public Class RedTests
     Public Sub EditarRegion_Aceptar_DejaUnaVezCadaProvinciaElegida()
         RedEnMantenimiento()
         ' A region of this run with Barcelona (8) already in it.
-        Dim idRegion As Integer = New Random().Next(1000, 99999)
         Dim nombreRegion As String = Datos.Unico("Region")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+        Dim idRegion As Integer = Region(nombreRegion)
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
@@ -515,11 +521,8 @@ Public Class RedTests
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Arma_7 (EMPRESA, IDUNICO, IDARMA, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma + 1, Datos.Unico("AM"))
         ZonaConConcesion(idArma, Datos.Unico("Zona"), Datos.Unico("Concesion"), cp)
         ZonaConConcesion(idArma + 1, Datos.Unico("Zona"), Datos.Unico("Concesion"), cp + 1)
-        ' A region of this run with Barcelona (8) in it.
-        Dim idRegion As Integer = New Random().Next(1000, 99999)
         Dim nombreRegion As String = Datos.Unico("Region")
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Region_7 (EMPRESA, IDUNICO, IDREGION, NOMBRE) VALUES (@p0, @p1, @p2, @p3)", UserInfo.Red, UserInfo.IdUnico, idRegion, nombreRegion)
-        Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Idr_idp_7 (IDUNICO, EMPRESA, IDREGION, IDPROV) VALUES (@p0, @p1, @p2, 8)", UserInfo.IdUnico, UserInfo.Red, idRegion)
+        Region(nombreRegion)
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
