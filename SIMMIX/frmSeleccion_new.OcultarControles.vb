@@ -178,7 +178,7 @@ Partial Public Class frmSeleccion_new
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
         End Try
 
     End Sub

@@ -77,6 +77,21 @@ Public Class CuboTests
     End Sub
 
     <Fact>
+    Public Sub ListasDeFiltros_ConLaConsultaFallida_AvisaDelFallo()
+        Informe.Usuario("LF")
+        ' The user's database holds no segmentation table: the lists stay empty and the user is told why.
+        UserInfo.DataBase = "Ventas_SEA"
+        Dim frm As New frmSeleccion_new()
+        Try
+            Dim mensajes = Dialogos.Durante(Sub() GetType(frmSeleccion_new).GetMethod("CalcularDatos4wm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, Nothing))
+
+            Assert.Single(mensajes, Function(m) m.StartsWith("Simmix: "))
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CrearItemDentroGrupo_EnElCuboVertical_LoPoneEnVertical()
         Dim cubo As New InicioCubo()
         Try
