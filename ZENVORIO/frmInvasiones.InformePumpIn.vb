@@ -329,6 +329,10 @@ Partial Public Class frmInvasiones
             GenerarPumpOut.Tile.Enabled = True
             NavConcesiones.Enabled = True
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
+            GenerarPumpIn.Tile.Enabled = True
+            GenerarPumpOut.Tile.Enabled = True
+            NavConcesiones.Enabled = True
         Finally
             Application.DoEvents()
             Cursor.Current = Cursors.Default

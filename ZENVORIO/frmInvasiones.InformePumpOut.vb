@@ -258,6 +258,10 @@ Partial Public Class frmInvasiones
                 NavConcesiones.Enabled = True
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Simmix")
+            GenerarPumpIn.Tile.Enabled = True
+            GenerarPumpOut.Tile.Enabled = True
+            NavConcesiones.Enabled = True
         Finally
             Application.DoEvents()
             Cursor.Current = Cursors.Default
