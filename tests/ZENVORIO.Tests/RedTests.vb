@@ -28,6 +28,13 @@ Public Class RedTests
         lista.GetType().GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lista, {New MouseEventArgs(boton, 1, 5, 5, 0)})
     End Sub
 
+    ''' <summary>The dealership clicked in the maintenance tree: its area manager, its zone, then the dealership.</summary>
+    Private Shared Sub ElegirConcesion(f As SIMMIX_RED.frmRed5, idArma As Integer, nombreZona As String, nombreConcesion As String)
+        Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
+        Clic(f.Dev_lstMantZonas, nombreZona)
+        Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+    End Sub
+
     ''' <summary>A zone 5 of the area manager.</summary>
     Private Shared Sub Zona(idArma As Integer, nombreZona As String)
         Datos.Sql.Run("INSERT INTO galvalia_2012.dbo.Zona_7 (EMPRESA, IDUNICO, IDARMA, IDZONA, NOMBRE) VALUES (@p0, @p1, @p2, 5, @p3)", UserInfo.Red, UserInfo.IdUnico, idArma, nombreZona)
@@ -317,9 +324,7 @@ Public Class RedTests
                                    End Sub
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
-            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
-            Clic(f.Dev_lstMantZonas, nombreZona)
-            Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+            ElegirConcesion(f, idArma, nombreZona, nombreConcesion)
             Pulsar(f.concEditar2)
             Assert.Equal("C12", f.txtMantConcesCod.Text)
             Assert.Equal(cp.ToString(), f.cmbMantConcesCP.Text)
@@ -355,9 +360,7 @@ Public Class RedTests
         Try
             Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
                 f.Show()
-                Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
-                Clic(f.Dev_lstMantZonas, nombreZona)
-                Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+                ElegirConcesion(f, idArma, nombreZona, nombreConcesion)
                 Pulsar(f.concEditar2)
                 f.txtMantConcesN.Text = "14"
                 f.btnMantConcesGuardarSinMapa.PerformClick()
@@ -411,9 +414,7 @@ Public Class RedTests
 
         Using dialogos As New Dialogos(), f As New SIMMIX_RED.frmRed5()
             f.Show()
-            Clic(f.Dev_lstMantAM, idArma & " | AM de prueba")
-            Clic(f.Dev_lstMantZonas, nombreZona)
-            Clic(f.Dev_lstMantConcesiones, nombreConcesion)
+            ElegirConcesion(f, idArma, nombreZona, nombreConcesion)
             Pulsar(f.concBorrar2)
             Assert.Contains(dialogos.Textos, Function(t) t.Contains("'999 - Sin Terr. Asignado'"))
         End Using
